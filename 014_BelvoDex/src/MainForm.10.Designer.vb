@@ -1,0 +1,54 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents AutogiroUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents ExternalScreenContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ExternalScreenMaximizeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExternalScreenSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UltraTabPageControl22 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl23 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl15 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents MainTabControl As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents WeDontUseCashMoneyCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents WeDontUseGiftCardCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents RoundCardPaymentsCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents OpenCashDrawerAdvancedLinkLabel As System.Windows.Forms.LinkLabel
+    Friend WithEvents KioskContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents KioskRemoveButtonToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GiftcardPurchaseUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents GiftcardAsPaymenAccounttLabel As System.Windows.Forms.Label
+    Friend WithEvents GiftcardPurchaseUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents UltraTabPageControl16 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents KioskChangeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KioskCopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KioskCutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KioskPasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KioskNewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KioskNewArticleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KioskNewLayerToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents KioskNewPaymentToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KioskNewCancelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents NyttToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KioskPictureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents XentaAllowCustomerToSetIncard As System.Windows.Forms.CheckBox
+    Friend WithEvents InvoicePaymentUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents CouponNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents ClientCorpNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents UltraTabPageControl17 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents OpenCashDrawerAlwaysCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ExportUltraGrid As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents UltraTabPageControl24 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraGroupBox2 As Infragistics.Win.Misc.UltraGroupBox
+    Friend WithEvents OpenLogFilePathUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents LoggTextFilenameLabel As System.Windows.Forms.Label
+End Class

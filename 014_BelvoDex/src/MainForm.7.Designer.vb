@@ -1,0 +1,45 @@
+Partial Class MainForm
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents Label4 As Label
+	Friend WithEvents ReceiptAdvertisingTextOnBottomTextBox As TextBox
+	Friend WithEvents TextAtBottomLabel As Label
+	Friend WithEvents ReceiptAdvertisingTextOnTopTextBox As TextBox
+	Friend WithEvents TextOnTopLabel As Label
+	Friend WithEvents ArticlesUltraTabPageControl As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+	Friend WithEvents ArticlesPanel As Panel
+	Friend WithEvents UltraPanel1 As Infragistics.Win.Misc.UltraPanel
+	Friend WithEvents NotifyIcon1 As NotifyIcon
+	Friend WithEvents LogoutInfoLabel As Label
+	Friend WithEvents LogoutCheckBox As CheckBox
+	Friend WithEvents LogoutAfterSecondsUltraNumericEditor As Infragistics.Win.UltraWinEditors.UltraNumericEditor
+	Friend WithEvents CashWidthrawlAccountLabel As Label
+	Friend WithEvents AbstractionAccountNumberUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents GiftcardAccountLabel As Label
+	Friend WithEvents GiftCertificateAccountNumberUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents CardAccountLabel As Label
+	Friend WithEvents CardPaymentAccountNumberUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents Label17 As Label
+	Friend WithEvents CashAccountLabel As Label
+	Friend WithEvents CashPaymentAccountNumberUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents AbstractionAccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents GiftCertificateAccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents CardPaymentAccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents CashPaymentAccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents AccountInfoTextLabel As Label
+	Friend WithEvents AccountSettingsInfoPictureBox As PictureBox
+	Friend WithEvents AccountContextMenuStrip As ContextMenuStrip
+	Friend WithEvents RemoveAccountToolStripMenuItem As ToolStripMenuItem
+	Friend WithEvents Vat3AccountLabel As Label
+	Friend WithEvents Vat2AccountLabel As Label
+	Friend WithEvents Vat3AccountNumerUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents Vat2AccountNumerUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents Vat2AccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents Vat3AccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents Vat1AccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents Vat1AccountLabel As Label
+	Friend WithEvents Vat1AccountNumerUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+	Friend WithEvents RoundOffAccountNameUltraTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+	Friend WithEvents RoundOffAccountLabel As Label
+	Friend WithEvents RoundOffAccountNumberUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
+End Class

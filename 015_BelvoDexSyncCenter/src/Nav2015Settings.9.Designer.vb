@@ -1,0 +1,4 @@
+Partial Class Nav2015Settings
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class VismaSettingsDialog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents OkUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraPanel1 As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents UltraPanel3 As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents UltraLabel2 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents InfoUltraLabel As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents BelvoDexGroup As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel5 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents ScheduleGroup As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel6 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ScheduleActiveUltraCheckEditor As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents BelvoDexCompay As RequiredTextEditor
+    Friend WithEvents BelvoDexCompanyUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents LogGroup As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel7 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents LogPathUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents LogPathRequiredTextEditor As RequiredTextEditor
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents ScheduleFromTimeUltraCombo As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents ScheduleToTimeUltraCombo As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents ScheduleIntervalUltraCombo As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents EmailRequiredTextEditor As RequiredTextEditor
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents CloseUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents ConnectionGroup As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel1 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents ConnectionTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ConnectionCompanyLabel As System.Windows.Forms.Label
+    Friend WithEvents CompanyRootPathUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents ConnectionRootLabel As System.Windows.Forms.Label
+    Friend WithEvents CompaniesUltraCombo As RequiredComboBox
+    Friend WithEvents OtherUltraExpandableGroupBox As Infragistics.Win.Misc.UltraExpandableGroupBox
+    Friend WithEvents UltraExpandableGroupBoxPanel3 As Infragistics.Win.Misc.UltraExpandableGroupBoxPanel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents CustomerNumberRequiredTextEditor As RequiredTextEditor
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ProfitCentreTextEditor As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents PricelistInfoLabel As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ApiLoggUltraCheckEditor As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents PaywayUltraExpandableGroupBox As Infragistics.Win.Misc.UltraExpandableGroupBox
+End Class

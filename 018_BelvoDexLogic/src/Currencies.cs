@@ -1,0 +1,10 @@
+using BelvoDex.Data;
+
+namespace BelvoDex.Logic
+{
+    public class Currencies
+    {
+        public static CurrencyTable Table = new CurrencyTable();
+    }
+
+}
