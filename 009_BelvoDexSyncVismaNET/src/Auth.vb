@@ -37,7 +37,7 @@ Public Class Auth
 		Get
 			' Version 1 yields ".../api/v1/"; the trailing slash keeps appended relative paths
 			' intact.
-			Return $"https://integration.visma.net/API/controller/api/v{API_VERSION}/"
+			Return If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\BelvoDex\Integration\Visma NET\Connection", "BaseUrl", Nothing), $"https://integration.visma.net/API/controller/api/v{API_VERSION}/")
 		End Get
 	End Property
 
