@@ -7,7 +7,11 @@ Partial Public Class VismaAdk
         Invoice
         CashreportDefault
         CashreportByDate
+        None = Invoice
     End Enum
+
+    ' The Core.GetRegistryValue and Core.WriteEventLog calls are those of BelvoDex.Core.Tools.
+    Private Class Core : Inherits BelvoDex.Core.Tools : End Class
 
     Public Delegate Sub GetInventoryArticleEventHandler(ByVal article As InventoryArticle)
 
@@ -23,6 +27,7 @@ Partial Public Class VismaAdk
         Admin500
         Forening
         Admin200
+        Version18
     End Enum
 
 

@@ -151,7 +151,7 @@ Public Class Tools
                 Return currentValue
             End If
         Catch ex As Exception
-            Return Nothing
+            Return defaultValue
         End Try
     End Function
 

@@ -161,7 +161,7 @@ namespace BelvoDex.Common
                             if (dr["VatSubtractProcent"] == Convert.DBNull)
                             {
                                 DataRow drv = this.GetVatRowForAddProcent(Conversions.ToDecimal(dr["VatAddProcent"]));
-                                dr["VatSubtractProcent"] = RuntimeHelpers.GetObjectValue(drv["SubtractProcent"]);
+                                dr["VatSubtractProcent"] = Operators.DivideObject(drv["SubtractProcent"], 100);
                             }
 
                             // VatSubtractProcent is used as a factor on the VAT-inclusive total.

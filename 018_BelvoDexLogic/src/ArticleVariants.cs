@@ -17,7 +17,7 @@ namespace BelvoDex.Logic
         public static ArticleVariantTable.Model GetVariantByArticleNumber(string articleNumber)
         {
             return DB.Query<ArticleVariantTable.Model>
-                   (String.Format("SELECT * FROM ArticlesVarianTable WHERE ArticleNumber = '{0}' ", articleNumber?.Replace("'", "''"))).FirstOrDefault();
+                   (String.Format("SELECT * FROM ArticleVariantTable WHERE ArticleNumber = '{0}' ", articleNumber?.Replace("'", "''"))).FirstOrDefault();
         }
     }
 }

@@ -14,7 +14,7 @@ namespace BelvoDex.Logic
         /// The fields text is placed straight after SELECT, so it must be a valid column list or
         /// "*".
         /// </summary>
-        public static System.Collections.Generic.IEnumerable<ArticlesTable.Model> GetArticles(string fields = "") 
+        public static System.Collections.Generic.IEnumerable<ArticlesTable.Model> GetArticles(string fields = "*") 
         {
             // The NULL cleanup runs once per process, on the first call, before the first query.
             if (!HasCheckedArticles)
@@ -24,7 +24,6 @@ namespace BelvoDex.Logic
                 HasCheckedArticles = true;
             }
 
-            // With the default empty fields the statement reads "SELECT  FROM ArticlesTable".
             return DB.Query<ArticlesTable.Model> (String.Format ("SELECT {0} FROM ArticlesTable", fields));
         }
 

@@ -24,7 +24,7 @@ namespace BelvoDex.Logic
         /// </summary>
         public static DateTime GetArticleLastUsedDate(int articleID)
         {
-            CashRowsTable.Model row = Table.Get(String.Format("Select TOP 1 CreatedDateTime FROM CashRowsTable WHERE ArticleID = {0} ORDER BY ID DESC", articleID)).FirstOrDefault();
+            CashRowsTable.Model row = Table.Get(String.Format("ArticleID = {0} ORDER BY ID DESC", articleID)).FirstOrDefault();
             // Throws when the article has no rows or the newest row has no CreatedDateTime.
             return row.CreatedDateTime.Value;
         }

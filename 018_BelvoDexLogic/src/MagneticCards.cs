@@ -14,7 +14,7 @@ namespace BelvoDex.Logic
         /// </summary>
         public static MagneticCardTable.Model GetCardByCardData(string cardData)
         {
-            return Table.Get($"SELECT * FROM MagneticCardTable WHERE CardData='{cardData?.Replace("'", "''")}'").FirstOrDefault();
+            return Table.Get($"CardData='{cardData?.Replace("'", "''")}'").FirstOrDefault();
         }
     }
 }

@@ -37,10 +37,8 @@ namespace BelvoDex.Logic
             {
                 CashTable.Model receipt = CashHead.Table.Get(filter).FirstOrDefault();
 
-                // The casts assume the table queries return BindingList instances; any other list
-                // type makes them throw.
-                receipt.Rows = (BindingList<CashRowsTable.Model>)CashRows.GetCashRowsByCashID(receipt.ID);
-                receipt.Payments = (BindingList<CashPayTable.Model>)CashPayments.GetCashPayByCashID(receipt.ID);
+                receipt.Rows = new BindingList<CashRowsTable.Model>(CashRows.GetCashRowsByCashID(receipt.ID).ToList());
+                receipt.Payments = new BindingList<CashPayTable.Model>(CashPayments.GetCashPayByCashID(receipt.ID).ToList());
 
                 return receipt;
             }

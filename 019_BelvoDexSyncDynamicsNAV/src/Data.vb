@@ -936,7 +936,7 @@ Public Class Data
         ' without calling the service.
         For Each itemNo In numbers
             filters.Clear()
-            filter.Criteria = itemNo
+            filter.Field = navItem_Card.Item_Card_Fields.No : filter.Criteria = itemNo
             filters.Add(filter)
 
             'Read multiple

@@ -1,0 +1,1 @@
+CREATE DATABASE [{CompanyName}] ON (NAME = N'{CompanyName}', FILENAME = N'{SQLDataPath}{CompanyName}.mdf')

@@ -1,0 +1,28 @@
+USE [{CompanyName}]
+CREATE TABLE [dbo].[CashButtonsTable] (
+    [ID] [int] IDENTITY(1,1) NOT NULL,
+    [LayerID] [int] NULL,
+    [LayerParentID] [int] NULL,
+    [Type] [int] NULL,
+    [Enabled] [bit] NULL DEFAULT (0),
+    [Name] [nvarchar](255) NULL,
+    [Text] [nvarchar](255) NULL,
+    [Description] [nvarchar](255) NULL,
+    [Position] [nvarchar](255) NULL,
+    [Size] [nvarchar](255) NULL,
+    [LayerSize] [nvarchar](255) NULL,
+    [Font] [nvarchar](255) NULL,
+    [ForeColor] [nvarchar](255) NULL,
+    [Backcolor] [nvarchar](255) NULL,
+    [Backcolor2] [nvarchar](255) NULL,
+    [Command] [nvarchar](255) NULL,
+    [CreatedBy] [nvarchar](255) NULL,
+    [CreatedDateTime] [datetime] NULL,
+    [ModifiedBy] [nvarchar](255) NULL,
+    [ModifiedDateTime] [datetime] NULL,
+    [MacroCode] [nvarchar](max) NULL,
+    [ImageFilename] [nvarchar](255) NULL,
+    [Photo] [varbinary](max) NULL,
+    [PhotoScaling] [int] NULL,
+    CONSTRAINT [PK_CashButtonsTable] PRIMARY KEY CLUSTERED ([ID] ASC)
+)

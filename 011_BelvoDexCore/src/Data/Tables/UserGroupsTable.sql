@@ -1,0 +1,6 @@
+USE [{CompanyName}]
+CREATE TABLE [dbo].[UserGroupsTable] (
+    [ID] [int] IDENTITY(1,1) NOT NULL,
+    [Name] [nvarchar](255) NULL,
+    CONSTRAINT [PK_UserGroupsTable] PRIMARY KEY CLUSTERED ([ID] ASC)
+)

@@ -1,0 +1,2 @@
+USE [{CompanyName}]
+EXECUTE (N'CREATE FUNCTION [dbo].[isReallyInteger] (@Value nvarchar(255)) RETURNS bit AS BEGIN RETURN IIF(LEN(@Value) BETWEEN 1 AND 18 AND REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(REPLACE(@Value, N''0'', N''''), N''1'', N''''), N''2'', N''''), N''3'', N''''), N''4'', N''''), N''5'', N''''), N''6'', N''''), N''7'', N''''), N''8'', N''''), N''9'', N'''') = N'''', 1, 0) END')

@@ -1,0 +1,2 @@
+USE [{CompanyName}]
+ALTER TABLE [dbo].[ArticlesTable] ADD [UnitCode] [nvarchar](255) NULL

@@ -1,0 +1,6 @@
+CREATE PROCEDURE [dbo].[CommandExecute]
+    @Command nvarchar(max)
+AS
+BEGIN
+    EXECUTE (@Command)
+END

@@ -1,0 +1,2 @@
+DROP PROCEDURE IF EXISTS [dbo].[IndexOptimize]
+DROP PROCEDURE IF EXISTS [dbo].[CommandExecute]

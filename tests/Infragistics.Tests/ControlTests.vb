@@ -1,0 +1,117 @@
+Imports System.Data
+Imports System.Linq
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports Infragistics.Win.Misc
+Imports Infragistics.Win.UltraWinGrid
+Imports Xunit
+
+Public Class ControlTests
+
+    Private Shared Function Articles() As DataTable
+        Dim table As New DataTable("Articles")
+        table.Columns.Add("ID", GetType(Integer))
+        table.Columns.Add("Name", GetType(String))
+        table.Columns.Add("Price", GetType(Decimal))
+        table.Rows.Add(1, "Kaffe", 25D)
+        table.Rows.Add(2, "Te", 20D)
+        table.Rows.Add(3, "Bulle", 15D)
+        Return table
+    End Function
+
+    <Fact>
+    Public Sub GridShowsTableRowsCellsAndActiveRow()
+        Using form As New Form
+            Dim grid As New UltraGrid
+            form.Controls.Add(grid)
+            Dim layouts As Integer = 0, rows As Integer = 0
+            AddHandler grid.InitializeLayout, Sub(s, e) layouts += 1
+            AddHandler grid.InitializeRow, Sub(s, e) rows += 1
+            Dim table = Articles()
+            grid.DataSource = table
+
+            Assert.Equal(1, layouts)
+            Assert.Equal(3, rows)
+            Assert.Equal(3, grid.Rows.Count)
+            Assert.Equal(3, grid.DisplayLayout.Bands(0).Columns.Count)
+            Assert.Equal("Te", grid.Rows(1).Cells("Name").Value)
+            Assert.Equal(15D, grid.Rows(2).Cells("Price").Value)
+
+            grid.Rows(2).Activate()
+            Assert.Same(grid.Rows(2), grid.ActiveRow)
+            Assert.Equal(3, grid.ActiveRow.Cells("ID").Value)
+
+            ' A cell's new value reaches the table, and a filter on the table's view hides rows.
+            grid.Rows(0).Cells("Price").Value = 30D
+            Assert.Equal(30D, table.Rows(0)("Price"))
+            table.DefaultView.RowFilter = "Price < 25"
+            Assert.Equal(2, grid.Rows.Count)
+            Assert.Equal("Te", grid.Rows(0).Cells("Name").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridAddsRowThroughBandAndKeepsSelection()
+        Using form As New Form
+            Dim grid As New UltraGrid
+            form.Controls.Add(grid)
+            Dim table = Articles()
+            grid.DataSource = table
+
+            ' Activating a row does not select it; a selected row stays selected when the view is sorted.
+            grid.Rows(0).Activate()
+            Assert.Equal(0, grid.Selected.Rows.Count)
+            grid.Rows(0).Selected = True
+            table.DefaultView.Sort = "Price"
+            Assert.Equal("Kaffe", grid.Selected.Rows.Single.Cells("Name").Value)
+
+            Dim row = grid.DisplayLayout.Bands(0).AddNew
+            row.Cells("ID").Value = 4
+            row.Cells("Name").Value = "Saft"
+            grid.UpdateData()
+            Assert.Equal(4, table.Rows.Count)
+            Assert.Equal(4, grid.Rows.Count)
+            Assert.Equal(1, grid.Selected.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExpandableGroupBoxCollapsesAndExpands()
+        Dim box As New UltraExpandableGroupBox With {.Size = New Size(300, 120), .ExpansionIndicator = GroupBoxExpansionIndicator.CheckBox}
+        Dim panel As New UltraExpandableGroupBoxPanel
+        box.Controls.Add(panel)
+        Dim changes As Integer = 0
+        AddHandler box.ExpandedStateChanged, Sub(s, e) changes += 1
+
+        box.Expanded = False
+        Assert.Equal(box.CollapsedHeight, box.Height)
+        Assert.True(box.Height < 120)
+        Assert.False(panel.Visible)
+        Assert.Equal(New Size(300, 120), box.ExpandedSize)
+
+        box.Expanded = True
+        Assert.Equal(120, box.Height)
+        Assert.Equal(2, changes)
+    End Sub
+
+    <Fact>
+    Public Sub ComboValueFollowsSelectedRow()
+        Using form As New Form
+            Dim combo As New UltraCombo With {.DropDownStyle = UltraComboStyle.DropDownList}
+            form.Controls.Add(combo)
+            combo.DataSource = Articles()
+            combo.ValueMember = "ID"
+            combo.DisplayMember = "Name"
+
+            Assert.Equal(3, combo.Rows.Count)
+            combo.SelectedRow = combo.Rows(1)
+            Assert.Equal(2, combo.Value)
+            Assert.Equal("Te", combo.Text)
+
+            combo.Value = 3
+            Assert.Equal("Bulle", combo.SelectedRow.Cells("Name").Value)
+            Assert.Same(combo.Rows(2), combo.ActiveRow)
+        End Using
+    End Sub
+
+End Class
