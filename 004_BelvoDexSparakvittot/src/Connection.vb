@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Net
 Public Class Connection
 
-    Private baseUrl As String = "https://www.sparakvittot.se/re-gateway"
+    Private baseUrl As String = BelvoDex.Core.Tools.GetRegistryValue("BaseUrl", "https://www.sparakvittot.se/re-gateway", "Sparakvittot", "BelvoDex")
     Private user As String = "YOUR_USERNAME"
     Private password As String = "YOUR_PASSWORD"
     ''' <summary>

@@ -18,6 +18,9 @@ Public Class Client
         ttRefund = &H1101
         ttReversal = &H1102
         ttCloseBatch = &H1106
+        Purchase = ttPurchase
+        Refund = ttRefund
+        BatchReport = ttCloseBatch
     End Enum
 
 
@@ -99,6 +102,13 @@ Public Class Client
         CommThreadTerminated = 7
         CardFailure = 8
         AmountOrTransactionFailure = 9
+        ' The names the till reads: a closed terminal is idle until opened again.
+        Idle = Closed
+        [Error] = AmountOrTransactionFailure
+        Transaction = TransStarted
+        AmountSent = TransStarted
+        stPaid = TransEnded
+        stClosed = Closed
     End Enum
 
     Private BPTI As BPTI.CoBpTiX2
@@ -266,8 +276,8 @@ Public Class Client
     ''' </summary>
     Public Sub sendAmounts(ByVal transactionType As TransactionTypes,
                            ByVal stringAmount As String,
-                           ByVal vat As String,
-                           ByVal cashBack As String)
+                           Optional ByVal vat As String = "",
+                           Optional ByVal cashBack As String = "")
 
         If Me.ActiveTransaction = TransactionTypes.ttNone Then
             BPTI.start(transactionType)

@@ -103,9 +103,8 @@ Public Class StarReceiptDocument
 
         If useFactor Then Me.UseFactor = Me.Factor Else Me.UseFactor = 1
 
-        ' The last two arguments are the end point, not a size, because Graphics.DrawLine takes x2
-        ' and y2.
-        Me.Graphics.DrawLine(New Pen(Color.Black, PenWidth), posLeft * Me.UseFactor, posTop * Me.UseFactor, width * Me.UseFactor, height * Me.UseFactor)
+        ' Width and height are the distances to the end point, as PrintDocument.DrawLine takes them.
+        Me.Graphics.DrawLine(New Pen(Color.Black, PenWidth), posLeft * Me.UseFactor, posTop * Me.UseFactor, (posLeft + width) * Me.UseFactor, (posTop + height) * Me.UseFactor)
 
         Me.PrintDocument.DrawLine(posLeft, posTop, width, height, "", PenWidth)
 
@@ -242,11 +241,14 @@ Public Class StarReceiptDocument
 
             Dim FQ = quantity.ToString
 
-            ' Only a comma is looked for as the decimal separator. Without one, the whole number
-            ' string is scanned.
+            ' Only a comma is looked for as the decimal separator. Without one, there are no decimals.
             If FQ.IndexOf(",") > 0 Then
 
                 FQ = FQ.Substring(FQ.IndexOf(",") + 1)
+
+            Else
+
+                FQ = ""
 
             End If
 

@@ -11,6 +11,10 @@ Public Class StarTSP100
         Paper = 2
         Open = 3
         Offline = 4
+        Ok = Online
+        Empty = Paper
+        LowerdoorIsOpen = Open
+        PrinterIsOffline = Offline
     End Enum
 
     Private myPortName As String = ""

@@ -14,7 +14,6 @@ Partial Public Class ArticleUserControl
     ''' </summary>
     Private WithEvents SyncMessageTimer As System.Timers.Timer
 
-    Public Property ID As Integer
 
     Private WithEvents myCombiAddByBarCodeDialog As CombiAddByBarCodeDialog
 

@@ -165,10 +165,7 @@ Partial Public Class ArticleUserControl
 
     Private myCombiArticlesView As SqlTable
 
-    ''' <summary>
-    ''' A Private event can only be raised and subscribed to from inside this class.
-    ''' </summary>
-    Private Event CombiArticles_HasChanged As CombiArticles_HasChangedEventHandler
+    Public Event CombiArticles_HasChanged As CombiArticles_HasChangedEventHandler
     Private myCombiHasInitilizeGrid As Boolean
     Private myCombiArticlesSqlString As String
 

@@ -184,5 +184,5 @@ Partial Public Class CustomersUserControl
 #End Region
 
     Private HasInitlizeOrderFilterGrid As Boolean = False
-    Private NavSalesOrderTable As DataTable = Nothing
+    Friend NavSalesOrderTable As DataTable = Nothing
 End Class

@@ -59,7 +59,7 @@ Public Class Globals
     Public Shared PosPlusServerID As String = ""
     Public Shared ImagePath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
     Public Shared ArticlesTableView As DataTable = Nothing
-    Public Shared myRM As Resources.ResourceManager = Nothing
+    Public Shared myRM As System.Resources.ResourceManager = Nothing
     Public Shared SupportPhone As String = "000-000 00 00"
     ''' <summary>
     ''' Maps grid column names and quick-button action names to Swedish captions.
@@ -313,7 +313,7 @@ Public Class Globals
     Public Shared BackOfficeWebService As wsBackOffice.Service2011 = Nothing
 
     ' Weight watchers webservice
-    Public Shared wwWebService As wsWeightWatchers.WeightWatchers = Nothing
+    Public Shared wwWebService As wsZalneRia.ZalneRia = Nothing
 
     Public Shared KvittarSessionXml As String = ""
 
@@ -1605,7 +1605,7 @@ Public Class Globals
             Next
 
             Dim bMapOut As New Bitmap(bMap.Width, lastRow)
-            Using g As Graphics = Graphics.FromImage(bMapOut)
+            Using g As Drawing.Graphics = Drawing.Graphics.FromImage(bMapOut)
                 g.DrawImage(bMap, 0, 0, New Rectangle(0, 0, bMap.Width, lastRow), GraphicsUnit.Pixel)
             End Using
             Return bMapOut
@@ -1974,7 +1974,7 @@ Public Class Globals
             Return myRM.GetString(key).Replace("\n", vbNewLine)
         Catch ex As Exception
             Try
-                Dim tempResources As New Resources.ResourceManager("BelvoDex.Labels_sv-SE", System.Reflection.Assembly.GetExecutingAssembly())
+                Dim tempResources As New System.Resources.ResourceManager("BelvoDex.Labels_sv-SE", System.Reflection.Assembly.GetExecutingAssembly())
                 Return tempResources.GetString(key).Replace("\n", vbNewLine)
             Catch exi As Exception
                 Return key

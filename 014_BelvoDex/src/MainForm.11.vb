@@ -287,7 +287,6 @@ Partial Public Class MainForm
 
     End Function
 
-    Private Property ReceiptControl As ReceiptUserControl1
 
 
     ''' <summary>

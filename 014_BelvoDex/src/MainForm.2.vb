@@ -27,8 +27,8 @@ Partial Public Class MainForm
     Private WithEvents wwStatisticsDateUltraCalendarCombo As Infragistics.Win.UltraWinSchedule.UltraCalendarCombo
     Private WithEvents wwStatisticsMeetingNumberUltraNumericEditor As Infragistics.Win.UltraWinEditors.UltraNumericEditor
     Private WithEvents myNumPadUserControl As BelvoDex.NumPadUserControl
-    Private WithEvents myBarCodeScannerSerialPort As BelvoDex.Pos.BarCodeReaderSerialPort
-    Private WithEvents myCustomerDisplaySerialPort As BelvoDex.Pos.CustomerDisplaySerialPort
+    Public WithEvents myBarCodeScannerSerialPort As New BelvoDex.Pos.BarCodeReaderSerialPort
+    Public WithEvents myCustomerDisplaySerialPort As New BelvoDex.Pos.CustomerDisplaySerialPort
 
     Private WithEvents myExternalDisplayForm As BelvoDex.ExternalDisplayForm
     Private WithEvents myBaxiSettingsUserControl As BelvoDex.BaxiSettingsUserControl
@@ -50,7 +50,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Public, so code outside this form can read or replace the plug-in manager.
     ''' </summary>
-    Public WithEvents MainPluginManager As PluginManager
+    Public WithEvents MainPluginManager As New PluginManager
 
     Private WithEvents KioskIdleTimer As System.Threading.Timer
     Private WithEvents kioskSettingsDialog As KioskSettingsDialog

@@ -20,7 +20,7 @@ Partial Public Class MainForm
     Public WithEvents myCashButtonsPanel As CashButtonPanel
     Public WithEvents myKioskButtonsPanel As CashButtonPanel
     Private WithEvents myKioskUserControl As KioskUserControl
-    Public WithEvents TableButtonUserControl As TableButtonUserControl2
+    Public WithEvents TableButtonUserControl As New TableButtonUserControl2 With {.Visible = False}
     Public WithEvents PinchosTableButtonUserControl As PinchosTableButtonUserControl2
     Public WithEvents myPaywayUserControl As PaywayUserControl
     Public WithEvents myPayAmountUserControl As PayAmountUserControl
@@ -32,7 +32,7 @@ Partial Public Class MainForm
     Private WithEvents myChartShowUltraComboEditor As Infragistics.Win.UltraWinEditors.UltraComboEditor
     Private WithEvents ShutDownTimer As System.Threading.Timer
     Private WithEvents myStathmosUserControl As StathmosUserControl
-    Private WithEvents StathmosWeighthReader As Stathmos
+    Private WithEvents StathmosWeighthReader As New Stathmos
     Private WithEvents SieHandler As Sie
     ''' <summary>
     ''' Applies English captions from the translation database to every named control under the

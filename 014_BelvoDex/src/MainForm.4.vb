@@ -59,16 +59,16 @@ Partial Public Class MainForm
     Dim bptiLogInfo As New Bpti_LogInfo
     Dim bptiInSeparateThread As Boolean = True
 
-    Private myXentaTable As DataTable = Nothing
+    Private myXentaTable As Core.SqlTable = Nothing
     Private myXentaChangeTerminal As Boolean = False
     Private myXentaDemoTimerState As Integer = 0
     Private XentaSlipInfo As String = ""
 
-    Private klarnaOrder As KlarnaOrder = Nothing
+    Private klarnaOrder As KlarnaOnline_Order = Nothing
     Private myCorrectReceiptCheck As Boolean = False
     Private myInitializeSettings As Boolean = False
 
-    Private myBamboraMenu As System.Windows.Forms.ToolStripButton = Nothing
+    Private myBamboraMenu As PopupMenuTool = Nothing
 
     ''' <summary>
     ''' Field initializers like this run before the constructor body and InitializeComponent.
@@ -81,15 +81,15 @@ Partial Public Class MainForm
 
 
 #Region "Klarna"
-    Private klarna As Klarna.IKlarnaConnector = Nothing
+    Private klarna As KlarnaOnline = Nothing
     Private klarnaSendThread As Threading.Thread = Nothing
-    Public myKlarnaPayment As Decimal? = Nothing
+    Public myKlarnaPayment As wsKlarna.Payment = Nothing
 #End Region
 
 #Region "Svea"
-    Private sveaEkonomiOrder As BBS.VismaEkonomi.SveaEkonomiPost = Nothing
+    Private sveaEkonomiOrder As SveaOrder = Nothing
     Private sveaEkonomiThread As Threading.Thread = Nothing
-    Private sveaEkonomiOrderResponse As BBS.VismaEkonomi.SveaEkonomiPostResponse = Nothing
+    Private sveaEkonomiOrderResponse As SveaOrderResponse = Nothing
     Private sveaEkonomiPostRetries As Integer = 0
 #End Region
 
@@ -155,7 +155,6 @@ Partial Public Class MainForm
     ''' The Serial Port that the scanner is connected to
     ''' </summary>
     ''' <remarks></remarks>
-    Public myBarCodeScannerSerialPort As New BarCodeReaderSerialPort
 
 #End Region
 
@@ -165,28 +164,13 @@ Partial Public Class MainForm
     ''' The Serial Port that the Customer Display is connected to
     ''' </summary>
     ''' <remarks></remarks>
-    Public myCustomerDisplaySerialPort As New CustomerDisplaySerialPort
     Private myExternalCustomerDisplayForm As CustomerDisplayForm = Nothing
     Private myExternalDisplayReceiptControl As BongTabReceiptControl = Nothing
-    Private myBaxiMenu As ToolStripButton = Nothing      ' Menyn BaxiTerminal
-    Private myBaxiProperties As ToolStripMenuItem = Nothing
+    Private myBaxiMenu As PopupMenuTool = Nothing      ' Menyn BaxiTerminal
+    Private myBaxiProperties As BaxiProperties = Nothing
     Private myBaxiPropertyGrid As PropertyGrid = Nothing     ' Propertygrid to BaxiTerminal Details
     Private myBaxiTerminal As BaxiTerminal = Nothing
-    ''' <summary>
-    ''' The values are explicit, so renumbering changes any stored or cast integer value of a state.
-    ''' </summary>
-    Public Enum BaxiStates As Integer
-        NotReady = 0
-        IdleWaitingForBaxi = 1
-        SaleRequest = 2
-        AmountChangedByTerminal = 3
-        CardInserted = 4
-        WaitForLogin = 5
-        LoggedIn = 6
-        TerminalHasRequestedPayments = 7
-        ReadyToSendPaymentRequest = 8
-    End Enum
-    Public BaxiState As BaxiStates = BaxiStates.NotReady
+    Private BaxiState As BaxiStates
     Private myBaxiLastMessage As String = ""
     Private myBaxiPrintText As String = ""
     Private myBaxiOperatorId As String = "0000"
@@ -209,7 +193,7 @@ Partial Public Class MainForm
 
     Private BamoraConnectAttempts As Integer = 0
     Private myClickedSearchArticle As Boolean = False
-    Private myCombiArticlesView As Common.CombiArticlesView = Nothing
+    Private myCombiArticlesView As SqlTable = Nothing
 
 #Region "Fullscreen"
     'Fullscreen Assets
@@ -228,7 +212,6 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Hanterar skapandet och plugins
     ''' </summary>
-    Public MainPluginManager As New PluginManager
 
 
 #Region "Kiosk"
@@ -321,7 +304,7 @@ Partial Public Class MainForm
     ''' Contains the Customers
     ''' </summary>
     ''' <remarks></remarks>
-    Private myCustomersTable As DataTable = Nothing
+    Private myCustomersTable As Core.SqlTable = Nothing
     Private myCustomersSaveButtonTool As ButtonTool = Nothing
     Private myCustomerID As Integer = 0
 
@@ -469,9 +452,9 @@ Partial Public Class MainForm
     ''' Menu for Xenta WinCash functions
     ''' </summary>
     ''' <remarks></remarks>
-    Private myUserMenu As System.Windows.Forms.ToolStripButton = Nothing
+    Private myUserMenu As PopupMenuTool = Nothing
 
-    Private myXentaMenu As ToolStripButton = Nothing
+    Private myXentaMenu As PopupMenuTool = Nothing
 
     ''' <summary>
     ''' XentaUserControl is at start a lite window with receiptcontrol test algo
@@ -481,7 +464,7 @@ Partial Public Class MainForm
 
 #Region "ShowSumOnDisplay"
 
-    Private myShowSumOnDisplayTimer As System.Windows.Forms.Timer = Nothing
+    Private myShowSumOnDisplayTimer As System.Threading.Timer = Nothing
 
 #End Region
 
@@ -504,9 +487,7 @@ Partial Public Class MainForm
     ''' Created with the form but hidden, so both table controls exist even when tables are not
     ''' used.
     ''' </summary>
-    Private TableButtonUserControl As TableButtonUserControl2 = New TableButtonUserControl2 With {.Visible = False}
 
-    Private ValnoniaTableButtonUserControl As ValnoniaTableButtonUserControl2 = New ValnoniaTableButtonUserControl2 With {.Visible = False}
 
 #End Region
 
@@ -545,7 +526,7 @@ Partial Public Class MainForm
 #Region "Data"
 
     Private CashTable As DataTable = Nothing
-    Private RowsTable As DataTable = Nothing
+    Private RowsTable As Core.SqlTable = Nothing
     Private PayTable As DataTable = Nothing
 
     ''' <summary>
@@ -556,7 +537,7 @@ Partial Public Class MainForm
     Private PrintCashRowsTable As DataTable = Nothing
     Private PrintCashPayTable As DataTable = Nothing
 
-    Public myUsersTable As DataTable = Nothing
+    Public myUsersTable As Core.SqlTable = Nothing
     Public myUserGroupsTable As DataTable = Nothing
     Public myUserFunctionsTable As DataTable = Nothing
 
@@ -565,7 +546,7 @@ Partial Public Class MainForm
     Public myUserRow As DataRow = Nothing
     Public myArticleGroupRow As DataRow = Nothing
 
-    Private myReceipt As DataRow = Nothing
+    Private myReceipt As BelvoDex.Pos.StarReceiptDocument = Nothing
     Private myRowID As Int64 = -1
     Private myRowArticleID As Int64 = -1
     Private myReceiptValue As Decimal = 0.0
@@ -640,7 +621,6 @@ Partial Public Class MainForm
 
 #Region "Stathmos"
 
-    Private StathmosWeighthReader As Stathmos = New Stathmos
     Private StathmosWeightBuffer As String = ""
     Private StathmosWeightRowID As Integer = 0
 
@@ -719,7 +699,7 @@ Partial Public Class MainForm
 
 #End Region
 
-    Private myNavOrder As NavOrder = Nothing
+    Private myNavOrder As Sync.Dynamics.NAV.navSales_Order.Sales_Order = Nothing
 
 #Region "Valnonia Iphones"
     Private myPushDeviceToken As String = ""
@@ -862,7 +842,7 @@ Partial Public Class MainForm
                 ' The base name is built from the culture, e.g. sv-SE gives BelvoDex.Labels_sv-SE.
                 ' It must match an embedded resource in this assembly, and a missing resource only
                 ' shows up when a string is looked up.
-                Globals.myRM = New Resources.ResourceManager(String.Format("BelvoDex.Labels_{0}", Core.Tools.GetRegistryValue("Culture", "sv-SE", "Settings", "BelvoDex")), System.Reflection.Assembly.GetExecutingAssembly)
+                Globals.myRM = New System.Resources.ResourceManager(String.Format("BelvoDex.Labels_{0}", Core.Tools.GetRegistryValue("Culture", "sv-SE", "Settings", "BelvoDex")), System.Reflection.Assembly.GetExecutingAssembly)
             Catch ex As Exception
                 Globals.ErrorHandler(ex, "Changing Culture & Currency")
             End Try

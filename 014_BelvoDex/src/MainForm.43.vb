@@ -33,7 +33,7 @@ Partial Public Class MainForm
     ''' Plugin entry point that forwards to AddRow with fixed values for the trailing arguments.
     ''' Every failure is rethrown to the plugin, so this never returns False.
     ''' </summary>
-    Public Function AddReceiptRow(articleNumber As String, description As String, quantity As Decimal, priceInclVat As Decimal, Optional discount As Decimal = 0, Optional purchasePriceExclVat As Decimal = 0, Optional articleID As Integer = -1, Optional articleGroupId As Integer = -1, Optional unitIdOrString As Object = "", Optional negativeAsRefound As Boolean = False, Optional salesAccountNumber As String = "3010") As Boolean Implements BelvoDex.Plugins.IPluginHost.AddReceiptRow
+    Public Function AddReceiptRow(articleNumber As String, description As String, quantity As Decimal, priceInclVat As Decimal, Optional discount As Decimal = 0, Optional purchasePriceExclVat As Decimal = 0, Optional articleID As Integer = -1, Optional articleGroupId As Integer = -1, Optional unitIdOrString As Object = "", Optional negativeAsRefound As Boolean = False, Optional salesAccountNumber As String = "3010") As Boolean
         Try
             AddRow(articleID,
                    articleNumber,

@@ -286,7 +286,7 @@ Partial Public Class MainForm
 
                 If signLine Then
                     .PosTop += .SpaceBetweenRows * 3
-                    .DrawLine(0, .PosTop, .PageWith)
+                    .DrawLine(0, .PosTop, .PageWith, 0)
                     .DrawText("Underskrift:", 0, .PosTop + 1)
                     .PosTop += .SpaceBetweenRows * 2
 

@@ -11,7 +11,6 @@ Partial Public Class MainForm
 
 #Region " Vsima.Net "
 
-    Private Property VismaNetAPI As Sync.VismaNET.Api
 
 
     Private Sub VismaNetGetSalesOrder(no As String)
@@ -134,7 +133,7 @@ Partial Public Class MainForm
     ''' Returns the new row's ID, or -2 when a non-empty article number matches no article. On an
     ''' exception the function falls through and returns 0.
     ''' </summary>
-    Public Function AddReceiptRow(articleNumber As String, quantity As Decimal, price As Decimal, description As String, Optional fontSize As Int32 = 8, Optional align As Integer = 0, Optional fontBold As Boolean = False) As Integer
+    Public Function AddReceiptRow(articleNumber As String, quantity As Decimal, price As Decimal, description As String, Optional fontSize As Int32 = 8, Optional align As Integer = 0, Optional fontBold As Boolean = False) As Integer Implements Plugins.IPluginHost.AddReceiptRow
         Try
 
             Dim rowCash As DataRow = Nothing
@@ -195,7 +194,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Methods"
-    Public Function MessageBox(text As String)
+    Public Function MessageBox(text As String) Implements Plugins.IPluginHost.MessageBox
         MsgBox(text, , "BelvoDex 3:e partsplugin")
     End Function
 

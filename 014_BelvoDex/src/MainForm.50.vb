@@ -15,7 +15,7 @@ Partial Public Class MainForm
 #Region "Declarations"
 
     Private WithEvents myValnoniaBongTabUserControl As ValnoniaBongTabUserControl2
-    Public WithEvents ValnoniaTableButtonUserControl As ValnoniaTableButtonUserControl2
+    Public WithEvents ValnoniaTableButtonUserControl As New ValnoniaTableButtonUserControl2 With {.Visible = False}
 
 #End Region
 

@@ -30,7 +30,7 @@ Partial Public Class MainForm
 			postFieldData.Add("data.message", myPushMessage)
 
 			Dim postString As String = GetPostStringFrom(postFieldData)
-			Dim postByte() As Byte = Text.Encoding.UTF8.GetBytes(postString)
+			Dim postByte() As Byte = System.Text.Encoding.UTF8.GetBytes(postString)
 
 			WR.ContentType = "application/x-www-form-urlencoded;charset=UTF-8"
 			' ContentLength must be the UTF-8 byte count, not the character count; for example "å"
@@ -138,7 +138,7 @@ Partial Public Class MainForm
 			' after 1 second, then every 30 seconds.
 			If myBongRefreshTimer Is Nothing Then
 				Dim autoEvent As New AutoResetEvent(False)
-				myBongRefreshTimer = New Threading.Timer(AddressOf BongRefeshTimerInterval, autoEvent, 1000, 30000)
+				myBongRefreshTimer = New Threading.Timer(Sub(state) BongRefeshTimerInterval(), autoEvent, 1000, 30000)
 			End If
 
 		Catch ex As Exception

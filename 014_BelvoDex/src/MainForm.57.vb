@@ -504,7 +504,6 @@ ErrorHandler:
 
 #Region "Designer"
 
-    Private Property ReceiptControl As ReceiptUserControl1
 
 #End Region
 

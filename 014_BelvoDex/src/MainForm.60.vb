@@ -16,8 +16,6 @@ Imports Infragistics.Win
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Property bptiTerminal As BelvoDex.Xenta.Emv.Client
-    Private Property websocketListener As WebSocket
 
     Private Sub Bpti_Function(param As Object)
         Try
@@ -275,7 +273,7 @@ Partial Public Class MainForm
             End Select
         Catch ex As Exception
             ' Exceptions never leave this method. They all go to ErrorHandler.
-            ErrorHandler(ex)
+            Globals.ErrorHandler(ex)
         Finally
             ' Focus returns to the receipt after every command, including failed ones.
             ReceiptControl.Focus()
@@ -309,7 +307,7 @@ Partial Public Class MainForm
 
 
         Catch ex As Exception
-            ErrorHandler(ex)
+            Globals.ErrorHandler(ex)
         End Try
     End Sub
 

@@ -118,10 +118,10 @@ Partial Public Class MainForm
                         ' If the terminal wording changes, the colour, label and socket messages
                         ' change with it.
                         If e.DisplayMessage.ToLower.Contains("medges ej") Then
-                            myKioskUserControl.Label1.ForeColor = Color.Red
+                            myKioskUserControl.Label1.ForeColor = Drawing.Color.Red
                             If websocketListener IsNot Nothing Then websocketListener.SendMessage("PAYMENT_DECLINED")
                         Else
-                            myKioskUserControl.Label1.ForeColor = Color.Green
+                            myKioskUserControl.Label1.ForeColor = Drawing.Color.Green
                         End If
 
                         If e.DisplayMessage.ToLower.Contains("stängd") Then

@@ -487,13 +487,13 @@ Partial Public Class MainForm
             Dim FilePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BelvoDex\BelvoDex Support.exe"
             If Not (File.Exists(FilePath)) Then
                 Dim WebFileDownloader As New WebFileDownloader
-                WebFileDownloader.DownloadFile("https://belvodex.com/download/BelvoDex%20Support.exe", FilePath)
+                WebFileDownloader.DownloadFile(My.MySettings.Default.BelvoDex_Download & "BelvoDex%20Support.exe", FilePath)
             End If
 
             FilePath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BelvoDex\Demobutiken.zip"
             If Not (File.Exists(FilePath)) Then
                 Dim WebFileDownloader As New WebFileDownloader
-                WebFileDownloader.DownloadFile("https://belvodex.com/download/Demobutiken.zip", FilePath)
+                WebFileDownloader.DownloadFile(My.MySettings.Default.BelvoDex_Download & "Demobutiken.zip", FilePath)
             End If
         Catch ex As Exception
             Globals.ErrorHandler(ex, "DownloadProgramDataFiles")

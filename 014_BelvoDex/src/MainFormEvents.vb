@@ -417,7 +417,7 @@ Partial Public Class MainForm
         Try
             Dim timeStarted = Date.Now
             Dim commandList = CType(param, ValnoniaListOfPush)
-            For Each command In commandList.List
+            For Each command As ValnoniaPushParameters In commandList.List
                 ' Each push runs on the UI thread one after another. Invoke blocks until each one
                 ' finishes, which can take up to the 10 s request timeout.
                 Me.Invoke(Sub() ValnoniaPushMessage2(command))

@@ -14,6 +14,7 @@ Public Class Fortnox
 
     Public Shared ReadOnly Property BaseUrl() As String
         Get
+            If CStr(Core.Tools.GetRegistryValue("BaseUrl", "", "Integration\Fortnox\Connection", "BelvoDex")).Length > 0 Then Return CStr(Core.Tools.GetRegistryValue("BaseUrl", "", "Integration\Fortnox\Connection", "BelvoDex"))
             ' The trailing slash is required, because every request URL is built by appending a
             ' path with no leading slash.
             Return "https://api.fortnox.se/3/"

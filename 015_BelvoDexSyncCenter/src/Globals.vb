@@ -20,11 +20,12 @@ Public Class Globals
     Public Shared UnitTable As Core.SqlTable = Nothing
     Public Shared VatProcentDictionary As Dictionary(Of Decimal, Integer) = Nothing
     Public Shared ConnectionString As String = ""
-    Public Shared myRM As Resources.ResourceManager = Nothing
+    Public Shared myRM As System.Resources.ResourceManager = Nothing
     Public Shared ClientTable As Core.SqlTable = Nothing
     Public Shared Integration As New Integration.System
     Public Shared EconomicAppToken As String = "ECONOMIC_APP_TOKEN_PLACEHOLDER"
     Public Shared BelvoDexExeVersion As String = ""
+    Public Const OfficeApplicationName As String = "BelvoDex"
 
     ' Log an error
 
@@ -283,7 +284,7 @@ Public Class Globals
         Catch ex As Exception
             Try
                 ' Attempt to load Swedish resource manager
-                Dim swRM As New Resources.ResourceManager("BelvoDex.Labels_sv-SE", System.Reflection.Assembly.GetExecutingAssembly)
+                Dim swRM As New System.Resources.ResourceManager("BelvoDex.Labels_sv-SE", System.Reflection.Assembly.GetExecutingAssembly)
                 Return swRM.GetString(key).Replace("\n", vbNewLine)
             Catch
                 Return key
@@ -418,9 +419,9 @@ Module MainModule
 
     <STAThread()>
     Public Sub Main()
-        ' CodeBase is a file URI, so the directory is converted back to a local path.
-        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().CodeBase)
-        path = (New Uri(path)).LocalPath
+        ' CodeBase is a file URI, so it is converted to a local path before its directory is taken.
+        Dim path As String = (New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase)).LocalPath
+        path = System.IO.Path.GetDirectoryName(path)
 
         Globals.DebugLogg("Path: " + String.Format("{0}\BelvoDex Kassa.exe", path), EventLogEntryType.Information)
 
@@ -448,7 +449,7 @@ Module MainModule
         ' Kept in a module field so the mutex stays referenced for the life of the process.
         ' WaitOne(0) does not wait; False means another instance owns it.
         _appMutex = New Mutex(False, (MainModule.APP_ID))
-        If (Not _appMutex.WaitOne(0, False)) Then
+        If (Not _appMutex.WaitOne(0, False)) OrElse Not SingleInstance.Claim(MainModule.APP_ID) Then
             Dim _currentProcess = Process.GetCurrentProcess()
             ' Only a process with the same name in the same session is brought forward.
             Dim _runningProcess As Process = (From _process As Process In Process.GetProcessesByName((_currentProcess.ProcessName)) Where ((_process.Id <> _currentProcess.Id) And (_process.SessionId = _currentProcess.SessionId)) Select _process).FirstOrDefault

@@ -71,7 +71,7 @@ Partial Public Class Nav2015Settings
 
             Dim log As New BelvoDex.Sync.Dynamics.NAV.DebugLog
             log.Active = Tools.GetRegistryValue("Type", 0, "Log", "BelvoDex")
-            log.Destination = Dynamics.NAV.DebugLog.Destinations.File
+            log.Destination = Dynamics.NAV.DebugLog.Destinations.Textfile
             log.Path = Tools.GetRegistryValue("Path", "C:\", "Log", "BelvoDex")
 
             Data.DebugLog = log

@@ -19,7 +19,7 @@ Partial Public Class Nav2015Settings
    ''' Saves which groups were expanded and the dialog size, so the next opening can show the same
    ''' layout; the form position is written as Nothing instead of the current location.
    ''' </summary>
-   Private Sub Nav2015Settings_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+   Private Sub Nav2015Settings_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
       Try
          Tools.SetRegistryValue("ExpandGroupConnection", ConnectionUltraExpandableGroupBox.Expanded, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
          Tools.SetRegistryValue("ExpandGroupWebService", WebServicesUltraExpandableGroupBox.Expanded, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
@@ -48,7 +48,7 @@ Partial Public Class Nav2015Settings
    ''' Keeps the company column as wide as the combo and the second table's label column as wide as
    ''' the first.
    ''' </summary>
-   Private Sub Nav2015Settings_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub Nav2015Settings_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
       Try
          ' Any exception from the layout code is ignored, so a resize never shows an error,
          ' including when the combo has no band or column yet.
@@ -62,7 +62,7 @@ Partial Public Class Nav2015Settings
    ''' Applies the loaded settings to dependent controls, restores the saved company and sets the
    ''' first focus.
    ''' </summary>
-   Private Sub Nav2015Settings_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub Nav2015Settings_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
       Try
          Me.Cursor = Cursors.WaitCursor
          ' DoEvents lets the wait cursor appear before the slower company lookup below starts.

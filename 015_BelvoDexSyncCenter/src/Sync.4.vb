@@ -28,7 +28,6 @@ Partial Public Class Sync
     Private myCustomersAddCount As Integer
     Private myCustomersUpdatedCount As Integer
     Private myCustomreDictionary As Dictionary(Of String, String)
-    Public Event Status As StatusEventHandler
 
 #Region "Helper Functions"
     ''' <summary>
@@ -272,7 +271,7 @@ Partial Public Class Sync
                 ' Share of external rows processed so far; for example, 50 of 200 gives 0.25,
                 ' shown as 25% in the current culture's format. The loop does not run when the
                 ' table is empty, so the division never sees zero.
-                RaiseEvent Status(String.Format("Uppdaterat {0} kunder", FormatPercent(CDbl(myNumber) / myExternalCustomersTable.Rows.Count, 0)), False)
+                RaiseEvent StatusEvent(String.Format("Uppdaterat {0} kunder", FormatPercent(CDbl(myNumber) / myExternalCustomersTable.Rows.Count, 0)), False)
                 Try
                     ' A number that is not in the dictionary makes Item throw
                     ' KeyNotFoundException, and that exception is what sends the row to the add

@@ -4,7 +4,7 @@ Partial Class VbsSettings
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub OkUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub OkUltraButton_Click(sender As Object, e As EventArgs) Handles OkUltraButton.Click
         Try
 
 
@@ -97,7 +97,7 @@ Partial Class VbsSettings
         End Try
     End Sub
 
-    Private Sub GroupBox_ExpandedStateChanged(sender As Object, e As EventArgs)
+    Private Sub GroupBox_ExpandedStateChanged(sender As Object, e As EventArgs) Handles BelvoDexUltraExpandableGroupBox.ExpandedStateChanged, ScheduleUltraExpandableGroupBox.ExpandedStateChanged, ConnectionUltraExpandableGroupBox.ExpandedStateChanged, PriceUltraExpandableGroupBox.ExpandedStateChanged, PaymentsUltraExpandableGroupBox.ExpandedStateChanged, OrderUltraExpandableGroupBox.ExpandedStateChanged, OtherUltraExpandableGroupBox.ExpandedStateChanged, LogUltraExpandableGroupBox.ExpandedStateChanged
         Try
 
 
@@ -122,47 +122,47 @@ Partial Class VbsSettings
 
 
 
-    Private Sub BelvoDexCompayRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub BelvoDexCompayRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles BelvoDexCompayRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Tryck på knappen Bläddra för att välja företagsfil i BelvoDex Kassa som du skall synkronisera mot."
     End Sub
 
-    Private Sub ScheduleActiveUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleActiveUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles ScheduleActiveUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här aktiverar om synkronisering mellan systemen skall vara igång" & vbNewLine & vbNewLine &
                             "Om du någon gång vill pausa synkronisering avaktiverar du helt enkelt schemaläggningen."
     End Sub
 
-    Private Sub ScheduleFromTimeUltraCombo_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleFromTimeUltraCombo_Enter(sender As Object, e As EventArgs) Handles ScheduleFromTimeUltraCombo.Enter
         InfoUltraLabel.Text = "Här anger du mellan vilka tider som synkroniseringen skall ske."
     End Sub
 
-    Private Sub ScheduleIntervalUltraCombo_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleIntervalUltraCombo_Enter(sender As Object, e As EventArgs) Handles ScheduleIntervalUltraCombo.Enter
         InfoUltraLabel.Text = "Här anger du hur ofta synroniseringen skall ske." & vbNewLine & vbNewLine &
                             "Tänk på att ju mer artiklar och kunder du har, desto längre tid tar synkroniseringen och det är då lämpligare med högre intervall."
     End Sub
 
-    Private Sub ServerUltraTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ServerUltraTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionServerTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du serverns namn eller IP nummer i ditt lokala nätverk." & vbNewLine & vbNewLine &
                             "Om du har en publik servern utanför ditt lokala nätverk (exempelvis hosting) så anger du domän adressen, exempelvis: mittforetag.hostingpartner.se"
     End Sub
 
-    Private Sub PortUltraTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub PortUltraTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionPortTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du den port som webbtjänsten svarar på i servern." & vbNewLine & vbNewLine &
                             "Standard är 80 för http:// och 443 för https://"
     End Sub
 
-    Private Sub UserNameUltraTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub UserNameUltraTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionUsernameTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du det användarkonto som den här butiken skall ansluta med." & vbNewLine & vbNewLine &
                             "Användare i Business skall ha en ""Named User"" licens" & vbNewLine & vbNewLine &
                             "Har du flera butiker behöver du en användare per butik, annars kommer synkroniseringen att misslyckas om två eller flera butiker försöker synkan samtidigt."
     End Sub
 
-    Private Sub ConnectionTimeoutTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ConnectionTimeoutTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionTimeoutTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du det den tidsgräns som programmet skall försöka nå servern och hämta data innan anropet avbryts." & vbNewLine & vbNewLine &
                             "Standard är 240 sekunder (4 minuter) men har stora datamängder kan du behöva öka det här värdet något." & vbNewLine & vbNewLine &
                             "Tänk bara på att hela synkroniseringen måste hinnas med innan nästa synkronisering enligt schemaläggningen startar, det är ju liksom ingen mening med att det synkar hela tiden utan försök ha en kvart eller lämplig tid mellan synkarna, du ser i loggfilen hur lång tid det tar."
     End Sub
 
-    Private Sub ConnectionUseSslUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ConnectionUseSslUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles ConnectionUseSslUltraCheckEditor.CheckedChanged
         ' With SSL the address has no port (https uses its default of 443), so the port field is
         ' disabled while SSL is checked.
         ConnectionPortTextEditor.Enabled = Not ConnectionUseSslUltraCheckEditor.Checked
@@ -180,88 +180,88 @@ Partial Class VbsSettings
         End Try
     End Function
 
-    Private Sub ConnectionSoapVersionTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ConnectionSoapVersionTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionSoapVersionTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du vilken version av serverkod som du fått installerad av oss."
     End Sub
 
-    Private Sub ConnectionCompanyNoRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ConnectionCompanyNoRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles ConnectionCompanyNoRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du vilket företagsnummer i Business som vi skall synkroniserat mot."
     End Sub
 
-    Private Sub ItemUnitPriceInclVatUltraOptionSet_Enter(sender As Object, e As EventArgs)
+    Private Sub ItemUnitPriceInclVatUltraOptionSet_Enter(sender As Object, e As EventArgs) Handles ItemUnitPriceInclVatUltraOptionSet.Enter
         InfoUltraLabel.Text = "Här anger du från var priset på dina artiklar i kassan skall hämtas och hur momsen skall hanteras." & vbNewLine & vbNewLine &
                             "Har du i Visma Business redan priser på artikelkortet inkl moms väljer du det övre alterantivet." & vbNewLine & vbNewLine &
                             "Om du i Visma Business lägger order mot fakturakunder så har du troligen priserna exkl moms på artikelkortet och då behöver priserna räknas om till kassan som alltid säljer allt inkl moms." & vbNewLine & vbNewLine &
                             "Priserna hämtas från kundens prislista i rabattmatrisen. Om inget specifikt pris finns för prislistan hämtas det pris som finns utan prislista."
     End Sub
 
-    Private Sub PayementArticles_Enter(sender As Object, e As EventArgs)
+    Private Sub PayementArticles_Enter(sender As Object, e As EventArgs) Handles PaymentCashRequiredTextEditor.Enter, PaymentCardRequiredTextEditor.Enter, PaymentGiftcardRequiredTextEditor.Enter, PaymentAutogiroRequiredTextEditor.Enter, PaymentRoundingRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du vilka artiklar du använder för betalsätt på ordern." & vbNewLine & vbNewLine &
                             "Tänk på att dessa artiklar måste undantas lagerhaneringen och får inte ha någon momshantering."
     End Sub
 
-    Private Sub OrderTransferUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderTransferUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderTransferUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om order skall skapas för kvitton eller tillfälligt slås av."
     End Sub
 
-    Private Sub OrderPickNowUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderPickNowUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderPickNowUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om order skall plockas när de skapas i Business."
     End Sub
 
-    Private Sub OrderReleaseUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderReleaseUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderReleaseUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om order skall frisläppas efter att de plockats i Business."
     End Sub
 
-    Private Sub OrderInvoiceUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderInvoiceUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderInvoiceUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om order skall faktureras efter att de frisläppts i Business."
     End Sub
 
-    Private Sub OrderAccountingUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderAccountingUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderAccountingUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om order skall direktbokföras efter att de fakturerats i Business."
     End Sub
 
-    Private Sub OrderTypeUltraCombo_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderTypeUltraCombo_Enter(sender As Object, e As EventArgs) Handles OrderTypeUltraCombo.Enter
         InfoUltraLabel.Text = "Här anger du om vilken typ av order du vill skall skapas i Business."
     End Sub
 
-    Private Sub OrderCopiesAllowedUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderCopiesAllowedUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles OrderCopiesAllowedUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här anger du om du tillåter dubletter av kvittonummer (vår referens på ordern) mot det här lagerstället på de order som skapas." & vbNewLine & vbNewLine &
                               "Kontrollen görs mot både vår referens och lagerställe."
     End Sub
 
-    Private Sub OrderBatchSizeRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderBatchSizeRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles OrderBatchSizeRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du antal kvitton som skall skickas över varje gång som synroniseringen körs." & vbNewLine & vbNewLine &
                             "Exempelvis så kan du slå av schemaläggningen och sätta ett (1) i antal här för att manuellt synkronisera och skicka över ett kvitto i taget i samband med de första testerna."
     End Sub
 
-    Private Sub OrderBatchDateRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub OrderBatchDateRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles OrderBatchDateRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du om du bara vill skicka över kvitton för ett visst datum." & vbNewLine & vbNewLine &
             "Det här är användbart i testsyfte när du sätter upp synken första gången och du vill stämma av en dags kvitton i Business innan du går vidare med nästa dag. Datumformatet som måste anges är i numeriskt format dvs 20160101. Standard är 0 (noll) som anger att inget datumurval skall ske."
     End Sub
 
-    Private Sub CustomerNumberUltraTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub CustomerNumberUltraTextEditor_Enter(sender As Object, e As EventArgs) Handles CustomerNoRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du det kundnummer som skall användas för att skapa order vid återredovisning av kvitton i kassan."
     End Sub
 
-    Private Sub WarehouseRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub WarehouseRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles WarehouseRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du vilket nummer på lagerställe som butiken är upplagt mot."
     End Sub
 
-    Private Sub R1UltraTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub R1UltraTextEditor_Enter(sender As Object, e As EventArgs) Handles R1UltraTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du vilket nummer för resultatenhet R1 som skall sättas på order." & vbNewLine & vbNewLine &
                             "Använder du R2 eller R3 kan du sätta det på kunden i Business och ordern får då det här värdet."
     End Sub
 
 
-    Private Sub LogPathRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub LogPathRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles LogPathRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Tryck på knappen Bläddra för att välja katalog där du vill spara loggfilerna."
     End Sub
 
-    Private Sub EmailRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub EmailRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles EmailRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Om ett fel uppstår i synkroniseringen som exempelvis att en inställning saknas på en kund, artikel eller annat så avbryts synkroniseringen och ett epost meddelande skickas till den här epost adressen."
     End Sub
 
-    Private Sub PasswordLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub PasswordLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles PasswordLinkLabel.LinkClicked
         Try
 
 
@@ -280,7 +280,7 @@ Partial Class VbsSettings
         End Try
     End Sub
 
-    Private Sub BelvoDexCompanyUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub BelvoDexCompanyUltraButton_Click(sender As Object, e As EventArgs) Handles BelvoDexCompanyUltraButton.Click
         Try
 
             Dim fd As OpenFileDialog = New OpenFileDialog()
@@ -351,7 +351,7 @@ Partial Class VbsSettings
     End Sub
 
 
-    Private Sub LogPathUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub LogPathUltraButton_Click(sender As Object, e As EventArgs) Handles LogPathUltraButton.Click
         Try
 
 
@@ -382,7 +382,7 @@ Partial Class VbsSettings
     ''' Unchecking Transfer also unchecks Pick now, which fires its CheckedChanged handler and in
     ''' turn unchecks and disables Release. Invoice and DirectPost are not touched by this chain.
     ''' </summary>
-    Private Sub OrderTransferUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OrderTransferUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles OrderTransferUltraCheckEditor.CheckedChanged
         If Not OrderTransferUltraCheckEditor.Checked Then
             OrderPickNowUltraCheckEditor.Checked = False
             OrderPickNowUltraCheckEditor.Enabled = False
@@ -399,7 +399,7 @@ Partial Class VbsSettings
     ''' Release is only allowed when Pick now is checked. Unchecking Pick now clears Release as
     ''' well.
     ''' </summary>
-    Private Sub OrderPickNowUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OrderPickNowUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles OrderPickNowUltraCheckEditor.CheckedChanged
         If Not OrderPickNowUltraCheckEditor.Checked Then
             OrderReleaseUltraCheckEditor.Checked = False
             OrderReleaseUltraCheckEditor.Enabled = False

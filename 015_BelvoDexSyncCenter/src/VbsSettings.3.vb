@@ -16,7 +16,7 @@ Partial Public Class VbsSettings
     ''' Invoicing depends on release. Unchecking release clears and locks the invoice box, so an
     ''' order step cannot be set to invoice unless it is also released.
     ''' </summary>
-    Private Sub OrderReleaseUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OrderReleaseUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles OrderReleaseUltraCheckEditor.CheckedChanged
         If Not OrderReleaseUltraCheckEditor.Checked Then
             OrderInvoiceUltraCheckEditor.Checked = False
             OrderInvoiceUltraCheckEditor.Enabled = False
@@ -29,7 +29,7 @@ Partial Public Class VbsSettings
     ''' Accounting depends on invoicing in the same way, giving the chain release → invoice →
     ''' accounting.
     ''' </summary>
-    Private Sub OrderInvoiceUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OrderInvoiceUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles OrderInvoiceUltraCheckEditor.CheckedChanged
         If Not OrderInvoiceUltraCheckEditor.Checked Then
             OrderAccountingUltraCheckEditor.Checked = False
             OrderAccountingUltraCheckEditor.Enabled = False
@@ -38,6 +38,6 @@ Partial Public Class VbsSettings
         End If
     End Sub
 
-    Private Sub OrderAccountingUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub OrderAccountingUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles OrderAccountingUltraCheckEditor.CheckedChanged
     End Sub
 End Class

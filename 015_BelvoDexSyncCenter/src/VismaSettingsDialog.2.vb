@@ -191,7 +191,7 @@ Partial Public Class VismaSettingsDialog
         InfoUltraLabel.Appearance.ForeColor = Color.Black
     End Sub
 
-    Private Sub PaywayLabel_Enter(sender As Object, e As EventArgs)
+    Private Sub PaywayLabel_Enter(sender As Object, e As EventArgs) Handles PaywayCashRequiredComboBox.Enter, PaywayCardRequiredComboBox.Enter, PaywayGiftcardRequiredComboBox.Enter, PaywayAutogiroRequiredComboBox.Enter, PaywayCouponRequiredComboBox.Enter, PaywayKlarnaRequiredComboBox.Enter, PaymentSeqrRequiredComboBox.Enter, RoundOffRequiredComboBox.Enter, SwishRequiredComboBox.Enter
         InfoUltraLabel.Text = "Här markerar du det betalsätt som skall gälla för de olika betalsätten som finns i kassan." & vbCrLf & vbCrLf &
             "Om betalsättet inte finns i listan lägger du upp det i Visma och visar dessa inställningar på nytt." & vbCrLf & vbCrLf &
             "Tänk på att betalning med presentkort inte är en intäkt utan motbokning av ett skuldkonto." & vbCrLf & vbCrLf &
@@ -210,14 +210,14 @@ Partial Public Class VismaSettingsDialog
         InfoUltraLabel.Appearance.ForeColor = Color.Black
     End Sub
 
-    Private Sub GiftcardAccountRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub GiftcardAccountRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles GiftcardAccountRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Ange det bokföringskonto som skall användas vid försäljning av presentkort." & vbCrLf & vbCrLf &
             "Ett tips är att ha ett konto för försäljning och ett annant konto för betalning, du kan då enkelt i din balansrapport se hur mycket presentkort du säljer per år samt hur många som blir inlösta." & vbCrLf & vbCrLf &
             "Standardkonto är 2421."
         InfoUltraLabel.Appearance.ForeColor = Color.Black
     End Sub
 
-    Private Sub AbstractionAccountRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub AbstractionAccountRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles AbstractionAccountRequiredTextEditor.Enter
         InfoUltraLabel.Text = "När du använder standardknappen Utlägg i kassan för att ta ut kontanter behöver du här ange ett bokföringskonto som det skall bokas mot." & vbCrLf & vbCrLf &
             "Standardkonto är 1689."
         InfoUltraLabel.Appearance.ForeColor = Color.Black

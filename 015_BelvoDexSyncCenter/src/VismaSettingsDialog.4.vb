@@ -164,14 +164,14 @@ Partial Public Class VismaSettingsDialog
 
     End Sub
 
-    Private Sub ServerUltraTextEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ServerUltraTextEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles ServerUltraTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du IP nummer på din server där du har Visma installerat. " &
                "Har du Visma lokal installerat i den här datorn behöver du inte ändra något."
         ' Resets the colour because the server warning sets it to red.
         InfoUltraLabel.Appearance.ForeColor = Color.Black
     End Sub
 
-    Private Sub UserIDUltraTextEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UserIDUltraTextEditor_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles UserIDUltraTextEditor.Enter
         InfoUltraLabel.Text = "Har du behörighet angivet på ditt företag behöver du ange din inloggningsuppgifter här." & vbNewLine & vbNewLine &
                "Ett tips är att lägga upp en användare i Visma som du döper till BelvoDex med lösenord belvodex och sätter den med full behörighet på samma sätt som för sysop. Öppna också varje företag i Visma som den användaren så Visma sätter rättigheter på företaget. Då slipper du behörighetsfrågor varje gång du öppnar inställningarna."
         InfoUltraLabel.Appearance.ForeColor = Color.Black
@@ -179,12 +179,12 @@ Partial Public Class VismaSettingsDialog
     End Sub
 
 
-    Private Sub ServerUltraTextEditor_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ServerUltraTextEditor_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ServerUltraTextEditor.Leave
         ' Rebuilds the connection string so an edited server takes effect.
         BuildConnectionString()
     End Sub
 
-    Private Sub HidePasswordUltraCheckEditor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HidePasswordUltraCheckEditor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles HidePasswordUltraCheckEditor.CheckedChanged
         If HidePasswordUltraCheckEditor.Checked Then
             ' Checked shows the password as plain text; unchecked masks it with '*'.
             PasswordUltraTextEditor.PasswordChar = ChrW(0)

@@ -21,6 +21,7 @@ Public Class Visma_eAccounting
 
   Shared ReadOnly Property AuthUrl As String
     Get
+      If CStr(GetRegistryValue("AuthUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("AuthUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
       If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
         Return "https://identity-sandbox.test.vismaonline.com/connect/authorize"
       End If
@@ -30,6 +31,7 @@ Public Class Visma_eAccounting
 
   Shared ReadOnly Property TokenUrl As String
     Get
+      If CStr(GetRegistryValue("TokenUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("TokenUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
       If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
         Return "https://identity-sandbox.test.vismaonline.com/connect/token"
       End If
@@ -39,6 +41,7 @@ Public Class Visma_eAccounting
 
   Shared ReadOnly Property BaseUrl As String
     Get
+      If CStr(GetRegistryValue("BaseUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("BaseUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
       If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
         Return String.Format("https://eaccountingapi-sandbox.test.vismaonline.com/v{0}/", ApiVersion)
       End If

@@ -553,7 +553,7 @@ Public Class Visma_eAccounting_Receipt
             Dim CroppedEndRectangle As New Bitmap(EndRectangle.Width, CropEndPos)
 
             ' Klipp av bilden nedtill
-            Using g As Graphics = Graphics.FromImage(CroppedEndRectangle)
+            Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(CroppedEndRectangle)
                 ' Copies only the top CropEndPos rows, at full width, from the copy.
                 g.DrawImage(EndRectangle, 0, 0, New Rectangle(0, 0, EndRectangle.Width, CropEndPos), GraphicsUnit.Pixel)
             End Using

@@ -30,7 +30,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     Friend WithEvents OrderUltraCheckEditor As Infragistics.Win.UltraWinEditors.UltraCheckEditor
     Friend WithEvents GiftCardRequiredTextEditor As RequiredTextEditor
 
-    Private Sub OkUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub OkUltraButton_Click(sender As Object, e As EventArgs) Handles OkUltraButton.Click
         Try
             Try
                 ' The log folder is created before any setting is written, so a bad path leaves
@@ -125,7 +125,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' places the next box at 117. The order matters because each line reads the Bottom set by the
     ''' line before. Layout errors are ignored.
     ''' </summary>
-    Private Sub GroupBox_ExpandedStateChanged(sender As Object, e As EventArgs)
+    Private Sub GroupBox_ExpandedStateChanged(sender As Object, e As EventArgs) Handles ConnectionGroup.ExpandedStateChanged, BelvoDexGroup.ExpandedStateChanged, OptionsUltraExpandableGroupBox.ExpandedStateChanged, BankUltraExpandableGroupBox.ExpandedStateChanged, ScheduleGroup.ExpandedStateChanged, LogGroup.ExpandedStateChanged
         Try
             ConnectionGroup.Location = New Point(0, 0)
             BelvoDexGroup.Location = New Point(0, ConnectionGroup.Bottom - 3)
@@ -141,32 +141,32 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' The Enter handlers below only swap the help text shown in InfoUltraLabel for the focused
     ''' field.
     ''' </summary>
-    Private Sub CustomerNumber_Enter(sender As Object, e As EventArgs)
+    Private Sub CustomerNumber_Enter(sender As Object, e As EventArgs) Handles CustomerNumberUltraTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du det kundnummer som skall användas i kassan när kvitton skapas för kontantkunder. Kunden måste vara en privatkund i Visma eEkonomi och markerad som inklusive moms."
     End Sub
-    Private Sub BelvoDexCompayRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub BelvoDexCompayRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles BelvoDexCompay.Enter
         InfoUltraLabel.Text = "Tryck på knappen Bläddra för att välja företagsfil i BelvoDex Kassa som du skall synkronisera mot."
     End Sub
-    Private Sub ScheduleActiveUltraCheckEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleActiveUltraCheckEditor_Enter(sender As Object, e As EventArgs) Handles ScheduleActiveUltraCheckEditor.Enter
         InfoUltraLabel.Text = "Här aktiverar om synkronisering mellan systemen skall vara igång" & vbNewLine & vbNewLine & "Om du någon gång vill pausa synkronisering avaktiverar du helt enkelt schemaläggningen."
     End Sub
-    Private Sub ScheduleFromTimeUltraCombo_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleFromTimeUltraCombo_Enter(sender As Object, e As EventArgs) Handles ScheduleFromTimeUltraCombo.Enter
         InfoUltraLabel.Text = "Här anger du mellan vilka tider som synkroniseringen skall ske."
     End Sub
-    Private Sub ScheduleIntervalUltraCombo_Enter(sender As Object, e As EventArgs)
+    Private Sub ScheduleIntervalUltraCombo_Enter(sender As Object, e As EventArgs) Handles ScheduleIntervalUltraCombo.Enter
         InfoUltraLabel.Text = "Här anger du hur ofta synroniseringen skall ske." & vbNewLine & vbNewLine & "Tänk på att ju mer artiklar och kunder du har, desto längre tid tar synkroniseringen och det är då lämpligare med högre intervall."
     End Sub
-    Private Sub LogPathRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub LogPathRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles LogPathRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Tryck på knappen Bläddra för att välja katalog där du vill spara loggfilerna."
     End Sub
-    Private Sub EmailRequiredTextEditor_Enter(sender As Object, e As EventArgs)
+    Private Sub EmailRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles EmailRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Om ett fel uppstår i synkroniseringen som exempelvis att en inställning saknas på en kund, artikel eller annat så avbryts synkroniseringen och ett epost meddelande skickas till den här epost adressen."
     End Sub
     Private Sub InvoiceCountRequiredTextEditor_Enter(sender As Object, e As EventArgs) Handles InvoiceCountRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Anger hur många fakturor du vill skicka varje gång synken körs vilket kan vara bra om du behöver testa att skicka över ett kvitto i taget. Sätter du standardvärdet 0 så skickas samtliga kvitton."
     End Sub
 
-    Private Sub BelvoDexCompanyUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub BelvoDexCompanyUltraButton_Click(sender As Object, e As EventArgs) Handles BelvoDexCompanyUltraButton.Click
         Try
             Dim OpenFileDialog As New OpenFileDialog
             With OpenFileDialog
@@ -227,7 +227,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
         End Try
     End Sub
 
-    Private Sub LogPathUltraButton_Click(sender As Object, e As EventArgs)
+    Private Sub LogPathUltraButton_Click(sender As Object, e As EventArgs) Handles LogPathUltraButton.Click
         Try
             Dim FolderBrowserDialog As New FolderBrowserDialog
             With FolderBrowserDialog
@@ -245,7 +245,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' <summary>
     ''' After a token is obtained, cost centers become available and are loaded straight away.
     ''' </summary>
-    Private Sub GetToken_Click(sender As Object, e As EventArgs)
+    Private Sub GetToken_Click(sender As Object, e As EventArgs) Handles GetToken.Click
         Try
             Dim TokenRequestForm As New Visma_eAccouning_GetAccessTokenInWebBrowserForm
             If TokenRequestForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
@@ -261,15 +261,15 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     End Sub
 
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
 
     End Sub
 
-    Private Sub Visma_eAccounting_SettingsDialog_Resize(sender As Object, e As EventArgs)
+    Private Sub Visma_eAccounting_SettingsDialog_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
     End Sub
 
-    Private Sub HowToTransferReceiptUltraOptionSet_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub HowToTransferReceiptUltraOptionSet_ValueChanged(sender As Object, e As EventArgs) Handles HowToTransferReceiptUltraOptionSet.ValueChanged
         Try
             ' The customer number and the bank account mapping can only be edited when receipts go
             ' over as "invoice". Any other choice disables both. Errors here are ignored.
@@ -311,7 +311,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' Hides the technical columns and makes the drop-down read-only, single-select. The column
     ''' keys below must match property names on CostCenterItem.
     ''' </summary>
-    Private Sub CostCentersUltraCombo_InitializeLayout(sender As Object, e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs)
+    Private Sub CostCentersUltraCombo_InitializeLayout(sender As Object, e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles CostCentersUltraCombo.InitializeLayout
         Try
             With e.Layout.Grid
                 ' BeginUpdate and EndUpdate wrap the changes so the grid redraws once.

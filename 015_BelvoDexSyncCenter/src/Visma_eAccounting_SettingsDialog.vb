@@ -19,12 +19,12 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     Friend WithEvents BankSwishUltraCombo As Infragistics.Win.UltraWinGrid.UltraCombo
     Friend WithEvents BankKlarnaUltraCombo As Infragistics.Win.UltraWinGrid.UltraCombo
     Friend WithEvents TransferReceiptsUltraCheckEditor As Infragistics.Win.UltraWinEditors.UltraCheckEditor
-    Friend WithEvents InvoiceCountRequiredTextEditor As BelvoDex.Core.RequiredTextEditor
+    Friend WithEvents InvoiceCountRequiredTextEditor As RequiredTextEditor
     Friend WithEvents Label20 As System.Windows.Forms.Label
 
 #Region "Events"
 
-    Private Sub Settings_Load(sender As Object, e As EventArgs)
+    Private Sub Settings_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             ' When no value is stored, a default is written, so later reads of this key find a
             ' value.
@@ -266,7 +266,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' This saves the expanded state of each group and the window bounds, so Load can restore them
     ''' the next time the dialog opens.
     ''' </summary>
-    Private Sub Settings_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Settings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             Tools.SetRegistryValue("ExpandGroupBelvoDex", _
                                   BelvoDexGroup.Expanded, _
@@ -306,7 +306,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     End Sub
 
 
-    Private Sub Settings_Shown(sender As Object, e As EventArgs)
+    Private Sub Settings_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Try
             ' Focus is set here rather than in Load because a control cannot take focus until the
             ' form is visible. It is skipped when the group is collapsed, since the hidden editor

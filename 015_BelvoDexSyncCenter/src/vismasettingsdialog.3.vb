@@ -211,7 +211,7 @@ Partial Public Class VismaSettingsDialog
             End With
             ' Optional payment methods are bound only when configured, or for Swish only when
             ' licensed. Otherwise their combos keep no data source.
-            If Integration.VismaAdministration.PaymentAutogiro IsNot Nothing Then
+            If Globals.Integration.VismaAdministration.PaymentAutogiro IsNot Nothing Then
                 With Me.PaywayAutogiroRequiredComboBox
                     .DataSource = PayWays2017
                     .ValueMember = "Code"
@@ -219,7 +219,7 @@ Partial Public Class VismaSettingsDialog
                     .Value = Tools.GetRegistryValue("Autogiro", "", "Integration\Visma Administration\Payway", "BelvoDex")
                 End With
             End If
-            If Integration.VismaAdministration.PaymentCoupon IsNot Nothing Then
+            If Globals.Integration.VismaAdministration.PaymentCoupon IsNot Nothing Then
                 With Me.PaywayCouponRequiredComboBox
                     .DataSource = PayWays2017
                     .ValueMember = "Code"
@@ -227,7 +227,7 @@ Partial Public Class VismaSettingsDialog
                     .Value = Tools.GetRegistryValue("Coupon", "", "Integration\Visma Administration\Payway", "BelvoDex")
                 End With
             End If
-            If Integration.VismaAdministration.PaymentKlarna IsNot Nothing Then
+            If Globals.Integration.VismaAdministration.PaymentKlarna IsNot Nothing Then
                 With Me.PaywayKlarnaRequiredComboBox
                     .DataSource = PayWays2017
                     .ValueMember = "Code"
@@ -235,7 +235,7 @@ Partial Public Class VismaSettingsDialog
                     .Value = Tools.GetRegistryValue("Klarna", "", "Integration\Visma Administration\Payway", "BelvoDex")
                 End With
             End If
-            If Integration.VismaAdministration.PaymentSeqr IsNot Nothing Then
+            If Globals.Integration.VismaAdministration.PaymentSeqr IsNot Nothing Then
                 With Me.PaymentSeqrRequiredComboBox
                     .DataSource = PayWays2017
                     .ValueMember = "Code"
@@ -305,10 +305,10 @@ Partial Public Class VismaSettingsDialog
         End If
     End Function
     ''' <summary>
-    ''' This handler has no Handles clause, so it runs only where it is attached with AddHandler. It
-    ''' repeats the company grid setup but leaves column captions and visibility unchanged.
+    ''' Lays out each payway combo's dropdown. It repeats the company grid setup but leaves column
+    ''' captions and visibility unchanged.
     ''' </summary>
-    Private Sub PaywaysUltraCombo_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs)
+    Private Sub PaywaysUltraCombo_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles PaywayCashRequiredComboBox.InitializeLayout, PaywayCardRequiredComboBox.InitializeLayout, PaywayGiftcardRequiredComboBox.InitializeLayout, PaywayAutogiroRequiredComboBox.InitializeLayout, PaywayCouponRequiredComboBox.InitializeLayout, PaywayKlarnaRequiredComboBox.InitializeLayout, PaymentSeqrRequiredComboBox.InitializeLayout, RoundOffRequiredComboBox.InitializeLayout, SwishRequiredComboBox.InitializeLayout
         Try
             With e.Layout.Grid
                 .BeginUpdate()

@@ -809,6 +809,13 @@ Public Class Core
         Canceling
         Initialize
         SoftwareUpdate
+        ' The names the till reads.
+        Idle = NotConnected
+        CardActive = Authorizing
+        Settlement = Settling
+        NotPresent = Disconnected
+        [Error] = ConnectionFailure
+        Refund = Refunding
     End Enum
 
     Public Enum VerificationMethodEnum

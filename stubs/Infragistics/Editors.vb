@@ -40,6 +40,9 @@ Namespace Infragistics.Win.UltraWinEditors
     Public Event AfterEnterEditMode As EventHandler
     Public Event AfterExitEditMode As EventHandler
 
+    ''' <summary>A text box is always ready for typing.</summary>
+    Public Property AlwaysInEditMode As Boolean
+
     Protected Overrides Sub OnEnter(e As EventArgs)
       MyBase.OnEnter(e)
       RaiseEvent AfterEnterEditMode(Me, EventArgs.Empty)
@@ -204,6 +207,16 @@ Namespace Infragistics.Win.UltraWinEditors
       ' Only digits, sign, separators and control keys are typed.
       If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-+.,".IndexOf(e.KeyChar) < 0 Then e.Handled = True
       MyBase.OnKeyPress(e)
+    End Sub
+  End Class
+
+  ''' <summary>A numeric box for amounts: its Value is a Decimal, never empty.</summary>
+  Public Class UltraCurrencyEditor
+    Inherits UltraNumericEditor
+
+    Public Sub New()
+      Nullable = False
+      FormatString = "0.00"
     End Sub
   End Class
 

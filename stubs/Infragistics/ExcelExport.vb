@@ -25,7 +25,7 @@ Namespace Infragistics.Win.UltraWinGrid.ExcelExport
         worksheet.Rows(startRow).Cells(startColumn + i).Value = If(columns(i).Header.Caption, columns(i).Key)
       Next
       Dim r = startRow + 1
-      For Each row As UltraGridRow In grid.Rows
+      For Each row As UltraGridRow In grid.Rows.DataRows
         If row.Hidden Then Continue For
         For i = 0 To columns.Count - 1
           worksheet.Rows(r).Cells(startColumn + i).Value = row.Cells(columns(i)).Value

@@ -114,7 +114,7 @@ Namespace Infragistics.Win.UltraWinGrid
     ''' Count of the rows, Custom through the calculator's Begin, Aggregate per row and End.
     ''' </summary>
     Friend Function Compute(rows As RowsCollection) As Object
-      Dim shown = rows.Where(Function(r) Not r.IsFilteredOut).ToList
+      Dim shown = rows.DataRows.Where(Function(r) Not r.IsFilteredOut).ToList
       If SummaryType = SummaryType.Custom Then
         If CustomSummaryCalculator Is Nothing Then Return Nothing
         CustomSummaryCalculator.BeginCustomSummary(Me, rows)

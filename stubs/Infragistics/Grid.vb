@@ -1,8 +1,10 @@
 ' Stand-in for the Infragistics Windows Forms controls: Infragistics.Win.UltraWinGrid.
 ' UltraGrid shows its DataSource through a DataGridView it holds; rows, cells, selection and the
 ' active row are read from that view and its bound list. UltraCombo is a drop-down list over its
-' DataSource. Layout and styling settings are kept and, apart from column order, width, caption
-' and visibility, not drawn.
+' DataSource. The band's column filters hide the rows they filter out, and its summaries show in a
+' footer under the rows; in the OutlookGroupBy view style Rows gives a group row per value of the
+' group-by column (the view shows the rows sorted, not in drawn groups). Layout and styling settings
+' are kept and, apart from column order, width, caption and visibility, not drawn.
 
 Imports Infragistics.Win
 
@@ -505,10 +507,18 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Private ReadOnly myBand As UltraGridBand
     Private ReadOnly mySorts As New List(Of KeyValuePair(Of String, Boolean))
+    Private ReadOnly myGroupBy As New List(Of String)
 
     Friend Sub New(band As UltraGridBand)
       myBand = band
     End Sub
+
+    ''' <summary>The columns the rows are grouped by, in order.</summary>
+    Friend ReadOnly Property GroupByKeys As List(Of String)
+      Get
+        Return myGroupBy
+      End Get
+    End Property
 
     Public Function Add(column As UltraGridColumn, descending As Boolean) As UltraGridColumn
       Return Add(column.Key, descending, False)
@@ -522,10 +532,12 @@ Namespace Infragistics.Win.UltraWinGrid
       Return Add(key, descending, False)
     End Function
 
-    ''' <summary>Grouping is not drawn: grouped columns sort the rows like the others.</summary>
+    ''' <summary>A group-by column sorts the rows like the others; in the OutlookGroupBy view style the rows also come in groups.</summary>
     Public Function Add(key As String, descending As Boolean, groupBy As Boolean) As UltraGridColumn
       mySorts.RemoveAll(Function(p) String.Equals(p.Key, key, StringComparison.OrdinalIgnoreCase))
       mySorts.Add(New KeyValuePair(Of String, Boolean)(key, descending))
+      myGroupBy.RemoveAll(Function(k) String.Equals(k, key, StringComparison.OrdinalIgnoreCase))
+      If groupBy Then myGroupBy.Add(key)
       Dim column = myBand.Columns(key)
       column.SortIndicator = If(descending, SortIndicator.Descending, SortIndicator.Ascending)
       myBand.Grid.ApplySort(mySorts)
@@ -534,6 +546,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public Sub Clear()
       mySorts.Clear()
+      myGroupBy.Clear()
       myBand.Grid.ApplySort(mySorts)
     End Sub
 
@@ -762,13 +775,13 @@ Namespace Infragistics.Win.UltraWinGrid
       End Get
     End Property
 
-    Public ReadOnly Property IsDataRow As Boolean
+    Public Overridable ReadOnly Property IsDataRow As Boolean
       Get
         Return True
       End Get
     End Property
 
-    Public ReadOnly Property IsGroupByRow As Boolean
+    Public Overridable ReadOnly Property IsGroupByRow As Boolean
       Get
         Return False
       End Get
@@ -788,14 +801,19 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Public ReadOnly Property IsFilteredOut As Boolean
       Get
+        If IsGroupByRow Then Return False
         Return Band.ColumnFilters.FiltersOut(Me)
       End Get
     End Property
 
-    ''' <summary>The bands below this row. The grid shows one band and groups no rows, so a row has none.</summary>
-    Public ReadOnly Property ChildBands As New ChildBandsCollection
+    ''' <summary>The bands below this row: a data row of the one band has none, a group row its group's rows.</summary>
+    Public Overridable ReadOnly Property ChildBands As ChildBandsCollection
+      Get
+        Return New ChildBandsCollection(New List(Of UltraGridChildBand))
+      End Get
+    End Property
 
-    ''' <summary>A row of the one band has no rows below it to expand.</summary>
+    ''' <summary>The rows below a row always show.</summary>
     Public Sub ExpandAll()
     End Sub
 
@@ -837,6 +855,80 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Sub Delete()
       myGrid.DeleteRow(Me)
     End Sub
+  End Class
+
+  ''' <summary>
+  ''' A row that stands for the rows sharing one value of the band's group-by column. The view still
+  ''' shows those rows one under another, sorted; the group's rows are its ChildBands(0).Rows.
+  ''' </summary>
+  Public Class UltraGridGroupByRow
+    Inherits UltraGridRow
+
+    Private myBands As New ChildBandsCollection(New List(Of UltraGridChildBand))
+
+    Friend Sub New(grid As UltraGridBase, column As UltraGridColumn, value As Object)
+      MyBase.New(grid, New DataGridViewRow)
+      Me.Column = column
+      Me.Value = value
+    End Sub
+
+    Public ReadOnly Property Column As UltraGridColumn
+    Public ReadOnly Property Value As Object
+
+    Public ReadOnly Property Rows As RowsCollection
+      Get
+        Return myBands(0).Rows
+      End Get
+    End Property
+
+    Public ReadOnly Property Description As String
+      Get
+        Return String.Format("{0}: {1} ({2})", Column.Header.Caption, Value, Rows.Count)
+      End Get
+    End Property
+
+    Friend Sub SetRows(rows As List(Of UltraGridRow))
+      myBands = New ChildBandsCollection(New List(Of UltraGridChildBand) From {New UltraGridChildBand(New RowsCollection(Grid, rows))})
+    End Sub
+
+    Public Overrides ReadOnly Property ChildBands As ChildBandsCollection
+      Get
+        Return myBands
+      End Get
+    End Property
+
+    Public Overrides ReadOnly Property IsDataRow As Boolean
+      Get
+        Return False
+      End Get
+    End Property
+
+    Public Overrides ReadOnly Property IsGroupByRow As Boolean
+      Get
+        Return True
+      End Get
+    End Property
+
+    Public Overrides ReadOnly Property ListObject As Object
+      Get
+        Return Nothing
+      End Get
+    End Property
+
+    Public Overrides ReadOnly Property Index As Integer
+      Get
+        Return Grid.Rows.IndexOf(Me)
+      End Get
+    End Property
+
+    ''' <summary>Selecting a group selects no data row.</summary>
+    Public Overrides Property Selected As Boolean
+      Get
+        Return False
+      End Get
+      Set(value As Boolean)
+      End Set
+    End Property
   End Class
 
   Public Class CellsCollection
@@ -1018,26 +1110,56 @@ Namespace Infragistics.Win.UltraWinGrid
   Public Class ColScrollRegion
   End Class
 
+  ''' <summary>
+  ''' The grid's rows in the order shown, or the group rows while the grid groups them; a group's
+  ''' collection holds that group's rows.
+  ''' </summary>
   Public Class RowsCollection
     Implements IEnumerable(Of UltraGridRow)
 
     Private ReadOnly myGrid As UltraGridBase
+    Private ReadOnly myGroupRows As List(Of UltraGridRow)
 
     Friend Sub New(grid As UltraGridBase)
       myGrid = grid
     End Sub
 
+    Friend Sub New(grid As UltraGridBase, groupRows As List(Of UltraGridRow))
+      myGrid = grid
+      myGroupRows = groupRows
+    End Sub
+
     Default Public ReadOnly Property Item(index As Integer) As UltraGridRow
       Get
+        If myGroupRows IsNot Nothing Then Return myGroupRows(index)
+        If myGrid.IsGrouped Then Return myGrid.GroupRows()(index)
         Return myGrid.RowAt(index)
       End Get
     End Property
 
     Public ReadOnly Property Count As Integer
       Get
+        If myGroupRows IsNot Nothing Then Return myGroupRows.Count
+        If myGrid.IsGrouped Then Return myGrid.GroupRows().Count
         Return myGrid.RowCount
       End Get
     End Property
+
+    Public Function IndexOf(row As UltraGridRow) As Integer
+      If myGroupRows IsNot Nothing Then Return myGroupRows.IndexOf(row)
+      If myGrid.IsGrouped Then Return myGrid.GroupRows().IndexOf(row)
+      Return row.Index
+    End Function
+
+    ''' <summary>The data rows of this collection, those of each group where it holds groups.</summary>
+    Friend Function DataRows() As List(Of UltraGridRow)
+      If myGroupRows IsNot Nothing Then Return myGroupRows
+      Dim list As New List(Of UltraGridRow)
+      For i = 0 To myGrid.RowCount - 1
+        list.Add(myGrid.RowAt(i))
+      Next
+      Return list
+    End Function
 
     Public ReadOnly Property Band As UltraGridBand
       Get
@@ -1045,12 +1167,24 @@ Namespace Infragistics.Win.UltraWinGrid
       End Get
     End Property
 
-    ''' <summary>The rows are not grouped, so all of them always show.</summary>
+    ''' <summary>Groups are never collapsed, so all rows always show.</summary>
     Public Sub ExpandAll(recursive As Boolean)
     End Sub
 
     Public Sub CollapseAll(recursive As Boolean)
     End Sub
+
+    ''' <summary>The rows that show: neither hidden nor filtered out.</summary>
+    Public ReadOnly Property VisibleRowCount As Integer
+      Get
+        Return DataRows().Where(Function(r) Not r.Hidden AndAlso Not r.IsFilteredOut).Count
+      End Get
+    End Property
+
+    ''' <summary>The data rows the band's filters let through, in the order shown.</summary>
+    Public Function GetFilteredInNonGroupByRows() As UltraGridRow()
+      Return DataRows.Where(Function(r) Not r.IsFilteredOut).ToArray
+    End Function
 
     ''' <summary>The band's summaries worked out over these rows.</summary>
     Public ReadOnly Property SummaryValues As SummaryValuesCollection
@@ -1060,11 +1194,8 @@ Namespace Infragistics.Win.UltraWinGrid
     End Property
 
     Public Function GetEnumerator() As RowEnumerator
-      Dim list As New List(Of UltraGridRow)
-      For i = 0 To Count - 1
-        list.Add(Item(i))
-      Next
-      Return New RowEnumerator(list)
+      If myGroupRows Is Nothing AndAlso myGrid.IsGrouped Then Return New RowEnumerator(myGrid.GroupRows())
+      Return New RowEnumerator(DataRows)
     End Function
 
     Private Function GetEnumerator0() As IEnumerator(Of UltraGridRow) Implements IEnumerable(Of UltraGridRow).GetEnumerator
@@ -1087,7 +1218,7 @@ Namespace Infragistics.Win.UltraWinGrid
 
     Private ReadOnly Property All As List(Of UltraGridRow)
       Get
-        Return myGrid.Rows.Where(Function(r) r.Selected).ToList
+        Return myGrid.Rows.DataRows.Where(Function(r) r.Selected).ToList
       End Get
     End Property
 
@@ -1362,8 +1493,8 @@ Namespace Infragistics.Win.UltraWinGrid
   ''' <summary>The bands below a row, each with the rows it holds for that row.</summary>
   Public Class ChildBandsCollection
     Inherits System.Collections.ObjectModel.ReadOnlyCollection(Of UltraGridChildBand)
-    Friend Sub New()
-      MyBase.New(New List(Of UltraGridChildBand))
+    Friend Sub New(bands As IList(Of UltraGridChildBand))
+      MyBase.New(bands)
     End Sub
   End Class
 
@@ -1467,10 +1598,49 @@ Namespace Infragistics.Win.UltraWinGrid
 
     ''' <summary>Shows each row as its Hidden flag and the band's filters say.</summary>
     Friend Overridable Sub OnFiltersChanged()
-      For Each row In Rows
+      For Each row In Rows.DataRows
         ShowRow(row)
       Next
     End Sub
+
+    ''' <summary>True in the OutlookGroupBy view style while the band has a group-by column.</summary>
+    Friend ReadOnly Property IsGrouped As Boolean
+      Get
+        Return DisplayLayout.ViewStyleBand = ViewStyleBand.OutlookGroupBy AndAlso DisplayLayout.Bands(0).SortedColumns.GroupByKeys.Count > 0
+      End Get
+    End Property
+
+    Private ReadOnly myGroups As New Dictionary(Of Object, UltraGridGroupByRow)
+
+    ''' <summary>
+    ''' A group row per value of the first group-by column (a date's day for a date column), in the order
+    ''' the values first show; each keeps its identity while its value has rows.
+    ''' </summary>
+    Friend Function GroupRows() As List(Of UltraGridRow)
+      Dim column = DisplayLayout.Bands(0).Columns(DisplayLayout.Bands(0).SortedColumns.GroupByKeys(0))
+      Dim members As New Dictionary(Of Object, List(Of UltraGridRow))
+      Dim order As New List(Of Object)
+      For Each row In Rows.DataRows
+        Dim value = row.Cells(column).Value
+        If TypeOf value Is Date Then value = CDate(value).Date
+        If Not members.ContainsKey(value) Then
+          members(value) = New List(Of UltraGridRow)
+          order.Add(value)
+        End If
+        members(value).Add(row)
+      Next
+      Dim result As New List(Of UltraGridRow)
+      For Each value In order
+        Dim group As UltraGridGroupByRow = Nothing
+        If Not myGroups.TryGetValue(value, group) OrElse group.Column IsNot column Then
+          group = New UltraGridGroupByRow(Me, column, value)
+          myGroups(value) = group
+        End If
+        group.SetRows(members(value))
+        result.Add(group)
+      Next
+      Return result
+    End Function
 
     Friend Overridable Sub ShowRow(row As UltraGridRow)
       row.ViewRow.Visible = Not (row.Hidden OrElse row.IsFilteredOut)
@@ -1686,13 +1856,13 @@ Namespace Infragistics.Win.UltraWinGrid
     ''' appearance's colour.
     ''' </summary>
     Private Sub PaintSummaries(g As Graphics)
-      Dim separator As New SpecialRowSeparatorUIElement(New Rectangle(0, 0, myFooter.Width, 2))
+      Dim separator As New SpecialRowSeparatorUIElement(New Rectangle(0, 1, myFooter.Width, 2))
       Dim drawn = False
       If DrawFilter IsNot Nothing Then
         Dim params As New UIElementDrawParams(separator, g)
         If (DrawFilter.GetPhasesToFilter(params) And DrawPhase.BeforeDrawElement) = DrawPhase.BeforeDrawElement Then drawn = DrawFilter.DrawElement(DrawPhase.BeforeDrawElement, params)
       End If
-      If Not drawn Then g.DrawLine(SystemPens.ControlDark, 0, 0, myFooter.Width, 0)
+      If Not drawn Then g.DrawLine(SystemPens.ControlDark, 0, 1, myFooter.Width, 1)
       For Each place In SummaryPlaces()
         Dim settings = place.Item1, column = place.Item2
         Dim bounds As New Rectangle(0, 3 + place.Item3 * SummaryLineHeight, myFooter.Width, SummaryLineHeight)
@@ -1719,13 +1889,32 @@ Namespace Infragistics.Win.UltraWinGrid
       InvalidateSummaries()
     End Sub
 
-    ''' <summary>A row leaving the view stops being the current one first, as the view asks.</summary>
+    ''' <summary>
+    ''' A row leaving the view stops being the current one first, as the view asks: the first row that stays
+    ''' becomes current. Where no row stays, the view keeps its current row in sight (it cannot hide it),
+    ''' though the row counts as filtered out.
+    ''' </summary>
     Friend Overrides Sub ShowRow(row As UltraGridRow)
       Dim visible = Not (row.Hidden OrElse row.IsFilteredOut)
       Dim view = row.ViewRow
       If view.Visible = visible OrElse view.DataGridView Is Nothing Then Return
-      If Not visible AndAlso myView.CurrentRow Is view Then SetCurrentCell(Nothing)
-      view.Visible = visible
+      Dim cm = Manager
+      If visible OrElse cm Is Nothing OrElse cm.Position <> view.Index Then
+        view.Visible = visible
+        Return
+      End If
+      Dim stays = Rows.DataRows.FirstOrDefault(Function(r) r IsNot row AndAlso Not r.Hidden AndAlso Not r.IsFilteredOut)
+      If stays IsNot Nothing Then
+        If Not stays.ViewRow.Visible Then stays.ViewRow.Visible = True
+        ActiveRow = stays
+        view.Visible = False
+      Else
+        SetCurrentCell(Nothing)
+        Try
+          view.Visible = False
+        Catch ex As InvalidOperationException
+        End Try
+      End If
     End Sub
 
     Friend Overrides Sub OnScrollbarsChanged()
@@ -1822,7 +2011,7 @@ Namespace Infragistics.Win.UltraWinGrid
       If Not myLayoutRaised AndAlso myView.Columns.Count > 0 Then
         myLayoutRaised = True
         RaiseInitializeLayout()
-        For Each row In Rows
+        For Each row In Rows.DataRows
           RaiseInitializeRow(row, False)
         Next
       End If
@@ -2060,6 +2249,18 @@ Namespace Infragistics.Win.UltraWinGrid
       myView.Refresh()
     End Sub
 
+    ''' <summary>Does what a key of the grid would: leave or enter the edit of the active cell, commit or undo.</summary>
+    Public Function PerformAction(action As UltraGridAction) As Boolean
+      Select Case action
+        Case UltraGridAction.ExitEditMode : Return myView.EndEdit()
+        Case UltraGridAction.EnterEditMode : Return myView.BeginEdit(True)
+        Case UltraGridAction.CommitRow
+          UpdateData()
+          Return True
+        Case Else : Return myView.CancelEdit()
+      End Select
+    End Function
+
     Friend Overrides Sub ApplyLayout()
       Dim layout = DisplayLayout.Override, band = DisplayLayout.Bands(0)
       myView.RowHeadersVisible = layout.RowSelectors <> DefaultableBoolean.False AndAlso band.Override.RowSelectors <> DefaultableBoolean.False
@@ -2138,7 +2339,7 @@ Namespace Infragistics.Win.UltraWinGrid
       If Not myLayoutRaised AndAlso myBound AndAlso Not myInitializing AndAlso myView.Columns.Count > 0 Then
         myLayoutRaised = True
         RaiseInitializeLayout()
-        For Each row In Rows
+        For Each row In Rows.DataRows
           RaiseInitializeRow(row, False)
         Next
       End If
@@ -2280,7 +2481,7 @@ Namespace Infragistics.Win.UltraWinGrid
       If Not myLayoutRaised Then
         myLayoutRaised = True
         RaiseInitializeLayout()
-        For Each row In Rows
+        For Each row In Rows.DataRows
           RaiseInitializeRow(row, False)
         Next
       End If

@@ -212,17 +212,6 @@ Namespace Infragistics.Win.Misc
     Public Property UseAppStyling As Boolean = True
   End Class
 
-  Public Enum UIElementButtonStyle
-    [Default]
-    Button
-    Button3D
-    Flat
-    FlatBorderless
-    Office2003ToolbarButton
-    Office2007RibbonButton
-    WindowsVistaButton
-  End Enum
-
   Public Class UltraButton
     Inherits Button
 
@@ -248,6 +237,7 @@ Namespace Infragistics.Win.Misc
     Public Property UseFlatMode As DefaultableBoolean
     Public Property UseOsThemes As DefaultableBoolean
     Public Property ButtonStyle As UIElementButtonStyle
+    Public Property UseHotTracking As DefaultableBoolean
     Public Property ShowFocusRect As Boolean = True
     Public Property ShowOutline As Boolean = True
     Public Property UseAppStyling As Boolean = True

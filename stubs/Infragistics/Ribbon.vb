@@ -1,5 +1,5 @@
 ' Stand-in for the Infragistics Windows Forms controls: Infragistics.Win.UltraWinToolbars, the ribbon part
-' (ribbon tabs and groups, container tools, the dock areas that show them, the manager's events).
+' (ribbon tabs and groups, container tools, the dock areas that show them, the event arguments).
 ' The top dock area shows the ribbon as a tab strip with one tool strip per tab; clicking a tool raises
 ' the manager's ToolClick with that tool.
 

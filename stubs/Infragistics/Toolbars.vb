@@ -1,5 +1,5 @@
 ' Stand-in for the Infragistics Windows Forms controls: Infragistics.Win.UltraWinToolbars
-' (the toolbars manager, its toolbars and tools, kept by key).
+' (the toolbars manager with its ribbon and events, its toolbars and tools, kept by key regardless of case).
 
 Imports Infragistics.Win
 

@@ -102,6 +102,17 @@ Namespace Infragistics.Win
     OnFocus
   End Enum
 
+  Public Enum UIElementButtonStyle
+    [Default]
+    Button
+    Button3D
+    Flat
+    FlatBorderless
+    Office2003ToolbarButton
+    Office2007RibbonButton
+    WindowsVistaButton
+  End Enum
+
   ''' <summary>Colours, image and alignment shared by the controls. Changed tells the owner to apply them.</summary>
   <TypeConverter(GetType(ExpandableObjectConverter))>
   Public Class Appearance
@@ -229,6 +240,8 @@ Namespace Infragistics.Win
       myTextHAlign = HAlign.Default
       BackColor2 = Color.Empty
       BorderColor = Color.Empty
+      BorderColor2 = Color.Empty
+      myImageBackground = Nothing
       BackGradientStyle = GradientStyle.Default
       TextVAlign = VAlign.Default
       FontData = New FontData

@@ -35,6 +35,7 @@ Public Class NavServerFixture
                 Threading.Thread.Sleep(100)
             End Try
         Next
+        Registry.CurrentUser.DeleteSubKeyTree("Software\BelvoDex\Integration\Dynamics NAV", False)
         SetValue("Integration\Dynamics NAV\Connection", "Server", "127.0.0.1")
         SetValue("Integration\Dynamics NAV\Connection", "Port", CStr(Port))
         SetValue("Integration\Dynamics NAV\Connection", "Instance", "DynamicsNAV80")

@@ -114,4 +114,79 @@ Public Class ControlTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GridGroupsRowsByDateInOutlookGroupByStyle()
+        Using form As New Form
+            Dim grid As New UltraGrid
+            form.Controls.Add(grid)
+            Dim table = Articles()
+            table.Columns.Add("OrderDate", GetType(Date))
+            table.Rows(0)("OrderDate") = #2024-05-01 10:00#
+            table.Rows(1)("OrderDate") = #2024-05-02 09:00#
+            table.Rows(2)("OrderDate") = #2024-05-01 15:00#
+            grid.DataSource = table
+            grid.DisplayLayout.ViewStyleBand = ViewStyleBand.OutlookGroupBy
+            grid.DisplayLayout.Bands(0).SortedColumns.Add("OrderDate", True, True)
+
+            ' Newest day first; each group holds its day's rows, and the data rows stay selectable.
+            Assert.Equal(2, grid.Rows.Count)
+            Assert.True(grid.Rows(0).IsGroupByRow)
+            Assert.Equal({"Te"}, grid.Rows(0).ChildBands(0).Rows.Select(Function(r) r.Cells("Name").Text))
+            Dim first = grid.Rows(1).ChildBands(0).Rows(0)
+            first.Selected = True
+            Assert.Same(first, grid.Selected.Rows.Single)
+            Assert.Equal(2, grid.Rows(1).ChildBands(0).Rows.Count)
+            Assert.Equal(3, grid.Rows.VisibleRowCount)
+        End Using
+    End Sub
+
+    ''' <summary>A payment calculator as the till's: what is paid, minus the receipt total.</summary>
+    Private Class RestCalculator
+        Implements ICustomSummaryCalculator
+        Public Total As SummarySettings
+        Private myRest As Decimal
+        Public Sub BeginCustomSummary(settings As SummarySettings, rows As RowsCollection) Implements ICustomSummaryCalculator.BeginCustomSummary
+            myRest = -CDec(rows.SummaryValues(Total).Value)
+        End Sub
+        Public Sub AggregateCustomSummary(settings As SummarySettings, row As UltraGridRow) Implements ICustomSummaryCalculator.AggregateCustomSummary
+            myRest += CDec(row.Cells("Paid").Value)
+        End Sub
+        Public Function EndCustomSummary(settings As SummarySettings, rows As RowsCollection) As Object Implements ICustomSummaryCalculator.EndCustomSummary
+            Return myRest
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub SummariesSumCustomAndFollowFilters()
+        Using form As New Form
+            Dim grid As New UltraGrid
+            form.Controls.Add(grid)
+            Dim table = Articles()
+            table.Columns.Add("Paid", GetType(Decimal), "IIF(ID = 1, 70, 0)")
+            grid.DataSource = table
+            Dim band = grid.DisplayLayout.Bands(0)
+            Dim rest As New RestCalculator
+            rest.Total = band.Summaries.Add("Total", SummaryType.Sum, band.Columns("Price"))
+            Dim restSummary = band.Summaries.Add("Rest", SummaryType.Custom, rest, band.Columns("Paid"), SummaryPosition.UseSummaryPositionColumn, band.Columns("Paid"))
+            Assert.Equal(60D, grid.Rows.SummaryValues(rest.Total).Value)
+            Assert.Equal(10D, grid.Rows.SummaryValues(restSummary).Value)
+            Assert.Equal(3, grid.Rows.SummaryValues(band.Summaries.Add(SummaryType.Count, band.Columns("ID"))).Value)
+
+            ' Filters on two columns, joined by And: a regular expression on the name and a number below a limit.
+            ' The active row may be filtered out.
+            grid.Rows(1).Activate()
+            band.ColumnFilters("name").FilterConditions.Add(New FilterCondition(FilterComparisionOperator.Match, "^(Te|Bulle)$"))
+            band.ColumnFilters("Price").FilterConditions.Add(FilterComparisionOperator.LessThan, 20)
+            Assert.True(grid.Rows(1).IsFilteredOut)
+            Assert.False(grid.Rows(2).IsFilteredOut)
+            Assert.Equal(1, grid.Rows.VisibleRowCount)
+            Assert.Equal(15D, grid.Rows.SummaryValues("Total").Value)
+            band.ColumnFilters.LogicalOperator = FilterLogicalOperator.Or
+            Assert.Equal({"Te", "Bulle"}, grid.Rows.GetFilteredInNonGroupByRows.Select(Function(r) r.Cells("Name").Text))
+            band.ColumnFilters.ClearAllFilters()
+            Assert.Equal(3, grid.Rows.VisibleRowCount)
+            Assert.Equal(60D, grid.Rows.SummaryValues("Total").Value)
+        End Using
+    End Sub
+
 End Class

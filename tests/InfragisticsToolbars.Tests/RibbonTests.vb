@@ -73,7 +73,8 @@ Public Class RibbonTests
             Dim clicked As New List(Of String)
             AddHandler manager.ToolClick, Sub(s, e) clicked.Add(e.Tool.Key & "=" & DirectCast(e.Tool, StateButtonTool).Checked)
             manager.PerformToolClick("tabStat.Chart.Column")
-            manager.PerformToolClick("tabStat.Chart.Line")
+            ' Tool keys match regardless of case, as the till writes them both ways.
+            manager.PerformToolClick("TabStat.chart.line")
             Assert.Equal({"tabStat.Chart.Column=True", "tabStat.Chart.Line=True"}, clicked)
             Assert.False(DirectCast(manager.Tools("tabStat.Chart.Column"), StateButtonTool).Checked)
             Assert.Same(manager.Tools("tabStat.Chart.Line"), manager.OptionSets("ChartType").SelectedTool)

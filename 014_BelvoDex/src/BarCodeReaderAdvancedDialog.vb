@@ -1,0 +1,51 @@
+Imports System.IO.Ports
+
+''' <summary>
+''' The bar code reader's port settings. The values are shown from the port given and written back
+''' to it on OK only; the caller then stores them.
+''' </summary>
+Public Class BarCodeReaderAdvancedDialog
+
+    Private myPort As BelvoDex.Pos.BarCodeReaderSerialPort
+
+    Public Sub New(port As BelvoDex.Pos.BarCodeReaderSerialPort)
+        InitializeComponent()
+        myPort = port
+    End Sub
+
+    Private Sub BarCodeReaderAdvancedDialog_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ParityComboBox.Items.AddRange([Enum].GetNames(GetType(Parity)))
+        StopBitsComboBox.Items.AddRange([Enum].GetNames(GetType(StopBits)))
+        HandshakeComboBox.Items.AddRange([Enum].GetNames(GetType(Handshake)))
+        With myPort
+            BaudRateComboBox.Text = .BaudRate.ToString
+            DataBitsComboBox.Text = .DataBits.ToString
+            ParityComboBox.Text = .Parity.ToString
+            StopBitsComboBox.Text = .StopBits.ToString
+            HandshakeComboBox.Text = .Handshake.ToString
+            SuffixCrLfCheckBox.Checked = .SuffixCrLf
+            Ls7708CheckBox.Checked = .Ls7708
+            WaitNumericUpDown.Value = Math.Max(WaitNumericUpDown.Minimum, Math.Min(WaitNumericUpDown.Maximum, CDec(.WaitInMilliseconds)))
+        End With
+    End Sub
+
+    Private Sub BarCodeReaderAdvancedDialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If DialogResult <> DialogResult.OK Then Return
+        If Not IsNumeric(BaudRateComboBox.Text) Then
+            MsgBox("Ange hastigheten med siffror!", MsgBoxStyle.Exclamation, Text)
+            e.Cancel = True
+            Return
+        End If
+        With myPort
+            .BaudRate = CInt(BaudRateComboBox.Text)
+            .DataBits = CInt(DataBitsComboBox.Text)
+            .Parity = DirectCast([Enum].Parse(GetType(Parity), ParityComboBox.Text), Parity)
+            .StopBits = DirectCast([Enum].Parse(GetType(StopBits), StopBitsComboBox.Text), StopBits)
+            .Handshake = DirectCast([Enum].Parse(GetType(Handshake), HandshakeComboBox.Text), Handshake)
+            .SuffixCrLf = SuffixCrLfCheckBox.Checked
+            .Ls7708 = Ls7708CheckBox.Checked
+            .WaitInMilliseconds = CInt(WaitNumericUpDown.Value)
+        End With
+    End Sub
+
+End Class

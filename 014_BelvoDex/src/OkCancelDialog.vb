@@ -1,0 +1,6 @@
+''' <summary>
+''' A question answered with OK or Avbryt (ErrorUltraButton). ShowDialog returns OK or Cancel.
+''' </summary>
+Public Class OkCancelDialog
+
+End Class

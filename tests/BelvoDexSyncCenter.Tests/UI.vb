@@ -1,0 +1,65 @@
+Imports BelvoDex.Core
+
+''' <summary>
+''' Drives a modal dialog from inside its own message loop: a timer finds the open form of the type and runs the step.
+''' </summary>
+Friend Module UI
+    Friend Function Find(Of T As Control)(form As Control, name As String) As T
+        Return CType(form.Controls.Find(name, True).Single, T)
+    End Function
+
+    ''' <summary>
+    ''' Runs show (which opens a modal form); once a form of type TForm is open, runs step on it and then closes every
+    ''' message box the step opened, keeping their texts.
+    ''' </summary>
+    Friend Function WhileOpen(Of TForm As Form, TResult)(show As Func(Of TResult), stepOnForm As Action(Of TForm), messages As List(Of String)) As TResult
+        Dim done As Boolean = False
+        Dim failure As Exception = Nothing
+        ' Two timers: a timer does not tick again while its own handler runs, and the step's handler waits in the
+        ' message box it opens.
+        Dim stepTimer As New Timer With {.Interval = 200}
+        Dim closeTimer As New Timer With {.Interval = 200}
+        AddHandler closeTimer.Tick, Sub()
+                                        If Not done Then Return
+                                        For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
+                                            If Not TypeOf open Is TForm AndAlso open.Modal Then
+                                                ' A message box draws its text itself: its string fields hold it.
+                                                messages.Add(open.Text & " " & String.Join(" ", open.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(open))))
+                                                open.Close()
+                                            End If
+                                        Next
+                                    End Sub
+        AddHandler stepTimer.Tick, Sub()
+                                       If done Then Return
+                                       Dim dialog = Application.OpenForms.OfType(Of TForm).FirstOrDefault
+                                       If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                       done = True
+                                       Try
+                                           stepOnForm(dialog)
+                                       Catch ex As Exception
+                                           failure = ex
+                                           dialog.Close()
+                                       End Try
+                                   End Sub
+        stepTimer.Start()
+        closeTimer.Start()
+        Try
+            Dim result As TResult = show()
+            If failure IsNot Nothing Then Throw New Exception("step failed", failure)
+            Return result
+        Finally
+            stepTimer.Stop()
+            closeTimer.Stop()
+        End Try
+    End Function
+
+    Friend Function Setting(name As String, location As String) As Object
+        Return Tools.GetRegistryValue(name, Nothing, location, "BelvoDex")
+    End Function
+
+    Friend Sub SetLogFolder()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "BelvoDexSyncCenterTests", "Log")
+        Directory.CreateDirectory(folder)
+        Tools.SetRegistryValue("Path", folder, "Log", "BelvoDex")
+    End Sub
+End Module
