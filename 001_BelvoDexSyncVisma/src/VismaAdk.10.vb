@@ -27,7 +27,7 @@ Partial Public Class VismaAdk
         Admin500
         Forening
         Admin200
-        Version18
+        Version18 = Admin500
     End Enum
 
 

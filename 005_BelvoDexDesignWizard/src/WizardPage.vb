@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 ''' <summary>
 '''	One page of a wizard. It tells its owner (through WizardPageCollection) which of the
 '''	wizard's buttons it wants, and when its captions or style change.

@@ -109,6 +109,8 @@ Public Class Client
         AmountSent = TransStarted
         stPaid = TransEnded
         stClosed = Closed
+        ' An ended transaction waits until the customer has taken out the card.
+        WaitForCustomerToRemoveCard = TransEnded
     End Enum
 
     Private BPTI As BPTI.CoBpTiX2

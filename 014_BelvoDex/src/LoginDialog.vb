@@ -32,7 +32,7 @@ Public Class LoginDialog
         PinTextBox.Focus()
     End Sub
 
-    Public Function IsPinCodeOfUser(ByVal userID As Integer, ByVal pinCode As String) As Boolean
+    Private Function IsPinCodeOfUser(ByVal userID As Integer, ByVal pinCode As String) As Boolean
         Dim rows() As DataRow = myUsersTable.Select("ID=" & userID.ToString)
         If rows.Length = 0 Then Return False
         Return rows(0)("Password").ToString = pinCode

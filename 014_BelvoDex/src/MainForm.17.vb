@@ -216,6 +216,9 @@ Partial Public Class MainForm
                     End With
                 End If
             End If
+            'myCashButtonsPanel: the home screen's touch buttons
+            myCashButtonsPanel = New CashButtonPanel With {.Dock = DockStyle.Fill, .BackColor = Color.Transparent, .ContextMenuStrip = ButtonContextMenuStrip}
+            homeUserControl.HomeButtonsUltraPanel.ClientArea.Controls.Add(myCashButtonsPanel)
             'myVariantButtonsPanel 
             myVariantButtonsPanel = New CashButtonPanel With {.Visible = False}
             homeUserControl.HomeButtonsUltraPanel.ClientArea.Controls.Add(myVariantButtonsPanel)

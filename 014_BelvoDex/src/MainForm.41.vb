@@ -195,7 +195,7 @@ Partial Public Class MainForm
                 GetLicense()
                 CheckLicense()
 
-                GetArticlesTableFields()
+                ArticlesTableFields = GetArticlesTableFields()
                 GetArticlesTable()
             End If
         Catch ex As Exception

@@ -452,7 +452,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub TableButtonUserControl_MoveTable(fromTableNumber As Decimal, toTableNumber As Decimal) Handles TableButtonUserControl.MoveTable
+    Private Sub TableButtonUserControl_MoveTable(fromTableNumber As Decimal, toTableNumber As Decimal) Handles TableButtonUserControl.MoveTable, PinchosTableButtonUserControl.MoveTable
         Try
             StatusbarDataPanel(True)
             ' Decimal.ToString follows the current culture, so under Swedish settings 12.5 becomes
@@ -491,7 +491,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub TableButtonUserControl_OpenTable(tableNumber As Decimal) Handles TableButtonUserControl.OpenTable
+    Private Sub TableButtonUserControl_OpenTable(tableNumber As Decimal) Handles TableButtonUserControl.OpenTable, PinchosTableButtonUserControl.OpenTable
         Try
             StatusbarDataPanel(True)
             ' Only notes with TableState above 0 count as open tables. If several match, the first
@@ -518,7 +518,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub TableButtonUserControl_PrintBong(tableNumber As Decimal) Handles TableButtonUserControl.PrintBong
+    Private Sub TableButtonUserControl_PrintBong(tableNumber As Decimal) Handles TableButtonUserControl.PrintBong, PinchosTableButtonUserControl.PrintBong
         Try
             ' The receipt is parked first, so CashID refers to the stored note when the tickets
             ' are created.
@@ -536,7 +536,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub TableButtonUserControl_Proforma() Handles TableButtonUserControl.Proforma
+    Private Sub TableButtonUserControl_Proforma() Handles TableButtonUserControl.Proforma, PinchosTableButtonUserControl.Proforma
         Try
             ' Saved as parked rather than normal, so the table note stays open after the proforma
             ' is printed.

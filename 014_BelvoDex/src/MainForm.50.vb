@@ -335,7 +335,7 @@ Partial Public Class MainForm
     ''' <param name="tableNumber">Bordsnummer, det sk hålls hela</param>
     ''' <param name="code">Bordskod</param>
     ''' <remarks></remarks>
-    Private Sub ValnoniaTableButtonUserControl_AddTable(tableNumber As Decimal, code As Integer) Handles ValnoniaTableButtonUserControl.AddTable
+    Private Sub ValnoniaTableButtonUserControl_AddTable(tableNumber As Decimal, code As Integer) Handles ValnoniaTableButtonUserControl.AddTable, PinchosTableButtonUserControl.AddTable
         Try
             ' A receipt with rows is saved as normal first, so its lines are not carried into the
             ' new table.
@@ -465,7 +465,7 @@ Partial Public Class MainForm
     ''' </summary>
     ''' <param name="tableNumber">Bordsnummer som har valts via Bordsköpknappen</param>
     ''' <remarks></remarks>
-    Private Sub ValnoniaTableButtonUserControl_OpenTableByDeviceToken(tableNumber As Decimal, deviceToken As String, nickName As String) Handles ValnoniaTableButtonUserControl.OpenTableByDeviceToken
+    Private Sub ValnoniaTableButtonUserControl_OpenTableByDeviceToken(tableNumber As Decimal, deviceToken As String, nickName As String) Handles ValnoniaTableButtonUserControl.OpenTableByDeviceToken, PinchosTableButtonUserControl.OpenTableByDeviceToken
         Try
             StatusbarDataPanel(True)
 

@@ -47,11 +47,17 @@ Partial Public Class MainForm
 
             Globals.ClientTable = New SqlTable(connectionString, "ClientTable", True, "*", "", "", False)
             Globals.VatTable = New SqlTable(connectionString, "VatTable", True, "*", "", "", False)
+            Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
             Globals.GetArticlesTable()
 
             InitializeSettings()
             InitializeArticles()
             InitializeCustomers()
+            myCashButtonsTable = New SqlTable(connectionString, "CashButtonsTable", True, "*", "LayerID=0", "", False)
+            myUsersTable = New SqlTable(connectionString, "UserTable", True, "*", "", "", False)
+            myUserGroupsTable = New SqlTable(connectionString, "UserGroupsTable", True, "*", "", "", False)
+            myUserFunctionsTable = New SqlTable(connectionString, "UserFunctionsTable", True, "*", "", "", False)
+            myCashButtonsPanel.ButtonTable = myCashButtonsTable
             SetClientClosed(True)
             Text = GetMyTitle()
             NewReceipt()
@@ -69,7 +75,7 @@ Partial Public Class MainForm
     Private Sub SetClientClosed(ByVal clientOpen As Boolean)
         Try
             For Each tab As Infragistics.Win.UltraWinToolbars.RibbonTab In UltraToolbarsManager1.Ribbon.Tabs
-                If tab.Key = "fileTab" Then Continue For
+                If String.Equals(tab.Key, "FileTab", StringComparison.OrdinalIgnoreCase) Then Continue For
                 For Each group As Infragistics.Win.UltraWinToolbars.RibbonGroup In tab.Groups
                     For Each tool As Infragistics.Win.UltraWinToolbars.ToolBase In group.Tools
                         tool.SharedProps.Enabled = clientOpen

@@ -21,7 +21,7 @@ Partial Public Class MainForm
 #Region "Events"
 
     'Delade upp bordet
-    Private Sub TableButtonUserControl_SplitTable(tableNumber As Decimal) Handles TableButtonUserControl.SplitTable
+    Private Sub TableButtonUserControl_SplitTable(tableNumber As Decimal) Handles TableButtonUserControl.SplitTable, PinchosTableButtonUserControl.SplitTable
         Try
             Dim currentReceiptParked = Globals.CashID
             ' The receipt is saved as parked first so the rows query below reads the persisted
@@ -197,7 +197,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub myValnoniaBongTabUserControl_AfterSelectChange(ByRef activeRow As UltraGridRow) Handles myValnoniaBongTabUserControl.AfterSelectChange
+    Private Sub myValnoniaBongTabUserControl_AfterSelectChange(ByRef activeRow As UltraGridRow) Handles myValnoniaBongTabUserControl.AfterSelectChange, myPinchosBongTabUserControl.AfterSelectChange
         Try
             SetStatusText(Nothing)
             ' All tools are reset first, then enabled for the active row. Push needs a non-empty

@@ -8,7 +8,6 @@
 ' invoice's balance, and a stock transaction lowers the article's stock.
 Imports System.Globalization
 Imports System.IO
-Imports System.Xml.Linq
 
 Public Class Api
 

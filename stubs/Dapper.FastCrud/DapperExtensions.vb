@@ -4,7 +4,6 @@
 Imports System.ComponentModel.DataAnnotations
 Imports System.ComponentModel.DataAnnotations.Schema
 Imports System.Collections.Concurrent
-Imports System.Data
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 

@@ -81,6 +81,9 @@ Namespace Infragistics.Win.UltraWinToolbars
       Return copy
     End Function
 
+    ''' <summary>The manager the tool was added to, if any.</summary>
+    Friend Manager As UltraToolbarsManager
+
     ''' <summary>The item that shows this tool's key now, if any.</summary>
     Friend Property ShownItem As ToolStripItem
 
@@ -127,7 +130,19 @@ Namespace Infragistics.Win.UltraWinToolbars
     Public Sub New(key As String)
       MyBase.New(key)
     End Sub
+    Private myChecked As Boolean
+
+    ''' <summary>Down or up; a change made in code raises the manager's ToolClick, as a click does.</summary>
     Public Property Checked As Boolean
+      Get
+        Return myChecked
+      End Get
+      Set(value As Boolean)
+        If value = myChecked Then Exit Property
+        myChecked = value
+        If Manager IsNot Nothing Then Manager.OnCheckedChanged(Me)
+      End Set
+    End Property
     Public Property MenuDisplayStyle As StateButtonMenuDisplayStyle
     Public Property OptionSet As OptionSet
   End Class
@@ -220,6 +235,7 @@ Namespace Infragistics.Win.UltraWinToolbars
     Public Sub Add(tool As ToolBase)
       If Exists(tool.Key) Then Throw New ArgumentException("Key already exists: " & tool.Key)
       If TypeOf tool Is PopupMenuTool Then DirectCast(tool, PopupMenuTool).Attach(myManager)
+      tool.Manager = myManager
       myTools.Add(tool)
     End Sub
 
@@ -490,20 +506,31 @@ Namespace Infragistics.Win.UltraWinToolbars
       Dim before As New CancelableToolEventArgs(tool)
       RaiseEvent BeforeToolActivate(Me, before)
       If before.Cancel Then Exit Sub
-      If TypeOf tool Is StateButtonTool Then
-        Dim state = DirectCast(tool, StateButtonTool)
-        If state.OptionSet Is Nothing Then
-          state.Checked = Not state.Checked
-        ElseIf state.Checked Then
-          If state.OptionSet.AllowAllUp Then state.Checked = False
-        Else
-          For Each other In Tools.OfType(Of StateButtonTool)()
-            If other IsNot state AndAlso other.OptionSet Is state.OptionSet Then other.Checked = False
-          Next
-          state.Checked = True
+      myClicking = True
+      Try
+        If TypeOf tool Is StateButtonTool Then
+          Dim state = DirectCast(tool, StateButtonTool)
+          If state.OptionSet Is Nothing Then
+            state.Checked = Not state.Checked
+          ElseIf state.Checked Then
+            If state.OptionSet.AllowAllUp Then state.Checked = False
+          Else
+            For Each other In Tools.OfType(Of StateButtonTool)()
+              If other IsNot state AndAlso other.OptionSet Is state.OptionSet Then other.Checked = False
+            Next
+            state.Checked = True
+          End If
         End If
-      End If
+      Finally
+        myClicking = False
+      End Try
       RaiseEvent ToolClick(Me, New ToolClickEventArgs(tool))
+    End Sub
+
+    Private myClicking As Boolean
+
+    Friend Sub OnCheckedChanged(tool As StateButtonTool)
+      If Not myClicking Then RaiseEvent ToolClick(Me, New ToolClickEventArgs(tool))
     End Sub
 
     ''' <summary>Clicks the enabled, visible tool whose shortcut is these keys; True if there was one.</summary>

@@ -75,6 +75,7 @@ Partial Public Class TdsSession
         HadError = False
         ReturnValue = 0
         Dim name = NormalName(procName)
+        Dim keepSet = KeepSetOptions()
         InProc += 1
         Try
             Select Case name
@@ -100,6 +101,7 @@ Partial Public Class TdsSession
             ReportError(MapError(ex))
         Finally
             InProc -= 1
+            keepSet()
         End Try
         WriteReturnStatus(ReturnValue)
         WriteDone(&HFE, If(HadError, 2, 0), 0, 0)
@@ -476,8 +478,13 @@ Partial Public Class TdsSession
     ''' <summary>EXEC proc args / EXEC (string) / EXEC @rc = proc.</summary>
     Private Sub ExecStatement(s As List(Of Token))
         Dim i = 1
+        Dim keepSet = KeepSetOptions()
         If s.Count > 1 AndAlso s(1).IsOp("(") Then
-            RunText(Convert.ToString(Evaluate(Slice(s, 2, TSql.FindClose(s, 1) - 2))))
+            Try
+                RunText(Convert.ToString(Evaluate(Slice(s, 2, TSql.FindClose(s, 1) - 2))))
+            Finally
+                keepSet()
+            End Try
             Return
         End If
         Dim target As String = Nothing
@@ -514,10 +521,24 @@ Partial Public Class TdsSession
             End If
         Finally
             InProc -= 1
+            keepSet()
         End Try
         If target IsNot Nothing Then Vars(target) = ReturnValue
         ReturnValue = keepReturn
     End Sub
+
+    ''' <summary>
+    ''' SET options (NOCOUNT, FMTONLY, NO_BROWSETABLE) set inside a procedure, sp_executesql or EXEC (string)
+    ''' last until it returns, as in SQL Server: SqlClient puts SET FMTONLY ON into the sp_executesql text of
+    ''' a parameterized command read for its schema and sends no SET FMTONLY OFF after it.
+    ''' Returns what puts the caller's options back.
+    ''' </summary>
+    Private Function KeepSetOptions() As Action
+        Dim noCountWas = NoCount, fmtOnlyWas = FmtOnly, browseWas = BrowseMode
+        Return Sub()
+                   NoCount = noCountWas : FmtOnly = fmtOnlyWas : BrowseMode = browseWas
+               End Sub
+    End Function
 
     ''' <summary>A table-valued parameter becomes a temporary table shaped by its CREATE TYPE ... AS TABLE.</summary>
     Private Sub MaterializeTable(pname As String, tv As TableValue, typeName As String)

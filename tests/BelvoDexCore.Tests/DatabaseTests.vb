@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports BelvoDex.Core
 
 <Collection("Database"), Trait("Category", "Database")>

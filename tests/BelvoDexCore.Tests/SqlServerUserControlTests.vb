@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Windows.Forms
 Imports BelvoDex.Core
 
 ' Needs a display (xvfb-run) and the SQL Server stand-in.

@@ -1,7 +1,5 @@
-Imports System.Drawing
 Imports System.Globalization
 Imports System.Threading
-Imports System.Windows.Forms
 Imports Xunit
 
 Public Class StarReceiptDocumentTests

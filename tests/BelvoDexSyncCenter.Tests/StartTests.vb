@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 ''' <summary>
 ''' Starts the program itself (Sub Main) from copies of its folder, each with its own "BelvoDex Kassa.exe".
 ''' </summary>

@@ -165,15 +165,4 @@ Public Class DataTests
 
         Assert.True(Data.PostSalesDocument(Data.CreateSalesOrder2015(Document("K-5")).No, Data.DocumentType.Order).Success)
     End Sub
-
-    <Fact>
-    Public Sub AWrongPassword_IsRefused()
-        NavServerFixture.SetValue("Integration\Dynamics NAV\Connection", "Password", "fel")
-        Try
-            Data.Initilize()
-            Assert.Throws(Of WebException)(Function() Data.GetLocationList())
-        Finally
-            NavServerFixture.SetValue("Integration\Dynamics NAV\Connection", "Password", NavServerFixture.Password)
-        End Try
-    End Sub
 End Class

@@ -1,4 +1,3 @@
-Imports System.Data
 Imports System.IO
 Imports AdkNetWrapper
 Imports BelvoDex.Sync.Visma

@@ -1,7 +1,3 @@
-Imports System.Data
-Imports System.Linq
-Imports System.Drawing
-Imports System.Windows.Forms
 Imports Infragistics.Win.Misc
 Imports Infragistics.Win.UltraWinGrid
 Imports Xunit

@@ -1,9 +1,5 @@
-Imports System.Data
 Imports System.IO
 Imports System.IO.Compression
-Imports System.Linq
-Imports System.Windows.Forms
-Imports System.Xml.Linq
 Imports Infragistics.Documents.Excel
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win.UltraWinGrid.ExcelExport
