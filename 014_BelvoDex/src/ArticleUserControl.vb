@@ -149,7 +149,7 @@ Partial Public Class ArticleUserControl
     ''' </summary>
     Public Property ID() As Integer
     Private myImagePath As String
-    Private myImageFileName As String
+    Private myImageFileName As String = ""
     Private myUltraToolTipManager As UltraToolTipManager
 
 #End Region

@@ -428,7 +428,7 @@ Partial Public Class MainForm
 
                             myVismaAdk = New VismaAdk(VismaTools.CompanyPath, VismaTools.CommonPath, CBool(BelvoDex.Core.Tools.GetRegistryValue("VismaApiLogg", False, "Sync", "BelvoDex")))
 
-                            myID = myVismaAdk.CreateInvoice(Date.Now, Globals.CustomerNumber, 0, 0, RowsTable, 0, 0, 0, Globals.UserName, .ReferenceTextBox.Text, .IdentificationTextBox.Text, 0, 0, 0, 0, "", True, VismaAdk.InvoiceCustomerNames.None)
+                            myID = myVismaAdk.CreateInvoice(Date.Now, Globals.CustomerNumber, 0, 0, RowsTable, 0, 0, 0, Globals.UserName, .ReferenceTextBox.Text, .IdentificationTextBox.Text, 0, 0, 0, 0, "", False, VismaAdk.InvoiceCustomerNames.None)
 
                             BelvoDex.Core.Tools.WriteEventLog("Skapat ny faktura i Visma Administration" + vbCrLf + vbCrLf + _
                                                                "Kundnummer: " + Globals.CustomerNumber + vbCrLf + vbCrLf + _

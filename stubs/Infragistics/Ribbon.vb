@@ -1,6 +1,6 @@
 ' Stand-in for the Infragistics Windows Forms controls: Infragistics.Win.UltraWinToolbars, the ribbon part
 ' (ribbon tabs and groups, container tools, the dock areas that show them, the event arguments).
-' The top dock area shows the ribbon as a tab strip with one tool strip per tab; clicking a tool raises
+' The top dock area shows the ribbon as a tab strip with a captioned box of tools per group; clicking a tool raises
 ' the manager's ToolClick with that tool.
 
 Imports Infragistics.Win
@@ -322,7 +322,7 @@ Namespace Infragistics.Win.UltraWinToolbars
 
   ''' <summary>
   ''' Where the toolbars dock on the form. The top area shows the ribbon: a tab per visible ribbon tab,
-  ''' and on it the visible groups' tools in a tool strip. It follows the tools' captions, images,
+  ''' and on it a captioned box per visible group with its tools. It follows the tools' captions, images,
   ''' enabled, visible and checked state as the code changes them.
   ''' </summary>
   Public Class UltraToolbarsDockArea
@@ -336,6 +336,7 @@ Namespace Infragistics.Win.UltraWinToolbars
     Private myShape As String = ""
     Private myBuilding As Boolean
     Private ReadOnly myItems As New List(Of KeyValuePair(Of ToolStripItem, ToolBase))
+    Private ReadOnly myStrips As New List(Of ToolStrip)
 
     Public Sub New()
       AddHandler myTabs.Selecting, AddressOf Tabs_Selecting
@@ -414,6 +415,9 @@ Namespace Infragistics.Win.UltraWinToolbars
       For Each pair In myItems
         UpdateItem(pair.Key, pair.Value)
       Next
+      For Each strip In myStrips
+        FitStrip(strip)
+      Next
       Dim selected = myManager.Ribbon.SelectedTab
       If selected IsNot Nothing AndAlso (myTabs.SelectedTab Is Nothing OrElse myTabs.SelectedTab.Tag IsNot selected) Then
         Dim page = myTabs.TabPages.Cast(Of TabPage).FirstOrDefault(Function(p) p.Tag Is selected)
@@ -430,7 +434,7 @@ Namespace Infragistics.Win.UltraWinToolbars
       For Each ribbonTab In myManager.Ribbon.Tabs.Where(Function(t) t.Visible)
         sb.Append("|T").Append(ribbonTab.Key).Append(":").Append(ribbonTab.Caption)
         For Each group In ribbonTab.Groups.Where(Function(g) g.Visible)
-          sb.Append("|G").Append(group.Key)
+          sb.Append("|G").Append(group.Key).Append(":").Append(group.Caption)
           For Each tool In group.Tools
             sb.Append(",").Append(tool.Key)
             If TypeOf tool Is PopupMenuTool Then
@@ -457,20 +461,21 @@ Namespace Infragistics.Win.UltraWinToolbars
           End If
         Next
         myItems.Clear()
+        myStrips.Clear()
         For Each page In myTabs.TabPages.Cast(Of TabPage).ToList
           page.Dispose()
         Next
         myTabs.TabPages.Clear()
         If myTabs.Parent Is Nothing Then Controls.Add(myTabs)
-        Height = 118
+        Height = 128
         For Each ribbonTab In myManager.Ribbon.Tabs.Where(Function(t) t.Visible)
           Dim page As New TabPage(ribbonTab.Caption) With {.Tag = ribbonTab}
-          Dim strip As New ToolStrip With {.Dock = DockStyle.Fill, .GripStyle = ToolStripGripStyle.Hidden, .ImageScalingSize = New Size(32, 32), .CanOverflow = True}
-          AddHandler strip.MouseUp, AddressOf Strip_MouseUp
-          Dim first = True
+          ' Each group is a framed box with its caption, holding its tools in a tool strip.
+          Dim groups As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .AutoScroll = True}
           For Each group In ribbonTab.Groups.Where(Function(g) g.Visible)
-            If Not first Then strip.Items.Add(New ToolStripSeparator)
-            first = False
+            Dim box As New GroupBox With {.Text = group.Caption, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .Padding = New Padding(3, 2, 3, 3)}
+            Dim strip As New ToolStrip With {.Dock = DockStyle.None, .AutoSize = False, .Location = New Point(3, 16), .GripStyle = ToolStripGripStyle.Hidden, .ImageScalingSize = New Size(32, 32), .CanOverflow = False, .RenderMode = ToolStripRenderMode.System}
+            AddHandler strip.MouseUp, AddressOf Strip_MouseUp
             For Each placed In group.Tools
               Dim item = CreateItem(placed.Key, True)
               If item Is Nothing Then Continue For
@@ -479,8 +484,12 @@ Namespace Infragistics.Win.UltraWinToolbars
               If TypeOf item Is ToolStripControlHost AndAlso Not String.IsNullOrEmpty(caption) Then strip.Items.Add(New ToolStripLabel(caption))
               strip.Items.Add(item)
             Next
+            FitStrip(strip)
+            myStrips.Add(strip)
+            box.Controls.Add(strip)
+            groups.Controls.Add(box)
           Next
-          page.Controls.Add(strip)
+          page.Controls.Add(groups)
           myTabs.TabPages.Add(page)
         Next
       Finally
@@ -527,6 +536,19 @@ Namespace Infragistics.Win.UltraWinToolbars
       UpdateItem(item, tool)
       Return item
     End Function
+
+    ''' <summary>Sizes a group's strip to its shown tools (the strip does not grow to its items' height of its own).</summary>
+    Private Shared Sub FitStrip(strip As ToolStrip)
+      Dim width = strip.Padding.Horizontal + 4, height = 25
+      For Each item As ToolStripItem In strip.Items
+        If Not item.Available Then Continue For
+        Dim preferred = item.GetPreferredSize(Size.Empty)
+        width += preferred.Width + item.Margin.Horizontal
+        height = Math.Max(height, preferred.Height + item.Margin.Vertical + strip.Padding.Vertical + 2)
+      Next
+      Dim fitted As New Size(width, height)
+      If strip.Size <> fitted Then strip.Size = fitted
+    End Sub
 
     Private Sub UpdateItem(item As ToolStripItem, tool As ToolBase)
       Dim props = tool.SharedProps

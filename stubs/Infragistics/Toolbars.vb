@@ -131,16 +131,18 @@ Namespace Infragistics.Win.UltraWinToolbars
       MyBase.New(key)
     End Sub
     Private myChecked As Boolean
+    ' Every placing of the tool is down or up with the manager's own tool.
+    Private ReadOnly myOwn As StateButtonTool = Me
 
     ''' <summary>Down or up; a change made in code raises the manager's ToolClick, as a click does.</summary>
     Public Property Checked As Boolean
       Get
-        Return myChecked
+        Return myOwn.myChecked
       End Get
       Set(value As Boolean)
-        If value = myChecked Then Exit Property
-        myChecked = value
-        If Manager IsNot Nothing Then Manager.OnCheckedChanged(Me)
+        If value = myOwn.myChecked Then Exit Property
+        myOwn.myChecked = value
+        If Manager IsNot Nothing Then Manager.OnCheckedChanged(myOwn)
       End Set
     End Property
     Public Property MenuDisplayStyle As StateButtonMenuDisplayStyle

@@ -65,6 +65,33 @@ Public Class RibbonTests
     End Sub
 
     <Fact>
+    Public Sub EachGroupShowsCaptionedWithItsToolsAndFollowsLaterChanges()
+        Dim manager As UltraToolbarsManager = Nothing
+        Using form = TillForm(manager)
+            Dim group = manager.Ribbon.Tabs("HomeTab").Groups("UserGroup")
+            group.Caption = "Användare"
+            form.Show()
+            Application.DoEvents()
+            Dim lock = ShownItem(form, "Lås")
+            Assert.Equal("Användare", lock.Owner.Parent.Text)
+            Assert.True(lock.Owner.Height >= lock.GetPreferredSize(Drawing.Size.Empty).Height)
+
+            ' A tool placed later shows in its group; a disabled one stays, greyed.
+            manager.Tools.Add(New ButtonTool("tabHome.Park"))
+            manager.Tools("tabHome.Park").SharedProps.Caption = "Parkera"
+            group.Tools.AddTool("tabHome.Park")
+            manager.Tools("tabHome.Logout").SharedProps.Enabled = False
+            Dim waited = Stopwatch.StartNew
+            While waited.ElapsedMilliseconds < 600
+                Application.DoEvents()
+            End While
+            Assert.Equal("Användare", ShownItem(form, "Parkera").Owner.Parent.Text)
+            Assert.False(ShownItem(form, "Lås").Enabled)
+            Assert.True(ShownItem(form, "Lås").Available)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StateButtonsOfAnOptionSetAreDownOneAtATime()
         Dim manager As UltraToolbarsManager = Nothing
         Using form = TillForm(manager)
@@ -79,6 +106,9 @@ Public Class RibbonTests
             ' The set allows all buttons up, so a second click turns the button up.
             manager.PerformToolClick("tabStat.Chart.Line")
             Assert.Null(manager.OptionSets("ChartType").SelectedTool)
+            ' A placing on the ribbon is down or up with the manager's tool.
+            DirectCast(manager.Ribbon.Tabs("StatTab").Groups("StatCharts").Tools("tabStat.Chart.Column"), StateButtonTool).Checked = True
+            Assert.True(DirectCast(manager.Tools("tabStat.Chart.Column"), StateButtonTool).Checked)
         End Using
     End Sub
 

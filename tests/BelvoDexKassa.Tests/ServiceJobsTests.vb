@@ -1,0 +1,268 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Reflection.Emit
+Imports BelvoDex.Core
+
+''' <summary>
+''' The till's services, through MainForm's own code on a company database made for the run, with a licence of no apps:
+''' a table opened, filled, parked (no kitchen ticket without its app), split and paid; a Visma Administration order and
+''' invoice made from receipts in a company of the ADK stand-in; a tiny plug-in, emitted by the test into the Plugins
+''' folder, found by LoadPlugins and adding a receipt row through IPluginHost. NAV sales orders (NAV2015) and starting
+''' Sync Center (only on installing an accounting app in the app store) stay behind their licence gates.
+''' Needs the SQL Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
+''' </summary>
+Public Class ServiceJobsTests
+
+    Private Shared Function Run(form As MainForm, name As String, ParamArray args() As Object) As Object
+        Dim method As MethodInfo = GetType(MainForm).GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
+        Dim values As New List(Of Object)(args)
+        For i As Integer = args.Length To method.GetParameters.Length - 1
+            values.Add(method.GetParameters(i).DefaultValue)
+        Next
+        Return method.Invoke(form, values.ToArray)
+    End Function
+
+    Private Shared Function Field(form As MainForm, name As String) As Object
+        Return GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form)
+    End Function
+
+    ''' <summary>A company with article group 1 and its articles 1001 (49,50) and 1002 (25,00), opened on a new till with a licence of no apps.</summary>
+    Private Shared Function OpenTill() As MainForm
+        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
+        Dim clientFile As String = NewClientGuide.CreateClient("Pluggbolaget " & DateTime.Now.ToString("HHmmssfff"))
+        Dim cs As String = New SqlDatabase().GetConnectionStringFromClientFile(clientFile)
+        Using connection As New SqlConnection(cs)
+            connection.Open()
+            Using command As New SqlCommand("INSERT INTO ArticleGroupsTable (Number, Description, VatID, SalesAccountNumber, CostAccountNumber, NotifyMessage) VALUES ('1', 'Drycker', 1, 3010, 4010, '')", connection)
+                command.ExecuteNonQuery()
+            End Using
+            Using command As New SqlCommand("UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421", connection)
+                command.ExecuteNonQuery()
+            End Using
+            Using command As New SqlCommand("INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Bulle', 5, 20, 25, 1, 1, 10, 0)", connection)
+                command.ExecuteNonQuery()
+            End Using
+        End Using
+        Globals.SplashDlg = New SplashDialog
+        Dim form As New MainForm
+        Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
+        noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
+        noApps.LicenseKey = ""
+        noApps.Email = ""
+        Globals.LicenseInfo = noApps
+        Run(form, "Initialize")
+        Globals.ConnectionString = cs
+        Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
+        Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Writes a plug-in assembly: with a key, a public class whose KeyDown(keyValue) adds one article-1001 row at 20,00
+    ''' through the IPluginHost it was made with; without a key, the same class lacking the PluginKey attribute.
+    ''' </summary>
+    Private Shared Sub EmitPlugin(folder As String, fileName As String, key As String)
+        Dim name As New AssemblyName(IO.Path.GetFileNameWithoutExtension(fileName) & Guid.NewGuid.ToString("N"))
+        Dim assembly = AppDomain.CurrentDomain.DefineDynamicAssembly(name, AssemblyBuilderAccess.Save, folder)
+        Dim type = assembly.DefineDynamicModule(name.Name, fileName).DefineType("ExamplePlugin", TypeAttributes.Public Or TypeAttributes.Class)
+        If key IsNot Nothing Then type.SetCustomAttribute(New CustomAttributeBuilder(GetType(Plugins.Attributes.PluginKey).GetConstructor({GetType(String)}), {key}))
+        Dim host = type.DefineField("myHost", GetType(Plugins.IPluginHost), FieldAttributes.Private)
+        Dim il = type.DefineConstructor(MethodAttributes.Public, CallingConventions.Standard, {GetType(Plugins.IPluginHost)}).GetILGenerator
+        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Call, GetType(Object).GetConstructor(Type.EmptyTypes))
+        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldarg_1) : il.Emit(OpCodes.Stfld, host) : il.Emit(OpCodes.Ret)
+        il = type.DefineMethod("KeyDown", MethodAttributes.Public, GetType(Void), {GetType(Integer)}).GetILGenerator
+        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldfld, host) : il.Emit(OpCodes.Ldstr, "1001")
+        il.Emit(OpCodes.Ldc_I4_1) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
+        il.Emit(OpCodes.Ldc_I4_S, CSByte(20)) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
+        il.Emit(OpCodes.Ldstr, "Pluggrad") : il.Emit(OpCodes.Ldc_I4_8) : il.Emit(OpCodes.Ldc_I4_0) : il.Emit(OpCodes.Ldc_I4_0)
+        il.Emit(OpCodes.Callvirt, GetType(Plugins.IPluginHost).GetMethod("AddReceiptRow")) : il.Emit(OpCodes.Pop) : il.Emit(OpCodes.Ret)
+        type.CreateType()
+        assembly.Save(fileName)
+    End Sub
+
+    Private Shared Function Query(sql As String) As DataTable
+        Dim table As New DataTable
+        Using adapter As New SqlDataAdapter(sql, Globals.ConnectionString)
+            adapter.Fill(table)
+        End Using
+        Return table
+    End Function
+
+    Private Shared Sub Press(form As MainForm, command As String)
+        Dim button As New CashTouchUltraButton(Nothing)
+        button.Command = New CashTouchUltraButton.ButtonCommand(command)
+        Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
+    End Sub
+
+    <Fact>
+    Public Sub Table_OpenedFilledParkedAndSplit_ThePaidPartIsItsOwnReceipt()
+        Using form As MainForm = OpenTill()
+            Run(form, "TableButtonUserControl_AddTable", 5D)
+            Dim note As DataTable = Query("SELECT * FROM CashTable WHERE TableNumber=5 AND TableState>0")
+            Assert.Equal(1, note.Rows.Count)
+            Dim noteID As Long = CLng(note.Rows(0)("ID"))
+
+            Run(form, "TableButtonUserControl_OpenTable", 5D)
+            Assert.Equal(noteID, Globals.CashID)
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "GetArticleByNumber(1002)")
+            ' With no kitchen-ticket app (PINCHOS, TABLENOTE) the ticket is not made: the note is only parked.
+            Run(form, "TableButtonUserControl_PrintBong", 5D)
+            Assert.Equal(2, Query($"SELECT * FROM CashRowsTable WHERE CashID={noteID}").Rows.Count)
+            Assert.Equal(0, Query("SELECT * FROM BongTable").Rows.Count)
+
+            Run(form, "TableButtonUserControl_OpenTable", 5D)
+            Dim timer As New Windows.Forms.Timer With {.Interval = 150}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim dialog = Application.OpenForms.OfType(Of SplitTableDialog).FirstOrDefault
+                    If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                    timer.Stop()
+                    Dim list = CType(dialog.Controls("RowsListBox"), ListBox)
+                    list.SelectedIndices.Add(0)
+                    dialog.DialogResult = DialogResult.OK
+                End Sub
+            timer.Start()
+            Run(form, "TableButtonUserControl_SplitTable", 5D)
+            timer.Dispose()
+            Dim rows As DataTable = Field(form, "RowsTable")
+            Assert.Equal(1, rows.Rows.Count)
+            Assert.Equal(49.5D, CDec(rows.Rows(0)("TotalInclVat")))
+            Assert.NotEqual(noteID, Globals.CashID)
+
+            Run(form, "SetPayedAmount", Globals.PayType.Cash, "Kontant", 50D, "SEK", "")
+            Assert.True(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Normal)))
+            Dim paid As DataTable = Query($"SELECT * FROM CashTable WHERE ID={Globals.CashID}")
+            Assert.Equal(49.5D, CDec(paid.Rows(0)("Total")))
+            Assert.Equal(1L, CLng(paid.Rows(0)("Number")))
+            ' The table's own note stays parked, its rows untouched (they are taken off only with a table-note app).
+            Assert.Equal(2, Query($"SELECT * FROM CashTable c JOIN CashRowsTable r ON r.CashID=c.ID WHERE c.ID={noteID} AND c.State=3").Rows.Count)
+        End Using
+    End Sub
+
+    Private Shared Sub Seed(table As Integer, ParamArray fields As Object())
+        Dim h = AdkNetWrapper.Api.AdkCreateData(table)
+        For i = 0 To fields.Length - 1 Step 2
+            If TypeOf fields(i + 1) Is String Then AdkNetWrapper.Api.AdkSetStr(h, fields(i), fields(i + 1)) Else AdkNetWrapper.Api.AdkSetDouble(h, fields(i), fields(i + 1))
+        Next
+        Assert.Equal(0, AdkNetWrapper.Api.AdkAdd(h).lRc)
+        AdkNetWrapper.Api.AdkDeleteStruct(h)
+    End Sub
+
+    <Fact>
+    Public Sub VismaOrderAndInvoice_AreMadeInTheCompanyFromTheReceiptRows_AndTheReceiptIsCleared()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "adk-kassa-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "company.xml"), "<Company Edition=""2"" Major=""2018"" Minor=""1""/>")
+        Dim adk As New Sync.Visma.VismaAdk(folder, IO.Path.GetTempPath())
+        Try
+            ' The company's settings, VAT rates and accounting code 01, then the customer and the till's articles.
+            Seed(27, 0, "Visma AB", 67, "01")
+            Seed(58, 0, 25.0, 1, 12.0, 2, 6.0, 3, 0.0)
+            Seed(23, 0, "01", 2, "3010", 5, "4010", 9, "1")
+            Assert.True(adk.UpdateCustomer("K1", "Kund Ett", "Gatan 1", "22100", "Lund", "556000-0000", "Anna", "", "", "046-1", ""))
+            For Each article In {("1001", 49.5), ("1002", 25.0)}
+                Assert.True(adk.AddArticle(article.Item1) AndAlso adk.UpdateArticle(article.Item1, "Artikel " & article.Item1, "", 10, article.Item2, "10", "Dryck", "st", "1", 0D))
+            Next
+        Finally
+            adk.Close()
+        End Try
+        Try
+            Using form As MainForm = OpenTill()
+                ' The till knows the company by the Visma folders and the database the integration was set up for.
+                Tools.SetRegistryValue("ConnectionString", Globals.ConnectionString, "Sync", "BelvoDex")
+                Tools.SetRegistryValue("VismaCompanyPath", folder, "Sync", "BelvoDex")
+                For Each node In {"", "Wow6432Node\"}
+                    My.Computer.Registry.SetValue($"HKEY_LOCAL_MACHINE\SOFTWARE\{node}Microsoft\Windows\CurrentVersion\App Paths\SpcsAdm.exe", "CommonFiles", IO.Path.GetTempPath())
+                Next
+                Dim customerID As Integer
+                Using connection As New SqlConnection(Globals.ConnectionString), command As New SqlCommand("INSERT INTO CustomersTable (Number, Name, Reference) VALUES ('K1', 'Kund Ett', ''); SELECT CAST(SCOPE_IDENTITY() AS int)", connection)
+                    connection.Open()
+                    customerID = CInt(command.ExecuteScalar())
+                End Using
+                Press(form, "GetArticleByNumber(1001)")
+                Press(form, "GetArticleByNumber(1002)")
+                Press(form, "GetArticleByNumber(1002)")
+
+                Dim timer As New Windows.Forms.Timer With {.Interval = 150}
+                AddHandler timer.Tick,
+                    Sub()
+                        For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList
+                            Dim guide = TryCast(dialog, VismaCreateOrderGuideDialog)
+                            If guide IsNot Nothing Then guide.CustomerID = customerID : guide.Controls.Find("IdentificationTextBox", True)(0).Text = "Order 7"
+                            dialog.DialogResult = If(guide IsNot Nothing, DialogResult.OK, DialogResult.Cancel)
+                        Next
+                    End Sub
+                timer.Start()
+                Dim made = CBool(Run(form, "VismaCreateOrder"))
+                Assert.True(made)
+                Assert.Equal(0, CType(Field(form, "RowsTable"), DataTable).Rows.Count)
+
+                ' The next receipt becomes an invoice to the same customer.
+                Press(form, "GetArticleByNumber(1001)")
+                Press(form, "GetArticleByNumber(1001)")
+                Assert.True(CBool(Run(form, "VismaCreateCustomerInvoice")))
+                timer.Dispose()
+                Assert.Equal(0, CType(Field(form, "RowsTable"), DataTable).Rows.Count)
+            End Using
+            adk = New Sync.Visma.VismaAdk(folder, IO.Path.GetTempPath())
+            Try
+                Dim orders As DataTable = adk.GetOrdersList("K1")
+                Assert.Equal(1, orders.Rows.Count)
+                Dim rows = adk.GetOrder(CDbl(orders.Rows(0)("OrderNumber"))).Rows.Cast(Of DataRow).Select(Function(r) (CStr(r("Number")), CDbl(r("Quantity")), CDbl(r("Price")))).ToArray
+                Assert.Equal({("1001", 1.0, 49.5), ("1002", 2.0, 25.0)}, rows)
+                Dim invoice = adk.GetInvoice(adk.GetInvoicesNotPrinted().Single.Number)
+                Assert.Equal("Kund Ett", invoice.CustomerName)
+                ' Nothing is paid on the invoice, so no rounding row may take its total away.
+                Assert.Equal(99.0, invoice.Total)
+                Assert.Equal(99.0, invoice.Balance)
+            Finally
+                adk.Close()
+            End Try
+        Finally
+            Tools.SetRegistryValue("ConnectionString", "", "Sync", "BelvoDex")
+            Tools.SetRegistryValue("VismaCompanyPath", "", "Sync", "BelvoDex")
+            IO.Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExamplePlugin_IsLoadedFromThePluginsFolder_AndAddsAReceiptRowThroughTheHost()
+        Dim folder As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Plugins")
+        IO.Directory.CreateDirectory(folder)
+        Dim files = {"BelvoDex.PluginExample.DLL", "BelvoDex.PluginNoKey.DLL", "Other.PluginExample.DLL"}
+        EmitPlugin(folder, files(0), "EXAMPLE")
+        EmitPlugin(folder, files(1), Nothing)
+        EmitPlugin(folder, files(2), "OTHER")
+        Try
+            Using form As MainForm = OpenTill()
+                form.LoadPlugins()
+                Dim plugins = form.MainPluginManager.EventPluginContainer
+                ' Only the BelvoDex.Plugin*.DLL files, and in them only classes with a PluginKey.
+                Assert.Equal({"EXAMPLE"}, plugins.Select(Function(p) p.Key).ToArray)
+                Assert.Same(form, CType(plugins(0).Core, Object).GetType.GetField("myHost", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(plugins(0).Core))
+
+                Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F9))
+                Dim rows As DataTable = Field(form, "RowsTable")
+                Assert.Equal(1, rows.Rows.Count)
+                Assert.Equal("1001", rows.Rows(0)("Number"))
+                Assert.Equal(20D, CDec(rows.Rows(0)("TotalInclVat")))
+
+                ' A plug-in turned off gets no keys.
+                plugins(0).Active = False
+                Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F9))
+                Assert.Equal(1, rows.Rows.Count)
+            End Using
+        Finally
+            Tools.SetRegistryValue("EXAMPLE", True, "Plugins", "BelvoDex")
+            For Each file In files
+                IO.File.Delete(IO.Path.Combine(folder, file))
+            Next
+        End Try
+    End Sub
+
+End Class
