@@ -1,17 +1,16 @@
 ''' <summary>
-''' One shared copy per program; each error overwrites the last. Fields start as empty strings, not
-''' Nothing.
+''' One error's report, handed to the thread that sends it. Fields start as empty strings, not Nothing.
 ''' </summary>
 Public Class ExceptionLogInfo
      
-    Public Shared Property Message As String = ""
-    Public Shared Property InnerExcption As String = ""
-    Public Shared Property StackTrace As String = ""
-    Public Shared Property ExtraInfo As String = ""
-    Public Shared Property CorporateNumber As String = ""
-    Public Shared Property UserName As String = ""
-    Public Shared Property CompanyName As String = ""
-    Public Shared Property Address As String = ""
-    Public Shared Property City As String = ""
-    Public Shared Property LicenseKey As String = ""
+    Public Property Message As String = ""
+    Public Property InnerExcption As String = ""
+    Public Property StackTrace As String = ""
+    Public Property ExtraInfo As String = ""
+    Public Property CorporateNumber As String = ""
+    Public Property UserName As String = ""
+    Public Property CompanyName As String = ""
+    Public Property Address As String = ""
+    Public Property City As String = ""
+    Public Property LicenseKey As String = ""
 End Class

@@ -545,7 +545,7 @@ Public Class Globals
         Try
             Dim exceptionInfo As ExceptionLogInfo = param
             Dim backOffice As New wsExecptions.Exceptions
-            backOffice.Save(wsAuth, ExceptionLogInfo.Message, ExceptionLogInfo.InnerExcption, ExceptionLogInfo.StackTrace, ExceptionLogInfo.ExtraInfo, ExceptionLogInfo.CorporateNumber, ExceptionLogInfo.UserName, ExceptionLogInfo.CompanyName, ExceptionLogInfo.Address, ExceptionLogInfo.City, ExceptionLogInfo.LicenseKey)
+            backOffice.Save(wsAuth, exceptionInfo.Message, exceptionInfo.InnerExcption, exceptionInfo.StackTrace, exceptionInfo.ExtraInfo, exceptionInfo.CorporateNumber, exceptionInfo.UserName, exceptionInfo.CompanyName, exceptionInfo.Address, exceptionInfo.City, exceptionInfo.LicenseKey)
         Catch ex As Exception
             If System.Diagnostics.Debugger.IsAttached Then Debugger.Break()
         End Try
@@ -569,7 +569,7 @@ Public Class Globals
             Dim cult As String = Threading.Thread.CurrentThread.CurrentCulture.Name
             If cult = "sv-SE" OrElse cult = "nb-NO" OrElse cult = "nn-NO" Then
                 Dim diff As Decimal = 0
-                If Amount < 0 And Math.Abs(Amount) - Int(Amount) = 0.5 Then
+                If Amount < 0 And Math.Abs(Amount) - Int(Math.Abs(Amount)) = 0.5 Then
                     diff = -0.5
                 Else
                     diff = 0.5

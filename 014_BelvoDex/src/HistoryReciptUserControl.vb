@@ -25,7 +25,7 @@ Public Class HistoryReciptUserControl
     End Sub
 
     ''' <summary>The grid's table of CashTable, made again when the company's database changed.</summary>
-    Private Sub EnsureTable()
+    Friend Sub EnsureTable()
         If String.IsNullOrEmpty(Globals.ConnectionString) Then Return
         If HistoryFilterGrid.Table IsNot Nothing AndAlso myConnectionString = Globals.ConnectionString Then Return
         myConnectionString = Globals.ConnectionString

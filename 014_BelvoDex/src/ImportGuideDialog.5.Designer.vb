@@ -68,7 +68,24 @@ Partial Class ImportGuideDialog
         Me.SieFileNameLabel = New System.Windows.Forms.Label()
         Me.SieToDateTimePicker = New System.Windows.Forms.DateTimePicker()
         Me.SieToDateLabel = New System.Windows.Forms.Label()
+        Me.SieFromDateTimePicker = New System.Windows.Forms.DateTimePicker()
+        Me.SieFromDateLabel = New System.Windows.Forms.Label()
+        Me.GroupByDayRadioButton = New System.Windows.Forms.RadioButton()
+        Me.GroupByPeriodRadioButton = New System.Windows.Forms.RadioButton()
+        Me.SieEmailTextBox = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
+        Me.ActionComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ActionComboBox.Items.AddRange(New Object() {"Importera från Excel", "Exportera till Excel", "Exportera SIE4 fil"})
+        Me.DataSourceTypeComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.DataSourceTypeComboBox.Items.AddRange(New Object() {"Microsoft Excel fil med varor"})
+        Me.DataSourceExcelVersionComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.DataSourceExcelVersionComboBox.Items.AddRange(New Object() {"Excel 97-2003 (*.xls)", "Excel 2007 (*.xlsx)"})
+        Me.SieFromDateLabel.Text = "Från datum:"
+        Me.SieToDateLabel.Text = "Till datum:"
+        Me.GroupByDayRadioButton.Text = "En verifikation per dag"
+        Me.GroupByPeriodRadioButton.Text = "En verifikation för perioden"
+        Me.Label3.Text = "Skicka filen till e-post:"
         Me.WelcomeWizardPage.Controls.Add(Me.WelcomeDontShowThisPageUltraCheckEditor)
         Me.WelcomeWizardPage.Controls.Add(Me.WelcomeMessageLabel)
         Me.WelcomeWizardPage.Controls.Add(Me.WelcomeHeaderLabel)
@@ -104,20 +121,26 @@ Partial Class ImportGuideDialog
         Me.ErrorWizardPage.Controls.Add(Me.ErrorSaveFileNameButton)
         Me.ErrorWizardPage.Controls.Add(Me.ErrorUltraGrid)
         Me.ErrorWizardPage.Controls.Add(Me.ErrorInfoLabel)
-        Me.WelcomeWizardPage.Controls.Add(Me.ActionInfoLabel)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportGroupBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportFileNameLabel)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportFileNameButton)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportFileNameTextBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportTableComboBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.ExportTableLabel)
-        Me.WelcomeWizardPage.Controls.Add(Me.ActionComboBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieGroupBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieFileNameButton)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieFileNameTextBox)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieFileNameLabel)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieToDateTimePicker)
-        Me.WelcomeWizardPage.Controls.Add(Me.SieToDateLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.ActionInfoLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportGroupBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportFileNameLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportFileNameButton)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportFileNameTextBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportTableComboBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.ExportTableLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.ActionComboBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieGroupBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieFileNameButton)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieFileNameTextBox)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieFileNameLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieToDateTimePicker)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieToDateLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieFromDateLabel)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieFromDateTimePicker)
+        Me.DataSourceWizardPage.Controls.Add(Me.GroupByPeriodRadioButton)
+        Me.DataSourceWizardPage.Controls.Add(Me.GroupByDayRadioButton)
+        Me.DataSourceWizardPage.Controls.Add(Me.Label3)
+        Me.DataSourceWizardPage.Controls.Add(Me.SieEmailTextBox)
         For Each page As Control In New Control() {Me.WelcomeWizardPage, Me.DataSourceWizardPage, Me.TemplateOpenWizardPage, Me.TargetTableWizardPage, Me.TemplateSaveWizardPage, Me.ConfirmWizardPage, Me.EventListWizardPage, Me.ErrorWizardPage}
             Dim flow As New System.Windows.Forms.FlowLayoutPanel With {.Dock = System.Windows.Forms.DockStyle.Fill, .AutoScroll = True}
             While page.Controls.Count > 0
@@ -126,8 +149,8 @@ Partial Class ImportGuideDialog
             page.Controls.Add(flow)
         Next
         Me.WizardTemplate1.Pages.Add(Me.WelcomeWizardPage)
-        Me.WizardTemplate1.Pages.Add(Me.DataSourceWizardPage)
         Me.WizardTemplate1.Pages.Add(Me.TemplateOpenWizardPage)
+        Me.WizardTemplate1.Pages.Add(Me.DataSourceWizardPage)
         Me.WizardTemplate1.Pages.Add(Me.TargetTableWizardPage)
         Me.WizardTemplate1.Pages.Add(Me.TemplateSaveWizardPage)
         Me.WizardTemplate1.Pages.Add(Me.ConfirmWizardPage)

@@ -360,7 +360,7 @@ Partial Public Class MainForm
                 Dim AutoEvent As New AutoResetEvent(False)
                 Dim statusCheck As New TimerCallback(AddressOf FlashFileTabInRed)
                 ' The first tick comes after 500 ms and then every 500 ms. The callback runs on a
-                ' thread-pool thread, not the UI thread.
+                ' thread-pool thread and moves itself to the UI thread.
                 myFlashFileTabInRedTimer = New Threading.Timer(statusCheck, AutoEvent, 500, 500)
             End If
         Catch ex As Exception
@@ -384,6 +384,10 @@ Partial Public Class MainForm
     End Sub
     Private Sub FlashFileTabInRed()
         Try
+            If InvokeRequired OrElse Not IsHandleCreated Then
+                If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf FlashFileTabInRed))
+                Return
+            End If
             ' Each tick swaps red and normal, so one full flash takes one second.
             If UltraToolbarsManager1.Ribbon.Tabs("fileTab").Settings.TabItemAppearance.BackColor = Color.Red Then
                 UltraToolbarsManager1.Ribbon.Tabs("fileTab").Settings.TabItemAppearance = Globals.RibbonTabSettingsTabItemAppearance

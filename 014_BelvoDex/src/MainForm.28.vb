@@ -42,6 +42,8 @@ Partial Public Class MainForm
     Private Sub myPaywayUserControl_ButtonClicked(payWay As Globals.PayType) Handles myPaywayUserControl.ButtonClicked
         Try
             myPaywayUserControl.Visible = False
+            ' No sale rows means nothing to pay, as in Cash and CreditCard.
+            If RowsTable.Rows.Count = 0 Then Exit Sub
             SumTotalsAndRecalcPayedAmount(True)
             Select Case payWay
                 Case Globals.PayType.None

@@ -316,9 +316,9 @@ Partial Public Class MainForm
 
                 ' Product info is enabled only when the row has a Number value.
                 If ultraGridRow.Cells("Number").Value IsNot Nothing Then
-                    UltraToolbarsManager1.Tools("elbeBex.ProductInfo").SharedProps.Enabled = True
+                    UltraToolbarsManager1.Tools("nordicEtail.ProductInfo").SharedProps.Enabled = True
                 Else
-                    UltraToolbarsManager1.Tools("elbeBex.ProductInfo").SharedProps.Enabled = False
+                    UltraToolbarsManager1.Tools("nordicEtail.ProductInfo").SharedProps.Enabled = False
                 End If
 
             End If

@@ -100,6 +100,8 @@ Partial Public Class MainForm
                 SplashDlg.StartUpEventLabel.AddEvent("Laddar pluggar", 0)
                 ' This lets the splash label repaint before the blocking plugin load starts.
                 Application.DoEvents()
+                ' The ribbon tab that AddToolbarGroup and AddToolbarButton place the plug-ins' tools on.
+                If Not UltraToolbarsManager1.Ribbon.Tabs.Exists("PluginsTab") Then UltraToolbarsManager1.Ribbon.Tabs.Add("PluginsTab").Caption = "Pluggar"
                 numPlugins = MainPluginManager.LoadPlugins()
             End If
             Me.UltraToolbarsManager1.Tools("PluginManagerDialog").SharedProps.Visible = True
@@ -234,6 +236,7 @@ Partial Public Class MainForm
                         grp.Caption = "Caption not assigned - Use AddToolbarGroup!"
                     End Try
                     With grp
+                        myPluginToolKeys.Add(newButton.Key.ToString)
                         .Tools.AddTool(newButton.Key.ToString)
                         .PreferredToolSize = RibbonToolSize.Large
                     End With
@@ -244,6 +247,19 @@ Partial Public Class MainForm
             ErrorHandler(ex, "Plugins.IPluginHost.AddToolbarButton")
         End Try
     End Function
+
+    Private ReadOnly myPluginToolKeys As New List(Of String)
+
+    ''' <summary>A click on a plug-in's toolbar button goes to the active plug-ins' ToolClick(key).</summary>
+    Private Sub PluginToolClick(sender As Object, e As ToolClickEventArgs) Handles UltraToolbarsManager1.ToolClick
+        If Not myPluginToolKeys.Contains(e.Tool.Key) Then Exit Sub
+        For Each myPlugin In MainPluginManager.EventPluginContainer
+            Try
+                If myPlugin.Active Then myPlugin.Core.ToolClick(e.Tool.Key)
+            Catch ex As MissingMemberException
+            End Try
+        Next
+    End Sub
 
     ''' <summary>
     ''' Any exception, such as a missing PluginsTab, returns False.

@@ -27,7 +27,7 @@ Partial Public Class MainForm
 
             ' Stopping the timer first keeps its callback from starting a second send while this
             ' one runs.
-            wwSendReciptsTimer.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
+            wwSendReciptsTimer?.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
 
             ' Exit Sub inside Try still runs Finally, which re-arms the timer and clears the
             ' status panel.
@@ -262,7 +262,7 @@ Partial Public Class MainForm
         Finally
             ' Finally runs even after Exit Sub or an exception, so the timer is always re-armed
             ' with a 60 s due time and period.
-            Me.wwSendReciptsTimer.Change(60000, 60000)
+            Me.wwSendReciptsTimer?.Change(60000, 60000)
             If Not inThread Then StatusbarDataPanel(False)
         End Try
     End Sub

@@ -89,7 +89,7 @@ Partial Public Class MainForm
                 ' The flag is cleared before the process starts, so Sync Center is launched at
                 ' most once per upgrade, even if the start fails.
                 Tools.SetRegistryValue("StartupAfterUpgrade", False, "Sync", "BelvoDex")
-                Process.Start($"{My.Application.Info.DirectoryPath}\BelvoDex Sync Center.exe")
+                Process.Start(IO.Path.Combine(My.Application.Info.DirectoryPath, "BelvoDex Sync Center.exe"))
             End If
 
             myCurrentDatabase = CStr(My.Computer.Registry.GetValue(Globals.RegistryKeyName, "RecentDatabase", ""))

@@ -205,7 +205,8 @@ Partial Public Class MainForm
             Dim js As New JavaScriptSerializer()
             Dim jsonInput As String = js.Serialize(swishReq)
 
-            Dim request As System.Net.WebRequest = System.Net.WebRequest.Create("https://payments.example/v2/payment")
+            Dim swishUrl As String = Core.Tools.GetRegistryValue("BaseUrl", "https://payments.example/", "Integration\Swish", "BelvoDex")
+            Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(swishUrl & "v2/payment")
             request.ContentType = "application/json"
             request.Method = "POST"
 
@@ -251,7 +252,7 @@ Partial Public Class MainForm
                         Threading.Thread.Sleep(1000)
 
                         Dim myHttpWebRequest As HttpWebRequest =
-                                DirectCast(System.Net.WebRequest.Create(String.Format("https://payments.example/v1/payment/{0}", swishReq.payeePaymentReference)), HttpWebRequest)
+                                DirectCast(System.Net.WebRequest.Create(String.Format("{0}v1/payment/{1}", swishUrl, swishReq.payeePaymentReference)), HttpWebRequest)
 
                         Using response2 As HttpWebResponse = myHttpWebRequest.GetResponse()
                             Using dataStream2 As System.IO.Stream = response2.GetResponseStream()

@@ -157,6 +157,7 @@ Partial Public Class MainForm
             If BelvoDex.Core.Tools.GetRegistryValue("Production", True, "Integration\SveaEkonomi", "BelvoDex") Then
                 baseUrl = "https://webpayinstoreapi.svea.com/api/v1/"
             End If
+            baseUrl = BelvoDex.Core.Tools.GetRegistryValue("BaseUrl", baseUrl, "Integration\SveaEkonomi", "BelvoDex")
             sendUrl = String.Format("{0}{1}", baseUrl, address)
 
             Dim merchantId As String = SettingsTable.Rows(0).Item("SveaEkonomiMerchantId")
@@ -239,6 +240,7 @@ Partial Public Class MainForm
             If BelvoDex.Core.Tools.GetRegistryValue("Production", True, "Integration\SveaEkonomi", "BelvoDex") Then
                 baseUrl = "https://webpayinstoreapi.svea.com/api/v1/"
             End If
+            baseUrl = BelvoDex.Core.Tools.GetRegistryValue("BaseUrl", baseUrl, "Integration\SveaEkonomi", "BelvoDex")
             sendUrl = String.Format("{0}{1}", baseUrl, address)
 
             Dim merchantId As String = SettingsTable.Rows(0).Item("SveaEkonomiMerchantId")
@@ -338,6 +340,7 @@ Partial Public Class MainForm
             If BelvoDex.Core.Tools.GetRegistryValue("Production", True, "Integration\SveaEkonomi", "BelvoDex") Then
                 baseUrl = "https://webpayinstoreapi.svea.com/api/v1/"
             End If
+            baseUrl = BelvoDex.Core.Tools.GetRegistryValue("BaseUrl", baseUrl, "Integration\SveaEkonomi", "BelvoDex")
             Dim sendUrl As String = String.Format("{0}{1}", baseUrl, address)
 
             Dim merchantId As String = SettingsTable.Rows(0).Item("SveaEkonomiMerchantId")

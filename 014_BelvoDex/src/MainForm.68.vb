@@ -240,6 +240,8 @@ Partial Public Class MainForm
         ''' </summary>
         Private Function Url() As String
             Try
+                Dim setting As String = Core.Tools.GetRegistryValue("BaseUrl", "", "Integration\Klarna", "BelvoDex")
+                If setting.Length > 0 Then Return setting
                 If Me.IsSandbox Then
                     Return "https://buy.playground.klarna.com/"
                 Else

@@ -47,12 +47,14 @@ Partial Public Class MainForm
 
             Globals.ClientTable = New SqlTable(connectionString, "ClientTable", True, "*", "", "", False)
             Globals.VatTable = New SqlTable(connectionString, "VatTable", True, "*", "", "", False)
+            Globals.AccountTable = Nothing
             Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
             Globals.GetArticlesTable()
 
             InitializeSettings()
             InitializeArticles()
             InitializeCustomers()
+            myHistoryTabUserControl.EnsureTable()
             myCashButtonsTable = New SqlTable(connectionString, "CashButtonsTable", True, "*", "LayerID=0", "", False)
             myUsersTable = New SqlTable(connectionString, "UserTable", True, "*", "", "", False)
             myUserGroupsTable = New SqlTable(connectionString, "UserGroupsTable", True, "*", "", "", False)

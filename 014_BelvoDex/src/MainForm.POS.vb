@@ -198,6 +198,9 @@ Partial Public Class MainForm
             'Hitta och summera kvitton per betalningsätt                    '20.1.0.0
             If SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Is DBNull.Value _
           Then SettingsTable.Rows(0)("SveaEkonomiAccountNumber") = 1588
+            ' Klarna and Swish too: a NULL account would throw in the comparison, and Resume Next would then book the row as theirs.
+            If SettingsTable.Rows(0)("KlarnaAccountNumber") Is DBNull.Value Then SettingsTable.Rows(0)("KlarnaAccountNumber") = 0
+            If SettingsTable.Rows(0)("SwishAccountNumber") Is DBNull.Value Then SettingsTable.Rows(0)("SwishAccountNumber") = 0
 
 
             ' SveaEkonomiAccountNumber has just been set to 1588 in memory when it was empty, so

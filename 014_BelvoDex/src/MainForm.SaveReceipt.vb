@@ -54,6 +54,8 @@ Partial Public Class MainForm
                 SetPayedAmount(PayType.CashRefund, Translate("ReceiptBackToCustomer"), -change, myCurrency)
                 ReCalcPayedAmount("SEK")
             End If
+            ' The cash handler keeps the receipt's cash and pays the change back; a receipt it can't settle is not stored.
+            If status = ReceiptStatus.Normal AndAlso CashGuard IsNot Nothing AndAlso CashGuardAmount > 0 AndAlso Not CashGuardAmountDue() Then Return False
 
             Dim cashRow As DataRow = CashTable.Rows(0)
             cashRow("State") = CInt(status)

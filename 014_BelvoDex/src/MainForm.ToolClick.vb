@@ -29,6 +29,14 @@ Partial Public Class MainForm
                     ZPrintSlip(ZX_ReportType.X, ReceiptPrinterComboBox.Text)
                 Case "tabFile.PrintZSlip"
                     ZPrintDialogs(True)
+                Case "BackupButtonTool"
+                    Using dialog As New BackupGuideDialog(False)
+                        dialog.ShowDialog(Me)
+                    End Using
+                Case "tabFile.Import"
+                    Using dialog As New ImportGuideDialog(Globals.ClientTable.Rows(0)("Name").ToString, Globals.Version)
+                        dialog.ShowDialog(Me)
+                    End Using
                 Case "tabHome.Exchange"
                     EuroSettingsToolStripMenuItem_Click(e.Tool, EventArgs.Empty)
                 Case "tabArticle.Excel", "tabCustomers.Excel"

@@ -3,7 +3,7 @@ Imports BelvoDex.Plugins
 ''' <summary>
 ''' One loaded plug-in: a public class in a Plugins\BelvoDex.Plugin*.DLL marked with the PluginKey attribute.
 ''' Core is the plug-in's own object, made with the host (New(host As IPluginHost)) where it has that constructor;
-''' the till calls its members (KeyDown, ReceiptRowRemoved ...) late bound while Active.
+''' the till calls its members (KeyDown, ReceiptRowRemoved, ToolClick ...) late bound while Active.
 ''' </summary>
 Public Class Plugin
     Public Property Key As String = ""

@@ -27,7 +27,7 @@ Partial Public Class Sync
     ''' </summary>
     Private myCustomersAddCount As Integer
     Private myCustomersUpdatedCount As Integer
-    Private myCustomreDictionary As Dictionary(Of String, String)
+    Private myCustomreDictionary As New Dictionary(Of String, String)
 
 #Region "Helper Functions"
     ''' <summary>

@@ -268,7 +268,8 @@ Public Class BaxiCtrl
             title, "Butiksnr: " & StoreNumber, "Term: " & TerminalId, Now.ToString("yyyy-MM-dd HH:mm"),
             "TOTALT SEK " & Money(Math.Abs(amount)), "EJ GODKÄND", reason})})
         Display(7, "EJ GODKÄND")
-        result.Result = 1
+        ' A declined financial transaction is a rejected one (2), as a cancelled one is; 1 is an administrative result.
+        result.Result = 2
         result.RejectionSource = 2
         result.RejectionReason = reason
         result.ResponseCode = "05"

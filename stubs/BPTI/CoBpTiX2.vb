@@ -44,7 +44,7 @@ Public Class CoBpTiX2
     Private Const rtCurrentBatch As Integer = 5, rtTranslogDetailed As Integer = 6, rtTranslogTotals As Integer = 7, rtUnsentTrans As Integer = 8
     Private Const riName As Integer = 1, riAddress As Integer = 2, riPostAddress As Integer = 3, riOrgNbr As Integer = 5, riBank As Integer = 6
     Private Const riMerchantNbr As Integer = 7, riTrmId As Integer = 8, riTime As Integer = 9, riAmount As Integer = 10, riVAT As Integer = 12
-    Private Const riCardNoMasked As Integer = 15, riCardProduct As Integer = 17, riAuthInfo As Integer = 19, riReferenceNo As Integer = 20
+    Private Const riCardNo As Integer = 14, riCardProduct As Integer = 17, riAuthInfo As Integer = 19, riReferenceNo As Integer = 20
     Private Const riTxnType As Integer = 27, riSaveReceipt As Integer = 28, riPinUsed As Integer = 30, rdEnd As Integer = -1
 
     Private Const MerchantName As String = "TESTBUTIKEN", MerchantNumber As String = "1234567", TerminalNumber As String = "12345678"
@@ -316,7 +316,8 @@ Public Class CoBpTiX2
         Row(resultType, riTrmId, "Term.id: ", TerminalNumber)
         Row(resultType, riTime, "", t.Time.ToString("yyyy-MM-dd HH:mm"))
         Row(resultType, riTxnType, "", If(t.Type = ttPurchase, "KÖP", If(t.Type = ttRefund, "RETUR", "ANNULLERING")))
-        Row(resultType, riCardNoMasked, "", t.MaskedPan)
+        ' The terminal hands the till the card number already masked, as riCardNo.
+        Row(resultType, riCardNo, "", t.MaskedPan)
         Row(resultType, riCardProduct, "", t.Product)
         Row(resultType, riAmount, "BELOPP: ", Kr(t.Amount))
         Row(resultType, riVAT, "Varav moms: ", Kr(t.Vat))

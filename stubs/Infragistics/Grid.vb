@@ -581,15 +581,24 @@ Namespace Infragistics.Win.UltraWinGrid
       End Set
     End Property
 
-    ''' <summary>Position among the columns, left to right.</summary>
+    ''' <summary>Position among the columns, left to right; the others move aside (Mono's view does not move them itself).</summary>
     Public Property VisiblePosition As Integer
       Get
         Return myColumn.ViewColumn.DisplayIndex
       End Get
       Set(value As Integer)
         Dim grid = myColumn.ViewColumn.DataGridView
-        If grid IsNot Nothing Then value = Math.Max(0, Math.Min(value, grid.Columns.Count - 1))
-        myColumn.ViewColumn.DisplayIndex = value
+        If grid Is Nothing Then myColumn.ViewColumn.DisplayIndex = value : Return
+        Dim order = grid.Columns.Cast(Of DataGridViewColumn).OrderBy(Function(c) c.DisplayIndex).ThenBy(Function(c) c.Index).ToList
+        order.Remove(myColumn.ViewColumn)
+        order.Insert(Math.Max(0, Math.Min(value, order.Count)), myColumn.ViewColumn)
+        ' Through free positions first, so that no two columns share one on the way.
+        For k = 0 To order.Count - 1
+          order(k).DisplayIndex = k + order.Count
+        Next
+        For k = 0 To order.Count - 1
+          order(k).DisplayIndex = k
+        Next
       End Set
     End Property
 
@@ -2181,6 +2190,8 @@ Namespace Infragistics.Win.UltraWinGrid
     Friend Overrides Sub SelectRow(row As UltraGridRow, selected As Boolean)
       Dim key = SelectionKey(row.ListObject)
       If selected = mySelection.Contains(key) Then Return
+      ' A grid of single row selection keeps only the row selected last.
+      If selected AndAlso Not myView.MultiSelect Then mySelection.Clear()
       If selected Then mySelection.Add(key) Else mySelection.Remove(key)
       ShowSelection()
       RaiseEvent AfterSelectChange(Me, New AfterSelectChangeEventArgs(GetType(UltraGridRow)))

@@ -4,7 +4,8 @@
 ' the operation. Licence, app, invoice and version operations are always refused with a SOAP fault:
 ' no licence is activated, fetched, moved, extended or changed, and no update token is refreshed.
 ' Log operations (the till's error and user logs) are appended to log.xml in the store folder and
-' answered true. Any other operation gets a fault saying the stand-in does not offer it. GET
+' answered true. The PosPlus operations are answered by its PosPlus unit (PosPlusUnit.vb). Any other operation gets a
+' fault saying the stand-in does not offer it. GET
 ' /download/<file> (the program's data files) serves that file from the store's download folder, 404
 ' when it is not there.
 Imports System.IO
@@ -26,6 +27,9 @@ Public Class Server
 
     Private Shared ReadOnly LogOperations As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "LogUser", "LogUser2", "LogException", "Exception", "LogTerminalId", "Save", "Save2", "Add"}
+
+    ''' <summary>The server-based PosPlus control unit that Service2011 offers.</summary>
+    Public ReadOnly PosPlus As New PosPlusUnit
 
     Private ReadOnly myListener As New HttpListener
     Private ReadOnly myLogFile As String
@@ -107,6 +111,8 @@ Public Class Server
                 File.AppendAllText(myLogFile, String.Format("<entry service=""{0}"" time=""{1:o}"">{2}</entry>{3}", service, DateTime.Now, operation.OuterXml, Environment.NewLine))
             End SyncLock
             Reply(context, 200, Envelope(String.Format("<{0}Response xmlns=""{1}""><{0}Result>true</{0}Result></{0}Response>", name, operation.NamespaceURI)))
+        ElseIf name.StartsWith("PosPlus") Then
+            Reply(context, 200, Envelope(PosPlus.Answer(operation)))
         Else
             Reply(context, 500, Fault("soap:Client", String.Format("{0} is not offered by this stand-in.", name)))
         End If

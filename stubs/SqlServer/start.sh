@@ -12,8 +12,8 @@ exe="$here/bin/Debug/net48/SqlServer.exe"
 
 # SQL Server compares names without regard to case: MariaDB does so with lower_case_table_names=1.
 cnf=/etc/mysql/mariadb.conf.d/60-sqlserver-standin.cnf
-if [ ! -f "$cnf" ]; then
-  printf '[mariadbd]\nlower_case_table_names=1\ncharacter-set-server=utf8mb4\ncollation-server=utf8mb4_general_ci\nbind-address=127.0.0.1\n' > "$cnf"
+if ! grep -q max_connections "$cnf" 2>/dev/null; then
+  printf '[mariadbd]\nlower_case_table_names=1\ncharacter-set-server=utf8mb4\ncollation-server=utf8mb4_general_ci\nbind-address=127.0.0.1\nmax_connections=1000\n' > "$cnf"
   if mariadb-admin ping >/dev/null 2>&1; then service mariadb restart >/dev/null 2>&1 || true; fi
 fi
 if ! mariadb-admin ping >/dev/null 2>&1; then

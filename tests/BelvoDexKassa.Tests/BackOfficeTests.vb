@@ -5,76 +5,12 @@ Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
 ''' The till's back-office screens through MainForm's own code on a company database made for the run: the
-''' article and customer registers driven by the ribbon's tools, users and their groups, a setting saved, the
-''' backup dialog's zip restored through SqlDatabase, and the free SQL dialog. Needs the SQL Server stand-in
-''' (stubs/SqlServer/start.sh) and a display (Xvfb).
+''' article and customer registers driven by the ribbon's tools, users and their groups, settings saved, the
+''' backup dialog's zip restored through SqlDatabase, the free SQL dialog, statistics and their Excel export, the
+''' cash-button and kiosk designers, the import guide's exports, auto-logout and the licence page. Needs the SQL
+''' Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
 ''' </summary>
 Public Class BackOfficeTests
-
-    Private Shared Function Member(target As Object, name As String) As Object
-        Const flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-        Dim prop = target.GetType.GetProperty(name, flags)
-        If prop IsNot Nothing Then Return prop.GetValue(target)
-        Return target.GetType.GetField(name, flags).GetValue(target)
-    End Function
-
-    Private Shared Function Query(sql As String, id As Long) As DataTable
-        Dim table As New DataTable
-        Using connection As New SqlConnection(Globals.ConnectionString)
-            Using adapter As New SqlDataAdapter(sql, connection)
-                adapter.SelectCommand.Parameters.AddWithValue("@id", id)
-                adapter.Fill(table)
-            End Using
-        End Using
-        Return table
-    End Function
-
-    ''' <summary>Answers each dialog that a modal loop of the test's thread shows: Yes to a question, else closes it.</summary>
-    Private NotInheritable Class DialogAnswerer
-        Implements IDisposable
-        Public ReadOnly Titles As New List(Of String)
-        Private ReadOnly myDone As New HashSet(Of Form)
-        Private WithEvents myTimer As New Windows.Forms.Timer With {.Interval = 150}
-        Private ReadOnly myAnswer As Action(Of Form)
-        Public Sub New(Optional answer As Action(Of Form) = Nothing)
-            myAnswer = answer
-            myTimer.Start()
-        End Sub
-        Private Sub myTimer_Tick(sender As Object, e As EventArgs) Handles myTimer.Tick
-            For Each form In Application.OpenForms.Cast(Of Form).ToList
-                If TypeOf form Is MainForm OrElse TypeOf form Is SplashDialog OrElse Not form.Visible OrElse myDone.Contains(form) Then Continue For
-                myDone.Add(form)
-                Titles.Add(form.Text)
-                If myAnswer IsNot Nothing AndAlso form.GetType.Assembly IsNot GetType(Form).Assembly Then myAnswer(form) : Continue For
-                form.DialogResult = DialogResult.Yes
-                form.Close()
-            Next
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            myTimer.Dispose()
-        End Sub
-    End Class
-
-    ''' <summary>A new company opened on a till, with a licence of no apps (none can be had here).</summary>
-    Private Shared Function OpenTill() As MainForm
-        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
-        Dim clientFile As String = NewClientGuide.CreateClient("Kontoret " & DateTime.Now.ToString("HHmmssfff"))
-        Globals.SplashDlg = New SplashDialog
-        Globals.ClosingSoftwareState = False
-        Dim form As New MainForm
-        Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
-        noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
-        noApps.LicenseKey = ""
-        noApps.Email = ""
-        Globals.LicenseInfo = noApps
-        GetType(MainForm).GetMethod("MainForm_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty})
-        Assert.True(CBool(GetType(MainForm).GetMethod("ChangeClientDatabase", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(form, {clientFile})))
-        Return form
-    End Function
 
     Private Shared Sub Click(form As MainForm, key As String)
         CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).PerformToolClick(key)
@@ -82,7 +18,7 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub ArticleRegister_RibbonAddsChangesAndDeletesAnArticleWithGroupAndUnit()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             Click(form, "tabArticle.New")
             CType(Member(articles, "NumberTextBox"), Control).Text = "2001"
@@ -109,7 +45,7 @@ Public Class BackOfficeTests
             Click(form, "tabArticle.Save")
             Assert.Equal("Grönt te", Query("SELECT * FROM ArticlesTable WHERE ID=@id", id).Rows(0)("Description"))
 
-            Using answerer As New DialogAnswerer
+            Using answerer As New DialogAnswerer(AddressOf SayYes)
                 Click(form, "tabArticle.Delete")
                 Assert.Equal({"Ta bort"}, answerer.Titles)
             End Using
@@ -119,13 +55,13 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub ArticleWithoutGroup_IsRefused_LeavingOnlyTheBareNewRow()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             Click(form, "tabArticle.New")
             CType(Member(articles, "NumberTextBox"), Control).Text = "3001"
             CType(Member(articles, "DescriptionTextBox"), Control).Text = ""
             CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = Nothing
-            Using answerer As New DialogAnswerer
+            Using answerer As New DialogAnswerer(AddressOf SayYes)
                 Click(form, "tabArticle.Save")
                 Assert.Contains("Spara", answerer.Titles)
             End Using
@@ -136,7 +72,7 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub CustomerRegister_RibbonAddsChangesAndDeletesACustomer()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             Dim customers = CType(Member(form, "myCustomersUserControl"), CustomersUserControl)
             Click(form, "tabCustomers.New")
             CType(Member(customers, "NameTextBox"), Control).Text = "Eva Ek"
@@ -158,7 +94,7 @@ Public Class BackOfficeTests
             Click(form, "tabCustomers.Save")
             Assert.Equal("Eva Ekström", Query("SELECT * FROM CustomersTable WHERE ID=@id", id).Rows(0)("Name"))
 
-            Using answerer As New DialogAnswerer
+            Using answerer As New DialogAnswerer(AddressOf SayYes)
                 Click(form, "tabCustomers.Delete")
                 Assert.Equal({"Ta bort"}, answerer.Titles)
             End Using
@@ -172,11 +108,12 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub Users_AddedAsCashierThenMadeResponsible_AndAPinUserOnlyByThemselves()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             Dim group As Integer = 1, name As String = "Dan", pin As String = ""
             Dim answer As Action(Of Form) =
                 Sub(dialog)
-                    Dim edit = CType(dialog, UserEditDialog)
+                    Dim edit = TryCast(dialog, UserEditDialog)
+                    If edit Is Nothing Then SayYes(dialog) : Return
                     CType(Member(edit, "NameTextBox"), TextBox).Text = name
                     CType(Member(edit, "PincodeTextBox"), TextBox).Text = pin
                     CType(Member(edit, "UserGroupComboBox"), ComboBox).SelectedIndex = group
@@ -217,7 +154,7 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub Settings_TheReceiptTextLeftIsSavedToTheCompany()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             CType(Member(form, "ReceiptAdvertisingTextOnBottomTextBox"), TextBox).Text = "Välkommen åter"
             Invoke(form, "SettingsCashReceiptAdvertisingTextOnBottomTextBox_Leave")
             Assert.Equal("Välkommen åter", Query("SELECT CashReceiptAdvertisingTextOnBottom FROM SettingsTable WHERE ID>@id", 0).Rows(0)(0))
@@ -226,12 +163,14 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub Backup_WritesTheCompanysZipFile_WhichRestoresTheData()
-        Using form = OpenTill()
+        Using form = OpenTill("Kontoret", "", load:=True)
             Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "kassa-backup-" & DateTime.Now.ToString("HHmmssfff"))
-            Using dialog As New BackupGuideDialog(False)
-                dialog.Show()
-                CType(Member(dialog, "FolderTextBox"), TextBox).Text = folder
-                CType(Member(dialog, "BackupUltraButton"), Infragistics.Win.Misc.UltraButton).PerformClick()
+            Using New DialogAnswerer(Sub(dialog)
+                                         CType(Member(dialog, "FolderTextBox"), TextBox).Text = folder
+                                         CType(Member(dialog, "BackupUltraButton"), Infragistics.Win.Misc.UltraButton).PerformClick()
+                                         dialog.Close()
+                                     End Sub)
+                Click(form, "BackupButtonTool")
             End Using
             Dim zipFile As String = CStr(Tools.GetRegistryValue("LastBackup", "", "Backup", "BelvoDex"))
             Assert.True(IO.File.Exists(zipFile), zipFile)
@@ -254,7 +193,7 @@ Public Class BackOfficeTests
 
     <Fact>
     Public Sub SqlDialog_ShowsTheRowsOfASelect_AndTheErrorOfABadStatement()
-        Using form = OpenTill(), dialog As New SqlCommandDialog
+        Using form = OpenTill("Kontoret", "", load:=True), dialog As New SqlCommandDialog
             dialog.Show()
             Dim sql = CType(Member(dialog, "SqlTextBox"), TextBox), run = CType(Member(dialog, "RunUltraButton"), Infragistics.Win.Misc.UltraButton)
             sql.Text = "SELECT Name FROM ClientTable"
@@ -264,6 +203,261 @@ Public Class BackOfficeTests
             sql.Text = "SELECT * FROM NoSuchTable"
             run.PerformClick()
             Assert.Contains("nosuchtable", CType(Member(dialog, "StatusLabel"), Label).Text)
+        End Using
+    End Sub
+
+    ''' <summary>Answers a save dialog with the file name given.</summary>
+    Private Shared Function SaveAs(fileName As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim box = dialog.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                   box.Text = fileName
+                   CType(dialog.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Statistics_TabShowsTheWeeksSalesInChartAndGrid_WhichExportToAnXlsxWithTheSameCells()
+        Using form = OpenTill("Statistik", Articles & "; INSERT INTO CashRowsTable (ArticleID, Quantity, Total, TotalInclVat, PurchasePrice, CreatedDate, IncludeInStatitics) VALUES " &
+                              String.Format("(1, 2, 79.2, 99, 10, '{0:yyyy-MM-dd}', 1), (2, 1, 16, 20, 5, '{0:yyyy-MM-dd}', 1), (1, 1, 39.6, 49.5, 10, '{1:yyyy-MM-dd}', 1)", Today, Today.AddDays(-1)))
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("StatTab")
+            Dim chart = CType(CType(Member(form, "UltraChart1"), Infragistics.Win.UltraWinChart.UltraChart).DataSource, DataTable)
+            Assert.Equal({39.6D, 95.2D}, chart.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(1))).ToArray)
+            Dim fileName As String = IO.Path.Combine(IO.Path.GetTempPath(), "statistik-" & DateTime.Now.ToString("HHmmssfff") & ".xlsx")
+            Using New DialogAnswerer(SaveAs(fileName))
+                Click(form, "tabArticle.Excel")
+            End Using
+            Using zip = IO.Compression.ZipFile.OpenRead(fileName)
+                Dim ns As XNamespace = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
+                Dim cells = XDocument.Load(zip.GetEntry("xl/worksheets/sheet1.xml").Open).Descendants(ns + "c").ToDictionary(Function(c) c.Attribute("r").Value, Function(c) c.Value)
+                Assert.Equal("A1=Benämning B1=Varugrupp C1=Nummer D1=Summa  E1=Antal  A2=Kaffe B2=Drycker C2=1001 D2=118.8 E2=3 A3=Te B3=Drycker C3=1002 D3=16 E3=1",
+                             String.Join(" ", cells.Select(Function(c) c.Key & "=" & c.Value)))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ButtonDesigner_AButtonSetInTheWizard_CutAndPastedElsewhere_IsSavedThere()
+        Const Buttons As String = "INSERT INTO CashButtonsTable (LayerID, LayerParentID, Type, Enabled, Name, Text, Position, Size, LayerSize, Font, ForeColor, BackColor, BackColor2, Command) VALUES " &
+            "(0, -1, 1, 1, 'Button1', '', '1,1', '1,1', '1,2', 'MS Sans Serif,13,False', '0,0,0', '218,218,218', '218,218,218', 'NotAssigned()'), " &
+            "(0, -1, 1, 1, 'Button2', '', '1,2', '1,1', '1,2', 'MS Sans Serif,13,False', '0,0,0', '218,218,218', '218,218,218', 'NotAssigned()')"
+        Using form = OpenTill("Knappar", Articles & "; " & Buttons, load:=True)
+            Click(form, "tabFile.DesignClick")
+            Dim panel = CType(Member(form, "myCashButtonsPanel"), CashButtonPanel), menu = CType(Member(form, "ButtonContextMenuStrip"), ContextMenuStrip)
+            ' A right-click (WM_CONTEXTMENU) on the button opens its menu, then the item is clicked.
+            Dim onButton = Sub(name As String, item As String)
+                               Dim button = panel.Buttons.First(Function(b) b.Name = name)
+                               GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(button, {Message.Create(button.Handle, &H7B, button.Handle, New IntPtr(-1))})
+                               Assert.Same(button, menu.SourceControl)
+                               CType(Member(form, item), ToolStripMenuItem).PerformClick()
+                               menu.Close()
+                           End Sub
+            Dim wizard As Action(Of Form) =
+                Sub(dialog)
+                    CType(Member(dialog, "CaptionTextBox"), TextBox).Text = "Kaffe"
+                    CType(Member(dialog, "FunctionComboBox"), ComboBox).SelectedItem = "GetArticleByNumber"
+                    CType(Member(dialog, "Argument1TextBox"), TextBox).Text = "'1001'"
+                    dialog.DialogResult = DialogResult.OK
+                End Sub
+            Using New DialogAnswerer(wizard)
+                onButton("Button1", "ButtonChangePopUpToolStripMenuItem")
+            End Using
+            Assert.Equal("GetArticleByNumber('1001')", Query("SELECT Command FROM CashButtonsTable WHERE Name='Button1' AND ID>@id").Rows(0)(0))
+            onButton("Button1", "ButtonCutToolStripMenuItem")
+            onButton("Button2", "ButtonPasteToolStripMenuItem")
+            Dim saved = Query("SELECT Name, Text, Command, Position FROM CashButtonsTable WHERE ID>@id ORDER BY Name")
+            Assert.Equal({"Button1  NotAssigned() 1,1", "Button2 Kaffe GetArticleByNumber('1001') 1,2"}, saved.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportGuide_ExportsArticlesGroupsAndButtonsToSpreadsheets_AndWritesASie4FileOfTheJournaledSales()
+        Dim noon As Date = Today.AddHours(12)
+        Dim receipt As String = String.Format("; INSERT INTO CashTable (State, Total, JournalNumber, CreatedDateTime, CreatedDate) VALUES (0, 49.5, 1, '{0:yyyy-MM-dd HH:mm}', '{0:yyyy-MM-dd}'); " &
+            "INSERT INTO CashRowsTable (CashID, ArticleID, Quantity, Price, PriceInclVat, Discount, Total, TotalInclVat, VatID, VatAddProcent, SalesAccountNumber, CreatedDate, CreatedDateTime) VALUES (1, 1, 1, 39.6, 49.5, 0, 39.6, 49.5, 1, 25, 3051, '{0:yyyy-MM-dd}', '{0:yyyy-MM-dd HH:mm}'); " &
+            "INSERT INTO CashPayTable (CashID, Payway, AccountNumber, CurrencyExchange, CurrencyAmount, CreatedDateTime) VALUES (1, 'Kontant', 1910, 1, 49.5, '{0:yyyy-MM-dd HH:mm}')", noon)
+        Using form = OpenTill("Export", Articles & receipt & "; INSERT INTO CashButtonsTable (LayerID, Name, Text, Position, Command) VALUES (0, 'Button1', 'Makulera', '1,1', 'CancelReceipt()')")
+            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "export-" & DateTime.Now.ToString("HHmmssfff"))
+            IO.Directory.CreateDirectory(folder)
+            ' The guide from the ribbon: Next to the source page, the action, a file chosen by its button, then Finish.
+            Dim runGuide = Sub(action As Integer, table As Integer, fileButton As String, fileName As String)
+                               Dim answer As Action(Of Form) =
+                                   Sub(dialog)
+                                       If dialog.Text = "Spara som" Then SaveAs(fileName)(dialog) : Return
+                                       If TypeOf dialog IsNot ImportGuideDialog Then dialog.Close() : Return
+                                       Dim wizard = Member(dialog, "WizardTemplate1")
+                                       CType(Member(wizard, "btnNext"), Button).PerformClick()
+                                       CType(Member(dialog, "ActionComboBox"), ComboBox).SelectedIndex = action
+                                       CType(Member(dialog, "ExportTableComboBox"), ComboBox).SelectedIndex = table
+                                       CType(Member(dialog, "SieFromDateTimePicker"), DateTimePicker).Value = Today
+                                       CType(Member(dialog, "SieToDateTimePicker"), DateTimePicker).Value = Today
+                                       dialog.BeginInvoke(Sub()
+                                                              CType(Member(dialog, fileButton), Button).PerformClick()
+                                                              CType(Member(wizard, "btnFinish"), Button).PerformClick()
+                                                              dialog.Close()
+                                                          End Sub)
+                                   End Sub
+                               Using New DialogAnswerer(answer)
+                                   Click(form, "tabFile.Import")
+                               End Using
+                           End Sub
+            ' Articles (0), groups (1) and cash buttons (2), each to its own spreadsheet.
+            For Each export In {({"0", "varor.xlsx", "7310000000028"}), ({"1", "grupper.xlsx", "Drycker"}), ({"2", "knappar.xls", "Makulera"})}
+                runGuide(1, CInt(export(0)), "ExportFileNameButton", IO.Path.Combine(folder, export(1)))
+                Dim written = IO.File.ReadAllBytes(IO.Path.Combine(folder, export(1)))
+                If export(1).EndsWith("x") Then
+                    Using zip As New IO.Compression.ZipArchive(New IO.MemoryStream(written))
+                        Assert.Contains(export(2), New IO.StreamReader(zip.GetEntry("xl/worksheets/sheet1.xml").Open).ReadToEnd)
+                    End Using
+                Else
+                    Assert.Contains(export(2), Text.Encoding.Unicode.GetString(written))
+                End If
+            Next
+
+            runGuide(2, 0, "SieFileNameButton", IO.Path.Combine(folder, "bok.si"))
+            Dim sie = IO.File.ReadAllText(IO.Path.Combine(folder, String.Format("bok {0:yyyy-MM-dd} - {0:yyyy-MM-dd}.si", Today)), Text.Encoding.GetEncoding(437))
+            Assert.Contains("#FORMAT" & vbTab & "PC8", sie)
+            Assert.Contains(String.Join(vbCrLf & vbTab, "{", "#TRANS" & vbTab & "1910" & vbTab & "{}" & vbTab & "    49.50", "#TRANS" & vbTab & "2610" & vbTab & "{}" & vbTab & "    -9.90",
+                                        "#TRANS" & vbTab & "3051" & vbTab & "{}" & vbTab & "   -39.60") & vbCrLf & "}", sie)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AutoLogout_TheSettingStartsTheTimer_WhichLocksTheIdleTillBehindThePinDialog()
+        Using form = OpenTill("Utloggning", "INSERT INTO CashButtonsTable (LayerID, LayerParentID, Type, Enabled, Name, Text, Position, Size, LayerSize, Command) VALUES (0, -1, 1, 1, 'Button1', 'Makulera', '1,1', '1,1', '1,1', 'CancelReceipt()'); " &
+                              "INSERT INTO UserTable (Name, UserGroupID, Password) VALUES ('Kassör', 2, '')", load:=True)
+            Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE ID>@id").Rows(0)(0)))
+            CType(Member(form, "LogoutAfterSecondsUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 1
+            CType(Member(form, "LogoutCheckBox"), CheckBox).Checked = False
+            CType(Member(form, "LogoutCheckBox"), CheckBox).Checked = True
+            Assert.True(CBool(My.Computer.Registry.GetValue(Globals.RegistryKeyName & "\Cash", "Logout", False)))
+            ' The lock is opened again with the user's (empty) pin code.
+            Using answerer As New DialogAnswerer(Sub(dialog) CType(Member(dialog, "OKDialogButton"), Button).PerformClick())
+                Dim until = Now.AddSeconds(5)
+                While answerer.Titles.Count = 0 AndAlso Now < until
+                    Application.DoEvents()
+                End While
+                CType(Member(form, "LogoutCheckBox"), CheckBox).Checked = False
+                Assert.Equal({"Ange pinkod för att låsa upp programmet"}, answerer.Titles)
+            End Using
+            Assert.True(CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UserRights_WithoutTheUserAccessApp_ACashierOpensEveryTab_AndNoRuleIsStored()
+        Using form = OpenTill("Rättigheter", "INSERT INTO UserTable (Name, UserGroupID, Password) VALUES ('Kassör', 2, '')", load:=True)
+            Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE Name='Kassör' AND ID>@id").Rows(0)(0)))
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            For Each key In {"StatTab", "ArticlesTab", "CustomersTab"}
+                ribbon.SelectedTab = ribbon.Tabs(key)
+                Assert.Equal(key, ribbon.SelectedTab.Key)
+            Next
+            Assert.True(CBool(Run(form, "UserHasAccess", "articleEdit", False)))
+            Assert.Equal(0, Query("SELECT * FROM UserFunctionsTable WHERE FunctionName='articleEdit' AND ID>@id").Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsPages_AnAccountIsNamedAndUsed_AndTheLoggingAndCashierChoicesAreKept()
+        Using form = OpenTill("Inställningar", "", load:=True)
+            CType(Member(form, "GiftcardPurchaseUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = 2425
+            CType(Member(form, "GiftcardPurchaseUltraTextEditor"), Infragistics.Win.UltraWinEditors.UltraTextEditor).Text = "Sålda presentkort"
+            Invoke(form, "GiftcardPurchaseUltraComboEditor_Leave")
+            ' A known account and the settings row are updated on threads of their own.
+            Dim saved = "SELECT * FROM SettingsTable, AccountTable WHERE GiftcardPurchaseAccountNumber=@id AND Number=@id AND Name='Sålda presentkort'"
+            Dim until = Now.AddSeconds(5)
+            While Query(saved, 2425).Rows.Count = 0 AndAlso Now < until
+                Threading.Thread.Sleep(100)
+            End While
+            Assert.Equal(1, Query(saved, 2425).Rows.Count)
+
+            ' The registry is shared with the other tests: the values are put back.
+            Dim logType = Tools.GetRegistryValue("Type", 0, "Log", "BelvoDex"), cashier = Tools.GetRegistryValue("CashierID", 1, "Cash", "BelvoDex")
+            CType(Member(form, "LoggWhatUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).SelectedIndex = 1
+            Assert.Equal(1, CInt(Tools.GetRegistryValue("Type", 0, "Log", "BelvoDex")))
+            CType(Member(form, "CashierIDUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 7
+            Invoke(form, "CashierIDUltraNumericEditor_Leave")
+            Assert.Equal(7, CInt(Tools.GetRegistryValue("CashierID", 1, "Cash", "BelvoDex")))
+            Tools.SetRegistryValue("Type", logType, "Log", "BelvoDex")
+            Tools.SetRegistryValue("CashierID", cashier, "Cash", "BelvoDex")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LicencePage_UnderALicenceOfNoApps_ListsNoApps_AndItsActivateLinkOpensTheGuide_WhoseCancelKeepsTheTill()
+        Using form = OpenTill("Licens", "", load:=True)
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("FileTab")
+            Dim info = CType(Member(form, "InfoUserControl"), FileInfoPageUserControl)
+            Assert.Equal("File", CType(Member(form, "FileUltraTabControl"), Infragistics.Win.UltraWinTabControl.UltraTabControl).SelectedTab.Key)
+            Run(form, "SetAppStore")
+            Assert.Equal(0, CType(Member(Member(info, "AppStoreUserControl"), "AppsCheckedListBox"), CheckedListBox).Items.Count)
+            Using answerer As New DialogAnswerer(Sub(dialog) dialog.Close())
+                Run(form, "InfoUserControl_ActivateLicense")
+                Assert.Equal({"Aktivera licens"}, answerer.Titles)
+            End Using
+            Assert.False(form.IsDisposed)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The mapping row of the guide's target page as it stands once a sheet of two columns is read (Mono's OleDb
+    ''' reads none, so the row is laid out here): a target taken by one column is offered to no other, and Next
+    ''' is offered only while some column has a target.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportMapping_ATargetGoesToOneColumnOnly_AndNextNeedsOneMappedColumn()
+        Const None As String = "(välj kolumn)"
+        Using form = OpenTill("Mappning", ""), dialog As New ImportGuideDialog("Mappning", Globals.Version)
+            dialog.Show()
+            Dim sheet As New DataTable
+            sheet.Columns.Add("RowNo", GetType(Integer))
+            sheet.Columns.Add("F1")
+            sheet.Columns.Add("F2")
+            sheet.Rows.Add(0, None, None)
+            sheet.Rows.Add(1, "1001", "Kaffe")
+            CType(Member(dialog, "TargetUltraGrid"), Infragistics.Win.UltraWinGrid.UltraGrid).DataSource = sheet
+            Dim first As New ComboBox With {.Tag = "1"}, second As New ComboBox With {.Tag = "2"}
+            Dim page = CType(Member(dialog, "TargetTableWizardPage"), Design.Wizard.WizardPage)
+            first.Text = "Varunummer"
+            Run(dialog, "myColummComboBox_SelectedIndexChanged", first, EventArgs.Empty)
+            Assert.True(page.HasNextButton)
+            Run(dialog, "myColummComboBox_DropDown", second, EventArgs.Empty)
+            Assert.Equal({None, "Benämning", "Enhet"}, second.Items.Cast(Of String).Take(3).ToArray)
+            Run(dialog, "myColummComboBox_DropDown", first, EventArgs.Empty)
+            Assert.Contains("Varunummer", first.Items.Cast(Of String))
+            first.Text = None
+            Run(dialog, "myColummComboBox_SelectedIndexChanged", first, EventArgs.Empty)
+            Assert.False(page.HasNextButton)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KioskDesigner_AnArticlePutOnAnEmptyKioskButton_IsSavedWhenTheDesignCloses()
+        Using form = OpenTill("Kiosk", Articles & "; INSERT INTO KioskButtonsTable (LayerID, LayerParentID, Type, Enabled, Name, Text, Position, Size, LayerSize, Font, ForeColor, BackColor, BackColor2, Command) " &
+                              "VALUES (0, -1, 1, 1, 'Button1', '', '1,1', '1,1', '1,1', 'MS Sans Serif,13,False', '0,0,0', '255,255,255', '255,255,255', 'NotAssigned()')", load:=True)
+            ' The kiosk tool shows only with the KIOSK app; the job is tried behind that gate.
+            ' The window's Shown (not run here) starts the idle shutdown timer that the kiosk stops.
+            Tools.SetRegistryValue("UsePassword", False, "Kiosk", "BelvoDex")
+            GetType(MainForm).GetProperty("ShutDownTimer", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, New Threading.Timer(Sub(state) Return, Nothing, -1, -1))
+            Run(form, "KioskInitilize")
+            Try
+                Run(form, "ReceiptControl_KioskChangeButtons")
+                Dim button = CType(Member(form, "myKioskButtonsPanel"), CashButtonPanel).Buttons.Single
+                GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(button, {Message.Create(button.Handle, &H7B, button.Handle, New IntPtr(-1))})
+                Using New DialogAnswerer(Sub(dialog)
+                                             CType(Member(dialog, "SearchUltraTextEditor"), Control).Text = "Te"
+                                             dialog.DialogResult = DialogResult.OK
+                                         End Sub)
+                    CType(Member(form, "NyttToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+                End Using
+                CType(Member(form, "KioskContextMenuStrip"), ContextMenuStrip).Close()
+                Run(form, "ReceiptControl_KioskCloseChangeButtons")
+                Assert.Equal({"Te", "GetArticleByNumber('1002')"}, Query("SELECT Text, Command FROM KioskButtonsTable WHERE ID>@id").Rows(0).ItemArray)
+            Finally
+                CType(Member(form, "KioskIdleTimer"), Threading.Timer)?.Dispose()
+            End Try
         End Using
     End Sub
 

@@ -1,144 +1,84 @@
-Imports System.Data.SqlClient
-Imports System.Reflection
 Imports BelvoDex.Core
 
 ''' <summary>
-''' Card payments on the Xenta terminal with the receipt signed by the control unit, through MainForm's own code on a
-''' company database made for the run, with the devices played by their stand-ins (stubs/BPTI in process; the built
-''' stubs/CleanCash server started by the test on a free loopback port). Needs the SQL Server stand-in
-''' (stubs/SqlServer/start.sh) and a display (Xvfb).
+''' Card payments on the Xenta terminal (stubs/BPTI in process) with the receipt signed by the CleanCash control unit
+''' (stubs/CleanCash's server, run in process on a free loopback port), through MainForm's own code.
 ''' </summary>
 Public Class DeviceJobsTests
     Implements IDisposable
 
-    Private Shared Function Run(form As MainForm, name As String, ParamArray args() As Object) As Object
-        Dim method As MethodInfo = GetType(MainForm).GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
-        Dim values As New List(Of Object)(args)
-        For i As Integer = args.Length To method.GetParameters.Length - 1
-            values.Add(method.GetParameters(i).DefaultValue)
-        Next
-        Return method.Invoke(form, values.ToArray)
-    End Function
+    ''' <summary>Till.Articles, a returned article 1003 at -20 and the company's organisation number.</summary>
+    Friend Const CardArticles As String = Till.Articles & "; INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1003', '7310000000035', 'Retur', 0, -16, -20, 1, 1, 10, 0); UPDATE ClientTable SET OrgNumber='556000-0016'"
 
-    Private Shared Function Member(target As Object, name As String) As Object
-        Const flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-        Dim prop = target.GetType.GetProperty(name, flags)
-        If prop IsNot Nothing Then Return prop.GetValue(target)
-        Return target.GetType.GetField(name, flags).GetValue(target)
-    End Function
+    Private Shared myControlUnitPort As Integer
+    Private myForm As MainForm
 
-    Private Shared Function Query(sql As String, id As Long) As DataTable
-        Dim table As New DataTable
-        Using connection As New SqlConnection(Globals.ConnectionString)
-            Using adapter As New SqlDataAdapter(sql, connection)
-                adapter.SelectCommand.Parameters.AddWithValue("@id", id)
-                adapter.Fill(table)
-            End Using
-        End Using
-        Return table
-    End Function
-
-    ''' <summary>The dialogs the till showed while waiting, closed unanswered.</summary>
-    Private Shared ReadOnly Dialogs As New List(Of String)
-
-    ''' <summary>Runs the window's messages until the condition holds (the terminal answers on its own thread).</summary>
-    Private Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(8)
-        ' A timer of the window's thread, so that it also closes a dialog shown in a modal loop below this one.
-        Using closer As New Windows.Forms.Timer With {.Interval = 100}
-            AddHandler closer.Tick, Sub()
-                                        For Each dialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
-                                            Dialogs.Add(String.Join(" ", dialog.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                            dialog.Close()
-                                        Next
-                                    End Sub
-            closer.Start()
-            Do Until condition() OrElse Date.Now > until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
-        End Using
+    ''' <summary>Runs the window's messages until the condition holds (terminals and services answer on their own threads).</summary>
+    Friend Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 8) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
         Return condition()
     End Function
 
-    Private Shared myControlUnit As Process
+    Friend Shared Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+    End Function
+
+    ''' <summary>The CleanCash stand-in's server, run in this process on a free loopback port, set as the till's control unit server.</summary>
+    Friend Shared Sub UseCleanCash()
+        If myControlUnitPort = 0 Then
+            myControlUnitPort = FreePort()
+            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & myControlUnitPort)
+            Call New Threading.Thread(Sub() CleanCash.Program.Main({CStr(myControlUnitPort), folder})) With {.IsBackground = True}.Start()
+        End If
+        Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{myControlUnitPort}/", "ControlUnit", "BelvoDex")
+        Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
+        Assert.True(WaitFor(Function()
+                                Try
+                                    Using probe As New Net.Sockets.TcpClient("127.0.0.1", myControlUnitPort)
+                                        Return True
+                                    End Using
+                                Catch ex As Net.Sockets.SocketException
+                                    Return False
+                                End Try
+                            End Function))
+    End Sub
+
+    ''' <summary>The fields of the last receipt the CleanCash unit signed, as its journal keeps them.</summary>
+    Private Shared Function LastSigned() As String
+        Return IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & myControlUnitPort, "journal.txt")).Last
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If myControlUnit IsNot Nothing AndAlso Not myControlUnit.HasExited Then myControlUnit.Kill()
-        myControlUnit = Nothing
+        If myForm IsNot Nothing Then Run(myForm, "Bpti_Function", New MainForm.Bpti_FunctionParamenters With {.Command = MainForm.Bpti_FunctionParamenters.Commands.disconnect})
+        Tools.SetRegistryValue("Type", 0, "ControlUnit", "BelvoDex")
+        ' Each run's company has its own pool of connections: they go back to the server.
+        System.Data.SqlClient.SqlConnection.ClearAllPools()
     End Sub
-
-    ''' <summary>The CleanCash stand-in on a free loopback port, set as the till's control unit server.</summary>
-    Private Shared Sub UseControlUnit()
-        If myControlUnit Is Nothing OrElse myControlUnit.HasExited Then
-            Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-            probe.Start() : Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port : probe.Stop()
-            Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(DeviceJobsTests).Assembly.Location), "../../../../../stubs/CleanCash/bin/Debug/net48/CleanCash.exe"))
-            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & port)
-            myControlUnit = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" {port} ""{folder}""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            myControlUnit.StandardOutput.ReadLine()
-            Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{port}/", "ControlUnit", "BelvoDex")
-        End If
-        Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
-    End Sub
-
-    Private Shared Sub RingUp(form As MainForm, number As String)
-        Dim button As New CashTouchUltraButton(Nothing)
-        button.Command = New CashTouchUltraButton.ButtonCommand($"GetArticleByNumber({number})")
-        Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
-    End Sub
-
-    ''' <summary>A company with article 1001 at 49,50 and a returned article 1002 at -20, opened on a new till.</summary>
-    Private Shared Function OpenTill() As MainForm
-        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
-        Dim clientFile As String = NewClientGuide.CreateClient("Kortbolaget " & DateTime.Now.ToString("HHmmssfff"))
-        Dim cs As String = New SqlDatabase().GetConnectionStringFromClientFile(clientFile)
-        Using connection As New SqlConnection(cs)
-            connection.Open()
-            Using command As New SqlCommand("INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Retur', 0, -16, -20, 1, 1, 10, 0)", connection)
-                command.ExecuteNonQuery()
-            End Using
-            Using command As New SqlCommand("UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421; UPDATE ClientTable SET OrgNumber=@org", connection)
-                command.Parameters.AddWithValue("@org", "556000-0016")
-                command.ExecuteNonQuery()
-            End Using
-        End Using
-        Dim form As New MainForm
-        ' Behind the licence check: a licence of no apps.
-        Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
-        noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
-        noApps.LicenseKey = ""
-        noApps.Email = ""
-        Globals.LicenseInfo = noApps
-        Run(form, "Initialize")
-        Globals.ConnectionString = cs
-        Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
-        Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
-        Dim handle = form.Handle
-        Dialogs.Clear()
-        Return form
-    End Function
 
     ''' <summary>The till with the Xenta terminal connected as the Babs option connects it.</summary>
-    Private Shared Function OpenTillWithXenta() As MainForm
-        UseControlUnit()
-        Dim form = OpenTill()
-        Run(form, "Bpti_Connect", New MainForm.Bpti_FunctionParamenters With {.IP = "127.0.0.1"})
-        Dim terminal = CType(Member(form, "bptiTerminal"), BelvoDex.Xenta.Emv.Client)
+    Private Function OpenTillWithXenta() As MainForm
+        UseCleanCash()
+        myForm = OpenTill("Kortbolaget", CardArticles)
+        Dim handle = myForm.Handle
+        Run(myForm, "Bpti_Connect", New MainForm.Bpti_FunctionParamenters With {.IP = "127.0.0.1"})
+        Dim terminal = CType(Member(myForm, "bptiTerminal"), BelvoDex.Xenta.Emv.Client)
         Assert.True(WaitFor(Function() terminal.Status = BelvoDex.Xenta.Emv.Client.StatusValues.Opened))
-        Return form
+        Return myForm
     End Function
 
-    ''' <summary>Rings the article up and pays by card on the Xenta terminal; the saved receipt, once the terminal has answered.</summary>
-    Private Shared Function PayByXenta(form As MainForm, number As String) As DataRow
-        RingUp(form, number)
+    ''' <summary>Rings the article up and pays by card; the saved receipt, once the terminal has answered.</summary>
+    Private Shared Function PayByCard(form As MainForm, number As String) As DataRow
+        Press(form, $"GetArticleByNumber({number})")
         Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
-        WaitFor(Function() Query("SELECT * FROM CashTable WHERE Number>@id", 0).Rows.Count = 1)
-        Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE ID>@id", 0)
+        WaitFor(Function() Query("SELECT ID FROM CashTable").Rows.Count = 1)
+        Dim cash As DataTable = Query("SELECT * FROM CashTable")
         Assert.Equal(1, cash.Rows.Count)
         Return cash.Rows(0)
     End Function
@@ -146,46 +86,43 @@ Public Class DeviceJobsTests
     <Fact>
     Public Sub XentaCardPurchase_SavesTheReceiptPaidByCardSignedByTheControlUnit()
         BPTI.PresentedCard.AvailableAmount = 100000D
-        BPTI.PresentedCard.PressesStop = False
-        Using form As MainForm = OpenTillWithXenta()
-            Dim cash As DataRow = PayByXenta(form, "1001")
+        Using form As MainForm = OpenTillWithXenta(), answerer As New DialogAnswerer
+            Dim cash As DataRow = PayByCard(form, "1001")
 
             Assert.Equal(CInt(Globals.ReceiptStatus.Normal), CInt(cash("State")))
             Assert.Matches("^[A-Z0-9]+;[A-Z0-9]+$", CStr(cash("ControlBoxCode")))
-            Dim pays As DataTable = Query("SELECT * FROM CashPayTable WHERE CashID=@id", CLng(cash("ID")))
-            Assert.Equal(1, pays.Rows.Count)
-            Assert.Equal(CInt(Globals.PayType.Card), CInt(pays.Rows(0)("PayType")))
-            Assert.Equal(49.5D, CDec(pays.Rows(0)("Amount")))
-            Assert.Equal("BABS", CStr(pays.Rows(0)("CardAcquirer")))
-            Assert.Equal("12345678", CStr(pays.Rows(0)("CardTermId")))
-            Assert.Empty(Dialogs)
+            Assert.Contains("|normal|49,50|0,00|25,00;9,90|0,00;0,00|0,00;0,00|0,00;0,00|", LastSigned())
+            Dim pay As DataRow = Query("SELECT * FROM CashPayTable WHERE CashID=@id", CLng(cash("ID"))).Rows(0)
+            Assert.Equal(49.5D, CDec(pay("Amount")))
+            Assert.Equal({CStr(CInt(Globals.PayType.Card)), "BABS", "12345678", "************0010"},
+                         {CStr(pay("PayType")), CStr(pay("CardAcquirer")), CStr(pay("CardTermId")), CStr(pay("CardMaskedNumber"))})
+            Assert.Empty(answerer.Titles)
         End Using
     End Sub
 
     <Fact>
     Public Sub XentaCardRefund_SavesTheNegativeReceiptRefundedToTheCard()
-        BPTI.PresentedCard.PressesStop = False
-        Using form As MainForm = OpenTillWithXenta()
-            Dim cash As DataRow = PayByXenta(form, "1002")
+        Using form As MainForm = OpenTillWithXenta(), answerer As New DialogAnswerer
+            Dim cash As DataRow = PayByCard(form, "1003")
 
             Assert.Equal(-20D, CDec(cash("Total")))
-            Dim pays As DataTable = Query("SELECT * FROM CashPayTable WHERE CashID=@id", CLng(cash("ID")))
-            Assert.Equal(CInt(Globals.PayType.Card), CInt(pays.Rows(0)("PayType")))
-            Assert.Equal(-20D, CDec(pays.Rows(0)("Amount")))
-            Assert.Equal("BABS", CStr(pays.Rows(0)("CardAcquirer")))
+            ' A refund is signed with its total negative and again as the negative amount, its VAT as 0.
+            Assert.Contains("|normal|-20,00|20,00|25,00;0,00|", LastSigned())
+            Dim pay As DataRow = Query("SELECT * FROM CashPayTable WHERE CashID=@id", CLng(cash("ID"))).Rows(0)
+            Assert.Equal(CInt(Globals.PayType.Card), CInt(pay("PayType")))
+            Assert.Equal(-20D, CDec(pay("Amount")))
         End Using
     End Sub
 
     <Fact>
     Public Sub XentaDeclinedCard_LeavesTheReceiptUnpaid()
         BPTI.PresentedCard.AvailableAmount = 10D
-        BPTI.PresentedCard.PressesStop = False
         Try
-            Using form As MainForm = OpenTillWithXenta()
-                RingUp(form, "1001")
+            Using form As MainForm = OpenTillWithXenta(), answerer As New DialogAnswerer
+                Press(form, "GetArticleByNumber(1001)")
                 Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
                 Assert.True(WaitFor(Function() Not CBool(Member(form, "myUseCardTerminal"))))
-                Assert.Equal(0, Query("SELECT * FROM CashTable WHERE Number>@id", 0).Rows.Count)
+                Assert.Equal(0, Query("SELECT ID FROM CashTable").Rows.Count)
                 Assert.Equal(1, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
                 Assert.Empty(CType(Member(form, "PayTable"), DataTable).Select("PayType=" & CInt(Globals.PayType.Card)))
             End Using
@@ -195,20 +132,51 @@ Public Class DeviceJobsTests
     End Sub
 
     <Fact>
-    Public Sub ControlUnitUnreachable_CardReceiptIsCancelledWithAMessage()
-        BPTI.PresentedCard.AvailableAmount = 100000D
-        BPTI.PresentedCard.PressesStop = False
-        Using form As MainForm = OpenTillWithXenta()
-            Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-            probe.Start() : Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port : probe.Stop()
-            Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{port}/", "ControlUnit", "BelvoDex")
-            RingUp(form, "1001")
-            Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
+    Public Sub PosPlusServerUnit_SignsTheCashReceiptWithItsControlCode()
+        Dim url As String = $"http://127.0.0.1:{FreePort()}/"
+        Dim services As New MakerServices.Server(url, IO.Path.Combine(IO.Path.GetTempPath(), "makerservices-posplus"))
+        services.Start()
+        Dim settings = CType(GetType(MainForm).Assembly.GetType("BelvoDex.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        Dim backOffice As Object = settings("BelvoDex_wsBackOffice_Service2011")
+        settings("BelvoDex_wsBackOffice_Service2011") = url & "Service2011.asmx"
+        Try
+            Using form As MainForm = OpenTill("Kontrollbolaget", CardArticles), answerer As New DialogAnswerer
+                Tools.SetRegistryValue("Type", 5, "ControlUnit", "BelvoDex")
+                Run(form, "ControlUnitGetInfo")
+                Press(form, "GetArticleByNumber(1001)")
+                Press(form, "Payment(Cash)")
 
-            Assert.True(WaitFor(Function() Dialogs.Count > 0))
-            Assert.Contains("Kontrollenhet saknas", Dialogs(0))
-            Assert.True(WaitFor(Function() Query("SELECT * FROM CashTable WHERE State=@id", CInt(Globals.ReceiptStatus.Cancelled)).Rows.Count = 1))
-            Assert.Equal("", CStr(Query("SELECT * FROM CashTable WHERE ID>@id", 0).Rows(0)("ControlBoxCode")).Trim)
+                Assert.True(WaitFor(Function() Query("SELECT ControlBoxCode FROM CashTable WHERE ControlBoxCode<>''").Rows.Count = 1))
+                Dim cash As DataRow = Query("SELECT * FROM CashTable").Rows(0)
+                Assert.Equal(MakerServices.PosPlusUnit.UnitNumber, CStr(cash("ControlBoxID")))
+                Assert.Matches("^([0-9A-F]{8}-){4}[0-9A-F]{8}$", CStr(cash("ControlBoxCode")))
+                Assert.EndsWith("|" & CStr(cash("ControlBoxCode")), services.PosPlus.Journal.Single)
+                Assert.Contains("|5560000016|", services.PosPlus.Journal.Single)
+            End Using
+        Finally
+            settings("BelvoDex_wsBackOffice_Service2011") = backOffice
+            services.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ControlUnitUnreachable_CardReceiptIsCancelledWithAMessage()
+        Using form As MainForm = OpenTillWithXenta()
+            Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{FreePort()}/", "ControlUnit", "BelvoDex")
+            Dim texts As New List(Of String)
+            Using answerer As New DialogAnswerer(Sub(f)
+                                                     texts.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                                     f.Close()
+                                                 End Sub)
+                Press(form, "GetArticleByNumber(1001)")
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
+                Assert.True(WaitFor(Function() Query("SELECT ID FROM CashTable WHERE State=@id", CInt(Globals.ReceiptStatus.Cancelled)).Rows.Count = 1))
+            End Using
+            Assert.Contains("Kontrollenhet saknas", texts.FirstOrDefault)
+            ' The file tab flashes red, on the window's own thread.
+            Dim fileTab = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Ribbon.Tabs("fileTab")
+            Assert.True(WaitFor(Function() fileTab.Settings.TabItemAppearance.BackColor = Drawing.Color.Red, 3))
+            Assert.Equal("", CStr(Query("SELECT ControlBoxCode FROM CashTable").Rows(0)(0)).Trim)
         End Using
     End Sub
 

@@ -9,77 +9,12 @@ Imports BelvoDex.Core
 ''' </summary>
 Public Class ReceiptSaleTests
 
-    Private Shared Function Run(form As MainForm, name As String, ParamArray args() As Object) As Object
-        Dim method As MethodInfo = GetType(MainForm).GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
-        Dim values As New List(Of Object)(args)
-        For i As Integer = args.Length To method.GetParameters.Length - 1
-            values.Add(method.GetParameters(i).DefaultValue)
-        Next
-        Return method.Invoke(form, values.ToArray)
-    End Function
-
-    Private Shared Function Field(form As MainForm, name As String) As Object
-        Return GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form)
-    End Function
-
-    Private Shared Function Query(sql As String, id As Long) As DataTable
-        Dim table As New DataTable
-        Using connection As New SqlConnection(Globals.ConnectionString)
-            Using adapter As New SqlDataAdapter(sql, connection)
-                adapter.SelectCommand.Parameters.AddWithValue("@id", id)
-                adapter.Fill(table)
-            End Using
-        End Using
-        Return table
-    End Function
-
-    Private Shared Function Press(form As MainForm, command As String) As CashTouchUltraButton
-        Dim button As New CashTouchUltraButton(Nothing)
-        button.Command = New CashTouchUltraButton.ButtonCommand(command)
-        Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
-        Return button
-    End Function
-
-    ''' <summary>A company with one article, number 1001 at 49,50 incl. 25 % VAT, opened on a new till.</summary>
-    Private Shared Function OpenTill() As MainForm
-        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
-        Dim clientFile As String = NewClientGuide.CreateClient("Kassabolaget " & DateTime.Now.ToString("HHmmssfff"))
-        Dim cs As String = New SqlDatabase().GetConnectionStringFromClientFile(clientFile)
-        Using connection As New SqlConnection(cs)
-            connection.Open()
-            Using command As New SqlCommand("INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0)", connection)
-                command.ExecuteNonQuery()
-            End Using
-            ' The gift card accounts the receipt rows are checked against.
-            Using command As New SqlCommand("UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421", connection)
-                command.ExecuteNonQuery()
-            End Using
-        End Using
-        Dim form As New MainForm
-        ' The till as Load leaves it, with a licence of no apps (no licence check is run here).
-        Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
-        noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
-        noApps.LicenseKey = ""
-        noApps.Email = ""
-        Globals.LicenseInfo = noApps
-        Run(form, "Initialize")
-        ' Nothing in the till fills the article column list yet (see the report of helper N1).
-        Globals.ConnectionString = cs
-        Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
-        Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
-        Return form
-    End Function
-
     <Fact>
     Public Sub CashButtonsRingUpAndCashWithChange_SaveReceiptStoresReceiptRowsAndPayments()
-        Using form As MainForm = OpenTill()
+        Using form As MainForm = OpenTill("Kassabolaget")
             Press(form, "GetArticleByNumber('1001')")
             Press(form, "GetArticleByNumber(1001)")
-            Dim rows As DataTable = Field(form, "RowsTable")
+            Dim rows As DataTable = Member(form, "RowsTable")
             Assert.Equal(99D, rows.Rows.Cast(Of DataRow).Sum(Function(r) CDec(r("TotalInclVat"))))
 
             Run(form, "SetPayedAmount", Globals.PayType.Cash, "Kontant", 200D, "SEK", "")
@@ -104,14 +39,14 @@ Public Class ReceiptSaleTests
 
             ' The receipt printed into the preview reads the stored receipt back.
             Run(form, "PrintOneReceipt", Globals.CashID, True, True, True, False)
-            Assert.Equal(2, CType(Field(form, "PrintCashPayTable"), DataTable).Rows.Count)
-            Assert.Equal(1L, CLng(CType(Field(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
+            Assert.Equal(2, CType(Member(form, "PrintCashPayTable"), DataTable).Rows.Count)
+            Assert.Equal(1L, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
         End Using
     End Sub
 
     <Fact>
     Public Sub ParkedReceipt_IsStoredWithoutNumberAndOpensAgainWithItsRows()
-        Using form As MainForm = OpenTill()
+        Using form As MainForm = OpenTill("Kassabolaget")
             Press(form, "GetArticleByNumber(1001)")
             Run(form, "ParkReceipt", True)
             Dim parked As DataTable = Query("SELECT * FROM CashTable WHERE State=3 AND ID>@id", 0)
@@ -119,7 +54,7 @@ Public Class ReceiptSaleTests
             Assert.Equal(0L, CLng(parked.Rows(0)("Number")))
 
             Run(form, "OpenParkedReceipt", CLng(parked.Rows(0)("ID")), "")
-            Assert.Equal(1, CType(Field(form, "RowsTable"), DataTable).Rows.Count)
+            Assert.Equal(1, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
             Assert.True(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Normal)))
             Dim paid As DataTable = Query("SELECT * FROM CashTable WHERE ID=@id", CLng(parked.Rows(0)("ID")))
             Assert.Equal(CInt(Globals.ReceiptStatus.Normal), CInt(paid.Rows(0)("State")))
@@ -130,20 +65,62 @@ Public Class ReceiptSaleTests
 
     <Fact>
     Public Sub CancelOfAnEmptyReceipt_StoresNothing()
-        Using form As MainForm = OpenTill()
+        Using form As MainForm = OpenTill("Kassabolaget")
             Assert.False(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Cancelled)))
             Assert.Equal(0, Query("SELECT * FROM CashTable WHERE ID>@id", 0).Rows.Count)
         End Using
     End Sub
 
     <Fact>
+    Public Sub PaymentOfAnEmptyReceipt_InCashOrByCard_StoresNothing()
+        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
+            Press(form, "Payment(Cash)")
+            Press(form, "Payment(Card)")
+            Assert.Equal(0, Query("SELECT * FROM CashTable").Rows.Count)
+            Assert.Empty(answerer.Titles)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(49.5, 50)>
+    <InlineData(-49.5, -50)>
+    <InlineData(49.49, 49)>
+    <InlineData(-49.51, -50)>
+    Public Sub RoundOff_ToTheNearestKrona_HalvesAwayFromZeroSoARefundMirrorsItsSale(amount As Double, rounded As Double)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sv-SE")
+        Assert.Equal(CDec(rounded), Globals.RoundOffAmount(CDec(amount)))
+    End Sub
+
+    <Fact>
+    Public Sub SearchArticles_RingsUpTheArticleFoundByItsText()
+        Dim search As Action(Of Form) = Sub(dialog)
+                                            CType(Member(dialog, "SearchUltraTextEditor"), Control).Text = "te"
+                                            dialog.DialogResult = DialogResult.OK
+                                        End Sub
+        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer(search)
+            Press(form, "SearchArticles()")
+            Assert.Equal({"1002"}, CType(Member(form, "RowsTable"), DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Number"))).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QuantityPrefix_ScannedAfterAnotherArticle_SetsTheQuantityOfTheArticleItRingsUp()
+        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
+            Run(form, "MainForm_BarCodeScanned", "7310000000028")
+            Run(form, "MainForm_BarCodeScanned", "3*1001")
+            Dim rows As DataTable = Member(form, "RowsTable")
+            Assert.Equal({"1002 1", "1001 3"}, rows.Rows.Cast(Of DataRow).Select(Function(r) $"{r("Number")} {CDec(r("Quantity")):0}").ToArray)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MacroButton_RunsEachCommandOfItsCode()
-        Using form As MainForm = OpenTill()
+        Using form As MainForm = OpenTill("Kassabolaget")
             Dim button As New CashTouchUltraButton(Nothing)
             button.Command = New CashTouchUltraButton.ButtonCommand("Macro()")
             button.MacroCode = "GetArticleByNumber(""1001"")#GetArticleByNumber(""1001"")#"
             Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
-            Dim rows As DataTable = Field(form, "RowsTable")
+            Dim rows As DataTable = Member(form, "RowsTable")
             Assert.Equal(2D, rows.Rows.Cast(Of DataRow).Sum(Function(r) CDec(r("Quantity"))))
         End Using
     End Sub

@@ -7,63 +7,21 @@ Imports BelvoDex.Core
 ''' The till's services, through MainForm's own code on a company database made for the run, with a licence of no apps:
 ''' a table opened, filled, parked (no kitchen ticket without its app), split and paid; a Visma Administration order and
 ''' invoice made from receipts in a company of the ADK stand-in; a tiny plug-in, emitted by the test into the Plugins
-''' folder, found by LoadPlugins and adding a receipt row through IPluginHost. NAV sales orders (NAV2015) and starting
-''' Sync Center (only on installing an accounting app in the app store) stay behind their licence gates.
+''' folder, found by LoadPlugins and adding a receipt row through IPluginHost, on a key and from its own ribbon button.
+''' NAV sales orders (NAV2015) and kitchen tickets stay behind their licence gates.
 ''' Needs the SQL Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
 ''' </summary>
 Public Class ServiceJobsTests
 
-    Private Shared Function Run(form As MainForm, name As String, ParamArray args() As Object) As Object
-        Dim method As MethodInfo = GetType(MainForm).GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
-        Dim values As New List(Of Object)(args)
-        For i As Integer = args.Length To method.GetParameters.Length - 1
-            values.Add(method.GetParameters(i).DefaultValue)
-        Next
-        Return method.Invoke(form, values.ToArray)
-    End Function
-
-    Private Shared Function Field(form As MainForm, name As String) As Object
-        Return GetType(MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(form)
-    End Function
-
     ''' <summary>A company with article group 1 and its articles 1001 (49,50) and 1002 (25,00), opened on a new till with a licence of no apps.</summary>
     Private Shared Function OpenTill() As MainForm
-        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
-        Dim clientFile As String = NewClientGuide.CreateClient("Pluggbolaget " & DateTime.Now.ToString("HHmmssfff"))
-        Dim cs As String = New SqlDatabase().GetConnectionStringFromClientFile(clientFile)
-        Using connection As New SqlConnection(cs)
-            connection.Open()
-            Using command As New SqlCommand("INSERT INTO ArticleGroupsTable (Number, Description, VatID, SalesAccountNumber, CostAccountNumber, NotifyMessage) VALUES ('1', 'Drycker', 1, 3010, 4010, '')", connection)
-                command.ExecuteNonQuery()
-            End Using
-            Using command As New SqlCommand("UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421", connection)
-                command.ExecuteNonQuery()
-            End Using
-            Using command As New SqlCommand("INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Bulle', 5, 20, 25, 1, 1, 10, 0)", connection)
-                command.ExecuteNonQuery()
-            End Using
-        End Using
-        Globals.SplashDlg = New SplashDialog
-        Dim form As New MainForm
-        Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
-        noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
-        noApps.LicenseKey = ""
-        noApps.Email = ""
-        Globals.LicenseInfo = noApps
-        Run(form, "Initialize")
-        Globals.ConnectionString = cs
-        Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
-        Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
-        Return form
+        Return Till.OpenTill("Pluggbolaget", Articles.Replace("'Te', 5, 16, 20", "'Bulle', 5, 20, 25"))
     End Function
 
     ''' <summary>
-    ''' Writes a plug-in assembly: with a key, a public class whose KeyDown(keyValue) adds one article-1001 row at 20,00
-    ''' through the IPluginHost it was made with; without a key, the same class lacking the PluginKey attribute.
+    ''' Writes a plug-in assembly: with a key, a public class that puts its button Example.Add on the ribbon and whose
+    ''' KeyDown(keyValue) and ToolClick(key) add one article-1001 row at 20,00 through the IPluginHost it was made with;
+    ''' without a key, the same class lacking the PluginKey attribute.
     ''' </summary>
     Private Shared Sub EmitPlugin(folder As String, fileName As String, key As String)
         Dim name As New AssemblyName(IO.Path.GetFileNameWithoutExtension(fileName) & Guid.NewGuid.ToString("N"))
@@ -73,29 +31,23 @@ Public Class ServiceJobsTests
         Dim host = type.DefineField("myHost", GetType(Plugins.IPluginHost), FieldAttributes.Private)
         Dim il = type.DefineConstructor(MethodAttributes.Public, CallingConventions.Standard, {GetType(Plugins.IPluginHost)}).GetILGenerator
         il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Call, GetType(Object).GetConstructor(Type.EmptyTypes))
-        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldarg_1) : il.Emit(OpCodes.Stfld, host) : il.Emit(OpCodes.Ret)
-        il = type.DefineMethod("KeyDown", MethodAttributes.Public, GetType(Void), {GetType(Integer)}).GetILGenerator
-        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldfld, host) : il.Emit(OpCodes.Ldstr, "1001")
-        il.Emit(OpCodes.Ldc_I4_1) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
-        il.Emit(OpCodes.Ldc_I4_S, CSByte(20)) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
-        il.Emit(OpCodes.Ldstr, "Pluggrad") : il.Emit(OpCodes.Ldc_I4_8) : il.Emit(OpCodes.Ldc_I4_0) : il.Emit(OpCodes.Ldc_I4_0)
-        il.Emit(OpCodes.Callvirt, GetType(Plugins.IPluginHost).GetMethod("AddReceiptRow")) : il.Emit(OpCodes.Pop) : il.Emit(OpCodes.Ret)
+        il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldarg_1) : il.Emit(OpCodes.Stfld, host)
+        ' Its toolbar button, in a group of its own on the plug-ins' ribbon tab.
+        il.Emit(OpCodes.Ldarg_1) : il.Emit(OpCodes.Ldstr, "Example") : il.Emit(OpCodes.Ldstr, "Exempel")
+        il.Emit(OpCodes.Callvirt, GetType(Plugins.IPluginHost).GetMethod("AddToolbarGroup")) : il.Emit(OpCodes.Pop)
+        il.Emit(OpCodes.Ldarg_1) : il.Emit(OpCodes.Ldstr, "Example") : il.Emit(OpCodes.Ldstr, "Example.Add") : il.Emit(OpCodes.Ldstr, "Lägg till")
+        il.Emit(OpCodes.Ldnull) : il.Emit(OpCodes.Ldstr, "")
+        il.Emit(OpCodes.Callvirt, GetType(Plugins.IPluginHost).GetMethod("AddToolbarButton")) : il.Emit(OpCodes.Pop) : il.Emit(OpCodes.Ret)
+        For Each method In {("KeyDown", GetType(Integer)), ("ToolClick", GetType(String))}
+            il = type.DefineMethod(method.Item1, MethodAttributes.Public, GetType(Void), {method.Item2}).GetILGenerator
+            il.Emit(OpCodes.Ldarg_0) : il.Emit(OpCodes.Ldfld, host) : il.Emit(OpCodes.Ldstr, "1001")
+            il.Emit(OpCodes.Ldc_I4_1) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
+            il.Emit(OpCodes.Ldc_I4_S, CSByte(20)) : il.Emit(OpCodes.Newobj, GetType(Decimal).GetConstructor({GetType(Integer)}))
+            il.Emit(OpCodes.Ldstr, "Pluggrad") : il.Emit(OpCodes.Ldc_I4_8) : il.Emit(OpCodes.Ldc_I4_0) : il.Emit(OpCodes.Ldc_I4_0)
+            il.Emit(OpCodes.Callvirt, GetType(Plugins.IPluginHost).GetMethod("AddReceiptRow")) : il.Emit(OpCodes.Pop) : il.Emit(OpCodes.Ret)
+        Next
         type.CreateType()
         assembly.Save(fileName)
-    End Sub
-
-    Private Shared Function Query(sql As String) As DataTable
-        Dim table As New DataTable
-        Using adapter As New SqlDataAdapter(sql, Globals.ConnectionString)
-            adapter.Fill(table)
-        End Using
-        Return table
-    End Function
-
-    Private Shared Sub Press(form As MainForm, command As String)
-        Dim button As New CashTouchUltraButton(Nothing)
-        button.Command = New CashTouchUltraButton.ButtonCommand(command)
-        Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
     End Sub
 
     <Fact>
@@ -129,7 +81,7 @@ Public Class ServiceJobsTests
             timer.Start()
             Run(form, "TableButtonUserControl_SplitTable", 5D)
             timer.Dispose()
-            Dim rows As DataTable = Field(form, "RowsTable")
+            Dim rows As DataTable = Member(form, "RowsTable")
             Assert.Equal(1, rows.Rows.Count)
             Assert.Equal(49.5D, CDec(rows.Rows(0)("TotalInclVat")))
             Assert.NotEqual(noteID, Globals.CashID)
@@ -200,14 +152,14 @@ Public Class ServiceJobsTests
                 timer.Start()
                 Dim made = CBool(Run(form, "VismaCreateOrder"))
                 Assert.True(made)
-                Assert.Equal(0, CType(Field(form, "RowsTable"), DataTable).Rows.Count)
+                Assert.Equal(0, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
 
                 ' The next receipt becomes an invoice to the same customer.
                 Press(form, "GetArticleByNumber(1001)")
                 Press(form, "GetArticleByNumber(1001)")
                 Assert.True(CBool(Run(form, "VismaCreateCustomerInvoice")))
                 timer.Dispose()
-                Assert.Equal(0, CType(Field(form, "RowsTable"), DataTable).Rows.Count)
+                Assert.Equal(0, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
             End Using
             adk = New Sync.Visma.VismaAdk(folder, IO.Path.GetTempPath())
             Try
@@ -247,15 +199,21 @@ Public Class ServiceJobsTests
                 Assert.Same(form, CType(plugins(0).Core, Object).GetType.GetField("myHost", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(plugins(0).Core))
 
                 Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F9))
-                Dim rows As DataTable = Field(form, "RowsTable")
+                Dim rows As DataTable = Member(form, "RowsTable")
                 Assert.Equal(1, rows.Rows.Count)
                 Assert.Equal("1001", rows.Rows(0)("Number"))
                 Assert.Equal(20D, CDec(rows.Rows(0)("TotalInclVat")))
 
+                ' Its button on the ribbon adds one more.
+                Dim manager = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager)
+                Assert.True(manager.Ribbon.Tabs("PluginsTab").Groups("Example").Tools.Exists("Example.Add"))
+                manager.PerformToolClick("Example.Add")
+                Assert.Equal(2, rows.Rows.Count)
+
                 ' A plug-in turned off gets no keys.
                 plugins(0).Active = False
                 Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F9))
-                Assert.Equal(1, rows.Rows.Count)
+                Assert.Equal(2, rows.Rows.Count)
             End Using
         Finally
             Tools.SetRegistryValue("EXAMPLE", True, "Plugins", "BelvoDex")

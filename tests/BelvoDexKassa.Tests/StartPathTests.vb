@@ -10,68 +10,9 @@ Imports BelvoDex.Core
 ''' </summary>
 Public Class StartPathTests
 
-    ''' <summary>A MainForm as the program starts it: the splash dialog up, then the constructor.</summary>
-    Private Shared Function NewMainForm() As MainForm
-        Globals.SplashDlg = New SplashDialog
-        Globals.ClosingSoftwareState = False
-        Return New MainForm
-    End Function
-
-    Private Shared Function Run(form As MainForm, name As String, ParamArray args() As Object) As Object
-        Return GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(form, args)
-    End Function
-
-    Private Shared Function Member(target As Object, name As String) As Object
-        Const flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-        Dim prop = target.GetType.GetProperty(name, flags)
-        If prop IsNot Nothing Then Return prop.GetValue(target)
-        Return target.GetType.GetField(name, flags).GetValue(target)
-    End Function
-
     Private Shared Sub Load(form As MainForm)
         Run(form, "MainForm_Load", form, EventArgs.Empty)
     End Sub
-
-    Private Shared Sub SetSqlServer()
-        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
-        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
-        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
-    End Sub
-
-    Private Shared Sub ClearStart()
-        Tools.SetRegistryValue("Token", Tools.EncryptString128Bit(Date.Now.ToString(), "camel001"), "", "BelvoDex")
-        My.Computer.Registry.SetValue(Globals.RegistryKeyName, "RecentDatabase", "")
-        Globals.ConnectionString = ""
-    End Sub
-
-    ''' <summary>Answers the dialogs that a modal loop of the test's thread shows, and notes their titles.</summary>
-    Private NotInheritable Class DialogAnswerer
-        Implements IDisposable
-        Public ReadOnly Titles As New List(Of String)
-        Private ReadOnly myAnswer As Action(Of Form)
-        Private ReadOnly myDone As New HashSet(Of Form)
-        Private WithEvents myTimer As New Windows.Forms.Timer With {.Interval = 150}
-
-        Public Sub New(Optional answer As Action(Of Form) = Nothing)
-            myAnswer = If(answer, Sub(f) f.Close())
-            myTimer.Start()
-        End Sub
-
-        Private Sub myTimer_Tick(sender As Object, e As EventArgs) Handles myTimer.Tick
-            For Each form In Application.OpenForms.Cast(Of Form).ToList
-                If TypeOf form Is MainForm OrElse TypeOf form Is SplashDialog OrElse Not form.Visible OrElse myDone.Contains(form) Then Continue For
-                myDone.Add(form)
-                Titles.Add(form.Text)
-                myAnswer(form)
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            myTimer.Dispose()
-        End Sub
-    End Class
 
     <Fact>
     Public Sub Translate_ReadsTheTillsLabelsAndGivesBackAnUnknownKey()
@@ -241,9 +182,7 @@ Public Class StartPathTests
     Public Sub PinLock_KeepsTheTillLockedUntilTheUsersPin()
         Using form = OpenCompanyWithUsers()
             ' Past the licence check: a licence of no apps (none can be had here).
-            Dim noApps = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
-            noApps.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
-            Globals.LicenseInfo = noApps
+            NoApps()
             Try
                 Dim bo As Integer = CInt(CType(Member(form, "myUsersTable"), DataTable).Select("Name='Bo'")(0)("ID"))
                 Run(form, "SetUser", bo)

@@ -2,32 +2,37 @@ Imports BelvoDex.Core
 Imports BelvoDex.Sync.Center
 
 ''' <summary>
-''' The Clock sync as the tray menu runs it (Sync.Run): Clock's categories and products, served from 127.0.0.1, go into a
-''' company database on the SQL Server stand-in.
+''' The Clock sync as the tray program runs it: Clock's categories, products and product images, served by the Clock
+''' stand-in, go into a company database on the SQL Server stand-in.
 ''' </summary>
 <Trait("Category", "Database")>
 Public Class ClockSyncTests
 
     <Fact>
-    Public Sub ClockFillsArticleGroupsAndArticles()
+    Public Sub ScheduledClockSyncFillsArticleGroupsArticlesAndPhotos()
         Dim db As SqlDatabase = Nothing
         Dim name As String = NewCompany(db)
-        Dim clock = Serve(New Dictionary(Of String, String) From {
-            {"categories", "[{""id"":""10"",""vat"":12,""name_sw"":""Mat""}]"},
-            {"products", "[{""id"":""P1"",""status"":""active"",""name_sw"":""Kaffe"",""price"":""25.00"",""cat_id"":""10"",""image"":""""}]"}})
+        Dim photo As Byte() = {137, 80, 78, 71, 1, 2, 3}
+        Dim port As Integer = FreePort()
+        Dim clock As New ClockStandIn.Server(port, DataFolder(New Dictionary(Of String, Byte()) From {
+            {"categories.json", Utf8("[{""id"":""10"",""vat"":12,""name_sw"":""Mat""}]")},
+            {"products.json", Utf8("[{""id"":""P1"",""status"":""active"",""name_sw"":""Kaffe"",""price"":""25.00"",""cat_id"":""10"",""image"":""p1.png""}]")},
+            {"product_img/p1.png", photo}}))
+        clock.Start()
         Try
             Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Clock\Client", "BelvoDex")
-            Tools.SetRegistryValue("BaseUrl", clock.Prefixes.First, "Integration\Clock", "BelvoDex")
+            Tools.SetRegistryValue("BaseUrl", "http://127.0.0.1:" & port & "/", "Integration\Clock", "BelvoDex")
 
-            Assert.True(New Sync().Run("Clock"))
+            RunFromTray("Clock", fromSchedule:=True)
 
             Dim groups As New SqlTable(db.ConnectionString, "ArticleGroupsTable", True, "*", "Number='10'")
             Assert.Equal("Mat", groups.Rows.Cast(Of DataRow).Single()("Description"))
-            Dim articles As New SqlTable(db.ConnectionString, "ArticlesTable", True, "*", "Number='P1'")
-            Dim article = articles.Rows.Cast(Of DataRow).Single()
+            Assert.Equal(2, CInt(groups.Rows(0)("VatID")))
+            Dim article = New SqlTable(db.ConnectionString, "ArticlesTable", True, "*", "Number='P1'").Rows.Cast(Of DataRow).Single()
             Assert.Equal("Kaffe", article("Description"))
             Assert.Equal(25D, CDec(article("SellPriceInclVat")))
             Assert.Equal(groups.Rows(0)("ID"), article("ArticleGroupID"))
+            Assert.Equal(photo, CType(article("Photo"), Byte()))
         Finally
             clock.Stop()
             RemoveCompany(db, name)
@@ -38,14 +43,11 @@ Public Class ClockSyncTests
     Public Sub UnreachableClockFailsTheRunAndLeavesTheArticleGroups()
         Dim db As SqlDatabase = Nothing
         Dim name As String = NewCompany(db)
-        Dim clock = Serve(New Dictionary(Of String, String))
-        Dim url As String = clock.Prefixes.First
-        clock.Stop()
         Try
             SetLogFolder()
             Tools.SetRegistryValue("Email", "", "Log", "BelvoDex")
             Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Clock\Client", "BelvoDex")
-            Tools.SetRegistryValue("BaseUrl", url, "Integration\Clock", "BelvoDex")
+            Tools.SetRegistryValue("BaseUrl", "http://127.0.0.1:" & FreePort() & "/", "Integration\Clock", "BelvoDex")
             Dim before As DataTable = New SqlTable(db.ConnectionString, "ArticleGroupsTable", True, "*", "", "ID")
 
             Assert.False(New Sync().Run("Clock"))

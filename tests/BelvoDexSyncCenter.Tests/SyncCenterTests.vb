@@ -112,5 +112,6 @@ Public Class SyncCenterTests
         Assert.Equal(15, stored.Interval)
         Assert.Equal(New TimeSpan(7, 0, 0), stored.Start)
         Assert.Equal(New TimeSpan(22, 0, 0), stored.Stop)
+        Tools.SetRegistryValue("Active", False, "Integration\Clock\Schedule", "BelvoDex")
     End Sub
 End Class

@@ -4,11 +4,13 @@ Imports BelvoDex.Core
 Imports BelvoDex.Sync.Center
 
 ''' <summary>
-''' The Visma eEkonomi sync as the tray menu runs it (Sync.Run): each unsynced receipt becomes a voucher, posted to the
-''' eEkonomi stand-in on 127.0.0.1, and is marked synced.
+''' The Visma eEkonomi sync: each unsynced receipt becomes a voucher, posted to the eEkonomi stand-in (stubs/VismaEEkonomi)
+''' after a token refresh, the articles sold lose their stock there, and the receipt is marked synced.
 ''' </summary>
 <Trait("Category", "Database")>
 Public Class VismaEekonomiSyncTests
+
+    Private folder As String
 
     Private Shared Function Insert(connectionString As String, sql As String, ParamArray values As Object()) As Long
         Using connection As New SqlConnection(connectionString), command As New SqlCommand(sql & "; SELECT CAST(SCOPE_IDENTITY() AS bigint)", connection)
@@ -20,48 +22,146 @@ Public Class VismaEekonomiSyncTests
         End Using
     End Function
 
+    ''' <summary>A receipt paid in cash (1910) with rows of (description, article number, quantity, total incl. VAT, VAT, VAT %).</summary>
+    Private Shared Function Receipt(cs As String, number As Integer, state As Integer, synced As Boolean, ParamArray rows As Object()()) As Long
+        Dim id = Insert(cs, "INSERT INTO CashTable (Number, State, CreatedDate, SyncDateTime) VALUES (@p0, @p1, @p2, @p3)", number, state, Today, If(synced, CObj(Today), DBNull.Value))
+        For Each row In rows
+            Insert(cs, "INSERT INTO CashRowsTable (CashID, State, Description, ArticleID, Number, Quantity, PriceInclVat, TotalInclVat, Vat, VatAddProcent) VALUES (@p0, 0, @p1, @p2, @p3, @p4, @p5, @p5, @p6, @p7)",
+                   id, row(0), If(CStr(row(1)) = "", -1, 1), row(1), row(2), row(3), row(4), row(5))
+        Next
+        Insert(cs, "INSERT INTO CashPayTable (CashID, CurrencyAmount, AccountNumber) VALUES (@p0, @p1, 1910)", id, rows.Sum(Function(r) CDec(r(3))))
+        Return id
+    End Function
+
+    Private Function StartEekonomi(cs As String, Optional refreshToken As String = "refresh", Optional files As Dictionary(Of String, Byte()) = Nothing) As VismaEEkonomiStandIn.Server
+        files = If(files, New Dictionary(Of String, Byte()))
+        Dim fiscalYear As Guid = Guid.NewGuid
+        files("fiscalyears.json") = Utf8(String.Format("[{{""Id"":""{0}"",""StartDate"":""{1}-01-01"",""EndDate"":""{1}-12-31""}}]", fiscalYear, Today.Year))
+        files("accounts.json") = Utf8("[{""Number"":""1689"",""Name"":""Utlägg""},{""Number"":""1910"",""Name"":""Kassa""},{""Number"":""2611"",""Name"":""Moms""},{""Number"":""3051"",""Name"":""Varor""}]")
+        folder = DataFolder(files)
+        Dim port As Integer = FreePort()
+        Dim server As New VismaEEkonomiStandIn.Server(port, folder, "token", "refresh")
+        server.Start()
+        Dim location As String = "Integration\Visma eEkonomi\Connection"
+        Tools.SetRegistryValue("BaseUrl", "http://127.0.0.1:" & port & "/v1/", location, "BelvoDex")
+        Tools.SetRegistryValue("TokenUrl", "http://127.0.0.1:" & port & "/connect/token", location, "BelvoDex")
+        Tools.SetRegistryValue("Sandbox", False, location, "BelvoDex")
+        Tools.SetRegistryValue("ApiVersion", 1, location, "BelvoDex")
+        Tools.SetRegistryValue("AccessToken", "token", location, "BelvoDex")
+        Tools.SetRegistryValue("RefreshToken", refreshToken, location, "BelvoDex")
+        Tools.SetRegistryValue("Expires", Date.Now.AddMinutes(-1).ToString, location, "BelvoDex")
+        Tools.SetRegistryValue("ConnectionString", cs, "Integration\Visma eEkonomi\Client", "BelvoDex")
+        Tools.SetRegistryValue("TransferReceipts", True, "Integration\Visma eEkonomi", "BelvoDex")
+        Tools.SetRegistryValue("InvoiceCount", 0, "Integration\Visma eEkonomi", "BelvoDex")
+        Tools.SetRegistryValue("CostCenterItemId1", "", "Integration\Visma eEkonomi", "BelvoDex")
+        Return server
+    End Function
+
+    Private Function Vouchers() As List(Of Visma_eAccounting.Voucher)
+        Dim file As String = Path.Combine(folder, "vouchers.json")
+        If Not System.IO.File.Exists(file) Then Return New List(Of Visma_eAccounting.Voucher)
+        Return New JavaScriptSerializer().Deserialize(Of List(Of Visma_eAccounting.Voucher))(System.IO.File.ReadAllText(file))
+    End Function
+
+    Private Shared Function SyncedReceipts(cs As String) As IEnumerable(Of Long)
+        Return New SqlTable(cs, "CashTable", True, "*", "SyncDateTime IS NOT NULL", "Number", False).Rows.Cast(Of DataRow).Select(Function(r) CLng(r("Number")))
+    End Function
+
     <Fact>
-    Public Sub UnsyncedReceiptBecomesOneVoucherWithMergedRowsAndIsMarkedSynced()
+    Public Sub MenuSyncPostsOnlyUnsyncedReceiptsAsVouchersAndLowersStock()
         Dim db As SqlDatabase = Nothing
         Dim name As String = NewCompany(db)
-        Dim posted As New Dictionary(Of String, String)
-        Dim fiscalYear As Guid = Guid.NewGuid
-        Dim eEkonomi = Serve(New Dictionary(Of String, String) From {
-            {"fiscalyears", String.Format("[{{""Id"":""{0}"",""StartDate"":""{1}-01-01"",""EndDate"":""{1}-12-31""}}]", fiscalYear, Today.Year)},
-            {"accounts/" & fiscalYear.ToString, "[{""Number"":""1689"",""Name"":""Utlägg""},{""Number"":""1910"",""Name"":""Kassa""}]"},
-            {"vouchers", "{""NumberAndNumberSeries"":""A1""}"}}, posted)
+        Dim cs As String = db.ConnectionString
+        Dim article As Guid = Guid.NewGuid, coding As Guid = Guid.NewGuid
+        Dim eEkonomi = StartEekonomi(cs, files:=New Dictionary(Of String, Byte()) From {
+            {"articles.json", Utf8(String.Format("[{{""Id"":""{0}"",""Number"":""K1"",""Name"":""Kaffe"",""CodingId"":""{1}"",""StockBalance"":10}}]", article, coding))},
+            {"articleaccountcodings.json", Utf8(String.Format("[{{""Id"":""{0}"",""VatRatePercent"":0.25,""DomesticSalesSubjectToVatAccountNumber"":3051}}]", coding))}})
         Try
-            Dim cs As String = db.ConnectionString
-            Dim receipt = Insert(cs, "INSERT INTO CashTable (Number, State, CreatedDate) VALUES (@p0, 0, @p1)", 1, Today)
-            Dim synced = Insert(cs, "INSERT INTO CashTable (Number, State, CreatedDate, SyncDateTime) VALUES (@p0, 0, @p1, @p1)", 2, Today)
-            For Each amount In {100D, 50D}
-                Insert(cs, "INSERT INTO CashRowsTable (CashID, State, Description, ArticleID, Number, Quantity, PriceInclVat, TotalInclVat, Vat, VatAddProcent) VALUES (@p0, 0, @p1, -1, '', 1, @p2, @p2, 0, 0)", receipt, "Utlägg", amount)
-            Next
-            Insert(cs, "INSERT INTO CashPayTable (CashID, CurrencyAmount, AccountNumber) VALUES (@p0, 150, 1910)", receipt)
+            Insert(cs, "INSERT INTO ArticlesTable (Number, Description, ExtraInfo) VALUES ('K1', 'Kaffe', @p0)", article.ToString)
+            Receipt(cs, 1, 0, False, {"Kaffe", "K1", 2, 250D, 50D, 25})
+            Receipt(cs, 2, 0, True, {"Kaffe", "K1", 1, 125D, 25D, 25})
+            Receipt(cs, 3, 1, False, {"Kaffe", "K1", 1, 125D, 25D, 25})
 
-            For Each key In {"BaseUrl", "TokenUrl", "AuthUrl"}
-                Tools.SetRegistryValue(key, eEkonomi.Prefixes.First, "Integration\Visma eEkonomi\Connection", "BelvoDex")
-            Next
-            Tools.SetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")
-            Tools.SetRegistryValue("ApiVersion", 1, "Integration\Visma eEkonomi\Connection", "BelvoDex")
-            Tools.SetRegistryValue("AccessToken", "token", "Integration\Visma eEkonomi\Connection", "BelvoDex")
-            Tools.SetRegistryValue("Expires", Date.Now.AddDays(1).ToString, "Integration\Visma eEkonomi\Connection", "BelvoDex")
-            Tools.SetRegistryValue("ConnectionString", cs, "Integration\Visma eEkonomi\Client", "BelvoDex")
-            Tools.SetRegistryValue("TransferReceipts", True, "Integration\Visma eEkonomi", "BelvoDex")
-            Tools.SetRegistryValue("InvoiceCount", 0, "Integration\Visma eEkonomi", "BelvoDex")
-            Tools.SetRegistryValue("CostCenterItemId1", "", "Integration\Visma eEkonomi", "BelvoDex")
+            Assert.Equal("Visma eEkonomi: Synkronisering klar", RunFromTray("Visma eEkonomi"))
+
+            Dim rows = Vouchers().Single().Rows
+            Assert.Equal({"3051 0 200", "2611 0 50", "1910 250 0"}, rows.Select(Function(r) String.Format("{0} {1} {2}", r.AccountNumber, r.DebitAmount, r.CreditAmount)))
+            Assert.Contains("""StockBalance"":8", System.IO.File.ReadAllText(Path.Combine(folder, "articles.json")))
+            Assert.Equal({1L, 2L}, SyncedReceipts(cs))
+            Assert.Equal("A1", New SqlTable(cs, "CashTable", True, "*", "Number=1", "", False).Rows(0)("CustomerIdentification"))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VoucherRowsMergeOnlyOnTheSameAccountAndSide()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString)
+        Try
+            Receipt(db.ConnectionString, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0}, {"Utlägg", "", 1, 50D, 0D, 0}, {"Utlägg", "", -1, -30D, 0D, 0})
 
             Assert.True(New Sync().Run("Visma eEkonomi"))
 
-            Dim voucher = New JavaScriptSerializer().Deserialize(Of Visma_eAccounting.Voucher)(posted("vouchers"))
-            Assert.Equal(2, voucher.Rows.Count)
-            Assert.Equal(150D, CDec(voucher.Rows.Single(Function(r) r.AccountNumber = 1689).CreditAmount))
-            Assert.Equal(150D, CDec(voucher.Rows.Single(Function(r) r.AccountNumber = 1910).DebitAmount))
-            Dim cash As New SqlTable(cs, "CashTable", True, "*", "", "Number", False)
-            Assert.Equal("A1", cash.Select("Number=1").Single()("CustomerIdentification"))
-            Assert.False(IsDBNull(cash.Select("Number=1").Single()("SyncDateTime")))
+            Dim rows = Vouchers().Single().Rows
+            Assert.Equal({"1689 0 150", "1689 30 0", "1910 120 0"}, rows.Select(Function(r) String.Format("{0} {1} {2}", r.AccountNumber, r.DebitAmount, r.CreditAmount)))
         Finally
             eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub QuitingStopsTheRunBeforeTheNextReceipt()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString)
+        Try
+            SetLogFolder()
+            Tools.SetRegistryValue("Email", "", "Log", "BelvoDex")
+            Receipt(db.ConnectionString, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+            Receipt(db.ConnectionString, 2, 0, False, {"Utlägg", "", 1, 50D, 0D, 0})
+            Dim sync As New Sync
+            AddHandler sync.StatusEvent, Sub(message, busy) If message.StartsWith("Skickar kvitto") Then sync.Quiting = True
+
+            Assert.False(sync.Run("Visma eEkonomi"))
+
+            Assert.Equal({1L}, SyncedReceipts(db.ConnectionString))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RefusedRefreshTokenFailsTheRunMailsTheLogAndLeavesReceiptsUnsynced()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString, refreshToken:="wrong")
+        Dim port As Integer = FreePort()
+        Dim mails As String = DataFolder(New Dictionary(Of String, Byte()))
+        Dim gateway As New EmailGatewayStandIn.Server(port, mails)
+        gateway.Start()
+        Try
+            SetLogFolder()
+            Tools.SetRegistryValue("Email", "support@example.test", "Log", "BelvoDex")
+            Tools.SetRegistryValue("LogfileSent", Date.Now.AddDays(-1).ToString, "Integration", "BelvoDex")
+            Tools.SetRegistryValue("EmailGateway", "http://127.0.0.1:" & port & "/EmailGateway.asmx", "WebServices", "BelvoDex")
+            Receipt(db.ConnectionString, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+
+            Assert.False(New Sync().Run("Visma eEkonomi"))
+
+            Assert.Empty(SyncedReceipts(db.ConnectionString))
+            Assert.Empty(Vouchers())
+            Dim mail As String = System.IO.File.ReadAllText(Path.Combine(mails, "mail-1.eml"))
+            Assert.Contains("To: support@example.test", mail)
+            Assert.Contains("400 BadRequest", System.IO.File.ReadAllText(Directory.GetFiles(mails, "mail-1-*.log").Single()))
+        Finally
+            gateway.Stop()
+            eEkonomi.Stop()
+            Tools.SetRegistryValue("Email", "", "Log", "BelvoDex")
             RemoveCompany(db, name)
         End Try
     End Sub

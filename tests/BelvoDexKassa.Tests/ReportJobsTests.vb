@@ -1,0 +1,119 @@
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>
+''' Refunds, the receipt history and the day's reports on the till, through MainForm's own code and ribbon on a
+''' company made for the run, each receipt signed by the CleanCash stand-in.
+''' </summary>
+Public Class ReportJobsTests
+    Implements IDisposable
+
+    ''' <summary>The control unit stops after each test, as after DeviceJobsTests'.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CType(New DeviceJobsTests, IDisposable).Dispose()
+    End Sub
+
+    Private Shared Function OpenSignedTill() As MainForm
+        DeviceJobsTests.UseCleanCash()
+        Return OpenTill("Dagbolaget", DeviceJobsTests.CardArticles)
+    End Function
+
+    Private Shared Sub Tool(form As MainForm, key As String)
+        CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).PerformToolClick(key)
+    End Sub
+
+    ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 to 05:59.</summary>
+    Private Shared Sub ShowHistory(form As MainForm)
+        Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+        ribbon.SelectedTab = ribbon.Tabs("HistoryTab")
+        Tool(form, If(Date.Now.Hour < 6, "tabHistory.Yesterday", "tabHistory.Today"))
+    End Sub
+
+    ''' <summary>Rings the articles up and pays by the pay way; the receipt stored last.</summary>
+    Private Shared Function Sell(form As MainForm, payWay As String, ParamArray numbers() As String) As DataRow
+        For Each number In numbers
+            Press(form, $"GetArticleByNumber({number})")
+        Next
+        Press(form, $"Payment({payWay})")
+        Return Query("SELECT * FROM CashTable WHERE ID=(SELECT MAX(ID) FROM CashTable)").Rows(0)
+    End Function
+
+    <Fact>
+    Public Sub RefundFromHistory_PaysTheSaleBackRoundedAsItWasPaid()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer
+            Dim sale As DataRow = Sell(form, "Cash", "1001")
+            ShowHistory(form)
+            Tool(form, "tabHistory.Refund")
+            Dim refund As DataRow = Sell(form, "Cash")
+            ' 49,50 was paid with 50 (round-off 0,50), and 50 goes back (round-off -0,50).
+            Assert.Equal({50D, 0.5D}, {CDec(sale("Total")), CDec(sale("RoundOff"))})
+            Assert.Equal({-50D, -0.5D}, {CDec(refund("Total")), CDec(refund("RoundOff"))})
+            Assert.True(CBool(refund("Refund")))
+            Assert.Equal(-1D, CDec(Query("SELECT Quantity FROM CashRowsTable WHERE CashID=@id", CLng(refund("ID"))).Rows(0)(0)))
+            Assert.Equal(-50D, CDec(Query("SELECT SUM(Amount) FROM CashPayTable WHERE CashID=@id", CLng(refund("ID"))).Rows(0)(0)))
+            Assert.Equal(10D, CDec(Query("SELECT InStock FROM ArticlesTable WHERE Number='1001'").Rows(0)(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CorrectionFromHistory_VoidsTheReceiptButKeepsItsTotal()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(AddressOf SayYes)
+            Dim sale As DataRow = Sell(form, "Card", "1002")
+            ShowHistory(form)
+            Tool(form, "tabHistory.Correction")
+            Dim corrected As DataRow = Query("SELECT * FROM CashTable WHERE ID=@id", CLng(sale("ID"))).Rows(0)
+            Assert.Equal(CInt(Globals.ReceiptStatus.Corrected), CInt(corrected("State")))
+            Assert.Equal(20D, CDec(corrected("Total")))
+            Assert.Equal(2, CInt(Query("SELECT State FROM CashRowsTable WHERE CashID=@id", CLng(sale("ID"))).Rows(0)(0)))
+            Assert.Equal(CInt(Globals.ReceiptStatus.Corrected), CInt(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("State")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub HistoryBrowseAndCopy_ShowsEachReceiptAndPrintsOneCopySignedAsACopy()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
+            Sell(form, "Cash", "1001")
+            Sell(form, "Card", "1002")
+            ShowHistory(form)
+            Tool(form, "tabHistory.Next")
+            Assert.Equal(1L, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
+            Tool(form, "tabHistory.PrintCopy")
+            Dim copies As DataTable = Query("SELECT Number, ControlBoxCode, ControlBoxCodeCopy FROM CashTable WHERE ControlBoxCodeCopy IS NOT NULL")
+            Assert.Equal(1, copies.Rows.Count)
+            Assert.Equal(1L, CLng(copies.Rows(0)("Number")))
+            Assert.NotEqual(copies.Rows(0)("ControlBoxCode"), copies.Rows(0)("ControlBoxCodeCopy"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub XThenZReport_XLeavesTheDayOpen_ZJournalsItAndStoresItsTotals()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
+            Dim first As DataRow = Sell(form, "Cash", "1001", "1002")
+            Sell(form, "Card", "1002")
+            Run(form, "RefundOldReceipt", CLng(first("ID")))
+            Sell(form, "Cash")
+            Tool(form, "tabFile.PrintXSlip")
+            Assert.Equal(0, Query("SELECT * FROM CashTable WHERE JournalNumber IS NOT NULL").Rows.Count)
+            Assert.Equal(0, Query("SELECT * FROM TransferTable").Rows.Count)
+            Tool(form, "tabFile.PrintZSlip")
+            Assert.Equal(3, Query("SELECT * FROM CashTable WHERE JournalNumber=1").Rows.Count)
+            ' Sales of 70 and 20, and a refund of the 70 as two returned rows.
+            Dim z As String = CStr(Query("SELECT Data FROM TransferTable WHERE Type=1").Rows(0)(0))
+            Dim line = Function(left As String) Text.RegularExpressions.Regex.Match(z, """Left"":""" & left & "[^""]*"",""Right"":""([^""]*)""").Groups(1).Value
+            Assert.Equal({"20,00", "20,00", "3", "70,00", "90,00", "-70,00", "20,00"}, {line("Summa alla betalsätt"), line("f. Total försäljning"), line("l. Antal kassakvitton"), line("q. Antal returer och belopp \(2\)"), line("u. Grand total försäljning"), line("v. Grand total retur"), line("w. Grand total netto")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ControlSlip_ReadsEachReceiptOfItsQueryWithItsControlCode()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
+            Dim cash As DataRow = Sell(form, "Cash", "1001")
+            Dim card As DataRow = Sell(form, "Card", "1002")
+            Run(form, "ControlSlip2", "SELECT * FROM CashTable WHERE JournalNumber IS NULL ORDER BY ID", True)
+            Dim slip As DataTable = CType(Member(form, "PrintCashTable"), DataTable)
+            Assert.Equal({cash("ControlBoxCode"), card("ControlBoxCode")}, slip.Rows.Cast(Of DataRow).Select(Function(r) r("ControlBoxCode")).ToArray)
+            Assert.Equal(CInt(Globals.PayType.Card), CInt(CType(Member(form, "PrintCashPayTable"), DataTable).Rows(0)("PayType")))
+            Assert.Equal({"Print"}, answerer.Titles.ToArray)
+        End Using
+    End Sub
+
+End Class

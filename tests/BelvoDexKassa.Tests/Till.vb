@@ -1,0 +1,143 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports BelvoDex.Core
+
+''' <summary>
+''' What the till's test classes share: a company database opened on a new MainForm, calls into MainForm's own
+''' members, queries of the company, cash-button presses and an answerer of the dialogs a job shows.
+''' Needs the SQL Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
+''' </summary>
+Friend Module Till
+
+    Private Const AnyMember As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    ''' <summary>Article group 1, articles 1001 Kaffe (49,50 incl. 25 % VAT) and 1002 Te (20,00), the gift card accounts, and the
+    ''' organisation number for which the till's control-unit code signs receipts without the unit (used with unit type 4).</summary>
+    Public Const Articles As String =
+        "INSERT INTO ArticleGroupsTable (Number, Description, VatID, SalesAccountNumber, CostAccountNumber, NotifyMessage) VALUES ('1', 'Drycker', 1, 3010, 4010, ''); " &
+        "INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Te', 5, 16, 20, 1, 1, 10, 0); " &
+        "UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421; UPDATE ClientTable SET OrgNumber='559999-0000'"
+
+    ''' <summary>Calls a method of the target by name, filling the optional parameters left out with their defaults.</summary>
+    Public Function Run(target As Object, name As String, ParamArray args() As Object) As Object
+        Dim method As MethodInfo = target.GetType.GetMethods(AnyMember).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
+        Dim values As New List(Of Object)(args)
+        For i As Integer = args.Length To method.GetParameters.Length - 1
+            values.Add(method.GetParameters(i).DefaultValue)
+        Next
+        Return method.Invoke(target, values.ToArray)
+    End Function
+
+    ''' <summary>A property or field of the target, public or not.</summary>
+    Public Function Member(target As Object, name As String) As Object
+        Dim prop = target.GetType.GetProperty(name, AnyMember)
+        If prop IsNot Nothing Then Return prop.GetValue(target)
+        Return target.GetType.GetField(name, AnyMember).GetValue(target)
+    End Function
+
+    ''' <summary>Rows of the open company; @id in the SQL takes the id given.</summary>
+    Public Function Query(sql As String, Optional id As Long = 0) As DataTable
+        Dim table As New DataTable
+        Using adapter As New SqlDataAdapter(sql, Globals.ConnectionString)
+            If sql.Contains("@id") Then adapter.SelectCommand.Parameters.AddWithValue("@id", id)
+            adapter.Fill(table)
+        End Using
+        Return table
+    End Function
+
+    Public Function Press(form As MainForm, command As String) As CashTouchUltraButton
+        Dim button As New CashTouchUltraButton(Nothing)
+        button.Command = New CashTouchUltraButton.ButtonCommand(command)
+        Run(form, "myCashButtonPanel_CashButtonClick", button, MouseButtons.Left)
+        Return button
+    End Function
+
+    Public Sub SetSqlServer()
+        Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Password", "BelvoDex1", "Sql", "BelvoDex")
+        Tools.SetRegistryValue("IntegratedSecurity", False, "Sql", "BelvoDex")
+        Tools.SetRegistryValue("Path", IO.Path.GetTempPath(), "Sql", "BelvoDex")
+    End Sub
+
+    ''' <summary>A start with a fresh update check, no recent company and none open.</summary>
+    Public Sub ClearStart()
+        Tools.SetRegistryValue("Token", Tools.EncryptString128Bit(Date.Now.ToString(), "camel001"), "", "BelvoDex")
+        My.Computer.Registry.SetValue(Globals.RegistryKeyName, "RecentDatabase", "")
+        Globals.ConnectionString = ""
+    End Sub
+
+    ''' <summary>A MainForm as the program starts it: the splash dialog up, then the constructor.</summary>
+    Public Function NewMainForm() As MainForm
+        Globals.SplashDlg = New SplashDialog
+        Globals.ClosingSoftwareState = False
+        Return New MainForm
+    End Function
+
+    ''' <summary>A licence of no apps: none can be had here, and no licence check is run by the tests that set it.</summary>
+    Public Sub NoApps()
+        Dim licence = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
+        licence.AppDictionary = New Dictionary(Of String, License.LicenseInfo.AppInfo)
+        licence.LicenseKey = ""
+        licence.Email = ""
+        Globals.LicenseInfo = licence
+    End Sub
+
+    ''' <summary>
+    ''' A new company made by the company guide, with the setup SQL run in it, opened on a new till with a licence of no
+    ''' apps; set up by Initialize, or with load by the window's Load as at a start.
+    ''' </summary>
+    Public Function OpenTill(company As String, Optional setupSql As String = Articles, Optional load As Boolean = False) As MainForm
+        ClearStart()
+        SetSqlServer()
+        Dim clientFile As String = NewClientGuide.CreateClient(company & " " & DateTime.Now.ToString("HHmmssfff"))
+        If setupSql <> "" Then
+            Using connection As New SqlConnection(New SqlDatabase().GetConnectionStringFromClientFile(clientFile))
+                connection.Open()
+                Using command As New SqlCommand(setupSql, connection)
+                    command.ExecuteNonQuery()
+                End Using
+            End Using
+        End If
+        Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
+        Dim form As MainForm = NewMainForm()
+        NoApps()
+        If load Then Run(form, "MainForm_Load", form, EventArgs.Empty) Else Run(form, "Initialize")
+        Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
+        Return form
+    End Function
+
+    ''' <summary>Answers Yes to a question and closes the dialog.</summary>
+    Public Sub SayYes(form As Form)
+        form.DialogResult = DialogResult.Yes
+        form.Close()
+    End Sub
+
+    ''' <summary>Answers the dialogs that a modal loop of the test's thread shows after it starts, and notes their titles.</summary>
+    Public NotInheritable Class DialogAnswerer
+        Implements IDisposable
+        Public ReadOnly Titles As New List(Of String)
+        Private ReadOnly myAnswer As Action(Of Form)
+        Private ReadOnly myDone As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible))
+        Private WithEvents myTimer As New Windows.Forms.Timer With {.Interval = 150}
+
+        Public Sub New(Optional answer As Action(Of Form) = Nothing)
+            myAnswer = If(answer, Sub(f) f.Close())
+            myTimer.Start()
+        End Sub
+
+        Private Sub myTimer_Tick(sender As Object, e As EventArgs) Handles myTimer.Tick
+            For Each form In Application.OpenForms.Cast(Of Form).ToList
+                If TypeOf form Is MainForm OrElse TypeOf form Is SplashDialog OrElse Not form.Visible OrElse myDone.Contains(form) Then Continue For
+                myDone.Add(form)
+                Titles.Add(form.Text)
+                myAnswer(form)
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            myTimer.Dispose()
+        End Sub
+    End Class
+
+End Module
