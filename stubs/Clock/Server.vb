@@ -42,6 +42,6 @@ End Class
 Public Module Program
     Public Sub Main(args As String())
         Dim port As Integer = If(args.Length > 0, CInt(args(0)), 8732)
-        HttpStandIn.Run(New Server(port, If(args.Length > 1, args(1), Path.Combine(Environment.CurrentDirectory, "clock"))), "Clock", port)
+        HttpStandIn.Run(New Server(port, If(args.Length > 1, args(1), Path.Combine(Environment.CurrentDirectory, "clock"))), "Clock", $"http://127.0.0.1:{port}/")
     End Sub
 End Module

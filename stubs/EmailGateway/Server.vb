@@ -72,6 +72,6 @@ End Class
 Public Module Program
     Public Sub Main(args As String())
         Dim port As Integer = If(args.Length > 0, CInt(args(0)), 8733)
-        HttpStandIn.Run(New Server(port, If(args.Length > 1, args(1), Path.Combine(Environment.CurrentDirectory, "emailgateway"))), "E-mail gateway and web proxy", port)
+        HttpStandIn.Run(New Server(port, If(args.Length > 1, args(1), Path.Combine(Environment.CurrentDirectory, "emailgateway"))), "E-mail gateway and web proxy", $"http://127.0.0.1:{port}/")
     End Sub
 End Module

@@ -134,6 +134,6 @@ End Class
 Public Module Program
     Public Sub Main(args As String())
         If args.Length < 4 Then Console.WriteLine("Usage: Fortnox.exe <port> <data folder> <authorization code> <access token>") : Return
-        HttpStandIn.Run(New Server(CInt(args(0)), args(1), args(2), args(3)), "Fortnox (/3/)", CInt(args(0)))
+        HttpStandIn.Run(New Server(CInt(args(0)), args(1), args(2), args(3)), "Fortnox", $"http://127.0.0.1:{args(0)}/3/")
     End Sub
 End Module

@@ -1,6 +1,6 @@
-' What the HTTP stand-ins in stubs/ share (linked into each one's project): a listener on 127.0.0.1:<port> that hands
-' each request, one at a time and with its body read as text, to the stand-in's Answer and writes back the bytes it gives;
-' and the Main that starts a stand-in from its command line and keeps it running.
+' What the HTTP stand-ins in stubs/ share (linked into each one's project): a listener on a 127.0.0.1 address that serves
+' one request at a time, by default handing its body, read as text, to the stand-in's Answer and writing back the bytes it
+' gives; the replies; and the Main that starts a stand-in from its command line and keeps it running.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -13,12 +13,17 @@ Public MustInherit Class HttpStandIn
     Protected ReadOnly json As New JavaScriptSerializer With {.MaxJsonLength = Integer.MaxValue}
 
     Protected Sub New(port As Integer, folder As String)
+        Me.New($"http://127.0.0.1:{port}/", folder)
+    End Sub
+
+    ''' <param name="baseUrl">The address served, for example http://127.0.0.1:8733/api/v1/.</param>
+    Protected Sub New(baseUrl As String, Optional folder As String = Nothing)
         Me.folder = folder
-        listener.Prefixes.Add($"http://127.0.0.1:{port}/")
+        listener.Prefixes.Add(baseUrl.TrimEnd("/"c) & "/")
     End Sub
 
     Public Sub Start()
-        Directory.CreateDirectory(folder)
+        If folder IsNot Nothing Then Directory.CreateDirectory(folder)
         listener.Start()
         listener.BeginGetContext(AddressOf OnRequest, Nothing)
     End Sub
@@ -28,7 +33,37 @@ Public MustInherit Class HttpStandIn
     End Sub
 
     ''' <summary>The answer to a request: sets the response's status and content type and gives its body.</summary>
-    Protected MustOverride Function Answer(request As HttpListenerRequest, text As String, response As HttpListenerResponse) As Byte()
+    Protected Overridable Function Answer(request As HttpListenerRequest, text As String, response As HttpListenerResponse) As Byte()
+        response.StatusCode = 404
+        Return New Byte() {}
+    End Function
+
+    ''' <summary>Serves one request; by default through Answer.</summary>
+    Protected Overridable Sub Serve(context As HttpListenerContext)
+        Dim text As String
+        Using reader As New StreamReader(context.Request.InputStream, Encoding.UTF8)
+            text = reader.ReadToEnd()
+        End Using
+        Write(context.Response, Answer(context.Request, text, context.Response))
+    End Sub
+
+    ''' <summary>A reply of the status and content type given.</summary>
+    Protected Shared Sub Reply(context As HttpListenerContext, status As Integer, contentType As String, text As String)
+        context.Response.StatusCode = status
+        context.Response.ContentType = contentType
+        Write(context.Response, Encoding.UTF8.GetBytes(text))
+    End Sub
+
+    ''' <summary>A JSON reply.</summary>
+    Protected Sub Reply(context As HttpListenerContext, status As Integer, body As Object)
+        Reply(context, status, "application/json", json.Serialize(body))
+    End Sub
+
+    Private Shared Sub Write(response As HttpListenerResponse, bytes As Byte())
+        response.ContentLength64 = bytes.Length
+        response.OutputStream.Write(bytes, 0, bytes.Length)
+        response.Close()
+    End Sub
 
     ''' <summary>A JSON body with its status.</summary>
     Protected Function JsonAnswer(response As HttpListenerResponse, status As Integer, body As Object) As Byte()
@@ -45,23 +80,15 @@ Public MustInherit Class HttpStandIn
         Catch
             Return ' stopped
         End Try
-        Dim text As String
-        Using reader As New StreamReader(context.Request.InputStream, Encoding.UTF8)
-            text = reader.ReadToEnd()
-        End Using
-        Dim bytes As Byte()
         SyncLock lock
-            bytes = Answer(context.Request, text, context.Response)
+            Serve(context)
         End SyncLock
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.Close()
     End Sub
 
     ''' <summary>Starts the stand-in made from the command line's arguments and keeps the process running.</summary>
-    Public Shared Sub Run(server As HttpStandIn, name As String, port As Integer)
+    Public Shared Sub Run(server As HttpStandIn, name As String, address As String)
         server.Start()
-        Console.WriteLine("{0} stand-in on http://127.0.0.1:{1}/", name, port)
+        Console.WriteLine("{0} stand-in on {1}", name, address)
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub
 End Class

@@ -9,9 +9,7 @@ Public Module Program
         For Each customer As String In args.Skip(1)
             server.Customers(customer.Split("="c)(0)) = customer.Split("="c)(1)
         Next
-        server.Start()
-        Console.WriteLine("Klarna stand-in on {0}", baseUrl)
-        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        HttpStandIn.Run(server, "Klarna", baseUrl)
     End Sub
 
 End Module

@@ -15,45 +15,26 @@ Imports System.Web.Script.Serialization
 Imports System.Xml
 
 Public Class Server
+    Inherits HttpStandIn
 
     Public ReadOnly Customers As New ConcurrentDictionary(Of String, String)
     ''' <summary>The orders made, by id: the order's JSON fields and "status" (None, OK, Declined, Cancelled).</summary>
     Public ReadOnly Orders As New ConcurrentDictionary(Of String, Dictionary(Of String, Object))
 
-    Private ReadOnly myListener As New HttpListener
-    Private ReadOnly myJson As New JavaScriptSerializer
-
     Public Sub New(baseUrl As String)
-        myListener.Prefixes.Add(baseUrl.TrimEnd("/"c) & "/")
+        MyBase.New(baseUrl)
     End Sub
 
-    Public Sub Start()
-        myListener.Start()
-        Call New Thread(AddressOf Run) With {.IsBackground = True, .Name = "Klarna"}.Start()
-    End Sub
-
-    Public Sub [Stop]()
-        myListener.Close()
-    End Sub
-
-    Private Sub Run()
-        While myListener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = myListener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Dim body As String
-                Using reader As New IO.StreamReader(context.Request.InputStream, Encoding.UTF8)
-                    body = reader.ReadToEnd()
-                End Using
-                If context.Request.Url.AbsolutePath.EndsWith(".asmx", StringComparison.OrdinalIgnoreCase) Then Soap(context, body) Else Rest(context, body)
-            Catch ex As Exception
-                Reply(context, 500, "application/json", myJson.Serialize(New With {.error_message = ex.Message}))
-            End Try
-        End While
+    Protected Overrides Sub Serve(context As HttpListenerContext)
+        Try
+            Dim body As String
+            Using reader As New IO.StreamReader(context.Request.InputStream, Encoding.UTF8)
+                body = reader.ReadToEnd()
+            End Using
+            If context.Request.Url.AbsolutePath.EndsWith(".asmx", StringComparison.OrdinalIgnoreCase) Then Soap(context, body) Else Rest(context, body)
+        Catch ex As Exception
+            Reply(context, 500, New With {.error_message = ex.Message})
+        End Try
     End Sub
 
     Private Sub Rest(context As HttpListenerContext, body As String)
@@ -63,23 +44,23 @@ Public Class Server
         Dim order As Dictionary(Of String, Object) = Nothing
         Dim merchant As String = If(auth.StartsWith("Basic "), Encoding.GetEncoding("ISO-8859-1").GetString(Convert.FromBase64String(auth.Substring(6))).Split(":"c)(0), "")
         If i < 0 OrElse parts.Length < i + 3 OrElse merchant.Length = 0 OrElse merchant <> parts(i + 1) Then
-            Reply(context, 401, "application/json", myJson.Serialize(New With {.error_message = "Unauthorized"}))
+            Reply(context, 401, New With {.error_message = "Unauthorized"})
         ElseIf parts.Length = i + 3 AndAlso parts(i + 2) = "orders" Then
-            order = myJson.Deserialize(Of Dictionary(Of String, Object))(body)
+            order = json.Deserialize(Of Dictionary(Of String, Object))(body)
             Dim lines = TryCast(If(order.ContainsKey("order_lines"), order("order_lines"), Nothing), ArrayList)
             If Not order.ContainsKey("mobile_no") OrElse CStr(order("mobile_no")).Length < 8 OrElse lines Is Nothing OrElse lines.Count = 0 Then
-                Reply(context, 400, "application/json", myJson.Serialize(New With {.error_message = "Bad order"}))
+                Reply(context, 400, New With {.error_message = "Bad order"})
                 Return
             End If
             Dim id As String = Guid.NewGuid.ToString
             order("status") = "None"
             order("amount") = lines.Cast(Of Dictionary(Of String, Object)).Sum(Function(l) CLng(l("quantity")) * CLng(l("unit_price")))
             Orders(id) = order
-            Reply(context, 201, "application/json", myJson.Serialize(New With {.id = id}))
+            Reply(context, 201, New With {.id = id})
         ElseIf parts.Length = i + 5 AndAlso parts(i + 2) = "orders" AndAlso parts(i + 4) = "cancel" AndAlso Orders.TryGetValue(parts(i + 3), order) Then
             SyncLock order
                 If CStr(order("status")) = "OK" Then
-                    Reply(context, 403, "application/json", myJson.Serialize(New With {.error_message = "Order is paid"}))
+                    Reply(context, 403, New With {.error_message = "Order is paid"})
                 Else
                     order("status") = "Cancelled"
                     Reply(context, 204, "application/json", "")
@@ -87,17 +68,17 @@ Public Class Server
             End SyncLock
         ElseIf parts.Length = i + 5 AndAlso parts(i + 2) = "invoices" AndAlso parts(i + 4) = "refund" Then
             order = Orders.Values.FirstOrDefault(Function(o) o.ContainsKey("invoice_id") AndAlso CStr(o("invoice_id")) = parts(i + 3))
-            Dim refund = myJson.Deserialize(Of Dictionary(Of String, Object))(body)
+            Dim refund = json.Deserialize(Of Dictionary(Of String, Object))(body)
             If order Is Nothing OrElse Not refund.ContainsKey("refunded_amount") OrElse CLng(refund("refunded_amount")) > CLng(order("amount")) Then
-                Reply(context, 400, "application/json", myJson.Serialize(New With {.error_message = "Refund not possible"}))
+                Reply(context, 400, New With {.error_message = "Refund not possible"})
             Else
                 SyncLock order
                     order("amount") = CLng(order("amount")) - CLng(refund("refunded_amount"))
                 End SyncLock
-                Reply(context, 200, "application/json", myJson.Serialize(New With {.invoice_id = parts(i + 3)}))
+                Reply(context, 200, New With {.invoice_id = parts(i + 3)})
             End If
         Else
-            Reply(context, 404, "application/json", myJson.Serialize(New With {.error_message = "Not found"}))
+            Reply(context, 404, New With {.error_message = "Not found"})
         End If
     End Sub
 
@@ -144,14 +125,5 @@ Public Class Server
     Private Shared Function Envelope(content As String) As String
         Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body>" & content & "</soap:Body></soap:Envelope>"
     End Function
-
-    Private Shared Sub Reply(context As HttpListenerContext, status As Integer, type As String, text As String)
-        Dim bytes As Byte() = Encoding.UTF8.GetBytes(text)
-        context.Response.StatusCode = status
-        context.Response.ContentType = type
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.Close()
-    End Sub
 
 End Class

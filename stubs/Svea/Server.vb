@@ -12,66 +12,47 @@ Imports System.Threading
 Imports System.Web.Script.Serialization
 
 Public Class Server
+    Inherits HttpStandIn
 
     Public ReadOnly Customers As New ConcurrentDictionary(Of String, String)
     ''' <summary>The orders sent, by merchantOrderNumber.</summary>
     Public ReadOnly Orders As New ConcurrentDictionary(Of String, Dictionary(Of String, Object))
 
-    Private ReadOnly myListener As New HttpListener
-    Private ReadOnly myJson As New JavaScriptSerializer
-
     Public Sub New(baseUrl As String)
-        myListener.Prefixes.Add(baseUrl.TrimEnd("/"c) & "/")
+        MyBase.New(baseUrl)
     End Sub
 
-    Public Sub Start()
-        myListener.Start()
-        Call New Thread(AddressOf Run) With {.IsBackground = True, .Name = "Svea"}.Start()
-    End Sub
-
-    Public Sub [Stop]()
-        myListener.Close()
-    End Sub
-
-    Private Sub Run()
-        While myListener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = myListener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Handle(context)
-            Catch ex As Exception
-                Reply(context, 500, ex.Message)
-            End Try
-        End While
+    Protected Overrides Sub Serve(context As HttpListenerContext)
+        Try
+            Handle(context)
+        Catch ex As Exception
+            Fail(context, 500, ex.Message)
+        End Try
     End Sub
 
     Private Sub Handle(context As HttpListenerContext)
         Dim auth As String = If(context.Request.Headers("Authorization"), "")
         If Not auth.StartsWith("Basic ") OrElse Not Encoding.GetEncoding("ISO-8859-1").GetString(Convert.FromBase64String(auth.Substring(6))).Trim(":"c).Contains(":") Then
-            Reply(context, 401, "Behörighet saknas")
+            Fail(context, 401, "Behörighet saknas")
             Return
         End If
         Dim parts As String() = context.Request.Url.AbsolutePath.TrimEnd("/"c).Split("/"c)
         Dim i As Integer = Array.LastIndexOf(parts, "orders")
         Dim order As Dictionary(Of String, Object) = Nothing
         If i < 0 Then
-            Reply(context, 404, "Okänd adress")
+            Fail(context, 404, "Okänd adress")
         ElseIf i = parts.Length - 1 AndAlso context.Request.HttpMethod = "POST" Then
             Dim body As String
             Using reader As New IO.StreamReader(context.Request.InputStream, Encoding.UTF8)
                 body = reader.ReadToEnd()
             End Using
-            order = myJson.Deserialize(Of Dictionary(Of String, Object))(body)
+            order = json.Deserialize(Of Dictionary(Of String, Object))(body)
             Dim number As String = If(order.ContainsKey("merchantOrderNumber"), CStr(order("merchantOrderNumber")), "")
             Dim items = TryCast(If(order.ContainsKey("orderItems"), order("orderItems"), Nothing), ArrayList)
             If number.Length = 0 OrElse Not order.ContainsKey("mobilePhoneNumber") OrElse CStr(order("mobilePhoneNumber")).Length < 8 OrElse items Is Nothing OrElse items.Count = 0 Then
-                Reply(context, 400, "Ogiltig order")
+                Fail(context, 400, "Ogiltig order")
             ElseIf Not Orders.TryAdd(number, order) Then
-                Reply(context, 409, "Ordernumret finns redan")
+                Fail(context, 409, "Ordernumret finns redan")
             Else
                 order("orderStatus") = "Active"
                 order("paymentOrderId") = Orders.Count
@@ -90,27 +71,22 @@ Public Class Server
                                                   .billingAddress = New With {.fullName = "Kim Kund", .firstName = "Kim", .lastName = "Kund", .streetAddress = "Storgatan 1", .postalCode = "11122", .city = "Stockholm", .countryCode = "SE"}}, Nothing)})
                 ElseIf parts(i + 2) = "cancel" AndAlso context.Request.HttpMethod = "POST" Then
                     If status = "Completed" Then
-                        Reply(context, 400, "Ordern är redan betald")
+                        Fail(context, 400, "Ordern är redan betald")
                     Else
                         order("orderStatus") = "Cancelled"
                         Reply(context, 200, New With {.merchantOrderNumber = parts(i + 1), .orderStatus = "Cancelled"})
                     End If
                 Else
-                    Reply(context, 404, "Okänd adress")
+                    Fail(context, 404, "Okänd adress")
                 End If
             End SyncLock
         Else
-            Reply(context, 404, "Ordern finns inte")
+            Fail(context, 404, "Ordern finns inte")
         End If
     End Sub
 
-    Private Sub Reply(context As HttpListenerContext, status As Integer, body As Object)
-        Dim bytes As Byte() = Encoding.UTF8.GetBytes(myJson.Serialize(If(TypeOf body Is String, New With {.Message = body}, body)))
-        context.Response.StatusCode = status
-        context.Response.ContentType = "application/json"
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.Close()
+    Private Sub Fail(context As HttpListenerContext, status As Integer, message As String)
+        Reply(context, status, New With {.Message = message})
     End Sub
 
 End Class

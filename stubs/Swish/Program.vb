@@ -8,9 +8,7 @@ Public Module Program
         For Each payer As String In args.Skip(1)
             server.Payers(payer.Split("="c)(0)) = payer.Split("="c)(1).ToUpperInvariant
         Next
-        server.Start()
-        Console.WriteLine("Swish stand-in on {0}", baseUrl)
-        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        HttpStandIn.Run(server, "Swish", baseUrl)
     End Sub
 
 End Module

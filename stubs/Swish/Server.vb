@@ -11,41 +11,22 @@ Imports System.Threading
 Imports System.Web.Script.Serialization
 
 Public Class Server
+    Inherits HttpStandIn
 
     Public ReadOnly Payers As New ConcurrentDictionary(Of String, String)
     ''' <summary>The payment requests made, by payeePaymentReference.</summary>
     Public ReadOnly Payments As New ConcurrentDictionary(Of String, Dictionary(Of String, Object))
 
-    Private ReadOnly myListener As New HttpListener
-    Private ReadOnly myJson As New JavaScriptSerializer
-
     Public Sub New(baseUrl As String)
-        myListener.Prefixes.Add(baseUrl.TrimEnd("/"c) & "/")
+        MyBase.New(baseUrl)
     End Sub
 
-    Public Sub Start()
-        myListener.Start()
-        Call New Thread(AddressOf Run) With {.IsBackground = True, .Name = "Swish"}.Start()
-    End Sub
-
-    Public Sub [Stop]()
-        myListener.Close()
-    End Sub
-
-    Private Sub Run()
-        While myListener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = myListener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Handle(context)
-            Catch ex As Exception
-                Reply(context, 500, New With {.errorCode = "PA01", .errorMessage = ex.Message})
-            End Try
-        End While
+    Protected Overrides Sub Serve(context As HttpListenerContext)
+        Try
+            Handle(context)
+        Catch ex As Exception
+            Reply(context, 500, New With {.errorCode = "PA01", .errorMessage = ex.Message})
+        End Try
     End Sub
 
     Private Sub Handle(context As HttpListenerContext)
@@ -55,7 +36,7 @@ Public Class Server
             Using reader As New IO.StreamReader(context.Request.InputStream, Encoding.UTF8)
                 body = reader.ReadToEnd()
             End Using
-            Dim request = myJson.Deserialize(Of Dictionary(Of String, Object))(body)
+            Dim request = json.Deserialize(Of Dictionary(Of String, Object))(body)
             Dim amount As Decimal
             Dim field = Function(name As String) If(request.ContainsKey(name), CStr(request(name)), "")
             Dim errorCode As String = If(Not Regex.IsMatch(field("payeeAlias"), "^\d{8,15}$"), "RP01",
@@ -88,15 +69,6 @@ Public Class Server
         Else
             Reply(context, 404, New With {.errorCode = "PA01", .errorMessage = "Okänd adress"})
         End If
-    End Sub
-
-    Private Sub Reply(context As HttpListenerContext, status As Integer, body As Object)
-        Dim bytes As Byte() = Encoding.UTF8.GetBytes(myJson.Serialize(body))
-        context.Response.StatusCode = status
-        context.Response.ContentType = "application/json"
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.Close()
     End Sub
 
 End Class

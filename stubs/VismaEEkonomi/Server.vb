@@ -139,6 +139,6 @@ End Class
 Public Module Program
     Public Sub Main(args As String())
         If args.Length < 4 Then Console.WriteLine("Usage: VismaEEkonomi.exe <port> <data folder> <access token> <refresh token>") : Return
-        HttpStandIn.Run(New Server(CInt(args(0)), args(1), args(2), args(3)), "Visma eEkonomi (/v1/, token: /connect/token)", CInt(args(0)))
+        HttpStandIn.Run(New Server(CInt(args(0)), args(1), args(2), args(3)), "Visma eEkonomi", $"http://127.0.0.1:{args(0)}/v1/ (token: /connect/token)")
     End Sub
 End Module

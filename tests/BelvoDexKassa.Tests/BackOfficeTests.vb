@@ -12,21 +12,17 @@ Imports Infragistics.Win.UltraWinToolbars
 ''' </summary>
 Public Class BackOfficeTests
 
-    Private Shared Sub Click(form As MainForm, key As String)
-        CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).PerformToolClick(key)
-    End Sub
-
     <Fact>
     Public Sub ArticleRegister_RibbonAddsChangesAndDeletesAnArticleWithGroupAndUnit()
         Using form = OpenTill("Kontoret", "", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
-            Click(form, "tabArticle.New")
+            Tool(form, "tabArticle.New")
             CType(Member(articles, "NumberTextBox"), Control).Text = "2001"
             CType(Member(articles, "DescriptionTextBox"), Control).Text = "Te"
             CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = 1
             CType(Member(articles, "UnitUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Text = "st"
             CType(Member(articles, "SellPriceInclNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 25D
-            Click(form, "tabArticle.Save")
+            Tool(form, "tabArticle.Save")
             Dim saved = Query("SELECT * FROM ArticlesTable WHERE Number='2001' AND ID>@id", 0)
             Assert.Equal(1, saved.Rows.Count)
             Assert.Equal("Te", saved.Rows(0)("Description"))
@@ -42,11 +38,11 @@ Public Class BackOfficeTests
             grid.Selected.Rows.Add(gridRow)
             Assert.Equal("Te", CType(Member(articles, "DescriptionTextBox"), Control).Text)
             CType(Member(articles, "DescriptionTextBox"), Control).Text = "Grönt te"
-            Click(form, "tabArticle.Save")
+            Tool(form, "tabArticle.Save")
             Assert.Equal("Grönt te", Query("SELECT * FROM ArticlesTable WHERE ID=@id", id).Rows(0)("Description"))
 
             Using answerer As New DialogAnswerer(AddressOf SayYes)
-                Click(form, "tabArticle.Delete")
+                Tool(form, "tabArticle.Delete")
                 Assert.Equal({"Ta bort"}, answerer.Titles)
             End Using
             Assert.Equal(0, Query("SELECT * FROM ArticlesTable WHERE ID=@id", id).Rows.Count)
@@ -57,12 +53,12 @@ Public Class BackOfficeTests
     Public Sub ArticleWithoutGroup_IsRefused_LeavingOnlyTheBareNewRow()
         Using form = OpenTill("Kontoret", "", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
-            Click(form, "tabArticle.New")
+            Tool(form, "tabArticle.New")
             CType(Member(articles, "NumberTextBox"), Control).Text = "3001"
             CType(Member(articles, "DescriptionTextBox"), Control).Text = ""
             CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = Nothing
             Using answerer As New DialogAnswerer(AddressOf SayYes)
-                Click(form, "tabArticle.Save")
+                Tool(form, "tabArticle.Save")
                 Assert.Contains("Spara", answerer.Titles)
             End Using
             Dim row = Query("SELECT * FROM ArticlesTable WHERE ID=@id", articles.ID).Rows(0)
@@ -74,10 +70,10 @@ Public Class BackOfficeTests
     Public Sub CustomerRegister_RibbonAddsChangesAndDeletesACustomer()
         Using form = OpenTill("Kontoret", "", load:=True)
             Dim customers = CType(Member(form, "myCustomersUserControl"), CustomersUserControl)
-            Click(form, "tabCustomers.New")
+            Tool(form, "tabCustomers.New")
             CType(Member(customers, "NameTextBox"), Control).Text = "Eva Ek"
             CType(Member(customers, "PhoneTextBox"), Control).Text = "08-123"
-            Click(form, "tabCustomers.Save")
+            Tool(form, "tabCustomers.Save")
             Dim saved = Query("SELECT * FROM CustomersTable WHERE ID>@id", 0)
             Assert.Equal(1, saved.Rows.Count)
             Assert.Equal("Eva Ek", saved.Rows(0)("Name"))
@@ -91,11 +87,11 @@ Public Class BackOfficeTests
             grid.Selected.Rows.Add(gridRow)
             Assert.Equal("08-123", CType(Member(customers, "PhoneTextBox"), Control).Text)
             CType(Member(customers, "NameTextBox"), Control).Text = "Eva Ekström"
-            Click(form, "tabCustomers.Save")
+            Tool(form, "tabCustomers.Save")
             Assert.Equal("Eva Ekström", Query("SELECT * FROM CustomersTable WHERE ID=@id", id).Rows(0)("Name"))
 
             Using answerer As New DialogAnswerer(AddressOf SayYes)
-                Click(form, "tabCustomers.Delete")
+                Tool(form, "tabCustomers.Delete")
                 Assert.Equal({"Ta bort"}, answerer.Titles)
             End Using
             Assert.Equal(0, Query("SELECT * FROM CustomersTable WHERE ID=@id", id).Rows.Count)
@@ -170,7 +166,7 @@ Public Class BackOfficeTests
                                          CType(Member(dialog, "BackupUltraButton"), Infragistics.Win.Misc.UltraButton).PerformClick()
                                          dialog.Close()
                                      End Sub)
-                Click(form, "BackupButtonTool")
+                Tool(form, "BackupButtonTool")
             End Using
             Dim zipFile As String = CStr(Tools.GetRegistryValue("LastBackup", "", "Backup", "BelvoDex"))
             Assert.True(IO.File.Exists(zipFile), zipFile)
@@ -225,7 +221,7 @@ Public Class BackOfficeTests
             Assert.Equal({39.6D, 95.2D}, chart.Rows.Cast(Of DataRow).Select(Function(r) CDec(r(1))).ToArray)
             Dim fileName As String = IO.Path.Combine(IO.Path.GetTempPath(), "statistik-" & DateTime.Now.ToString("HHmmssfff") & ".xlsx")
             Using New DialogAnswerer(SaveAs(fileName))
-                Click(form, "tabArticle.Excel")
+                Tool(form, "tabArticle.Excel")
             End Using
             Using zip = IO.Compression.ZipFile.OpenRead(fileName)
                 Dim ns As XNamespace = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
@@ -242,7 +238,7 @@ Public Class BackOfficeTests
             "(0, -1, 1, 1, 'Button1', '', '1,1', '1,1', '1,2', 'MS Sans Serif,13,False', '0,0,0', '218,218,218', '218,218,218', 'NotAssigned()'), " &
             "(0, -1, 1, 1, 'Button2', '', '1,2', '1,1', '1,2', 'MS Sans Serif,13,False', '0,0,0', '218,218,218', '218,218,218', 'NotAssigned()')"
         Using form = OpenTill("Knappar", Articles & "; " & Buttons, load:=True)
-            Click(form, "tabFile.DesignClick")
+            Tool(form, "tabFile.DesignClick")
             Dim panel = CType(Member(form, "myCashButtonsPanel"), CashButtonPanel), menu = CType(Member(form, "ButtonContextMenuStrip"), ContextMenuStrip)
             ' A right-click (WM_CONTEXTMENU) on the button opens its menu, then the item is clicked.
             Dim onButton = Sub(name As String, item As String)
@@ -298,7 +294,7 @@ Public Class BackOfficeTests
                                                           End Sub)
                                    End Sub
                                Using New DialogAnswerer(answer)
-                                   Click(form, "tabFile.Import")
+                                   Tool(form, "tabFile.Import")
                                End Using
                            End Sub
             ' Articles (0), groups (1) and cash buttons (2), each to its own spreadsheet.
@@ -440,7 +436,7 @@ Public Class BackOfficeTests
             ' The kiosk tool shows only with the KIOSK app; the job is tried behind that gate.
             ' The window's Shown (not run here) starts the idle shutdown timer that the kiosk stops.
             Tools.SetRegistryValue("UsePassword", False, "Kiosk", "BelvoDex")
-            GetType(MainForm).GetProperty("ShutDownTimer", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, New Threading.Timer(Sub(state) Return, Nothing, -1, -1))
+            ShutDownTimer(form)
             Run(form, "KioskInitilize")
             Try
                 Run(form, "ReceiptControl_KioskChangeButtons")

@@ -7,52 +7,11 @@ Imports BelvoDex.Core
 Public Class DeviceJobsTests
     Implements IDisposable
 
-    ''' <summary>Till.Articles, a returned article 1003 at -20 and the company's organisation number.</summary>
-    Friend Const CardArticles As String = Till.Articles & "; INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1003', '7310000000035', 'Retur', 0, -16, -20, 1, 1, 10, 0); UPDATE ClientTable SET OrgNumber='556000-0016'"
-
-    Private Shared myControlUnitPort As Integer
     Private myForm As MainForm
-
-    ''' <summary>Runs the window's messages until the condition holds (terminals and services answer on their own threads).</summary>
-    Friend Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 8) As Boolean
-        Dim until As Date = Date.Now.AddSeconds(seconds)
-        Do Until condition() OrElse Date.Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Return condition()
-    End Function
-
-    Friend Shared Function FreePort() As Integer
-        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        probe.Start()
-        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
-        probe.Stop()
-    End Function
-
-    ''' <summary>The CleanCash stand-in's server, run in this process on a free loopback port, set as the till's control unit server.</summary>
-    Friend Shared Sub UseCleanCash()
-        If myControlUnitPort = 0 Then
-            myControlUnitPort = FreePort()
-            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & myControlUnitPort)
-            Call New Threading.Thread(Sub() CleanCash.Program.Main({CStr(myControlUnitPort), folder})) With {.IsBackground = True}.Start()
-        End If
-        Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{myControlUnitPort}/", "ControlUnit", "BelvoDex")
-        Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
-        Assert.True(WaitFor(Function()
-                                Try
-                                    Using probe As New Net.Sockets.TcpClient("127.0.0.1", myControlUnitPort)
-                                        Return True
-                                    End Using
-                                Catch ex As Net.Sockets.SocketException
-                                    Return False
-                                End Try
-                            End Function))
-    End Sub
 
     ''' <summary>The fields of the last receipt the CleanCash unit signed, as its journal keeps them.</summary>
     Private Shared Function LastSigned() As String
-        Return IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & myControlUnitPort, "journal.txt")).Last
+        Return IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & CleanCashPort, "journal.txt")).Last
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -8,15 +8,6 @@ Imports Infragistics.Win.UltraWinToolbars
 ''' </summary>
 Public Class IntegrationJobsTests
 
-    Private Shared Sub Tool(form As MainForm, key As String)
-        CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).PerformToolClick(key)
-    End Sub
-
-    ''' <summary>The idle shut-down timer that the window's Shown starts and the kiosk jobs hold.</summary>
-    Private Shared Sub ShutDownTimer(form As MainForm)
-        GetType(MainForm).GetProperty("ShutDownTimer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(form, New Threading.Timer(Sub(state) Return, Nothing, -1, -1))
-    End Sub
-
     Private Shared Sub Kiosk(form As MainForm, command As String)
         Dim button As New CashTouchUltraButton(Nothing) With {.Command = New CashTouchUltraButton.ButtonCommand(command)}
         Run(form, "myKioskButtonPanel_CashButtonClick", button, MouseButtons.Left)

@@ -13,7 +13,7 @@ Public Class PaymentJobsTests
     Private ReadOnly myCleanUp As New List(Of Action)
 
     Shared Sub New()
-        Dim makerUrl As String = $"http://127.0.0.1:{DeviceJobsTests.FreePort()}/"
+        Dim makerUrl As String = $"http://127.0.0.1:{FreePort()}/"
         Call New MakerServices.Server(makerUrl, IO.Path.Combine(IO.Path.GetTempPath(), "makerservices-pay")).Start()
         Dim settings = CType(GetType(MainForm).Assembly.GetType("BelvoDex.My.MySettings").GetProperty("Default").GetValue(Nothing), Configuration.ApplicationSettingsBase)
         settings("BelvoDex_wsLimeLog_LimeLog") = makerUrl & "LimeLog.asmx"
@@ -23,14 +23,14 @@ Public Class PaymentJobsTests
 
     ''' <summary>A free loopback address for the service's stand-in, set as the till's setting for it.</summary>
     Private Shared Function StandInUrl(service As String) As String
-        Dim url As String = $"http://127.0.0.1:{DeviceJobsTests.FreePort()}/"
+        Dim url As String = $"http://127.0.0.1:{FreePort()}/"
         Tools.SetRegistryValue("BaseUrl", url, "Integration\" & service, "BelvoDex")
         Return url
     End Function
 
     ''' <summary>Receipts are signed by the CleanCash control unit, as Till.OpenTill sets it.</summary>
     Public Sub New()
-        DeviceJobsTests.UseCleanCash()
+        UseCleanCash()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -54,12 +54,12 @@ Public Class PaymentJobsTests
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "BAXI-" & Guid.NewGuid.ToString("N"))
         Environment.SetEnvironmentVariable("BAXI_TERMINAL", folder)
         IO.File.WriteAllText(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "card"), card)
-        Dim form As MainForm = OpenTill("Netsbolaget", DeviceJobsTests.CardArticles)
+        Dim form As MainForm = OpenTill("Netsbolaget", CardArticles)
         Dim handle = form.Handle
         SetField(form, "myBaxiProperties", New BaxiProperties)
         Run(form, "myBaxiSettingsUserControl_Activate", True)
         myCleanUp.Add(Sub() Run(form, "myBaxiSettingsUserControl_Activate", False))
-        Assert.True(DeviceJobsTests.WaitFor(Function() CInt(Member(form, "BaxiState")) = 1))
+        Assert.True(WaitFor(Function() CInt(Member(form, "BaxiState")) = 1))
         Return form
     End Function
 
@@ -68,7 +68,7 @@ Public Class PaymentJobsTests
         Using form As MainForm = OpenTillWithBaxi("approve"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
             Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
-            Assert.True(DeviceJobsTests.WaitFor(Function() Query("SELECT ID FROM CashTable").Rows.Count = 1))
+            Assert.True(WaitFor(Function() Query("SELECT ID FROM CashTable").Rows.Count = 1))
 
             Dim cash As DataRow = Query("SELECT * FROM CashTable").Rows(0)
             Assert.Contains("GODKÄND", CStr(cash("SlipInfo")))
@@ -84,7 +84,7 @@ Public Class PaymentJobsTests
         Using form As MainForm = OpenTillWithBaxi("approve"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1003)")
             Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
-            Assert.True(DeviceJobsTests.WaitFor(Function() Query("SELECT ID FROM CashTable").Rows.Count = 1))
+            Assert.True(WaitFor(Function() Query("SELECT ID FROM CashTable").Rows.Count = 1))
 
             Dim pay As DataRow = Query("SELECT * FROM CashPayTable").Rows(0)
             Assert.Equal(-20D, CDec(pay("Amount")))
@@ -98,7 +98,7 @@ Public Class PaymentJobsTests
         Using form As MainForm = OpenTillWithBaxi("decline"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
             Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
-            Assert.True(DeviceJobsTests.WaitFor(Function() Not CBool(Member(form, "myUseCardTerminal"))))
+            Assert.True(WaitFor(Function() Not CBool(Member(form, "myUseCardTerminal"))))
 
             Assert.Equal(0, Query("SELECT ID FROM CashTable").Rows.Count)
             Assert.Empty(PayRows(form, Globals.PayType.Card))
@@ -115,7 +115,7 @@ Public Class PaymentJobsTests
             Run(form, "CancelBaxi")
             Assert.Equal(4, CInt(Member(form, "BaxiState")))
 
-            Assert.True(DeviceJobsTests.WaitFor(Function() Not CBool(Member(form, "myUseCardTerminal"))))
+            Assert.True(WaitFor(Function() Not CBool(Member(form, "myUseCardTerminal"))))
             Assert.Empty(PayRows(form, Globals.PayType.Card))
             Assert.Equal(0, Query("SELECT ID FROM CashTable").Rows.Count)
             Assert.False(IO.File.Exists(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "batch.txt")))
@@ -177,8 +177,8 @@ Public Class PaymentJobsTests
     <Fact>
     Public Sub SwishPayerNeverAnswers_PollsUntilTheCashierClosesTheDialog_AndTakesThePaymentOff()
         Using form As MainForm = PayBySwish(Nothing, Sub(dialog)
-                                                         DeviceJobsTests.WaitFor(Function() mySwish.Payments.ContainsKey("1") AndAlso mySwish.Payments("1").ContainsKey("polled"), 5)
-                                                         DeviceJobsTests.WaitFor(Function() False, 2)
+                                                         WaitFor(Function() mySwish.Payments.ContainsKey("1") AndAlso mySwish.Payments("1").ContainsKey("polled"), 5)
+                                                         WaitFor(Function() False, 2)
                                                          dialog.Close()
                                                      End Sub)
             Assert.Equal("CREATED", CStr(mySwish.Payments("1")("status")))
@@ -202,7 +202,7 @@ Public Class PaymentJobsTests
             Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.SveaEkonomi)
             Assert.Contains("Betalning med Svea Ekonomi", answerer.Titles)
             ' A closed dialog aborts the polling thread, which takes the payment off on the window's thread.
-            Assert.True(DeviceJobsTests.WaitFor(Function() Not CType(Member(form, "sveaEkonomiThread"), Threading.Thread).IsAlive))
+            Assert.True(WaitFor(Function() Not CType(Member(form, "sveaEkonomiThread"), Threading.Thread).IsAlive))
         End Using
         Return form
     End Function
@@ -222,10 +222,10 @@ Public Class PaymentJobsTests
     <Fact>
     Public Sub SveaClosedBeforeTheCustomerAnswers_CancelsTheOrderAndTakesThePaymentOff()
         Using form As MainForm = PayBySvea("", Sub(dialog)
-                                                   DeviceJobsTests.WaitFor(Function() mySvea.Orders.ContainsKey("1"))
+                                                   WaitFor(Function() mySvea.Orders.ContainsKey("1"))
                                                    dialog.Close()
                                                End Sub)
-            Assert.True(DeviceJobsTests.WaitFor(Function() CStr(mySvea.Orders("1")("orderStatus")) = "Cancelled"))
+            Assert.True(WaitFor(Function() CStr(mySvea.Orders("1")("orderStatus")) = "Cancelled"))
             Assert.Equal(CInt(Globals.ReceiptStatus.Parked), CInt(Query("SELECT State FROM CashTable").Rows(0)(0)))
             Assert.Empty(PayRows(form, Globals.PayType.SveaEkonomi).Where(Function(r) CDec(r("Amount")) <> 0))
         End Using
@@ -239,7 +239,7 @@ Public Class PaymentJobsTests
         Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "CashGuard-" & Guid.NewGuid.ToString("N"))).FullName
         Dim socat As Process = Process.Start("socat", $"pty,raw,echo=0,link={folder}/till pty,raw,echo=0,link={folder}/device")
         myCleanUp.Add(Sub() socat.Kill())
-        Assert.True(DeviceJobsTests.WaitFor(Function() IO.File.Exists(folder & "/till") AndAlso IO.File.Exists(folder & "/device")))
+        Assert.True(WaitFor(Function() IO.File.Exists(folder & "/till") AndAlso IO.File.Exists(folder & "/device")))
         Tools.SetRegistryValue("ComPort", folder & "/till", "CashGuard", "BelvoDex")
         Using form As MainForm = OpenTill("Kontantbolaget"), answerer As New DialogAnswerer,
               device As New IO.FileStream(folder & "/device", IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite, 1)
@@ -249,7 +249,7 @@ Public Class PaymentJobsTests
             Press(form, "GetArticleByNumber(1001)")
             Dim line As New IO.StreamWriter(device) With {.AutoFlush = True, .NewLine = vbLf}
             line.WriteLine("INSERT 10000")
-            Assert.True(DeviceJobsTests.WaitFor(Function() PayRows(form, Globals.PayType.Cash).Sum(Function(r) CDec(r("Amount"))) = 100D))
+            Assert.True(WaitFor(Function() PayRows(form, Globals.PayType.Cash).Sum(Function(r) CDec(r("Amount"))) = 100D))
             Dim payout = New IO.StreamReader(device).ReadLineAsync()
 
             Press(form, "Payment(Cash)")

@@ -13,13 +13,9 @@ Public Class ReportJobsTests
     End Sub
 
     Private Shared Function OpenSignedTill() As MainForm
-        DeviceJobsTests.UseCleanCash()
-        Return OpenTill("Dagbolaget", DeviceJobsTests.CardArticles)
+        UseCleanCash()
+        Return OpenTill("Dagbolaget", CardArticles)
     End Function
-
-    Private Shared Sub Tool(form As MainForm, key As String)
-        CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).PerformToolClick(key)
-    End Sub
 
     ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 to 05:59.</summary>
     Private Shared Sub ShowHistory(form As MainForm)

@@ -18,6 +18,59 @@ Friend Module Till
         "INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Te', 5, 16, 20, 1, 1, 10, 0); " &
         "UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421; UPDATE ClientTable SET OrgNumber='559999-0000'"
 
+    ''' <summary>Till.Articles, a returned article 1003 at -20 and the company's organisation number.</summary>
+    Public Const CardArticles As String = Till.Articles & "; INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1003', '7310000000035', 'Retur', 0, -16, -20, 1, 1, 10, 0); UPDATE ClientTable SET OrgNumber='556000-0016'"
+
+    ''' <summary>Runs the window's messages until the condition holds (terminals and services answer on their own threads).</summary>
+    Public Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 8) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until condition() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return condition()
+    End Function
+
+    Public Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+    End Function
+
+    ''' <summary>The loopback port of the CleanCash stand-in that UseCleanCash runs in this process (0 before).</summary>
+    Public CleanCashPort As Integer
+
+    ''' <summary>The CleanCash stand-in's server, run in this process on a free loopback port, set as the till's control unit server.</summary>
+    Public Sub UseCleanCash()
+        If CleanCashPort = 0 Then
+            CleanCashPort = FreePort()
+            Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "CleanCash-" & CleanCashPort)
+            Call New Threading.Thread(Sub() CleanCash.Program.Main({CStr(CleanCashPort), folder})) With {.IsBackground = True}.Start()
+        End If
+        Tools.SetRegistryValue("CleanCashServerAddress", $"http://127.0.0.1:{CleanCashPort}/", "ControlUnit", "BelvoDex")
+        Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
+        Assert.True(WaitFor(Function()
+                                Try
+                                    Using probe As New Net.Sockets.TcpClient("127.0.0.1", CleanCashPort)
+                                        Return True
+                                    End Using
+                                Catch ex As Net.Sockets.SocketException
+                                    Return False
+                                End Try
+                            End Function))
+    End Sub
+
+    ''' <summary>Clicks the ribbon's tool of the key.</summary>
+    Public Sub Tool(form As MainForm, key As String)
+        CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).PerformToolClick(key)
+    End Sub
+
+    ''' <summary>The idle shut-down timer that the window's Shown starts and the kiosk jobs hold.</summary>
+    Public Sub ShutDownTimer(form As MainForm)
+        GetType(MainForm).GetProperty("ShutDownTimer", AnyMember).SetValue(form, New Threading.Timer(Sub(state) Return, Nothing, -1, -1))
+    End Sub
+
     ''' <summary>Calls a method of the target by name, filling the optional parameters left out with their defaults.</summary>
     Public Function Run(target As Object, name As String, ParamArray args() As Object) As Object
         Dim method As MethodInfo = target.GetType.GetMethods(AnyMember).First(Function(m) m.Name = name AndAlso m.GetParameters.Length >= args.Length)
