@@ -88,6 +88,8 @@ Public Class IntegrationJobsTests
         IO.File.WriteAllText(broken, "no assembly")
         Try
             Using form As MainForm = OpenTill("Loggbolaget")
+                ' An earlier test's window that closes late leaves the process "closing", which silences ErrorHandler.
+                Globals.ClosingSoftwareState = False
                 form.LoadPlugins()
                 Press(form, "GetArticleByNumber(1001)")
                 Dim log As String = ""
