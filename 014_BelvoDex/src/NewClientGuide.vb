@@ -40,9 +40,14 @@ Public Class NewClientGuide
         End If
         Try
             Cursor = Cursors.WaitCursor
-            ' The SQL server control keeps the chosen server in the registry when it closes.
-            ServerPanel.Controls.Remove(mySqlServerUserControl)
-            mySqlServerUserControl.Dispose()
+            ' The server, sign-in and path chosen in the SQL server control are what CreateClient reads.
+            With mySqlServerUserControl
+                SetRegistryValue("ServerName", .ServerNameComboBox.Text, "Sql", "BelvoDex")
+                SetRegistryValue("IntegratedSecurity", .IntegratedRadioButton.Checked, "Sql", "BelvoDex")
+                SetRegistryValue("Username", .UserNameTextBox.Text, "Sql", "BelvoDex")
+                SetRegistryValue("Password", .PasswordTextBox.Text, "Sql", "BelvoDex")
+                SetRegistryValue("Path", .DatabasePathTextBox.Text, "Sql", "BelvoDex")
+            End With
             ClientFile = CreateClient(companyName)
             DialogResult = DialogResult.OK
         Catch ex As Exception

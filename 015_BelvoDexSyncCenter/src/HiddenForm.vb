@@ -31,7 +31,6 @@ Public Class HiddenForm
         Text = "BelvoDex Sync Center"
         ShowInTaskbar = False
         FormBorderStyle = FormBorderStyle.None
-        WindowState = FormWindowState.Minimized
         Opacity = 0
 
         ' As the till does: the stored licence, when there is one.
@@ -74,7 +73,7 @@ Public Class HiddenForm
         Hide()
     End Sub
 
-    Private Sub HiddenForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub HiddenForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         TrayIcon.Visible = False
         TrayIcon.Dispose()
     End Sub

@@ -197,6 +197,11 @@ Partial Public Class Nav2015Settings
         LocationUltraCombo.Enabled = Not UseStockkeepingUnitListUltraCheckEditor.Checked
     End Sub
 
+    ' The help text tells which articles the choice lets the sync fetch.
+    Private Sub ShopItemUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles ShopItemUltraCheckEditor.CheckedChanged
+        InfoUltraLabel.Text = If(ShopItemUltraCheckEditor.Checked, "Endast artiklar med Shop Item ikryssat på artikelkortet i Dynamics NAV hämtas.", "Alla artiklar på artikelkortet i Dynamics NAV hämtas.")
+    End Sub
+
     ' The help text for the field that gets focus, as the dialog's other Enter handlers show it.
     Private Sub WebServiceName_Enter(sender As Object, e As EventArgs) Handles ItemCardRequiredTextEditor.Enter, ItemCategoriesRequiredTextEditor.Enter, ItemCrossReferenceRequiredTextEditor.Enter, ItemIdentifiersListRequiredTextEditor.Enter, CustomerCardRequiredTextEditor.Enter, LocationListRequiredTextEditor.Enter, VatPostingSetupRequiredTextEditor.Enter, SalesOrderRequiredTextEditor.Enter, SalesPricesRequiredTextEditor.Enter, SalesOrderListRequiredTextEditor.Enter, SalesInvoiceRequiredTextEditor.Enter, ProductGroupsRequiredTextEditor.Enter, ItemLedgerEntriesRequiredTextEditor.Enter, Stockkeeping_Unit_ListRequiredTextEditor.Enter, Sales_Line_DiscountsRequiredTextEditor.Enter, ItemUnitsOfMeasureRequiredTextEditor.Enter, GenProductPostingGroupsRequiredTextEditor.Enter
         InfoUltraLabel.Text = "Här anger du namnet som webbtjänsten är publicerad med i Dynamics NAV."

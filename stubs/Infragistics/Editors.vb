@@ -336,6 +336,8 @@ Namespace Infragistics.Win.UltraWinEditors
     Public Sub New()
       myAppearance = New AppearanceHolder(Me)
       AddHandler myItems.ListChanged, AddressOf FillFromItems
+      ' Its own binding context: combos over one list keep their own selection, as the real control does.
+      BindingContext = New BindingContext
     End Sub
 
     Public Property Appearance As Appearance

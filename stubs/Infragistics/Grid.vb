@@ -2412,6 +2412,8 @@ Namespace Infragistics.Win.UltraWinGrid
     Public Sub New()
       myBox.Dock = DockStyle.Fill
       myBox.FormattingEnabled = True
+      ' Its own binding context: combos over one list keep their own selection, as the real control does.
+      myBox.BindingContext = New BindingContext
       Controls.Add(myBox)
       Controls.Add(myImageBox)
       Size = New Size(144, 21)
@@ -2483,7 +2485,6 @@ Namespace Infragistics.Win.UltraWinGrid
         myBox.DataSource = Nothing
         Return
       End If
-      If myBox.BindingContext Is Nothing Then myBox.BindingContext = New BindingContext
       Dim list = ListBindingHelper.GetList(myDataSource, myDataMember)
       myBox.DataSource = list
       myBox.ValueMember = If(String.IsNullOrEmpty(valueMember), FirstColumn, valueMember)

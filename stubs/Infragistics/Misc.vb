@@ -220,6 +220,8 @@ Namespace Infragistics.Win.Misc
     Public Sub New()
       myAppearance = New AppearanceHolder(Me)
       AddHandler myAppearance.Applied, Sub() Image = myAppearance.Value.GetImage
+      ' Mono's Button drops a caption that does not fit inside its 4-pixel border (a 20-pixel button); the real control shows it.
+      Padding = New Padding(-3)
     End Sub
 
     Public Property Appearance As Appearance
@@ -261,6 +263,13 @@ Namespace Infragistics.Win.Misc
         Return myClientArea
       End Get
     End Property
+
+    ''' <summary>The client area takes the panel's size at once, also while the designer has layout suspended, so that
+    ''' the controls anchored in it keep their distances.</summary>
+    Protected Overrides Sub OnClientSizeChanged(e As EventArgs)
+      MyBase.OnClientSizeChanged(e)
+      myClientArea.Size = DisplayRectangle.Size
+    End Sub
 
     Public Property Appearance As Appearance
       Get

@@ -6,6 +6,8 @@
 # gss-ntlmssp package installed and NTLM_USER_FILE=<this folder>/ntlm-user in the environment of the
 # program or test, Mono's SqlClient makes an NTLM token, and the stand-in accepts the login.
 set -e
+# MariaDB and the stand-in keep none of its caller's descriptors (such as a flock lock held while this script runs).
+for fd in /proc/$$/fd/*; do fd=${fd##*/}; if [ "$fd" -gt 2 ] && [ "$fd" -lt 255 ]; then eval "exec $fd>&-"; fi; done
 here="$(cd "$(dirname "$0")" && pwd)"
 exe="$here/bin/Debug/net48/SqlServer.exe"
 [ -f "$exe" ] || { echo "SqlServer.exe is not built: dotnet build $here/SqlServer.vbproj" >&2; exit 1; }
@@ -18,6 +20,7 @@ if ! grep -q max_connections "$cnf" 2>/dev/null; then
 fi
 if ! mariadb-admin ping >/dev/null 2>&1; then
   service mariadb start >/dev/null 2>&1 || (mysqld_safe >/dev/null 2>&1 &)
+  touch /tmp/sqlserver-standin.mariadb  # stop.sh stops the MariaDB that this script started
 fi
 i=0; until mariadb-admin ping >/dev/null 2>&1; do i=$((i+1)); [ $i -gt 60 ] && { echo "MariaDB did not start" >&2; exit 1; }; sleep 1; done
 

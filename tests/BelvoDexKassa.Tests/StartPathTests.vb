@@ -56,19 +56,31 @@ Public Class StartPathTests
     End Sub
 
     <Fact>
-    Public Sub ChangeClientDatabase_OpensTheCompanyTheClientDialogCreated()
+    Public Sub ShowClientDialog_CreatesACompanyAndTheTillOpensIt()
         ClearStart()
         SetSqlServer()
         Dim name As String = "Testbolaget " & DateTime.Now.ToString("HHmmssfff")
-        Dim clientFile As String = NewClientGuide.CreateClient(name)
 
         Using form = NewMainForm()
             Load(form)
-            Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
+            Using New DialogAnswerer(
+                Sub(dialog)
+                    If TypeOf dialog IsNot NewClientGuide Then dialog.Close() : Return
+                    With CType(Member(dialog, "mySqlServerUserControl"), SqlServerUserControl)
+                        .ServerNameComboBox.Text = "127.0.0.1"
+                        .AuthenticateSQLRadioButton.Checked = True
+                        .UserNameTextBox.Text = "sa"
+                        .PasswordTextBox.Text = "BelvoDex1"
+                    End With
+                    CType(Member(dialog, "NameTextBox"), TextBox).Text = name
+                    CType(Member(dialog, "CreateButton"), Button).PerformClick()
+                End Sub)
+                Run(form, "ShowClientDialog", False)
+            End Using
 
+            Dim clientFile = CStr(My.Computer.Registry.GetValue(Globals.RegistryKeyName, "RecentDatabase", ""))
             Assert.Equal(name, Globals.ClientTable.Rows(0)("Name"))
             Assert.Equal(New SqlDatabase().GetConnectionStringFromClientFile(clientFile), Globals.ConnectionString)
-            Assert.Equal(clientFile, My.Computer.Registry.GetValue(Globals.RegistryKeyName, "RecentDatabase", ""))
         End Using
     End Sub
 
@@ -131,6 +143,18 @@ Public Class StartPathTests
         Finally
             server.Stop()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub LicenceStates_ClosedOutOfDateOrAnotherComputersKey_AreRefused()
+        Tools.SetRegistryValue("LicenseKey", "", "", "BelvoDex")
+        Dim licence = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(License.LicenseInfo)), License.LicenseInfo)
+        licence.LicenseKey = "" : licence.EndDate = Date.Today : licence.Closed = True
+        Assert.Throws(Of License.LicenseClosedException)(Sub() licence.IsValid())
+        licence.Closed = False : licence.EndDate = Date.Today.AddDays(-1)
+        Assert.Throws(Of License.LicenseOutOfDateException)(Sub() licence.IsValid())
+        licence.LicenseKey = "ANNAN-DATOR"
+        Assert.Throws(Of License.LicenseKeyNotSameOnComputerException)(Sub() licence.IsValid())
     End Sub
 
     ''' <summary>A company with Anna (no pin code) and Bo (pin 1234), open in a loaded MainForm.</summary>

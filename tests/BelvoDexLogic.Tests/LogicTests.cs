@@ -10,8 +10,7 @@ namespace BelvoDex.Logic.Tests
     {
         static LogicTests()
         {
-            TestDatabase.Create("BelvoDexLogicTests", "CashTable", "CashRowsTable", "CashPayTable",
-                "ArticlesTable", "ArticleVariantTable", "MagneticCardTable");
+            TestDatabase.Create("BelvoDexLogicTests");
         }
 
         static CashRowsTable.Model Row(int rowID, int articleID, DateTime created) =>

@@ -77,6 +77,18 @@ Public Class BongsTests
     End Sub
 
     <Fact>
+    Public Sub PrintSendsTheTicketToItsPrinter()
+        Dim bongID = BelvoDex.Valnonia.Bongs.Create(db.ConnectionString, db.NewCash(11, Row(db.Steak, "Biff", 1D, "D")), "").Single().ID
+        If Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
+            Assert.True(BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, bongID))
+        Else
+            ' Mono with no CUPS printer refuses the drawn ticket; the till reports this error.
+            Assert.Throws(Of Printing.InvalidPrinterException)(Function() BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, bongID))
+        End If
+        Assert.Throws(Of Exception)(Function() BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, 999999))
+    End Sub
+
+    <Fact>
     Public Sub WholeQuantitiesLoseTheirDecimals()
         Assert.Equal("2", BelvoDex.Valnonia.Bongs.DecimalToIntegerIfNoDecimal(2D))
         Assert.Equal("2", BelvoDex.Valnonia.Bongs.DecimalToIntegerIfNoDecimal(2.0D))

@@ -1,4 +1,5 @@
 Imports Infragistics.Win.Misc
+Imports Infragistics.Win.UltraWinEditors
 Imports Infragistics.Win.UltraWinGrid
 Imports Xunit
 
@@ -95,7 +96,8 @@ Public Class ControlTests
         Using form As New Form
             Dim combo As New UltraCombo With {.DropDownStyle = UltraComboStyle.DropDownList}
             form.Controls.Add(combo)
-            combo.DataSource = Articles()
+            Dim table = Articles()
+            combo.DataSource = table
             combo.ValueMember = "ID"
             combo.DisplayMember = "Name"
 
@@ -107,6 +109,18 @@ Public Class ControlTests
             combo.Value = 3
             Assert.Equal("Bulle", combo.SelectedRow.Cells("Name").Value)
             Assert.Same(combo.Rows(2), combo.ActiveRow)
+
+            ' Combos over the same table (as the settings dialogs bind them) keep their own values.
+            Dim other As New UltraCombo, editor As New UltraComboEditor, editor2 As New UltraComboEditor
+            form.Controls.AddRange({other, editor, editor2})
+            other.DataSource = table : other.ValueMember = "ID" : other.DisplayMember = "Name"
+            For Each e In {editor, editor2}
+                e.DataSource = table : e.ValueMember = "ID" : e.DisplayMember = "Name"
+            Next
+            other.Value = 1
+            editor.Value = 2
+            editor2.Value = 1
+            Assert.Equal({3, 1, 2, 1}, {combo.Value, other.Value, editor.Value, editor2.Value})
         End Using
     End Sub
 
