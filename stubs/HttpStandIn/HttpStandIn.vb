@@ -1,6 +1,6 @@
 ' What the HTTP stand-ins in stubs/ share (linked into each one's project): a listener on a 127.0.0.1 address that serves
 ' one request at a time, by default handing its body, read as text, to the stand-in's Answer and writing back the bytes it
-' gives; the replies; and the Main that starts a stand-in from its command line and keeps it running.
+' gives; the replies; records kept as JSON arrays in its folder; and the Main that starts a stand-in from its command line and keeps it running.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -71,6 +71,25 @@ Public MustInherit Class HttpStandIn
         response.ContentType = "application/json"
         Return Encoding.UTF8.GetBytes(json.Serialize(body))
     End Function
+
+    ''' <summary>A member of a JSON record (a dictionary); Nothing when it has none.</summary>
+    Protected Shared Function Member(record As Object, name As String) As Object
+        Dim d = TryCast(record, Dictionary(Of String, Object))
+        Dim value As Object = Nothing
+        If d IsNot Nothing Then d.TryGetValue(name, value)
+        Return value
+    End Function
+
+    ''' <summary>The records of a resource: the JSON array in &lt;folder&gt;\&lt;resource&gt;.json, empty when there is none.</summary>
+    Protected Function Load(resource As String) As List(Of Dictionary(Of String, Object))
+        Dim file = Path.Combine(folder, resource.ToLowerInvariant & ".json")
+        If Not IO.File.Exists(file) Then Return New List(Of Dictionary(Of String, Object))
+        Return json.Deserialize(Of List(Of Dictionary(Of String, Object)))(IO.File.ReadAllText(file, Encoding.UTF8))
+    End Function
+
+    Protected Sub Save(resource As String, records As List(Of Dictionary(Of String, Object)))
+        IO.File.WriteAllText(Path.Combine(folder, resource.ToLowerInvariant & ".json"), json.Serialize(records), Encoding.UTF8)
+    End Sub
 
     Private Sub OnRequest(result As IAsyncResult)
         Dim context As HttpListenerContext

@@ -119,21 +119,6 @@ Public Class Server
         Return records.FirstOrDefault(Function(r) String.Equals(CStr(Member(r, "Id")), key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(CStr(Member(r, "Number")), key, StringComparison.OrdinalIgnoreCase))
     End Function
 
-    Private Shared Function Member(record As Dictionary(Of String, Object), name As String) As Object
-        Dim value As Object = Nothing
-        record.TryGetValue(name, value)
-        Return value
-    End Function
-
-    Private Function Load(resource As String) As List(Of Dictionary(Of String, Object))
-        Dim file = Path.Combine(folder, resource & ".json")
-        If Not IO.File.Exists(file) Then Return New List(Of Dictionary(Of String, Object))
-        Return json.Deserialize(Of List(Of Dictionary(Of String, Object)))(IO.File.ReadAllText(file, Encoding.UTF8))
-    End Function
-
-    Private Sub Save(resource As String, records As List(Of Dictionary(Of String, Object)))
-        IO.File.WriteAllText(Path.Combine(folder, resource & ".json"), json.Serialize(records), Encoding.UTF8)
-    End Sub
 End Class
 
 Public Module Program

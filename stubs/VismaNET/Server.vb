@@ -11,62 +11,36 @@ Imports System.Text
 Imports System.Web.Script.Serialization
 
 Public Class Server
+    Inherits HttpStandIn
 
     ''' <summary>The member that a single record is fetched by, per resource.</summary>
     Private Shared ReadOnly Keys As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
         {"account", "accountCD"}, {"customer", "number"}, {"inventory", "inventoryNumber"},
         {"vat", "vatId"}, {"salesorder", "orderNo"}, {"subaccount", "subaccountNumber"}}
 
-    Private ReadOnly listener As New HttpListener
-    Private ReadOnly folder As String
     Private ReadOnly token As String
     Private ReadOnly companyId As String
-    Private ReadOnly json As New JavaScriptSerializer With {.MaxJsonLength = Integer.MaxValue}
-    Private ReadOnly lock As New Object
 
     Public Sub New(port As Integer, folder As String, token As String, companyId As String)
-        Me.folder = folder
+        MyBase.New(port, folder)
         Me.token = token
         Me.companyId = companyId
-        listener.Prefixes.Add($"http://127.0.0.1:{port}/")
     End Sub
 
-    Public Sub Start()
-        Directory.CreateDirectory(folder)
-        listener.Start()
-        listener.BeginGetContext(AddressOf OnRequest, Nothing)
-    End Sub
-
-    Public Sub [Stop]()
-        listener.Close()
-    End Sub
-
-    Private Sub OnRequest(result As IAsyncResult)
-        Dim context As HttpListenerContext
-        Try
-            context = listener.EndGetContext(result)
-            listener.BeginGetContext(AddressOf OnRequest, Nothing)
-        Catch ex As Exception
-            Return ' stopped
-        End Try
+    Protected Overrides Function Answer(request As HttpListenerRequest, text As String, response As HttpListenerResponse) As Byte()
         Dim status As Integer = 200, body As String = ""
         Try
-            SyncLock lock
-                Handle(context.Request, status, body, context.Response)
-            End SyncLock
+            Handle(request, text, status, body, response)
         Catch ex As Exception
             status = 400
             body = json.Serialize(New Dictionary(Of String, Object) From {{"message", ex.Message}})
         End Try
-        Dim bytes = Encoding.UTF8.GetBytes(body)
-        context.Response.StatusCode = status
-        context.Response.ContentType = "application/json"
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.Close()
-    End Sub
+        response.StatusCode = status
+        response.ContentType = "application/json"
+        Return Encoding.UTF8.GetBytes(body)
+    End Function
 
-    Private Sub Handle(request As HttpListenerRequest, ByRef status As Integer, ByRef body As String, response As HttpListenerResponse)
+    Private Sub Handle(request As HttpListenerRequest, text As String, ByRef status As Integer, ByRef body As String, response As HttpListenerResponse)
         If request.Headers("Authorization") <> "Bearer " & token Then
             status = 401 : body = "{""message"":""Authorization has been denied for this request.""}" : Return
         End If
@@ -81,10 +55,7 @@ Public Class Server
         Dim records = Load(resource)
 
         If request.HttpMethod = "POST" Then
-            Dim posted As Dictionary(Of String, Object)
-            Using reader As New StreamReader(request.InputStream, Encoding.UTF8)
-                posted = json.Deserialize(Of Dictionary(Of String, Object))(reader.ReadToEnd)
-            End Using
+            Dim posted = json.Deserialize(Of Dictionary(Of String, Object))(text)
             Dim number = (records.Count + 1).ToString("000000")
             records.Add(If(resource = "salesorder", SalesOrder(posted, number), posted))
             Save(resource, records)
@@ -129,22 +100,6 @@ Public Class Server
             {"Lines", lines}}
     End Function
 
-    Private Shared Function Member(o As Object, name As String) As Object
-        Dim d = TryCast(o, Dictionary(Of String, Object))
-        Dim v As Object = Nothing
-        If d IsNot Nothing Then d.TryGetValue(name, v)
-        Return v
-    End Function
-
-    Private Function Load(resource As String) As List(Of Dictionary(Of String, Object))
-        Dim file = Path.Combine(folder, resource & ".json")
-        If Not IO.File.Exists(file) Then Return New List(Of Dictionary(Of String, Object))
-        Return json.Deserialize(Of List(Of Dictionary(Of String, Object)))(IO.File.ReadAllText(file, Encoding.UTF8))
-    End Function
-
-    Private Sub Save(resource As String, records As List(Of Dictionary(Of String, Object)))
-        IO.File.WriteAllText(Path.Combine(folder, resource & ".json"), json.Serialize(records), Encoding.UTF8)
-    End Sub
 
 End Class
 

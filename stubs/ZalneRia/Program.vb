@@ -3,10 +3,8 @@
 Public Module Program
 
     Public Sub Main(args As String())
-        Dim server As New Server(If(args.Length > 0, args(0), "http://127.0.0.1:8732/"), If(args.Length > 1, args(1), IO.Path.Combine(Environment.CurrentDirectory, "zalneria")))
-        server.Start()
-        Console.WriteLine("ZalneRia stand-in on {0}", If(args.Length > 0, args(0), "http://127.0.0.1:8732/"))
-        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        Dim baseUrl As String = If(args.Length > 0, args(0), "http://127.0.0.1:8732/")
+        HttpStandIn.Run(New Server(baseUrl, If(args.Length > 1, args(1), IO.Path.Combine(Environment.CurrentDirectory, "zalneria"))), "ZalneRia", baseUrl)
     End Sub
 
 End Module

@@ -10,10 +10,10 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text
-Imports System.Threading
 Imports System.Xml
 
 Public Class Server
+    Inherits HttpStandIn
 
     Private Const SoapNamespace As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Shared ReadOnly Lists As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
@@ -21,48 +21,25 @@ Public Class Server
     Private Shared ReadOnly Times As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
         {"GetArticlesLatestUtcDateTime", "articles.xml"}, {"GetButtonsLatestUtcDateTime", "buttons.xml"}}
 
-    Private ReadOnly myListener As New HttpListener
-    Private ReadOnly myData As String
-    Private ReadOnly myLock As New Object
-
     Public Sub New(baseUrl As String, dataFolder As String)
-        myListener.Prefixes.Add(baseUrl.TrimEnd("/"c) & "/")
-        myData = dataFolder
-        Directory.CreateDirectory(Path.Combine(myData, "received"))
+        MyBase.New(baseUrl, dataFolder)
+        Directory.CreateDirectory(Path.Combine(dataFolder, "received"))
     End Sub
 
-    Public Sub Start()
-        myListener.Start()
-        Dim thread As New Thread(AddressOf Run) With {.IsBackground = True, .Name = "ZalneRia"}
-        thread.Start()
-    End Sub
+    Protected Overrides Function Answer(request As HttpListenerRequest, text As String, response As HttpListenerResponse) As Byte()
+        response.ContentType = "text/xml; charset=utf-8"
+        Try
+            Return Encoding.UTF8.GetBytes(Envelope(Handle(text)))
+        Catch ex As Exception
+            response.StatusCode = 500
+            Return Encoding.UTF8.GetBytes(Envelope("<soap:Fault><faultcode>soap:Server</faultcode><faultstring>" & Global.System.Security.SecurityElement.Escape(ex.Message) & "</faultstring></soap:Fault>"))
+        End Try
+    End Function
 
-    Public Sub [Stop]()
-        myListener.Stop()
-        myListener.Close()
-    End Sub
-
-    Private Sub Run()
-        While myListener.IsListening
-            Dim context As HttpListenerContext
-            Try
-                context = myListener.GetContext()
-            Catch ex As Exception
-                Return
-            End Try
-            Try
-                Handle(context)
-            Catch ex As Exception
-                Reply(context, 500, Envelope("<soap:Fault><faultcode>soap:Server</faultcode><faultstring>" & Global.System.Security.SecurityElement.Escape(ex.Message) & "</faultstring></soap:Fault>"))
-            End Try
-        End While
-    End Sub
-
-    Private Sub Handle(context As HttpListenerContext)
+    ''' <summary>The body of the answer to a request's envelope.</summary>
+    Private Function Handle(text As String) As String
         Dim request As New XmlDocument
-        Using reader As New StreamReader(context.Request.InputStream, Encoding.UTF8)
-            request.LoadXml(reader.ReadToEnd())
-        End Using
+        request.LoadXml(text)
         Dim manager As New XmlNamespaceManager(request.NameTable)
         manager.AddNamespace("soap", SoapNamespace)
         Dim operation = CType(request.SelectSingleNode("/soap:Envelope/soap:Body/*", manager), XmlElement)
@@ -70,21 +47,19 @@ Public Class Server
         Dim ns As String = operation.NamespaceURI
         Dim result As String
         If Lists.ContainsKey(name) Then
-            result = Items(Path.Combine(myData, Lists(name)), ns)
+            result = Items(Path.Combine(folder, Lists(name)), ns)
         ElseIf Times.ContainsKey(name) Then
-            Dim file As String = Path.Combine(myData, Times(name))
+            Dim file As String = Path.Combine(folder, Times(name))
             result = XmlConvert.ToString(If(IO.File.Exists(file), IO.File.GetLastWriteTimeUtc(file), Date.MinValue), XmlDateTimeSerializationMode.Utc)
         ElseIf name = "SaveReceipt2" OrElse name = "InsertReport" Then
-            SyncLock myLock
-                Dim folder As String = Path.Combine(myData, "received")
-                IO.File.WriteAllText(Path.Combine(folder, String.Format("{0:D4} {1}.xml", Directory.GetFiles(folder).Length + 1, name)), operation.OuterXml)
-            End SyncLock
+            Dim received As String = Path.Combine(folder, "received")
+            IO.File.WriteAllText(Path.Combine(received, String.Format("{0:D4} {1}.xml", Directory.GetFiles(received).Length + 1, name)), operation.OuterXml)
             result = "true"
         Else
             Throw New InvalidOperationException(name & " is not offered by this stand-in.")
         End If
-        Reply(context, 200, Envelope(String.Format("<{0}Response xmlns=""{1}""><{0}Result>{2}</{0}Result></{0}Response>", name, ns, result)))
-    End Sub
+        Return String.Format("<{0}Response xmlns=""{1}""><{0}Result>{2}</{0}Result></{0}Response>", name, ns, result)
+    End Function
 
     ''' <summary>The items of a list file, each element put in the service's namespace.</summary>
     Private Shared Function Items(file As String, ns As String) As String
@@ -110,14 +85,5 @@ Public Class Server
     Private Shared Function Envelope(content As String) As String
         Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""" & SoapNamespace & """><soap:Body>" & content & "</soap:Body></soap:Envelope>"
     End Function
-
-    Private Shared Sub Reply(context As HttpListenerContext, status As Integer, body As String)
-        Dim bytes As Byte() = Encoding.UTF8.GetBytes(body)
-        context.Response.StatusCode = status
-        context.Response.ContentType = "text/xml; charset=utf-8"
-        context.Response.ContentLength64 = bytes.Length
-        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
-        context.Response.OutputStream.Close()
-    End Sub
 
 End Class
