@@ -1,5 +1,4 @@
 Imports BelvoDex.Core
-Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
 ''' The till's kiosk, Sync Center start, error and user-log reports, Sparakvittot, ZalneRia member cards and the Clock
@@ -114,10 +113,7 @@ Public Class IntegrationJobsTests
         Using form As MainForm = OpenTill("Kvittobolaget")
             Press(form, "GetArticleByNumber(1001)")
             Press(form, "Payment(Cash)")
-            Dim manager = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager)
-            manager.Ribbon.SelectedTab = manager.Ribbon.Tabs("HistoryTab")
-            ' The till's day starts at 06:00: a sale made before that is in yesterday's list.
-            Tool(form, If(Now.Hour < 6, "tabHistory.Yesterday", "tabHistory.Today"))
+            ShowTodaysHistory(form)
             Using New DialogAnswerer(Sub(dialog)
                                          CType(Member(dialog, "AccountTextBox"), TextBox).Text = "4670123456"
                                          dialog.DialogResult = DialogResult.OK

@@ -1,5 +1,3 @@
-Imports Infragistics.Win.UltraWinToolbars
-
 ''' <summary>
 ''' Refunds, the receipt history and the day's reports on the till, through MainForm's own code and ribbon on a
 ''' company made for the run, each receipt signed by the CleanCash stand-in.
@@ -17,13 +15,6 @@ Public Class ReportJobsTests
         Return OpenTill("Dagbolaget", CardArticles)
     End Function
 
-    ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 to 05:59.</summary>
-    Private Shared Sub ShowHistory(form As MainForm)
-        Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
-        ribbon.SelectedTab = ribbon.Tabs("HistoryTab")
-        Tool(form, If(Date.Now.Hour < 6, "tabHistory.Yesterday", "tabHistory.Today"))
-    End Sub
-
     ''' <summary>Rings the articles up and pays by the pay way; the receipt stored last.</summary>
     Private Shared Function Sell(form As MainForm, payWay As String, ParamArray numbers() As String) As DataRow
         For Each number In numbers
@@ -37,7 +28,7 @@ Public Class ReportJobsTests
     Public Sub RefundFromHistory_PaysTheSaleBackRoundedAsItWasPaid()
         Using form = OpenSignedTill(), answerer As New DialogAnswerer
             Dim sale As DataRow = Sell(form, "Cash", "1001")
-            ShowHistory(form)
+            ShowTodaysHistory(form)
             Tool(form, "tabHistory.Refund")
             Dim refund As DataRow = Sell(form, "Cash")
             ' 49,50 was paid with 50 (round-off 0,50), and 50 goes back (round-off -0,50).
@@ -54,7 +45,7 @@ Public Class ReportJobsTests
     Public Sub CorrectionFromHistory_VoidsTheReceiptButKeepsItsTotal()
         Using form = OpenSignedTill(), answerer As New DialogAnswerer(AddressOf SayYes)
             Dim sale As DataRow = Sell(form, "Card", "1002")
-            ShowHistory(form)
+            ShowTodaysHistory(form)
             Tool(form, "tabHistory.Correction")
             Dim corrected As DataRow = Query("SELECT * FROM CashTable WHERE ID=@id", CLng(sale("ID"))).Rows(0)
             Assert.Equal(CInt(Globals.ReceiptStatus.Corrected), CInt(corrected("State")))
@@ -69,7 +60,7 @@ Public Class ReportJobsTests
         Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
             Sell(form, "Cash", "1001")
             Sell(form, "Card", "1002")
-            ShowHistory(form)
+            ShowTodaysHistory(form)
             Tool(form, "tabHistory.Next")
             Assert.Equal(1L, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
             Tool(form, "tabHistory.PrintCopy")

@@ -141,6 +141,7 @@ Friend Module Till
     ''' apps; set up by Initialize, or with load by the window's Load as at a start.
     ''' </summary>
     Public Function OpenTill(company As String, Optional setupSql As String = Articles, Optional load As Boolean = False) As MainForm
+        WaitOutTheDayTurn()
         ClearStart()
         SetSqlServer()
         Dim clientFile As String = NewClientGuide.CreateClient(company & " " & DateTime.Now.ToString("HHmmssfff"))
@@ -159,6 +160,22 @@ Friend Module Till
         Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
         Return form
     End Function
+
+    ''' <summary>
+    ''' The history's business day turns at 06:00 and its lists leave the minute 05:59 out, so a test that sells and then
+    ''' reads the day's receipts does not start in the three minutes before the turn.
+    ''' </summary>
+    Private Sub WaitOutTheDayTurn()
+        Dim wait As TimeSpan = Date.Today.AddHours(6).AddSeconds(2) - Date.Now
+        If wait > TimeSpan.Zero AndAlso wait < TimeSpan.FromMinutes(3) Then Threading.Thread.Sleep(wait)
+    End Sub
+
+    ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 to 05:59.</summary>
+    Public Sub ShowTodaysHistory(form As MainForm)
+        Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Ribbon
+        ribbon.SelectedTab = ribbon.Tabs("HistoryTab")
+        Tool(form, If(Date.Now.Hour < 6, "tabHistory.Yesterday", "tabHistory.Today"))
+    End Sub
 
     ''' <summary>Answers Yes to a question and closes the dialog.</summary>
     Public Sub SayYes(form As Form)
