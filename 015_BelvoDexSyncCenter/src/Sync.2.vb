@@ -61,6 +61,7 @@ Partial Public Class Sync
             Dim aktResult = myVisma_eAccounting.PostJsonData(json, String.Format("customerinvoices/{0}/payments", invoiceId))
 
         Catch ex As Exception
+            Logg(ex.Message, EventLogEntryType.Error)
         End Try
     End Function
     Private Function Visma_eAccounting_AddAsVoucher(ByVal myCashRow As DataRow, ByVal mySettingsTable As DataTable, ByVal myVisma_eAccounting As Visma_eAccounting, ByVal articleList As List(Of Visma_eAccounting.Articles), ByVal vismaAccounts As List(Of Visma_eAccounting.Accounts)) As Boolean
@@ -85,12 +86,12 @@ Partial Public Class Sync
                         akt = mySettingsTable.Rows.Item(0)("AbstractionAccountNumber")
                     Else
                         Dim aktArticle As Visma_eAccounting.Articles = Nothing
-                        ' With API version 1 the local article's ExtraInfo is the lookup key.
-                        ' Otherwise the receipt's article number is used directly.
+                        ' With API version 1 the local article's ExtraInfo is the lookup key where it
+                        ' holds one. Otherwise the receipt's article number is used directly.
                         If Visma_eAccounting.ApiVersion = 1 Then
                             Dim aktArticleRows() = myArticlesTable.Select(String.Format("Number='{0}'", cr("Number")))
                             If aktArticleRows.Length > 0 Then
-                                aktArticle = myVisma_eAccounting.GetArticle(aktArticleRows(0)("ExtraInfo"))
+                                aktArticle = myVisma_eAccounting.GetArticle(Visma_eAccounting_ArticleKey(cr))
                             End If
                         Else
                             aktArticle = myVisma_eAccounting.GetArticle(cr("Number"))
@@ -246,6 +247,16 @@ Partial Public Class Sync
             Throw ex
         End Try
 
+    End Function
+
+    ''' <summary>
+    ''' The eEkonomi article id in the receipt article's ExtraInfo, or, where ExtraInfo holds none (NULL, or the till's
+    ''' "0"/"16" flag for articles made in the till), the receipt row's article number.
+    ''' </summary>
+    Private Function Visma_eAccounting_ArticleKey(cashRow As DataRow) As String
+        Dim articleRows() = myArticlesTable.Select(String.Format("Number='{0}'", cashRow("Number").ToString.Replace("'", "''")))
+        Dim key As String = If(articleRows.Length > 0, articleRows(0)("ExtraInfo").ToString, "")
+        Return If(Visma_eAccounting.ApiVersion = 1 AndAlso Guid.TryParse(key, Nothing), key, cashRow("Number").ToString)
     End Function
 
     Private Function Visma_eAccounting_AddVouncherRow(ByVal voucher As Visma_eAccounting.Voucher, account As Integer, debetAmount As Double, creditAmount As Double) As Visma_eAccounting.Voucher

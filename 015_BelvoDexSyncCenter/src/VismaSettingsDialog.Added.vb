@@ -6,6 +6,8 @@ Partial Public Class VismaSettingsDialog
 
     Private Sub VismaSettingsDialog_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
+            ' The settings GetPayways and the OK's database part fill (System.vb leaves every section Nothing).
+            If Globals.Integration.VismaAdministration Is Nothing Then Globals.Integration.VismaAdministration = New Integration.System.VismaAdministrationClass
             BelvoDexGroup.Expanded = GetRegistryValue("ExpandGroupBelvoDex", True, SettingsDialogLocation, "BelvoDex")
             ConnectionGroup.Expanded = GetRegistryValue("ExpandGroupConnection", True, SettingsDialogLocation, "BelvoDex")
             PaywayUltraExpandableGroupBox.Expanded = GetRegistryValue("ExpandGroupPayway", True, SettingsDialogLocation, "BelvoDex")

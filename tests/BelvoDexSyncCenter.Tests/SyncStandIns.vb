@@ -82,7 +82,7 @@ Friend Module SyncStandIns
         db = New SqlDatabase
         Dim folder As String = Path.Combine(Path.GetTempPath(), "BelvoDexSyncCenterTests", Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(folder)
-        Return db.Create("(local)", folder, "Sync " & Guid.NewGuid.ToString("N").Substring(0, 8), "sa", "BelvoDex1")
+        Return db.Create("(local)", folder, "Sync23 " & Guid.NewGuid.ToString("N").Substring(0, 8), "sa", "BelvoDex1")
     End Function
 
     Friend Sub RemoveCompany(db As SqlDatabase, name As String)

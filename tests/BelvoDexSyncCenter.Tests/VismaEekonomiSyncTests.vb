@@ -23,7 +23,7 @@ Public Class VismaEekonomiSyncTests
     End Function
 
     ''' <summary>A receipt paid in cash (1910) with rows of (description, article number, quantity, total incl. VAT, VAT, VAT %).</summary>
-    Private Shared Function Receipt(cs As String, number As Integer, state As Integer, synced As Boolean, ParamArray rows As Object()()) As Long
+    Friend Shared Function Receipt(cs As String, number As Integer, state As Integer, synced As Boolean, ParamArray rows As Object()()) As Long
         Dim id = Insert(cs, "INSERT INTO CashTable (Number, State, CreatedDate, SyncDateTime) VALUES (@p0, @p1, @p2, @p3)", number, state, Today, If(synced, CObj(Today), DBNull.Value))
         For Each row In rows
             Insert(cs, "INSERT INTO CashRowsTable (CashID, State, Description, ArticleID, Number, Quantity, PriceInclVat, TotalInclVat, Vat, VatAddProcent) VALUES (@p0, 0, @p1, @p2, @p3, @p4, @p5, @p5, @p6, @p7)",
@@ -53,6 +53,7 @@ Public Class VismaEekonomiSyncTests
         Tools.SetRegistryValue("ConnectionString", cs, "Integration\Visma eEkonomi\Client", "BelvoDex")
         Tools.SetRegistryValue("TransferReceipts", True, "Integration\Visma eEkonomi", "BelvoDex")
         Tools.SetRegistryValue("InvoiceCount", 0, "Integration\Visma eEkonomi", "BelvoDex")
+        Tools.SetRegistryValue("HowToTransferReceipts", "voucher", "Integration\Visma eEkonomi", "BelvoDex")
         Tools.SetRegistryValue("CostCenterItemId1", "", "Integration\Visma eEkonomi", "BelvoDex")
         Return server
     End Function
@@ -162,6 +163,63 @@ Public Class VismaEekonomiSyncTests
             gateway.Stop()
             eEkonomi.Stop()
             Tools.SetRegistryValue("Email", "", "Log", "BelvoDex")
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptOfAnArticleMadeInTheTillBecomesAVoucher()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim cs As String = db.ConnectionString
+        Dim coding As Guid = Guid.NewGuid
+        Dim eEkonomi = StartEekonomi(cs, files:=New Dictionary(Of String, Byte()) From {
+            {"articles.json", Utf8(String.Format("[{{""Id"":""{0}"",""Number"":""T1"",""Name"":""Te"",""CodingId"":""{1}"",""StockBalance"":5}}]", Guid.NewGuid, coding))},
+            {"articleaccountcodings.json", Utf8(String.Format("[{{""Id"":""{0}"",""VatRatePercent"":0.25,""DomesticSalesSubjectToVatAccountNumber"":3051}}]", coding))}})
+        Try
+            ' As the till saves an article: no eEkonomi id in ExtraInfo.
+            Insert(cs, "INSERT INTO ArticlesTable (Number, Description) VALUES ('T1', 'Te')")
+            Receipt(cs, 1, 0, False, {"Te", "T1", 1, 125D, 25D, 25})
+
+            Assert.True(New Sync().Run("Visma eEkonomi"))
+
+            Assert.Equal({"3051 0 100", "2611 0 25", "1910 125 0"}, Vouchers().Single().Rows.Select(Function(r) String.Format("{0} {1} {2}", r.AccountNumber, r.DebitAmount, r.CreditAmount)))
+            Assert.Contains("""StockBalance"":4", System.IO.File.ReadAllText(Path.Combine(folder, "articles.json")))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PaidCustomerInvoiceChoiceSendsTheReceiptAsAnInvoiceAndItsPayment()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim cs As String = db.ConnectionString
+        Dim customer As Guid = Guid.NewGuid, bank As Guid = Guid.NewGuid
+        Dim eEkonomi = StartEekonomi(cs, files:=New Dictionary(Of String, Byte()) From {
+            {"customers.json", Utf8(String.Format("[{{""Id"":""{0}"",""CustomerNumber"":""99""}}]", customer))},
+            {"articles.json", Utf8(String.Format("[{{""Id"":""{0}"",""Number"":""T1"",""Name"":""Te""}}]", Guid.NewGuid))}})
+        Try
+            Tools.SetRegistryValue("HowToTransferReceipts", "invoice", "Integration\Visma eEkonomi", "BelvoDex")
+            Tools.SetRegistryValue("CustomerNumber", "99", "Integration\Visma eEkonomi", "BelvoDex")
+            Tools.SetRegistryValue("BankAccountForCash", bank.ToString, "Integration\Visma eEkonomi\BankAccounts", "BelvoDex")
+            Insert(cs, "INSERT INTO ArticlesTable (Number, Description) VALUES ('T1', 'Te')")
+            Receipt(cs, 7, 0, False, {"Te", "T1", 2, 250D, 50D, 25})
+
+            Assert.Equal("Visma eEkonomi: Synkronisering klar", RunFromTray("Visma eEkonomi"))
+
+            Dim json As New JavaScriptSerializer
+            Dim invoice = json.Deserialize(Of List(Of Dictionary(Of String, Object)))(System.IO.File.ReadAllText(Path.Combine(folder, "customerinvoices.json"))).Single()
+            Assert.Equal(customer.ToString, invoice("CustomerId"))
+            Assert.Equal("Kassakvitto 7", invoice("OurReference"))
+            Dim payment = json.Deserialize(Of List(Of Dictionary(Of String, Object)))(System.IO.File.ReadAllText(Path.Combine(folder, "customerinvoices_" & CStr(invoice("Id")) & "_payments.json"))).Single()
+            Assert.Equal(bank.ToString, payment("CompanyBankAccountId"))
+            Assert.Equal(250D, CDec(payment("PaymentAmount")))
+            Assert.Empty(Vouchers())
+            Assert.Equal({7L}, SyncedReceipts(cs))
+        Finally
+            eEkonomi.Stop()
             RemoveCompany(db, name)
         End Try
     End Sub
