@@ -2486,10 +2486,16 @@ Namespace Infragistics.Win.UltraWinGrid
         Return
       End If
       Dim list = ListBindingHelper.GetList(myDataSource, myDataMember)
-      myBox.DataSource = list
-      myBox.ValueMember = If(String.IsNullOrEmpty(valueMember), FirstColumn, valueMember)
-      myBox.DisplayMember = If(String.IsNullOrEmpty(display), myBox.ValueMember, display)
-      myBox.SelectedIndex = -1
+      ' A new list selects no row: the list box's own first selection, before its members are set, raises nothing.
+      myBinding = True
+      Try
+        myBox.DataSource = list
+        myBox.ValueMember = If(String.IsNullOrEmpty(valueMember), FirstColumn, valueMember)
+        myBox.DisplayMember = If(String.IsNullOrEmpty(display), myBox.ValueMember, display)
+        myBox.SelectedIndex = -1
+      Finally
+        myBinding = False
+      End Try
       If Not myLayoutRaised Then
         myLayoutRaised = True
         RaiseInitializeLayout()
@@ -2519,7 +2525,7 @@ Namespace Infragistics.Win.UltraWinGrid
       End Get
       Set(value As String)
         myDisplayMember = value
-        If myBox.DataSource IsNot Nothing Then myBox.DisplayMember = If(String.IsNullOrEmpty(value), myBox.ValueMember, value)
+        If myBox.DataSource IsNot Nothing Then SetMembers(myBox.ValueMember, If(String.IsNullOrEmpty(value), myBox.ValueMember, value))
       End Set
     End Property
     Private myDisplayMember As String = ""
@@ -2532,11 +2538,24 @@ Namespace Infragistics.Win.UltraWinGrid
       Set(value As String)
         myValueMember = value
         If myBox.DataSource Is Nothing Then Return
-        myBox.ValueMember = If(String.IsNullOrEmpty(value), FirstColumn, value)
-        If String.IsNullOrEmpty(myDisplayMember) Then myBox.DisplayMember = myBox.ValueMember
+        Dim member = If(String.IsNullOrEmpty(value), FirstColumn, value)
+        SetMembers(member, If(String.IsNullOrEmpty(myDisplayMember), member, myDisplayMember))
       End Set
     End Property
     Private myValueMember As String = ""
+
+    ''' <summary>New members keep the row chosen and raise nothing (Mono's list box reselects when they change).</summary>
+    Private Sub SetMembers(valueMember As String, displayMember As String)
+      Dim index = myBox.SelectedIndex
+      myBinding = True
+      Try
+        myBox.ValueMember = valueMember
+        myBox.DisplayMember = displayMember
+        myBox.SelectedIndex = index
+      Finally
+        myBinding = False
+      End Try
+    End Sub
 
     Private ReadOnly Property FirstColumn As String
       Get
@@ -2754,14 +2773,17 @@ Namespace Infragistics.Win.UltraWinGrid
       If myDataSource IsNot Nothing Then Bind()
     End Sub
 
+    Private myBinding As Boolean
+
     Private Sub myBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles myBox.SelectedIndexChanged
+      If myBinding Then Return
       RaiseEvent RowSelected(Me, New RowSelectedEventArgs(SelectedRow))
       RaiseEvent ValueChanged(Me, e)
     End Sub
 
     Private Sub myBox_TextChanged(sender As Object, e As EventArgs) Handles myBox.TextChanged
       OnTextChanged(e)
-      If myBox.SelectedIndex < 0 Then RaiseEvent ValueChanged(Me, e)
+      If myBox.SelectedIndex < 0 AndAlso Not myBinding Then RaiseEvent ValueChanged(Me, e)
     End Sub
 
     Private Sub myBox_DropDown(sender As Object, e As EventArgs) Handles myBox.DropDown

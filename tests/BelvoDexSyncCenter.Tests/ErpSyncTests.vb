@@ -25,7 +25,7 @@ Public Class ErpSyncTests
 
     ''' <summary>A Visma Administration 1000 company in a new folder: VAT, accounting code 01, the cash customer K1 on price list 1.</summary>
     Private Shared Function VismaCompany() As String
-        Dim folder As String = DataFolder(New Dictionary(Of String, Byte()) From {{"company.xml", Utf8("<Company Edition=""2"" Major=""2018"" Minor=""1""/>")}})
+        Dim folder As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte()) From {{"FTG23/company.xml", Utf8("<Company Edition=""2"" Major=""2018"" Minor=""1""/>")}}), "FTG23")
         Dim adk As New VismaAdk(folder, folder)
         Try
             For Each record In {New Object() {27, 0, "Test23 Visma AB", 67, "01"}, New Object() {58, 0, 25.0, 1, 12.0, 2, 6.0, 3, 0.0}, New Object() {23, 0, "01", 2, "3010", 5, "4010", 9, "1"}}
@@ -37,6 +37,7 @@ Public Class ErpSyncTests
                 AdkNetWrapper.Api.AdkDeleteStruct(h)
             Next
             adk.UpdateCustomer(New Customer With {.Number = "K1", .Name = "Kassakund", .City = "Lund", .PriceListCode = "1"})
+            adk.AddPayway("K", "Kontant", "1910")
             adk.AddArticle("A1")
             adk.UpdateArticle("A1", "Kaffe", "7310001", 10, 125, "10", "Dryck", "st", "1", 7D)
         Finally
@@ -74,6 +75,36 @@ Public Class ErpSyncTests
             Finally
                 adk.Close()
             End Try
+        Finally
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VismaAdministrationDialogListsCompaniesAndPaywaysAndSavesTheIntegrationInTheCompany()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim folder As String = VismaCompany()
+        Try
+            Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Visma Administration\Client", "BelvoDex")
+            Tools.SetRegistryValue("CompanyRootPath", Path.GetDirectoryName(folder), "Integration\Visma Administration\Connection", "BelvoDex")
+            Tools.SetRegistryValue("CompanyPath", folder, "Integration\Visma Administration\Connection", "BelvoDex")
+            Dim shown As Object() = Nothing
+            Using hidden As New HiddenForm
+                Assert.Equal(DialogResult.OK, WhileOpen(Of Form, DialogResult)(Function() hidden.OpenSettings("Visma Administration"),
+                    Sub(dialog)
+                        Dim cash = Find(Of RequiredComboBox)(dialog, "PaywayCashRequiredComboBox")
+                        shown = {Find(Of Infragistics.Win.UltraWinGrid.UltraCombo)(dialog, "CompaniesUltraCombo").Text, CType(cash.DataSource, ICollection).Count}
+                        cash.Value = "K"
+                        Find(Of Control)(dialog, "GiftcardAccountRequiredTextEditor").Text = "2421"
+                        Find(Of Control)(dialog, "AbstractionAccountRequiredTextEditor").Text = "1689"
+                        Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+                    End Sub, New List(Of String)))
+            End Using
+            Assert.Equal(New Object() {"Test23 Visma AB", 1}, shown)
+            Dim settings = Rows(db.ConnectionString, "SettingsTable", "").First()
+            Assert.Contains("""PaymentCash"":""K""", CStr(settings("Integration")))
+            Assert.Equal(2421, CInt(settings("GiftCertificateAccountNumber")))
         Finally
             RemoveCompany(db, name)
         End Try
