@@ -170,9 +170,8 @@ Partial Public Class MainForm
                         Else
                             ' In VB, And binds tighter than Or, so this is four "license And
                             ' condition" pairs joined by Or. Neither operator short-circuits, so
-                            ' every operand runs, including the Core.Tools.SetRegistryValue call,
-                            ' each time this line is reached.
-                            If Globals.LicenseInfo.IsAppPresent("JCAH") And bptiTerminal Is Nothing Or Globals.LicenseInfo.IsAppPresent("JCAH") And Not BabsCheckBox.Checked Or Globals.LicenseInfo.IsAppPresent("SAMPORT") And BamboraTerminal Is Nothing Or Globals.LicenseInfo.IsAppPresent("SAMPORT") And Not Core.Tools.SetRegistryValue("Active", False, "Bambora", "BelvoDex") Then
+                            ' every operand runs each time this line is reached.
+                            If Globals.LicenseInfo.IsAppPresent("JCAH") And bptiTerminal Is Nothing Or Globals.LicenseInfo.IsAppPresent("JCAH") And Not BabsCheckBox.Checked Or Globals.LicenseInfo.IsAppPresent("SAMPORT") And BamboraTerminal Is Nothing Or Globals.LicenseInfo.IsAppPresent("SAMPORT") And Not CBool(Core.Tools.GetRegistryValue("Active", False, "Bambora", "BelvoDex")) Then
                                 If MsgBox("Du har en integrerad kortterminal som inte är ansluten till kassan!" & vbCrLf & vbCrLf & "Vill du ansluta terminalen nu?", MsgBoxStyle.YesNo, "Terminal ej ansluten") = MsgBoxResult.Yes Then
                                     If Globals.LicenseInfo.IsAppPresent("JCAH") Then
                                         If BabsCheckBox.Checked Then
