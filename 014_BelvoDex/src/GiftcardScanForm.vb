@@ -1,10 +1,12 @@
 ''' <summary>
 ''' Pays the rest of a kiosk sale with a gift card: the card is swiped or its number typed.
-''' CardNo is the card read and AmountToCreditCard the amount paid with it (the rest, ReciptAmount).
+''' CardNo is the card read and AmountToCreditCard the amount paid with it: the rest (ReciptAmount),
+''' at most the card's balance. An unknown or empty card is told on the form, which stays open.
 ''' </summary>
 Public Class GiftcardScanForm
 
     Private myReciptAmount As Decimal = 0D
+    Private myCardAmount As Decimal = 0D
 
     Public Property ReciptAmount As Decimal
         Get
@@ -24,12 +26,31 @@ Public Class GiftcardScanForm
 
     Public ReadOnly Property AmountToCreditCard As Decimal
         Get
-            Return myReciptAmount
+            Return myCardAmount
         End Get
     End Property
 
     Private Sub GiftcardScanForm_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         CardNoTextBox.Focus()
+    End Sub
+
+    Private Sub GiftcardScanForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If DialogResult <> DialogResult.OK Then Return
+        Try
+            Dim reason As String = ""
+            Dim payable As Decimal? = MagneticCardDialog.PayableFromCard(CardNo, myReciptAmount, reason)
+            If payable Is Nothing Then
+                InfoLabel.Text = reason
+                CardNoTextBox.Clear()
+                CardNoTextBox.Focus()
+                e.Cancel = True
+            Else
+                myCardAmount = payable.Value
+            End If
+        Catch ex As Exception
+            ErrorHandler(ex, "GiftcardScanForm.FormClosing")
+            e.Cancel = True
+        End Try
     End Sub
 
 End Class

@@ -15,19 +15,21 @@ Public Class IntegrationJobsTests
     <Fact>
     Public Sub Kiosk_StartedFromTheRibbon_SellsAnArticlePaidWithAGiftCard()
         Tools.SetRegistryValue("IdleSeconds", 3600, "Kiosk", "BelvoDex")
-        Using form As MainForm = OpenTill("Kiosken")
+        UseCleanCash()
+        Using form As MainForm = OpenTill("Kiosken24", SaleJobsTests.CardArticlesAndCashier)
             ShutDownTimer(form)
+            SaleJobsTests.LogInCashier(form)
+            AddApps("KIOSK", "MAGCARD")
+            SaleJobsTests.CreditGiftCard(form, "GC-77", 3)
             Tool(form, "Kiosk")
             Assert.True(CType(Member(form, "ReceiptControl"), ReceiptUserControl1).KioskMode)
             Kiosk(form, "GetArticleByNumber(1001)")
             Assert.Equal(1, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
-            Using New DialogAnswerer(Sub(dialog)
-                                         CType(Member(dialog, "CardNoTextBox"), TextBox).Text = "GC-77"
-                                         dialog.DialogResult = DialogResult.OK
-                                     End Sub)
+            Using New DialogAnswerer(Sub(dialog) SaleJobsTests.SwipeCard(dialog, "GC-77"))
                 Kiosk(form, "KioskGiftcardPayment()")
             End Using
-            Dim paid As DataTable = Query("SELECT c.Total, p.Amount, p.PayType FROM CashTable c JOIN CashPayTable p ON p.CashID=c.ID WHERE c.Number>0")
+            Assert.Equal({60D, -49.5D}, Query("SELECT Balance FROM MagneticCardTable WHERE CardData='GC-77' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+            Dim paid As DataTable = Query("SELECT c.Total, p.Amount, p.PayType FROM CashTable c JOIN CashPayTable p ON p.CashID=c.ID WHERE c.Total>0")
             Assert.Equal(1, paid.Rows.Count)
             Assert.Equal(49.5D, CDec(paid.Rows(0)("Total")))
             Assert.Equal(49.5D, CDec(paid.Rows(0)("Amount")))

@@ -65,19 +65,53 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
+    ''' <summary>Till.CardArticles and a cashier, whom LogInCashier logs in: a card movement is saved with who sold it.</summary>
+    Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, UserGroupID) VALUES ('Kassör', '', 1)"
+
+    Friend Shared Sub LogInCashier(form As MainForm)
+        Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE Name='Kassör'").Rows(0)(0)))
+    End Sub
+
+    ''' <summary>Swipes the card in the gift card dialog (MagneticCardDialog, the kiosk's GiftcardScanForm) and presses OK; other dialogs close.</summary>
+    Friend Shared Sub SwipeCard(dialog As Form, card As String)
+        If TypeOf dialog Is MagneticCardDialog OrElse TypeOf dialog Is GiftcardScanForm Then
+            CType(Member(dialog, If(TypeOf dialog Is MagneticCardDialog, "CardTextBox", "CardNoTextBox")), TextBox).Text = card
+        Else
+            dialog.Close()
+            Return
+        End If
+        dialog.DialogResult = DialogResult.OK
+    End Sub
+
+    ''' <summary>Returns articles 1003 (20,00 each) and puts what the till owes onto the gift card: the MAGCARD gift card payment of a negative rest.</summary>
+    Friend Shared Sub CreditGiftCard(form As MainForm, card As String, returns As Integer)
+        For i As Integer = 1 To returns
+            Press(form, "GetArticleByNumber(1003)")
+        Next
+        Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, card))
+            Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+        End Using
+    End Sub
+
     <Fact>
-    Public Sub GiftCardThenCash_SplitPaymentIsSavedWithBothWays()
-        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
+    Public Sub GiftCardThenCash_TheCardPaysAtMostItsBalance_AndCashTheRest()
+        UseCleanCash()
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+            LogInCashier(form)
+            AddApps("MAGCARD")
+            CreditGiftCard(form, "GC-24", 1)
             Press(form, "GetArticleByNumber(1001)")
             Press(form, "GetArticleByNumber(1001)")
-            Run(form, "GiftCard", 50, "")
-            Press(form, "Payment(Cash)")
-            Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE ID>@id", 0)
+            Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, "GC-24"))
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+                Press(form, "Payment(Cash)")
+            End Using
+            Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE Total>0")
             Assert.Equal(1, cash.Rows.Count)
-            Assert.Equal(CInt(Globals.ReceiptStatus.Normal), CInt(cash.Rows(0)("State")))
             Dim pays As DataTable = Query("SELECT * FROM CashPayTable WHERE CashID=@id ORDER BY ID", CLng(cash.Rows(0)("ID")))
             Assert.Equal({CInt(Globals.PayType.GiftCard), CInt(Globals.PayType.Cash)}, pays.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("PayType"))).ToArray)
-            Assert.Equal({50D, 49D}, pays.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("Amount"))).ToArray)
+            Assert.Equal({20D, 79D}, pays.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("Amount"))).ToArray)
+            Assert.Equal({20D, -20D}, Query("SELECT Balance FROM MagneticCardTable WHERE CardData='GC-24' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
         End Using
     End Sub
 

@@ -136,6 +136,13 @@ Friend Module Till
         Globals.LicenseInfo = licence
     End Sub
 
+    ''' <summary>Puts the apps into the licence of the process, for a job behind an app's gate.</summary>
+    Public Sub AddApps(ParamArray keys() As String)
+        For Each key As String In keys
+            Globals.LicenseInfo.AppDictionary(key) = New License.LicenseInfo.AppInfo With {.AppKey = key, .AppName = key, .AppEnabled = True, .AppStartDate = Date.Today.AddYears(-1), .AppEndDate = Date.Today.AddYears(1)}
+        Next
+    End Sub
+
     ''' <summary>
     ''' A new company made by the company guide, with the setup SQL run in it, opened on a new till with a licence of no
     ''' apps; set up by Initialize, or with load by the window's Load as at a start.
