@@ -39,29 +39,45 @@ Public Class PaymentJobsTests
         System.Data.SqlClient.SqlConnection.ClearAllPools()
     End Sub
 
-    Private Shared Sub SetField(form As MainForm, name As String, value As Object)
-        GetType(MainForm).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, value)
-    End Sub
-
     Private Shared Function PayRows(form As MainForm, payType As Globals.PayType) As DataRow()
         Return CType(Member(form, "PayTable"), DataTable).Select("PayType=" & CInt(payType))
     End Function
 
 #Region "Nets BAXI"
 
-    ''' <summary>The till with the BAXI terminal switched on in its settings (behind the NETS app check) and opened; the card holder's choice.</summary>
+    ''' <summary>The till's log folder for this test: its day's file gets the errors that the jobs log.</summary>
+    Private ReadOnly myLogFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "BelvoDexLog-" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>
+    ''' The till with the BAXI terminal switched on in its settings and started as the licence's NETS branch starts it
+    ''' (InitilizeBaxi); the card holder's choice.
+    ''' </summary>
     Private Function OpenTillWithBaxi(card As String) As MainForm
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "BAXI-" & Guid.NewGuid.ToString("N"))
         Environment.SetEnvironmentVariable("BAXI_TERMINAL", folder)
         IO.File.WriteAllText(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "card"), card)
-        Dim form As MainForm = OpenTill("Netsbolaget", CardArticles)
+        Tools.SetRegistryValue("Activate", True, "Baxi", "BelvoDex")
+        Dim form As MainForm = OpenTill("Netsbolaget", SaleJobsTests.CardArticlesAndCashier)
         Dim handle = form.Handle
-        SetField(form, "myBaxiProperties", New BaxiProperties)
-        Run(form, "myBaxiSettingsUserControl_Activate", True)
+        SaleJobsTests.LogInCashier(form)
+        Tools.SetRegistryValue("Path", myLogFolder, "Log", "BelvoDex")
+        myCleanUp.Add(Sub() Tools.SetRegistryValue("Path", Globals.MyDocumentsLoggPath, "Log", "BelvoDex"))
+        AddApps("NETS")
+        Run(form, "InitilizeBaxi")
         myCleanUp.Add(Sub() Run(form, "myBaxiSettingsUserControl_Activate", False))
         Assert.True(WaitFor(Function() CInt(Member(form, "BaxiState")) = 1))
         Return form
     End Function
+
+    ''' <summary>
+    ''' Fails on an error that a job logged (ErrorHandler's "Exception:" lines in the day's log), but for Mono's refusal
+    ''' to print with no CUPS printer on the machine (README).
+    ''' </summary>
+    Private Sub AssertNoErrorLogged()
+        WaitFor(Function() False, 1)
+        Dim log As String = IO.Path.Combine(myLogFolder, $"BelvoDex {Date.Now:yyyy-MM-dd}.log")
+        Assert.Empty(If(IO.File.Exists(log), IO.File.ReadAllLines(log), {}).Where(Function(line) line.Contains("Exception:") AndAlso Not line.Contains("Settings to access printer")))
+    End Sub
 
     <Fact>
     Public Sub BaxiPurchase_SavesTheReceiptWithTheTerminalsCardData()
@@ -76,6 +92,7 @@ Public Class PaymentJobsTests
             Assert.Equal(49.5D, CDec(pay("Amount")))
             Assert.Equal({CStr(CInt(Globals.PayType.Card)), BBS.BAXI.BaxiCtrl.TerminalId, "Köp", "************4711"},
                          {CStr(pay("PayType")), CStr(pay("CardTermId")), CStr(pay("CardPurchaseType")), CStr(pay("CardMaskedNumber"))})
+            AssertNoErrorLogged()
         End Using
     End Sub
 
@@ -90,6 +107,7 @@ Public Class PaymentJobsTests
             Assert.Equal(-20D, CDec(pay("Amount")))
             Assert.Equal("Retur", CStr(pay("CardPurchaseType")))
             Assert.Equal("49;-2000", String.Join(";", IO.File.ReadAllText(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "batch.txt")).Split(";"c).Take(2)))
+            AssertNoErrorLogged()
         End Using
     End Sub
 
@@ -103,6 +121,7 @@ Public Class PaymentJobsTests
             Assert.Equal(0, Query("SELECT ID FROM CashTable").Rows.Count)
             Assert.Empty(PayRows(form, Globals.PayType.Card))
             Assert.Equal(1, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
+            AssertNoErrorLogged()
         End Using
     End Sub
 
@@ -119,10 +138,25 @@ Public Class PaymentJobsTests
             Assert.Empty(PayRows(form, Globals.PayType.Card))
             Assert.Equal(0, Query("SELECT ID FROM CashTable").Rows.Count)
             Assert.False(IO.File.Exists(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "batch.txt")))
+            AssertNoErrorLogged()
         End Using
     End Sub
 
 #End Region
+
+    <Fact>
+    Public Sub BamboraNotConnected_ACardPaymentBookedWithoutIt_KeepsTheTerminalsSavedActivation()
+        Tools.SetRegistryValue("Active", True, "Bambora", "BelvoDex")
+        Using form As MainForm = OpenTill("Bamborabolaget24"), answerer As New DialogAnswerer
+            AddApps("SAMPORT")
+            Press(form, "GetArticleByNumber(1001)")
+            Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
+
+            Assert.Contains("Terminal ej ansluten", answerer.Titles)
+            Assert.Equal(49.5D, CDec(Query("SELECT Amount FROM CashPayTable WHERE PayType=@id", CInt(Globals.PayType.Card)).Rows(0)(0)))
+            Assert.True(CBool(Tools.GetRegistryValue("Active", False, "Bambora", "BelvoDex")))
+        End Using
+    End Sub
 
 #Region "Swish"
 
