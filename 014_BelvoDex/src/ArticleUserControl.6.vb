@@ -190,7 +190,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub CombiFilterGrid_InitializeLayout(ByRef grid As Infragistics.Win.UltraWinGrid.UltraGrid)
+    Private Sub CombiFilterGrid_InitializeLayout(ByRef grid As Infragistics.Win.UltraWinGrid.UltraGrid) Handles CombiFilterGrid.InitializeLayout
         WriteConsole("")
         Try
             grid.DisplayLayout.Override.MinRowHeight = 20
@@ -231,7 +231,7 @@ Partial Public Class ArticleUserControl
     ''' is told to use the scanner only if that port had been open. wasOpen stays False when there
     ''' is no reader, so the Finally block never touches a missing port.
     ''' </summary>
-    Private Sub AddByBarCodeButton_Click(sender As Object, e As EventArgs)
+    Private Sub AddByBarCodeButton_Click(sender As Object, e As EventArgs) Handles AddByBarCodeButton.Click
         Dim wasOpen As Boolean
         If myMainFormBarCodeReaderSerialPort IsNot Nothing Then
             wasOpen = myMainFormBarCodeReaderSerialPort.IsOpen
@@ -333,7 +333,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub AddCombiButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddCombiButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddCombiButton.Click
         Try
             Dim d As New SearchArticlesDialog(True)
             If d.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
@@ -374,7 +374,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub RemoveCombiButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RemoveCombiButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveCombiButton.Click
         Try
             ' The remove button is enabled only while a grid row is selected, so Rows(0) normally
             ' exists here.
@@ -396,7 +396,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub CombiFilterGrid_SelectionChanged(ByRef row As System.Data.DataRow)
+    Private Sub CombiFilterGrid_SelectionChanged(ByRef row As System.Data.DataRow) Handles CombiFilterGrid.SelectionChanged
         Try
             ' Linking is allowed only when the discount is non-zero (so a negative amount also
             ' passes), the quantity is above zero and both dates are set. VB's And evaluates every

@@ -30,6 +30,8 @@ Partial Class ArticleUserControl
             CombiEndDateUltraDateTimeEditor.Value = Value(row, "CombiEndDate", Nothing)
             CombiQuantityUltraNumericEditor.Value = Value(row, "CombiQuantity", 0D)
             CombiDiscountAmountUltraNumericEditor.Value = Value(row, "CombiDiscountAmount", 0D)
+            ' The combination's linked articles; their grid's selection sets the link buttons.
+            If CombiFilterGrid.Table IsNot Nothing Then CombiFilterGrid.RunFilter($"ArticlesCombiID={ID}", True, False)
             AdvertisementUltraTextEditor.Text = Value(row, "Advertisement", "")
             ActiveUltraCheckEditor.Checked = Value(row, "Active", True)
             BongHotUltraCheckEditor.Checked = Value(row, "BongHot", False)

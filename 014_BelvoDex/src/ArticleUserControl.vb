@@ -167,7 +167,9 @@ Partial Public Class ArticleUserControl
 
     Public Event CombiArticles_HasChanged As CombiArticles_HasChangedEventHandler
     Private myCombiHasInitilizeGrid As Boolean
-    Private myCombiArticlesSqlString As String
+    ' The articles linked to a combination (ArticlesCombiID): CombiID is the link's row, which Remove deletes.
+    Private myCombiArticlesSqlString As String = "SELECT CombiArticlesTable.ID AS CombiID, CombiArticlesTable.ArticlesCombiID, CombiArticlesTable.ArticleID, ArticlesTable.Number, ArticlesTable.Description " &
+        "FROM CombiArticlesTable INNER JOIN ArticlesTable ON CombiArticlesTable.ArticleID = ArticlesTable.ID"
 
     Private myMainFormBarCodeReaderSerialPort As BarCodeReaderSerialPort
 

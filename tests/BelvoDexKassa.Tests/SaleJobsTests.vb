@@ -65,6 +65,43 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CombiMadeInTheArticleRegister_GivesItsDiscountRowAtTheTill()
+        Using form As MainForm = OpenTill("Kombi24", Till.Articles, load:=True), answerer As New DialogAnswerer(
+            Sub(dialog)
+                If TypeOf dialog Is SearchArticlesDialog Then
+                    CType(Member(dialog, "SearchUltraTextEditor"), Control).Text = "1001"
+                    dialog.DialogResult = DialogResult.OK
+                Else
+                    dialog.Close()
+                End If
+            End Sub)
+            AddApps("COMBIDISCOUNT")
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            articles.ChangeClientDatabase()
+            Tool(form, "tabArticle.New")
+            CType(Member(articles, "NumberTextBox"), Control).Text = "5001"
+            CType(Member(articles, "DescriptionTextBox"), Control).Text = "Två kaffe"
+            CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = 1
+            CType(Member(articles, "CombiUltraCheckEditor"), Infragistics.Win.UltraWinEditors.UltraCheckEditor).Checked = True
+            CType(Member(articles, "CombiDiscountAmountUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = -9D
+            CType(Member(articles, "CombiQuantityUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 2D
+            CType(Member(articles, "CombiStartDateUltraDateTimeEditor"), Infragistics.Win.UltraWinEditors.UltraDateTimeEditor).Value = Today.AddDays(-1)
+            CType(Member(articles, "CombiEndDateUltraDateTimeEditor"), Infragistics.Win.UltraWinEditors.UltraDateTimeEditor).Value = Today.AddDays(30)
+            Tool(form, "tabArticle.Save")
+            Dim addButton = CType(Member(articles, "AddCombiButton"), Button)
+            Assert.True(addButton.Enabled)
+            ' The window is not shown in the test: the button's click is raised as a press raises it.
+            Run(addButton, "OnClick", EventArgs.Empty)
+            Assert.Equal({"1001"}, Query("SELECT ArticleNumber FROM CombiArticlesTable").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "GetArticleByNumber(1001)")
+            Dim discount As DataRow = Rows(form).Select("Number='5001'").Single
+            Assert.Equal({-9D, 1D}, {CDec(discount("TotalInclVat")), CDec(discount("Quantity"))})
+        End Using
+    End Sub
+
     ''' <summary>Till.CardArticles and a cashier, whom LogInCashier logs in: a card movement is saved with who sold it.</summary>
     Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, UserGroupID) VALUES ('Kassör', '', 1)"
 
