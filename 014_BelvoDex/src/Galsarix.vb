@@ -155,10 +155,13 @@ Public Class Galsarix
     End Function
 
     ''' <summary>
-    ''' Sandbox defaults to False, so the live host is used unless the setting is enabled.
+    ''' Sandbox defaults to False, so the live host is used unless the setting is enabled; the setting BaseUrl,
+    ''' where given, points the service elsewhere (its stand-in on this machine).
     ''' </summary>
     Public Shared Function BaseUrl() As String
         Try
+            Dim url As String = CStr(GetRegistryValue("BaseUrl", "", "Integration\Galsarix", "BelvoDex"))
+            If url.Length > 0 Then Return url.TrimEnd("/"c)
             If GetRegistryValue("Sandbox", False, "Integration\Galsarix", "BelvoDex") Then
                 Return "https://dev.api.galsarix.org"
             Else

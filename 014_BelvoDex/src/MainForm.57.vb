@@ -181,6 +181,48 @@ Partial Public Class MainForm
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The seller tool: the seller's card (RFID) is read and the seller fetched from Galsarix; the seller is kept for
+    ''' the receipt, whose ExtraInfo carries it to GalsarixSendReceipts.
+    ''' </summary>
+    Private Sub GalsarixShowSeller()
+        Try
+            Dim rfid As String = InputBox("Dra säljarens kort eller skriv dess nummer:", "Säljare").Trim
+            If rfid.Length = 0 Then Exit Sub
+            Dim JsonSerializer As New System.Web.Script.Serialization.JavaScriptSerializer
+            Dim ret As String = New Galsarix().GalsarixRequestData(Galsarix.GalsarixRequestType.Sellers, Uri.EscapeDataString(rfid))
+            myGalsarixSeller = JsonSerializer.Deserialize(Of GalsarixSeller)(ret)
+            CashTable.Rows(0)("ExtraInfo") = JsonSerializer.Serialize(myGalsarixSeller)
+            MessageDialog(String.Format("Säljare {0}, kontor {1}", myGalsarixSeller.id, myGalsarixSeller.officeId))
+        Catch webEx As Net.WebException
+            MsgBox(String.Format("Säljaren kunde inte hämtas från Galsarix. {0}", webEx.Message), MsgBoxStyle.Exclamation, "Säljare")
+        Catch ex As Exception
+            ErrorHandler(ex, "GalsarixShowSeller")
+        End Try
+    End Sub
+
+    ''' <summary>The settings tool: the Galsarix account, then a sync with it.</summary>
+    Private Sub GalsarixSettings()
+        Try
+            Using dialog As New GalsarixSettingsDialog
+                If dialog.ShowDialog(Me) = DialogResult.OK Then GalsarixSyncronize()
+            End Using
+        Catch ex As Exception
+            ErrorHandler(ex, "GalsarixSettings")
+        End Try
+    End Sub
+
+    ''' <summary>Syncs with Galsarix shortly after the start and then every hour (the licence's GALSARIX branch starts it).</summary>
+    Private Sub GalsarixStartSyncronizeTimer()
+        If myGalsarixSyncronizeTimer IsNot Nothing Then Exit Sub
+        myGalsarixSyncronizeTimer = New System.Windows.Forms.Timer With {.Interval = 10000}
+        AddHandler myGalsarixSyncronizeTimer.Tick, Sub()
+                                                       myGalsarixSyncronizeTimer.Interval = 3600000
+                                                       GalsarixSyncronize()
+                                                   End Sub
+        myGalsarixSyncronizeTimer.Start()
+    End Sub
+
     Private Sub GalsarixSendReceipts()
         Try
             If Not ClientTable.Rows(0)("Name").ToString.ToLower().Contains("galsarix") Then

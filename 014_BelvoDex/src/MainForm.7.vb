@@ -652,6 +652,7 @@ Partial Public Class MainForm
 
             UltraToolbarsManager1.Ribbon.Tabs("homeTab").Groups("UlriksdalGroup").Visible = Globals.LicenseInfo.IsAppPresent("ULRIKSDAL")
             UltraToolbarsManager1.Ribbon.Tabs("homeTab").Groups("GALSARIX").Visible = Globals.LicenseInfo.IsAppPresent("GALSARIX")
+            If Globals.LicenseInfo.IsAppPresent("GALSARIX") Then GalsarixStartSyncronizeTimer()
 
             UltraToolbarsManager1.Tools("nordicEtail.PickList").SharedProps.Visible = Globals.LicenseInfo.IsAppPresent("NORDICETAIL")
             UltraToolbarsManager1.Tools("nordicEtail.ProductInfo").SharedProps.Visible = Globals.LicenseInfo.IsAppPresent("NORDICETAIL")

@@ -89,6 +89,10 @@ Partial Public Class MainForm
                     ZalneRiaMemberCard()
                 Case "wwGetData"
                     ZalneRiaSync()
+                Case "Galsarix.Seller"
+                    GalsarixShowSeller()
+                Case "Galsarix.Settings"
+                    GalsarixSettings()
 
                 ' --- Card terminals: Bambora, Xenta (BPTI) and Baxi
                 Case "Bambora.ManualCardPayment"
