@@ -36,21 +36,10 @@ Public Class GiftcardScanForm
 
     Private Sub GiftcardScanForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If DialogResult <> DialogResult.OK Then Return
-        Try
-            Dim reason As String = ""
-            Dim payable As Decimal? = MagneticCardDialog.PayableFromCard(CardNo, myReciptAmount, reason)
-            If payable Is Nothing Then
-                InfoLabel.Text = reason
-                CardNoTextBox.Clear()
-                CardNoTextBox.Focus()
-                e.Cancel = True
-            Else
-                myCardAmount = payable.Value
-            End If
-        Catch ex As Exception
-            ErrorHandler(ex, "GiftcardScanForm.FormClosing")
-            e.Cancel = True
-        End Try
+        myCardAmount = MagneticCardDialog.PayFromCard(CardNo, myReciptAmount, e, Sub(reason)
+                                                                      InfoLabel.Text = reason
+                                                                      CardNoTextBox.Clear()
+                                                                  End Sub)
     End Sub
 
 End Class

@@ -37,17 +37,25 @@ Public Class MagneticCardDialog
         End Using
     End Function
 
-    ''' <summary>What the card pays of the amount, at most its balance; Nothing for an unknown or empty card, with the reason.</summary>
-    Public Shared Function PayableFromCard(cardData As String, amount As Decimal, ByRef reason As String) As Decimal?
-        Dim balance As Decimal? = CardBalance(cardData.Trim)
-        If balance Is Nothing Then
-            reason = "Presentkortet är okänt."
-        ElseIf balance.Value <= 0 Then
-            reason = "Presentkortet är tomt."
-        Else
-            Return Math.Min(amount, balance.Value)
-        End If
-        Return Nothing
+    ''' <summary>
+    ''' What the card pays of the amount, at most its balance, as a gift card dialog closes with OK; an unknown or empty
+    ''' card is told (tell) and keeps the dialog open, as does an error.
+    ''' </summary>
+    Friend Shared Function PayFromCard(cardData As String, amount As Decimal, e As FormClosingEventArgs, tell As Action(Of String)) As Decimal
+        Try
+            Dim balance As Decimal? = CardBalance(cardData.Trim)
+            If balance Is Nothing Then
+                tell("Presentkortet är okänt.")
+            ElseIf balance.Value <= 0 Then
+                tell("Presentkortet är tomt.")
+            Else
+                Return Math.Min(amount, balance.Value)
+            End If
+        Catch ex As Exception
+            ErrorHandler(ex, "MagneticCardDialog.PayFromCard")
+        End Try
+        e.Cancel = True
+        Return 0D
     End Function
 
     Private Sub MagneticCardDialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
@@ -59,19 +67,7 @@ Public Class MagneticCardDialog
         myCardData = CardTextBox.Text
         myCardAmount = Amount
         If Globals.MagneticCardMode <> Globals.DebitMode.Kredit Then Return
-        Try
-            Dim reason As String = ""
-            Dim payable As Decimal? = PayableFromCard(myCardData, myCardAmount, reason)
-            If payable Is Nothing Then
-                MsgBox(reason, MsgBoxStyle.Exclamation, Text)
-                e.Cancel = True
-            Else
-                myCardAmount = payable.Value
-            End If
-        Catch ex As Exception
-            ErrorHandler(ex, "MagneticCardDialog.FormClosing")
-            e.Cancel = True
-        End Try
+        myCardAmount = PayFromCard(myCardData, myCardAmount, e, Sub(reason) MsgBox(reason, MsgBoxStyle.Exclamation, Text))
     End Sub
 
 End Class

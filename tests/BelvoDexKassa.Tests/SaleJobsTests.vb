@@ -66,6 +66,45 @@ Public Class SaleJobsTests
     End Sub
 
     <Fact>
+    Public Sub GiftCardUsedUp_IsRefusedWithAMessage_AndPaysNothing()
+        UseCleanCash()
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+            LogInCashier(form)
+            AddApps("MAGCARD")
+            CreditGiftCard(form, "GC-24", 1)
+            Press(form, "GetArticleByNumber(1002)")
+            Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, "GC-24"))
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+            End Using
+            Assert.Equal({20D, -20D}, Query("SELECT Balance FROM MagneticCardTable WHERE CardData='GC-24' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+
+            ' The dialog stays open on the refusal: its message is closed, then the dialog.
+            Press(form, "GetArticleByNumber(1002)")
+            Dim messages As New List(Of String)
+            Using New DialogAnswerer(Sub(dialog)
+                                         If TypeOf dialog Is MagneticCardDialog Then
+                                             CType(Member(dialog, "CardTextBox"), TextBox).Text = "GC-24"
+                                             dialog.BeginInvoke(Sub() dialog.DialogResult = DialogResult.OK)
+                                         Else
+                                             messages.Add(String.Join(" ", dialog.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                             dialog.Close()
+                                             Dim cardDialog = Application.OpenForms.OfType(Of MagneticCardDialog).Single
+                                             Dim later As New Windows.Forms.Timer With {.Interval = 300}
+                                             AddHandler later.Tick, Sub()
+                                                                        later.Dispose()
+                                                                        cardDialog.DialogResult = DialogResult.Cancel
+                                                                    End Sub
+                                             later.Start()
+                                         End If
+                                     End Sub)
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+            End Using
+            Assert.Single(messages)
+            Assert.Empty(CType(Member(form, "PayTable"), DataTable).Select("PayType=" & CInt(Globals.PayType.GiftCard)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CombiMadeInTheArticleRegister_GivesItsDiscountRowAtTheTill()
         Using form As MainForm = OpenTill("Kombi24", Till.Articles, load:=True), answerer As New DialogAnswerer(
             Sub(dialog)
@@ -103,7 +142,7 @@ Public Class SaleJobsTests
     End Sub
 
     ''' <summary>Till.CardArticles and a cashier, whom LogInCashier logs in: a card movement is saved with who sold it.</summary>
-    Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, UserGroupID) VALUES ('Kassör', '', 1)"
+    Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, Picture, UserGroupID) VALUES ('Kassör', '', 1, 1)"
 
     Friend Shared Sub LogInCashier(form As MainForm)
         Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE Name='Kassör'").Rows(0)(0)))
