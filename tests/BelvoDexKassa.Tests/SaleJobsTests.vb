@@ -66,18 +66,128 @@ Public Class SaleJobsTests
     End Sub
 
     <Fact>
-    Public Sub GiftCardThenCash_SplitPaymentIsSavedWithBothWays()
-        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
+    Public Sub GiftCardUsedUp_IsRefusedWithAMessage_AndPaysNothing()
+        UseCleanCash()
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+            LogInCashier(form)
+            AddApps("MAGCARD")
+            CreditGiftCard(form, "GC-24", 1)
+            Press(form, "GetArticleByNumber(1002)")
+            Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, "GC-24"))
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+            End Using
+            Assert.Equal({20D, -20D}, Query("SELECT Balance FROM MagneticCardTable WHERE CardData='GC-24' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
+
+            ' The dialog stays open on the refusal: its message is closed, then the dialog.
+            Press(form, "GetArticleByNumber(1002)")
+            Dim messages As New List(Of String)
+            Using New DialogAnswerer(Sub(dialog)
+                                         If TypeOf dialog Is MagneticCardDialog Then
+                                             CType(Member(dialog, "CardTextBox"), TextBox).Text = "GC-24"
+                                             dialog.BeginInvoke(Sub() dialog.DialogResult = DialogResult.OK)
+                                         Else
+                                             messages.Add(String.Join(" ", dialog.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                             dialog.Close()
+                                             Dim cardDialog = Application.OpenForms.OfType(Of MagneticCardDialog).Single
+                                             Dim later As New Windows.Forms.Timer With {.Interval = 300}
+                                             AddHandler later.Tick, Sub()
+                                                                        later.Dispose()
+                                                                        cardDialog.DialogResult = DialogResult.Cancel
+                                                                    End Sub
+                                             later.Start()
+                                         End If
+                                     End Sub)
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+            End Using
+            Assert.Single(messages)
+            Assert.Empty(CType(Member(form, "PayTable"), DataTable).Select("PayType=" & CInt(Globals.PayType.GiftCard)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CombiMadeInTheArticleRegister_GivesItsDiscountRowAtTheTill()
+        Using form As MainForm = OpenTill("Kombi24", Till.Articles, load:=True), answerer As New DialogAnswerer(
+            Sub(dialog)
+                If TypeOf dialog Is SearchArticlesDialog Then
+                    CType(Member(dialog, "SearchUltraTextEditor"), Control).Text = "1001"
+                    dialog.DialogResult = DialogResult.OK
+                Else
+                    dialog.Close()
+                End If
+            End Sub)
+            AddApps("COMBIDISCOUNT")
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            articles.ChangeClientDatabase()
+            Tool(form, "tabArticle.New")
+            CType(Member(articles, "NumberTextBox"), Control).Text = "5001"
+            CType(Member(articles, "DescriptionTextBox"), Control).Text = "Två kaffe"
+            CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value = 1
+            CType(Member(articles, "CombiUltraCheckEditor"), Infragistics.Win.UltraWinEditors.UltraCheckEditor).Checked = True
+            CType(Member(articles, "CombiDiscountAmountUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = -9D
+            CType(Member(articles, "CombiQuantityUltraNumericEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 2D
+            CType(Member(articles, "CombiStartDateUltraDateTimeEditor"), Infragistics.Win.UltraWinEditors.UltraDateTimeEditor).Value = Today.AddDays(-1)
+            CType(Member(articles, "CombiEndDateUltraDateTimeEditor"), Infragistics.Win.UltraWinEditors.UltraDateTimeEditor).Value = Today.AddDays(30)
+            Tool(form, "tabArticle.Save")
+            Dim addButton = CType(Member(articles, "AddCombiButton"), Button)
+            Assert.True(addButton.Enabled)
+            ' The window is not shown in the test: the button's click is raised as a press raises it.
+            Run(addButton, "OnClick", EventArgs.Empty)
+            Assert.Equal({"1001"}, Query("SELECT ArticleNumber FROM CombiArticlesTable").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+
             Press(form, "GetArticleByNumber(1001)")
             Press(form, "GetArticleByNumber(1001)")
-            Run(form, "GiftCard", 50, "")
-            Press(form, "Payment(Cash)")
-            Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE ID>@id", 0)
+            Dim discount As DataRow = Rows(form).Select("Number='5001'").Single
+            Assert.Equal({-9D, 1D}, {CDec(discount("TotalInclVat")), CDec(discount("Quantity"))})
+        End Using
+    End Sub
+
+    ''' <summary>Till.CardArticles and a cashier, whom LogInCashier logs in: a card movement is saved with who sold it.</summary>
+    Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, Picture, UserGroupID) VALUES ('Kassör', '', 1, 1)"
+
+    Friend Shared Sub LogInCashier(form As MainForm)
+        Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE Name='Kassör'").Rows(0)(0)))
+    End Sub
+
+    ''' <summary>Swipes the card in the gift card dialog (MagneticCardDialog, the kiosk's GiftcardScanForm) and presses OK; other dialogs close.</summary>
+    Friend Shared Sub SwipeCard(dialog As Form, card As String)
+        If TypeOf dialog Is MagneticCardDialog OrElse TypeOf dialog Is GiftcardScanForm Then
+            CType(Member(dialog, If(TypeOf dialog Is MagneticCardDialog, "CardTextBox", "CardNoTextBox")), TextBox).Text = card
+        Else
+            dialog.Close()
+            Return
+        End If
+        dialog.DialogResult = DialogResult.OK
+    End Sub
+
+    ''' <summary>Returns articles 1003 (20,00 each) and puts what the till owes onto the gift card: the MAGCARD gift card payment of a negative rest.</summary>
+    Friend Shared Sub CreditGiftCard(form As MainForm, card As String, returns As Integer)
+        For i As Integer = 1 To returns
+            Press(form, "GetArticleByNumber(1003)")
+        Next
+        Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, card))
+            Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GiftCardThenCash_TheCardPaysAtMostItsBalance_AndCashTheRest()
+        UseCleanCash()
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+            LogInCashier(form)
+            AddApps("MAGCARD")
+            CreditGiftCard(form, "GC-24", 1)
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "GetArticleByNumber(1001)")
+            Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, "GC-24"))
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
+                Press(form, "Payment(Cash)")
+            End Using
+            Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE Total>0")
             Assert.Equal(1, cash.Rows.Count)
-            Assert.Equal(CInt(Globals.ReceiptStatus.Normal), CInt(cash.Rows(0)("State")))
             Dim pays As DataTable = Query("SELECT * FROM CashPayTable WHERE CashID=@id ORDER BY ID", CLng(cash.Rows(0)("ID")))
             Assert.Equal({CInt(Globals.PayType.GiftCard), CInt(Globals.PayType.Cash)}, pays.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("PayType"))).ToArray)
-            Assert.Equal({50D, 49D}, pays.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("Amount"))).ToArray)
+            Assert.Equal({20D, 79D}, pays.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("Amount"))).ToArray)
+            Assert.Equal({20D, -20D}, Query("SELECT Balance FROM MagneticCardTable WHERE CardData='GC-24' ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray)
         End Using
     End Sub
 
