@@ -297,7 +297,7 @@ Public Class Bongs
             With New PrintDocument("Arial", 10, FontStyle.Regular, "Black", 0)
                 Dim bin As String = ""
                 If hot Then
-                    bin = mySettingsTable.Rows(0)("BongHotPrinterName")
+                    bin = mySettingsTable.Rows(0)("BongHotPrinterName").ToString
                 Else
                     If Not myBongTable.Rows(0)("PrinterWord") Is DBNull.Value Then
                         If myBongTable.Rows(0)("PrinterWord").Length > 0 Then

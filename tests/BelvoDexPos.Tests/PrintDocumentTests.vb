@@ -5,8 +5,8 @@ Imports Xunit
 Public Class PrintDocumentTests
 
     ''' <summary>
-    ''' Runs the document's PrintPage event into a bitmap at 100 dpi, as a preview does: this machine
-    ''' has no printer, and Mono's print path asks one for its page settings.
+    ''' Runs the document's PrintPage event into a bitmap at 100 dpi, as a preview does: Mono's printer
+    ''' ignores the page unit (README), so only a bitmap shows the millimetres.
     ''' </summary>
     Friend Shared Function PrintPageToBitmap(doc As System.Drawing.Printing.PrintDocument) As Bitmap
         Dim page As New Bitmap(827, 1169)

@@ -78,13 +78,13 @@ Public Class BongsTests
 
     <Fact>
     Public Sub PrintSendsTheTicketToItsPrinter()
+        Dim since As Date = Date.Now
         Dim bongID = BelvoDex.Valnonia.Bongs.Create(db.ConnectionString, db.NewCash(11, Row(db.Steak, "Biff", 1D, "D")), "").Single().ID
-        If Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
-            Assert.True(BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, bongID))
-        Else
-            ' Mono with no CUPS printer refuses the drawn ticket; the till reports this error.
-            Assert.Throws(Of Printing.InvalidPrinterException)(Function() BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, bongID))
-        End If
+        Assert.True(BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, bongID))
+        ' The kitchen's printer "Kok" is not installed and no hot printer is set, so both tickets of the hot dish go to the default printer.
+        Dim tickets = PrintedTexts(since, $"Bord 11{vbLf}{bongID} - ", 2)
+        Assert.Equal(2, tickets.Count)
+        Assert.All(tickets, Sub(ticket) Assert.Contains(vbLf & "1 Biff" & vbLf, ticket))
         Assert.Throws(Of Exception)(Function() BelvoDex.Valnonia.Bongs.Print(db.ConnectionString, 999999))
     End Sub
 
