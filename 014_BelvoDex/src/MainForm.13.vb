@@ -430,14 +430,15 @@ Partial Public Class MainForm
             'ControlUnit.Clean saved values
             myCleanCashLastControlCode = myCleanCashLastControlCode.Replace("'", "")
 
-            ' Quotes are removed because the code is embedded in a quoted SQL literal.
+            ' Quotes are removed because the code is embedded in a quoted SQL literal. The code is
+            ' stored before returning (not on RunSqlQuery's thread): the receipt printed next reads it.
             If myCleanCashLastControlCode.Length > 0 Or myControlUnitType = 5 Then
                 If copy Then
                     ' A copy stores its code in ControlBoxCodeCopy and leaves the original
                     ' ControlBoxCode untouched.
-                    RunSqlQuery($"UPDATE CashTable SET ControlBoxCodeCopy='{myCleanCashLastControlCode}' WHERE ID={CashID}")
+                    Call New Core.SQLData(ConnectionString).RunQuery($"UPDATE CashTable SET ControlBoxCodeCopy='{myCleanCashLastControlCode}' WHERE ID={CashID}", False, True, 0)
                 Else
-                    RunSqlQuery($"UPDATE CashTable SET ControlBoxID='{myControlUnitUserControl.ControlUnitIDLinkLabel.Text.Replace("'", "''")}', ControlBoxCode='{myCleanCashLastControlCode}' WHERE ID={CashID}")
+                    Call New Core.SQLData(ConnectionString).RunQuery($"UPDATE CashTable SET ControlBoxID='{myControlUnitUserControl.ControlUnitIDLinkLabel.Text.Replace("'", "''")}', ControlBoxCode='{myCleanCashLastControlCode}' WHERE ID={CashID}", False, True, 0)
                 End If
 
                 Return True

@@ -12,7 +12,19 @@ Public Class ReportJobsTests
 
     Private Shared Function OpenSignedTill() As MainForm
         UseCleanCash()
-        Return OpenTill("Dagbolaget", CardArticles)
+        Dim form = OpenTill("Dagbolaget", CardArticles)
+        ' The receipt printer chosen as in Inställningar > Kvittoskrivare: the stand-in printer PDF.
+        CType(Member(form, "ReceiptPrinterCheckBox"), CheckBox).Checked = True
+        Dim printers = CType(Member(form, "ReceiptPrinterComboBox"), ComboBox)
+        Run(form, "ReceiptPrinterComboBox_DropDown", printers, EventArgs.Empty)
+        printers.SelectedItem = "PDF"
+        Run(form, "ReceiptPrinterComboBox_Leave", printers, EventArgs.Empty)
+        Return form
+    End Function
+
+    ''' <summary>The company's name, which heads what the till prints.</summary>
+    Private Shared Function CompanyName() As String
+        Return CStr(Query("SELECT Name FROM ClientTable").Rows(0)(0))
     End Function
 
     ''' <summary>Rings the articles up and pays by the pay way; the receipt stored last.</summary>
@@ -58,6 +70,7 @@ Public Class ReportJobsTests
     <Fact>
     Public Sub HistoryBrowseAndCopy_ShowsEachReceiptAndPrintsOneCopySignedAsACopy()
         Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
+            Dim since As Date = Date.Now
             Sell(form, "Cash", "1001")
             Sell(form, "Card", "1002")
             ShowTodaysHistory(form)
@@ -68,6 +81,18 @@ Public Class ReportJobsTests
             Assert.Equal(1, copies.Rows.Count)
             Assert.Equal(1L, CLng(copies.Rows(0)("Number")))
             Assert.NotEqual(copies.Rows(0)("ControlBoxCode"), copies.Rows(0)("ControlBoxCodeCopy"))
+            ' On the printer: both receipts as paid, then the copy of the first, each with its rows, total and control code.
+            Dim printed = PrintedTexts(since, CompanyName() & vbLf, 3)
+            Assert.Equal(3, printed.Count)
+            For Each receipt In {printed(0), printed(2)}
+                Assert.Contains(vbLf & "49,50" & vbLf & "Kaffe" & vbLf, receipt)
+                Assert.Contains(vbLf & "Totalt" & vbLf & "50,00kr" & vbLf, receipt)
+                Assert.Contains("Kvittonr:" & vbLf & "1" & vbLf, receipt)
+            Next
+            Assert.Contains(vbLf & "20,00" & vbLf & "Te" & vbLf, printed(1))
+            Assert.Contains(CStr(copies.Rows(0)("ControlBoxCode")), printed(0))
+            Assert.Contains("K O P I A", printed(2))
+            Assert.Contains(CStr(copies.Rows(0)("ControlBoxCodeCopy")), printed(2))
         End Using
     End Sub
 
@@ -78,6 +103,7 @@ Public Class ReportJobsTests
             Sell(form, "Card", "1002")
             Run(form, "RefundOldReceipt", CLng(first("ID")))
             Sell(form, "Cash")
+            Dim since As Date = Date.Now
             Tool(form, "tabFile.PrintXSlip")
             Assert.Equal(0, Query("SELECT * FROM CashTable WHERE JournalNumber IS NOT NULL").Rows.Count)
             Assert.Equal(0, Query("SELECT * FROM TransferTable").Rows.Count)
@@ -87,6 +113,14 @@ Public Class ReportJobsTests
             Dim z As String = CStr(Query("SELECT Data FROM TransferTable WHERE Type=1").Rows(0)(0))
             Dim line = Function(left As String) Text.RegularExpressions.Regex.Match(z, """Left"":""" & left & "[^""]*"",""Right"":""([^""]*)""").Groups(1).Value
             Assert.Equal({"20,00", "20,00", "3", "70,00", "90,00", "-70,00", "20,00"}, {line("Summa alla betalsätt"), line("f. Total försäljning"), line("l. Antal kassakvitton"), line("q. Antal returer och belopp \(2\)"), line("u. Grand total försäljning"), line("v. Grand total retur"), line("w. Grand total netto")})
+            ' On the printer: the X report, then the Z report, each with the day's totals.
+            Dim reports = PrintedTexts(since, "a. 556000-0016 - " & CompanyName(), 2)
+            Assert.Equal(2, reports.Count)
+            Assert.StartsWith("Preliminär X rapport" & vbLf, reports(0))
+            Assert.StartsWith("Z dagsavslut" & vbLf, reports(1))
+            Assert.All(reports, Sub(report) Assert.Contains("Summa alla betalsätt:" & vbLf & "20,00" & vbLf, report))
+            Assert.Contains("u. Grand total försäljning:" & vbLf & "90,00" & vbLf, reports(1))
+            Assert.Contains("w. Grand total netto:" & vbLf & "20,00" & vbLf, reports(1))
         End Using
     End Sub
 
