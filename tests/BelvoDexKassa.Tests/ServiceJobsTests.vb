@@ -150,9 +150,18 @@ Public Class ServiceJobsTests
                         Next
                     End Sub
                 timer.Start()
+                Dim since As Date = Date.Now
                 Dim made = CBool(Run(form, "VismaCreateOrder"))
                 Assert.True(made)
                 Assert.Equal(0, CType(Member(form, "RowsTable"), DataTable).Rows.Count)
+                ' The order's delivery notes on the printer, the shop's signed one first, each with the rows and the order number.
+                Dim notes = PrintedTexts(since, CStr(Query("SELECT Name FROM ClientTable").Rows(0)(0)) & vbLf, 2)
+                Assert.Equal(2, notes.Count)
+                Assert.All(notes, Sub(note) Assert.Contains("F Ö L J E S E D E L" & vbLf & "49,50" & vbLf & "Kaffe" & vbLf & "50,00" & vbLf & "Bulle" & vbLf & "2 * 25,00" & vbLf, note))
+                Assert.All(notes, Sub(note) Assert.Contains("SUMMA" & vbLf & "99,50kr" & vbLf, note))
+                Assert.All(notes, Sub(note) Assert.Contains("Vårt ordernr:" & vbLf & "1" & vbLf & "Godsmärke:" & vbLf & "Order 7" & vbLf, note))
+                Assert.Contains("BUTIKENS EX", notes(0))
+                Assert.DoesNotContain("BUTIKENS EX", notes(1))
 
                 ' The next receipt becomes an invoice to the same customer.
                 Press(form, "GetArticleByNumber(1001)")
