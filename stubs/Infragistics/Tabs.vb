@@ -287,11 +287,35 @@ Namespace Infragistics.Win.UltraWinTabControl
       End Set
     End Property
 
-    Private ReadOnly Property StripHeight As Integer
+    Private ReadOnly Property RowHeight As Integer
       Get
         Return Font.Height + 8
       End Get
     End Property
+
+    ''' <summary>The strip wraps its tabs onto more rows where they don't fit the control's width, so that every tab can be reached.</summary>
+    Private ReadOnly Property StripHeight As Integer
+      Get
+        Return RowHeight * Math.Max(1, TabRows().Count)
+      End Get
+    End Property
+
+    ''' <summary>The visible tabs with their widths, in rows that fit the control's width.</summary>
+    Private Function TabRows() As List(Of List(Of KeyValuePair(Of UltraTab, Integer)))
+      Dim rows As New List(Of List(Of KeyValuePair(Of UltraTab, Integer)))
+      Dim x As Integer = 2
+      For Each t In Tabs
+        If Not t.Visible Then Continue For
+        Dim w = TextRenderer.MeasureText(If(t.Text, ""), Font).Width + 14
+        If rows.Count = 0 OrElse (x + w > Width - 2 AndAlso rows.Last.Count > 0) Then
+          rows.Add(New List(Of KeyValuePair(Of UltraTab, Integer)))
+          x = 2
+        End If
+        rows.Last.Add(New KeyValuePair(Of UltraTab, Integer)(t, w))
+        x += w + 1
+      Next
+      Return rows
+    End Function
 
     Private ReadOnly Property StripAtBottom As Boolean
       Get
@@ -377,13 +401,14 @@ Namespace Infragistics.Win.UltraWinTabControl
 
     Private Function TabRects() As List(Of KeyValuePair(Of UltraTab, Rectangle))
       Dim list As New List(Of KeyValuePair(Of UltraTab, Rectangle))
-      Dim x As Integer = 2
       Dim y As Integer = If(StripAtBottom, Height - StripHeight, 0)
-      For Each t In Tabs
-        If Not t.Visible Then Continue For
-        Dim w = TextRenderer.MeasureText(If(t.Text, ""), Font).Width + 14
-        list.Add(New KeyValuePair(Of UltraTab, Rectangle)(t, New Rectangle(x, y, w, StripHeight - 1)))
-        x += w + 1
+      For Each row In TabRows()
+        Dim x As Integer = 2
+        For Each pair In row
+          list.Add(New KeyValuePair(Of UltraTab, Rectangle)(pair.Key, New Rectangle(x, y, pair.Value, RowHeight - 1)))
+          x += pair.Value + 1
+        Next
+        y += RowHeight
       Next
       Return list
     End Function

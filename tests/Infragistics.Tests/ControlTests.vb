@@ -199,4 +199,25 @@ Public Class ControlTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TabStripWrapsSoThatEveryTabCanBeClicked()
+        Using form As New Form With {.ClientSize = New Size(300, 200)}
+            Dim tabs As New Infragistics.Win.UltraWinTabControl.UltraTabControl With {.Dock = DockStyle.Fill}
+            form.Controls.Add(tabs)
+            For i As Integer = 1 To 12
+                tabs.Tabs.Add("Tab" & i, "Inställningar " & i)
+            Next
+            form.Show()
+            Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            ' A click somewhere inside the control, above the page, reaches the last tab.
+            Dim reached = Enumerable.Range(0, 60).SelectMany(Function(x) Enumerable.Range(0, 40).Select(Function(y) New Point(x * 5, y * 5))).
+                Where(Function(p) p.Y < tabs.PageArea.Top).FirstOrDefault(Function(p)
+                                                                             click.Invoke(tabs, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+                                                                             Return tabs.SelectedTab Is tabs.Tabs("Tab12")
+                                                                         End Function)
+            Assert.Same(tabs.Tabs("Tab12"), tabs.SelectedTab)
+            Assert.True(tabs.PageArea.Height > 0)
+        End Using
+    End Sub
+
 End Class
