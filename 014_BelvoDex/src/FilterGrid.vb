@@ -151,7 +151,7 @@ Public Class FilterGrid
 
     Public ReadOnly Property RowCount As Integer
         Get
-            Return Grid.Rows.Count
+            Return DataRows().Count
         End Get
     End Property
 #End Region
@@ -213,8 +213,8 @@ Public Class FilterGrid
         If activate Then
             Dim index As Integer = 0
             If Not String.IsNullOrEmpty(keyField) AndAlso keyValue IsNot Nothing Then
-                For i As Integer = 0 To Grid.Rows.Count - 1
-                    Dim v = Grid.Rows(i).Cells(keyField).Value
+                For i As Integer = 0 To DataRows().Count - 1
+                    Dim v = DataRows()(i).Cells(keyField).Value
                     If v IsNot Nothing AndAlso v IsNot DBNull.Value AndAlso v.ToString = keyValue.ToString Then
                         index = i
                         Exit For
@@ -301,7 +301,7 @@ Public Class FilterGrid
     End Sub
 
     Public Sub MoveLastRow()
-        MoveTo(Grid.Rows.Count - 1)
+        MoveTo(DataRows().Count - 1)
     End Sub
 
     Public Sub MoveNextRow()
@@ -322,7 +322,12 @@ Public Class FilterGrid
 
     Private Function ActiveIndex() As Integer
         If Grid.ActiveRow Is Nothing Then Return -1
-        Return Grid.ActiveRow.Index
+        Return DataRows().IndexOf(Grid.ActiveRow)
+    End Function
+
+    ''' <summary>The data rows in the order shown, those of each group row in its place.</summary>
+    Public Function DataRows() As List(Of UltraGridRow)
+        Return Grid.Rows.Cast(Of UltraGridRow).SelectMany(Function(r) If(r.IsGroupByRow, r.ChildBands(0).Rows.Cast(Of UltraGridRow), {r})).ToList
     End Function
 
     Private Function PageSize() As Integer
@@ -330,17 +335,17 @@ Public Class FilterGrid
     End Function
 
     Private Sub MoveTo(ByVal index As Integer)
-        If Grid.Rows.Count = 0 Then Return
-        Quietly(Sub() ActivateRow(Math.Max(0, Math.Min(Grid.Rows.Count - 1, index))))
+        If DataRows().Count = 0 Then Return
+        Quietly(Sub() ActivateRow(Math.Max(0, Math.Min(DataRows().Count - 1, index))))
         RaiseSelection()
     End Sub
 
     Private Sub ActivateRow(ByVal index As Integer)
-        If index < 0 OrElse index >= Grid.Rows.Count Then Return
+        If index < 0 OrElse index >= DataRows().Count Then Return
         For Each r As UltraGridRow In Grid.Selected.Rows.Cast(Of UltraGridRow).ToList
             r.Selected = False
         Next
-        Dim row = Grid.Rows(index)
+        Dim row = DataRows()(index)
         row.Activate()
         row.Selected = True
     End Sub
@@ -357,8 +362,8 @@ Public Class FilterGrid
         End If
         myLastItem = item
         myRaisedEmpty = item Is Nothing
-        Dim index As Integer = If(active Is Nothing, -1, active.Index)
-        Dim last As Integer = Grid.Rows.Count - 1
+        Dim index As Integer = If(active Is Nothing, -1, DataRows().IndexOf(active))
+        Dim last As Integer = DataRows().Count - 1
         ButtonState = New NavigationState With {
             .FirstRow = index > 0, .PageUp = index > 0, .PreviousRow = index > 0,
             .NextRow = index >= 0 AndAlso index < last, .PageDown = index >= 0 AndAlso index < last, .LastRow = index >= 0 AndAlso index < last}

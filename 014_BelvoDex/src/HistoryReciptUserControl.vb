@@ -49,7 +49,7 @@ Public Class HistoryReciptUserControl
             If table Is Nothing Then Return
             If String.IsNullOrEmpty(table.LastSQL) Then table.GetRows("*", "", "ID DESC", False) Else table.GetRows(table.LastSQL, False)
             Dim chosen As UltraGridRow = Nothing
-            For Each row As UltraGridRow In HistoryFilterGrid.Grid.Rows
+            For Each row As UltraGridRow In HistoryFilterGrid.DataRows
                 If chosen Is Nothing Then chosen = row
                 If cashId <> 0 AndAlso Equals(CLng(Val(If(row.Cells("ID").Value, 0).ToString)), CLng(cashId)) Then
                     chosen = row
@@ -115,6 +115,8 @@ Public Class HistoryReciptUserControl
             band.Columns("Total").Format = "N2"
             band.Columns("Total").CellAppearance.TextHAlign = HAlign.Right
         End If
+        ' The receipts come in groups, one per ModifiedDateTime, which MainForm's history refresh sorts them by.
+        grid.DisplayLayout.ViewStyleBand = ViewStyleBand.OutlookGroupBy
         With grid.DisplayLayout.Override
             .RowSelectors = DefaultableBoolean.False
             .CellClickAction = CellClickAction.RowSelect

@@ -26,4 +26,18 @@ Public Class TillScreensTests
         Assert.Equal({True, False, True, True, True}, seen.ToArray)
     End Sub
 
+    <Fact>
+    Public Sub ZReport_FromTheHistory_AsksForABackupWhenTheDayIsClosed()
+        UseCleanCash()
+        Using form = OpenTill("Dagslut", CardArticles), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "Payment(Cash)")
+            ShowTodaysHistory(form)
+            Tool(form, "tabFile.PrintZSlip")
+            Assert.Equal(1, Query("SELECT * FROM CashTable WHERE JournalNumber=1").Rows.Count)
+            Assert.Contains("Säkerhetskopiering", answerer.Titles)
+        End Using
+        CType(New DeviceJobsTests, IDisposable).Dispose()
+    End Sub
+
 End Class
