@@ -28,6 +28,7 @@ Partial Class BackupGuideDialog
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.BackupUltraButton = New Infragistics.Win.Misc.UltraButton()
         Me.CloseUltraButton = New Infragistics.Win.Misc.UltraButton()
+        Me.RestoreUltraButton = New Infragistics.Win.Misc.UltraButton()
         Me.SuspendLayout()
         '
         'InfoLabel
@@ -36,7 +37,7 @@ Partial Class BackupGuideDialog
         Me.InfoLabel.Name = "InfoLabel"
         Me.InfoLabel.Size = New System.Drawing.Size(416, 40)
         Me.InfoLabel.TabIndex = 0
-        Me.InfoLabel.Text = "Säkerhetskopian av företagets databas sparas som en zip-fil i mappen nedan."
+        Me.InfoLabel.Text = "Säkerhetskopian av företagets databas sparas som en zip-fil i mappen nedan, eller återställs från en sådan fil."
         '
         'FolderTextBox
         '
@@ -81,6 +82,15 @@ Partial Class BackupGuideDialog
         Me.CloseUltraButton.TabIndex = 5
         Me.CloseUltraButton.Text = "Stäng"
         '
+        'RestoreUltraButton
+        '
+        Me.RestoreUltraButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.RestoreUltraButton.Location = New System.Drawing.Point(12, 116)
+        Me.RestoreUltraButton.Name = "RestoreUltraButton"
+        Me.RestoreUltraButton.Size = New System.Drawing.Size(114, 32)
+        Me.RestoreUltraButton.TabIndex = 6
+        Me.RestoreUltraButton.Text = "Återställ..."
+        '
         'BackupGuideDialog
         '
         Me.AcceptButton = Me.BackupUltraButton
@@ -88,6 +98,7 @@ Partial Class BackupGuideDialog
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.CloseUltraButton
         Me.ClientSize = New System.Drawing.Size(440, 160)
+        Me.Controls.Add(Me.RestoreUltraButton)
         Me.Controls.Add(Me.CloseUltraButton)
         Me.Controls.Add(Me.BackupUltraButton)
         Me.Controls.Add(Me.StatusLabel)
@@ -112,4 +123,5 @@ Partial Class BackupGuideDialog
     Friend WithEvents StatusLabel As System.Windows.Forms.Label
     Friend WithEvents BackupUltraButton As Infragistics.Win.Misc.UltraButton
     Friend WithEvents CloseUltraButton As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents RestoreUltraButton As Infragistics.Win.Misc.UltraButton
 End Class

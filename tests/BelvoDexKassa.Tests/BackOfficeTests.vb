@@ -179,10 +179,24 @@ Public Class BackOfficeTests
                     command.ExecuteNonQuery()
                 End Using
             End Using
-            Dim database As New SqlDatabase
-            database.RestoreZipFile("(local)", folder, zipFile, "sa", "BelvoDex1")
-            SqlConnection.ClearAllPools()
-            Assert.Equal(Globals.ClientTable.Rows(0)("Name"), database.ClientName)
+            ' The same dialog restores it: the zip chosen in the file dialog, the question answered Yes.
+            Dim status As String = ""
+            Using New DialogAnswerer(Sub(dialog)
+                                         If TypeOf dialog Is BackupGuideDialog Then
+                                             dialog.BeginInvoke(Sub()
+                                                                    CType(Member(dialog, "RestoreUltraButton"), Infragistics.Win.Misc.UltraButton).PerformClick()
+                                                                    status = CType(Member(dialog, "StatusLabel"), Label).Text
+                                                                    dialog.Close()
+                                                                End Sub)
+                                         ElseIf dialog.Text = "Säkerhetskopiering" Then
+                                             SayYes(dialog)
+                                         Else
+                                             SaveAs(zipFile)(dialog)
+                                         End If
+                                     End Sub)
+                Tool(form, "BackupButtonTool")
+            End Using
+            Assert.StartsWith("Klart: " & Globals.ClientTable.Rows(0)("Name").ToString, status)
             Assert.Equal(0, Query("SELECT * FROM CustomersTable WHERE ID>@id", 0).Rows.Count)
         End Using
     End Sub
