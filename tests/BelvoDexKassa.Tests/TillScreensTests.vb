@@ -40,4 +40,25 @@ Public Class TillScreensTests
         CType(New DeviceJobsTests, IDisposable).Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ArticleForm_LabelsItsFields_HasTheTabsItsCodeSelects_AndShowsTheChosenArticlesPrice()
+        Using form = OpenTill("Varorna", Articles, load:=True)
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("ArticlesTab")
+            Dim grid = CType(Member(Member(articles, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
+            Dim te = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).First(Function(r) CStr(r.Cells("Number").Value) = "1002")
+            grid.ActiveRow = te
+            grid.Selected.Rows.Add(te)
+            Dim price = CType(Member(articles, "SellPriceInclNumericEditor"), Control), label = CType(Member(articles, "SellPriceLabel"), Label)
+            Assert.Equal(20D, CDec(CType(price, Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value))
+            ' The price's label stands on its left, on its line.
+            Assert.Equal("Pris inkl. moms:", label.Text)
+            Assert.True(label.Right <= price.Left AndAlso Math.Abs(label.Top - price.Top) < price.Height, $"{label.Bounds} {price.Bounds}")
+            Dim tabs = CType(Member(articles, "UltraTabControl1"), Infragistics.Win.UltraWinTabControl.UltraTabControl)
+            Assert.All({"Campain", "DiscountQuantity", "Package", "Combi", "LunchBong", "TableNote", "Identifier"}, Sub(key) Assert.True(tabs.Tabs.Exists(key), key))
+            Assert.All({"ImageUltraButton", "AddCombiButton", "RemoveCombiButton", "AddByBarCodeButton"}, Sub(name) Assert.NotEmpty(CType(Member(articles, name), Control).Text))
+        End Using
+    End Sub
+
 End Class
