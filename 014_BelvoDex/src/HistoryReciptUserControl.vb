@@ -127,6 +127,10 @@ Public Class HistoryReciptUserControl
 
     Private Sub HistoryFilterGrid_SelectionChanged(ByRef row As DataRow) Handles HistoryFilterGrid.SelectionChanged
         RaiseEvent SelectionChanged(row, HistoryFilterGrid.RowCount)
+        ' The chosen receipt is drawn into the bitmap the picture shows; hidden and shown again, the picture paints it anew
+        ' (Mono repaints it on exposure, not on Refresh).
+        HistoryReceiptPictureBox.Visible = False
+        HistoryReceiptPictureBox.Visible = True
     End Sub
 
 End Class

@@ -61,4 +61,22 @@ Public Class TillScreensTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub History_AChosenReceiptIsDrawnInThePreview_WithItsAmounts()
+        Using form = OpenTill("Historiken", Articles)
+            For Each number In {"1001", "1002"}
+                Press(form, $"GetArticleByNumber({number})")
+                Press(form, "Payment(Cash)")
+            Next
+            ShowTodaysHistory(form)
+            Dim history = Member(form, "myHistoryTabUserControl"), rows = Member(history, "HistoryFilterGrid")
+            Dim first = CType(Run(rows, "DataRows"), List(Of Infragistics.Win.UltraWinGrid.UltraGridRow)).First(Function(r) CLng(r.Cells("Number").Value) = 1)
+            CType(Member(rows, "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid).ActiveRow = first
+            Assert.Equal(1L, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
+            ' The amounts stand in the right half of the drawn receipt.
+            Dim preview = CType(CType(Member(history, "HistoryReceiptPictureBox"), PictureBox).Image, Drawing.Bitmap)
+            Assert.Contains(Enumerable.Range(preview.Width \ 2, preview.Width \ 2).SelectMany(Function(x) Enumerable.Range(0, preview.Height \ 2).Select(Function(y) preview.GetPixel(x, y).GetBrightness)), Function(b) b < 0.5)
+        End Using
+    End Sub
+
 End Class
