@@ -79,4 +79,19 @@ Public Class TillScreensTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CtrlF5_TypedOnTheTill_OpensTheSqlWindow()
+        Using form = OpenTill("Tangenter", ""), answerer As New DialogAnswerer
+            form.Show()
+            ' The window has the keyboard, as a window manager gives it to the window it activates, and a control of it the focus.
+            form.Focus()
+            form.SelectNextControl(form, True, True, True, True)
+            WaitFor(Function() False, 1)
+            Dim middle = form.PointToScreen(New Drawing.Point(form.ClientSize.Width \ 2, form.ClientSize.Height \ 2))
+            Process.Start("xdotool", $"mousemove {middle.X} {middle.Y} key ctrl+F5").WaitForExit()
+            Assert.True(WaitFor(Function() answerer.Titles.Contains("SQL"), 5), String.Join(",", answerer.Titles))
+            form.Hide()
+        End Using
+    End Sub
+
 End Class
