@@ -215,6 +215,13 @@ Partial Public Class MainForm
                         .Visible = False
                     End With
                 End If
+                ' The Valnonia till's tables (its "Bord" button shows them before the table-note panel).
+                If LicenseInfo.IsAppPresent("VALNONIA") Then
+                    homeUserControl.HomeButtonsUltraPanel.ClientArea.Controls.Add(ValnoniaTableButtonUserControl)
+                    ValnoniaTableButtonUserControl.Dock = DockStyle.Fill
+                End If
+                ' Receipts not yet sent go to Personalkollen once a minute.
+                If LicenseInfo.IsAppPresent("PERSONALKOLLEN") Then myPersonalkollenTimer = New Windows.Forms.Timer(components) With {.Interval = 60000, .Enabled = True}
             End If
             'myCashButtonsPanel: the home screen's touch buttons
             myCashButtonsPanel = New CashButtonPanel With {.Dock = DockStyle.Fill, .BackColor = Color.Transparent, .ContextMenuStrip = ButtonContextMenuStrip}

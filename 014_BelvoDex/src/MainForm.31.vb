@@ -329,6 +329,7 @@ Partial Public Class MainForm
                                 Dim sqlMaintenance As Boolean = CBool(Tools.GetRegistryValue("Maintenance", True, "Sql", "BelvoDex"))
                                 If sqlMaintenance Then
                                     DebugLogg(String.Format("SqlMaintenance {0}", sqlMaintenance))
+                                    Me.SqlMaintenance()
                                     Dim questionDialog As New BackupQuestionDialog
                                     questionDialog.AskCheckBox.Checked = True
                                     If questionDialog.ShowDialog = Windows.Forms.DialogResult.Yes Then

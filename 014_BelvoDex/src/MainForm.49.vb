@@ -524,6 +524,9 @@ Partial Public Class MainForm
                 ' This is reset after the note is loaded, so later edits can be told apart from
                 ' what was opened.
                 myTableHasChanged = False
+                ' The table buttons make way for the item buttons.
+                TableButtonUserControl.Visible = False
+                PinchosTableButtonUserControl.Visible = False
             Else
                 MsgBox("Bordsnummret du angav finns inte som ett öppet bord", MsgBoxStyle.Information, "Öppna nota")
             End If

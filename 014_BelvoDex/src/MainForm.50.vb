@@ -444,6 +444,7 @@ Partial Public Class MainForm
                 myTableHasChanged = False
                 ReceiptControl.HeaderLabel.Text =
                     $"{Translate("Table")} {Globals.DecimalToIntegerIfNoDecimal(CashTable.Rows(0)("TableNumber"))} ({CashTable.Rows(0)("TableCode")}){IIf(myValnoniaNickName.Length > 0, vbCrLf, "")}{myValnoniaNickName}"
+                ValnoniaTableButtonUserControl.Visible = False
 
                 CalcAllRows()
                 SumTotalsAndRecalcPayedAmount(True)

@@ -257,6 +257,9 @@ Partial Public Class MainForm
             If (UltraToolbarsManager1.Ribbon.SelectedTab.Key = "FileTab" And
             FileUltraTabControl.SelectedTab.Key = "Settings") Then
                 XentaSaveTable()
+            ElseIf myXentaTable Is Nothing Then
+                ' Elsewhere (Betala > Kort, the ribbon) the terminal is the one the settings page saved for this cashier.
+                myXentaTable = New Core.SqlTable(ConnectionString, "XentaTable", True, "*", String.Format("CashierID={0}", CashierIDUltraNumericEditor.Value), "", False)
             End If
 
             If bptiTerminal IsNot Nothing Then

@@ -197,6 +197,10 @@ Partial Public Class MainForm
 		End Try
 	End Sub
 
+	Private Sub myPersonalkollenTimer_Tick(sender As Object, e As EventArgs) Handles myPersonalkollenTimer.Tick
+		If SettingsTable IsNot Nothing Then PersonalkollenSendReceiptsInNewThread()
+	End Sub
+
 	'Personalkollen API endpoint	#1	POST	/api/v1/sales/
 	Private Sub PersonalkollenSendReceiptsInNewThread()
 		Try
@@ -301,7 +305,7 @@ Partial Public Class MainForm
 						'Konvertera till Json
 						Dim jsonSerializer As New System.Web.Script.Serialization.JavaScriptSerializer
 						Dim data As String = jsonSerializer.Serialize(personalKollenSale)
-						Dim uri As String = "https://personalkollen.se/api/v1/sales/"
+						Dim uri As String = Tools.GetRegistryValue("BaseUrl", "https://personalkollen.se/api/v1/", "Integration\Personalkollen", "BelvoDex").ToString & "sales/"
 						Dim apiResponse As String = ""
 						Try
 							'Skicka till Personalkollen API

@@ -51,6 +51,32 @@ Partial Public Class MainForm
                     KioskInitilize()
                 Case "Clock"
                     ClockOpenBrowser()
+                Case "tabFile.Screen"
+                    ' The customer's screen: the receipt beside the article's picture, while the button is down.
+                    If myScreenStateButtonTool.Checked AndAlso myExternalDisplayForm Is Nothing Then
+                        myExternalDisplayReceiptControl = New BongTabReceiptControl With {.Dock = DockStyle.Left, .Width = 420}
+                        myExternalDisplayReceiptControl.UltraGrid1.DataSource = RowsTable
+                        myExternalDisplayReceiptControl.UltraGrid2.DataSource = PayTable
+                        myExternalDisplayReceiptControl.HeaderLabel.Text = ClientName
+                        myExternalDisplayForm = New ExternalDisplayForm
+                        myExternalDisplayForm.Controls.Add(myExternalDisplayReceiptControl)
+                        myExternalDisplayForm.Show(Me)
+                        myExternalDisplayForm.MaximizeWindow(ExternalScreenMaximizeToolStripMenuItem.Checked)
+                    ElseIf Not myScreenStateButtonTool.Checked AndAlso myExternalDisplayForm IsNot Nothing Then
+                        Dim display As ExternalDisplayForm = myExternalDisplayForm
+                        myExternalDisplayForm = Nothing
+                        display.Close()
+                    End If
+                    Core.Tools.SetRegistryValue("Active", myScreenStateButtonTool.Checked, "ExternalDisplay", "BelvoDex")
+                Case "tabFile.PrintHistory"
+                    myHistoryDialog = New HistoryDialog
+                    myHistoryDialog.ShowDialog(Me)
+                Case "PluginManagerDialog"
+                    ' The plug-in manager that LoadPlugins put on the File page's Plugins tab.
+                    With FileUltraTabControl.Tabs("Plugins")
+                        .Active = True
+                        .Selected = True
+                    End With
 
                 ' --- Going to a tab
                 Case "tabArticle.GotoHome", "Bong.GotoHome"
@@ -79,7 +105,7 @@ Partial Public Class MainForm
                     End If
                 Case "nordicEtail.PickList"
                     ElbeBexPickList()
-                Case "nordicEtail.ProductInfo"
+                Case "nordicEtail.ProductInfo", "nordicEtail.ProductInfoOnReceipts"
                     ElbeBexProductInfo()
                 Case "Rentatec.Customer"
                     VismaCreateOrder()
@@ -238,6 +264,15 @@ Partial Public Class MainForm
                     ValnoniaBongRefreshTimerCallback()
                 Case "Valnonia.Clear"
                     ValnoniaBongClear()
+                Case "Bong.Print", "Valnonia.Print"
+                    ' The ticket picked in the list, printed again.
+                    Dim bong As UltraGridRow = If(e.Tool.Key = "Bong.Print", myBongTabUserControl.BongFilterGrid.Grid.ActiveRow, myValnoniaBongTabUserControl.UltraGrid1.ActiveRow)
+                    If bong IsNot Nothing Then
+                        With bong.Cells
+                            Globals.BongPrint(CInt(.Item("ID").Value), If(IsDBNull(.Item("TableNumber").Value), 0D, CDec(.Item("TableNumber").Value)), If(IsDBNull(.Item("TableState").Value), 0, CInt(.Item("TableState").Value)),
+                                              If(IsDBNull(.Item("CreatedDateTime").Value), Date.Now, CDate(.Item("CreatedDateTime").Value)), .Item("PrinterWord").Value.ToString, True, Nothing, ReceiptPrinterComboBox.Text)
+                        End With
+                    End If
 
                 ' --- Customers
                 Case "tabCustomers.New"
@@ -254,6 +289,22 @@ Partial Public Class MainForm
                     CustomersNavigate(CType(e.Tool, ButtonTool))
                 Case "tabCustomers.Sms"
                     myCustomersUserControl.SendSms()
+                Case "tabCustomers.Order"
+                    ' The order picked on the customer's order tab onto the receipt: NAV's sales order, else Visma Administration's.
+                    If Globals.LicenseInfo.IsAppPresent("NAV2015") Then
+                        NavGetSalesOrder(CStr(myCustomersUserControl.NavSalesOrderFilterGrid.Grid.Selected.Rows(0).Cells("Nummer").Value))
+                    ElseIf myCustomersUserControl.OrderFilterGrid.Grid.ActiveRow IsNot Nothing Then
+                        Globals.OrderNumber = CDbl(myCustomersUserControl.OrderFilterGrid.Grid.ActiveRow.Cells("OrderNumber").Value)
+                        VismaGetOrder()
+                    End If
+                Case "tabCustomers.Purchase"
+                    ' The customer shown becomes the receipt's customer, as the order guide's customer does.
+                    Dim customer As UltraGridRow = myCustomersUserControl.FilterGrid.Grid.ActiveRow
+                    If customer IsNot Nothing Then
+                        If myCustomersTable Is Nothing Then myCustomersTable = New Core.SqlTable(ConnectionString, "CustomersTable", True, "*", "", "", True)
+                        myVismaCreateOrderGuideDialog_CustomerChanged(CInt(customer.Cells("ID").Value), customer.Cells("Number").Value.ToString, customer.Cells("Name").Value.ToString)
+                        UltraToolbarsManager1.Ribbon.SelectedTab = UltraToolbarsManager1.Ribbon.Tabs("HomeTab")
+                    End If
 
                 Case Else
                     ' The users' buttons (AddUsersToRibbon): the one pressed becomes the user, after its PIN.
