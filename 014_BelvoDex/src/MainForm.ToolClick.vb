@@ -264,6 +264,14 @@ Partial Public Class MainForm
                     ValnoniaBongRefreshTimerCallback()
                 Case "Valnonia.Clear"
                     ValnoniaBongClear()
+                Case "Valnonia.Push"
+                    ' The guest's phone of the ticket picked in the list is told that the order is ready.
+                    Dim pushRow As UltraGridRow = myValnoniaBongTabUserControl.UltraGrid1.ActiveRow
+                    If pushRow IsNot Nothing AndAlso pushRow.Cells("DeviceToken").Value.ToString.Length > 0 Then
+                        myPushDeviceToken = pushRow.Cells("DeviceToken").Value.ToString
+                        myPushMessage = $"{pushRow.Cells("Category").Value} {pushRow.Cells("ID").Value}: din beställning är klar"
+                        PushIphoneNotification()
+                    End If
                 Case "Bong.Print", "Valnonia.Print"
                     ' The ticket picked in the list, printed again.
                     Dim bong As UltraGridRow = If(e.Tool.Key = "Bong.Print", myBongTabUserControl.BongFilterGrid.Grid.ActiveRow, myValnoniaBongTabUserControl.UltraGrid1.ActiveRow)

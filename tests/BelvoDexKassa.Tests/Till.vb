@@ -138,9 +138,9 @@ Friend Module Till
 
     ''' <summary>
     ''' A new company made by the company guide, with the setup SQL run in it, opened on a new till with a licence of no
-    ''' apps; set up by Initialize, or with load by the window's Load as at a start.
+    ''' apps but those given (keys, comma-separated); set up by Initialize, or with load by the window's Load as at a start.
     ''' </summary>
-    Public Function OpenTill(company As String, Optional setupSql As String = Articles, Optional load As Boolean = False) As MainForm
+    Public Function OpenTill(company As String, Optional setupSql As String = Articles, Optional load As Boolean = False, Optional apps As String = "") As MainForm
         WaitOutTheDayTurn()
         ClearStart()
         SetSqlServer()
@@ -156,6 +156,9 @@ Friend Module Till
         Tools.SetRegistryValue("Type", 4, "ControlUnit", "BelvoDex")
         Dim form As MainForm = NewMainForm()
         NoApps()
+        For Each key In apps.Split(","c).Where(Function(k) k.Length > 0)
+            Globals.LicenseInfo.AppDictionary(key) = New License.LicenseInfo.AppInfo With {.AppKey = key, .AppName = key, .AppEnabled = True}
+        Next
         If load Then Run(form, "MainForm_Load", form, EventArgs.Empty) Else Run(form, "Initialize")
         Assert.True(CBool(Run(form, "ChangeClientDatabase", clientFile)))
         Return form

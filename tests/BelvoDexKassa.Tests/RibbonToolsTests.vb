@@ -1,0 +1,127 @@
+Imports System.Data.SqlClient
+Imports BelvoDex.Core
+Imports Infragistics.Win.UltraWinGrid
+
+''' <summary>
+''' The till's ribbon tools, table panels and timers that its start joins to their jobs: the customer who buys, the
+''' customer's screen, the history dialog, the plug-in page, the Valnonia and table-note panels, Personalkollen (stubs/
+''' Personalkollen in process) and the Xenta terminal connected from the card payment (stubs/BPTI in process).
+''' </summary>
+Public Class RibbonToolsTests
+
+    <Fact>
+    Public Sub CustomerPurchase_TheCustomerPickedInTheRegisterBecomesTheReceiptsCustomer()
+        Using form = OpenTill("Kundköp22", load:=True)
+            Dim customers = Member(form, "myCustomersUserControl")
+            Tool(form, "tabCustomers.New")
+            CType(Member(customers, "NameTextBox"), Control).Text = "Eva Ek"
+            Tool(form, "tabCustomers.Save")
+            Dim grid = CType(Member(Member(customers, "FilterGrid"), "Grid"), UltraGrid)
+            grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single(Function(r) CStr(r.Cells("Name").Value) = "Eva Ek")
+            Tool(form, "tabCustomers.Purchase")
+            Assert.Equal(CInt(grid.ActiveRow.Cells("ID").Value), CInt(Member(form, "myCustomerID")))
+            Assert.Equal("Eva Ek", CType(Member(Member(form, "ReceiptControl"), "HeaderLabel"), Control).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScreenHistoryAndPlugins_TheCustomersScreenFollowsItsTool_TheHistoryListsTheSale_TheAddOnsPageOpens()
+        Using form = OpenTill("Skärm22", apps:="EXTERNALDISPLAY")
+            Press(form, "GetArticleByNumber(1001)")
+            Tool(form, "tabFile.Screen")
+            Dim display = Application.OpenForms.OfType(Of ExternalDisplayForm).Single
+            Dim receipt = display.Controls.OfType(Of BongTabReceiptControl).Single
+            Assert.Equal(1, CType(CType(Member(receipt, "UltraGrid1"), UltraGrid).DataSource, DataTable).Rows.Count)
+            Assert.True(CBool(Tools.GetRegistryValue("Active", False, "ExternalDisplay", "BelvoDex")))
+            Tool(form, "tabFile.Screen")
+            Assert.Empty(Application.OpenForms.OfType(Of ExternalDisplayForm))
+            Assert.False(CBool(Tools.GetRegistryValue("Active", True, "ExternalDisplay", "BelvoDex")))
+
+            Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Cash)
+            Dim listed As Integer = -1
+            Using New DialogAnswerer(Sub(dialog)
+                                         listed = CType(CType(Member(dialog, "UltraGrid1"), UltraGrid).DataSource, DataTable).Rows.Count
+                                         dialog.Close()
+                                     End Sub)
+                Tool(form, "tabFile.PrintHistory")
+            End Using
+            Assert.Equal(1, listed)
+
+            form.LoadPlugins()
+            Tool(form, "PluginManagerDialog")
+            Assert.Equal("Plugins", CType(Member(form, "FileUltraTabControl"), Infragistics.Win.UltraWinTabControl.UltraTabControl).SelectedTab.Key)
+        End Using
+    End Sub
+
+    ''' <summary>The control's own Visible, which its window, not shown in a test, leaves out of Visible (Mono's field).</summary>
+    Private Shared Function SetVisible(control As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(control))
+    End Function
+
+    <Fact>
+    Public Sub TablePanels_ValnoniasAndTheTableNotesOpenATable_AndMakeWayForTheItemButtons()
+        For Each app In {"VALNONIA", "TABLENOTE"}
+            Using form = OpenTill("Bord22", apps:=app & ",TABLENOTE")
+                Dim panel = CType(Member(form, If(app = "VALNONIA", "ValnoniaTableButtonUserControl", "TableButtonUserControl")), Control)
+                Press(form, "TableNoteShowTableButtonLayer()")
+                Assert.True(SetVisible(panel))
+                Assert.Same(CType(Member(Member(Member(form, "homeUserControl"), "HomeButtonsUltraPanel"), "ClientArea"), Control), panel.Parent)
+                If app = "VALNONIA" Then Run(form, "ValnoniaTableButtonUserControl_AddTable", 4D, 0) Else Run(form, "TableButtonUserControl_AddTable", 4D)
+                Run(form, If(app = "VALNONIA", "ValnoniaTableButtonUserControl_OpenTable", "TableButtonUserControl_OpenTable"), 4D)
+                Assert.Equal(4D, CDec(Member(form, "myTableNumber")))
+                Assert.False(SetVisible(panel))
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Personalkollen_TheTimerSendsTheSaleToTheServiceOnce()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "personalkollen-" & Guid.NewGuid.ToString("N"))
+        Dim url = $"http://127.0.0.1:{FreePort()}/api/v1/"
+        Dim service As New Personalkollen.Server(url, folder, "tok22")
+        service.Start()
+        Tools.SetRegistryValue("BaseUrl", url, "Integration\Personalkollen", "BelvoDex")
+        Try
+            Using form = OpenTill("Personal22", apps:="PERSONALKOLLEN")
+                CType(Member(Member(form, "myPersonalkollenSettingsUserControl"), "Token"), TextBox).Text = "tok22"
+                Press(form, "GetArticleByNumber(1001)")
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Cash)
+                Dim timer = CType(Member(form, "myPersonalkollenTimer"), Windows.Forms.Timer)
+                Assert.True(timer.Enabled)
+                Run(form, "myPersonalkollenTimer_Tick", timer, EventArgs.Empty)
+                Dim sales = IO.Path.Combine(folder, "sales.json")
+                Assert.True(WaitFor(Function() IO.File.Exists(sales) AndAlso Query("SELECT ID FROM CashTable WHERE PersonalkollenSyncDateTime IS NULL").Rows.Count = 0))
+                Run(form, "myPersonalkollenTimer_Tick", timer, EventArgs.Empty)
+                Threading.Thread.Sleep(1000)
+                Dim sent = IO.File.ReadAllText(sales)
+                Assert.Equal(1, Text.RegularExpressions.Regex.Matches(sent, """sale_time""").Count)
+                Assert.Contains("""price_per_unit"":39.60,""vat"":0.2500,""product"":{""uid"":""1"",""name"":""Kaffe""", sent)
+            End Using
+        Finally
+            service.Stop()
+            Tools.SetRegistryValue("BaseUrl", "", "Integration\Personalkollen", "BelvoDex")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub XentaNotConnected_PayingByCardAsksAndYesConnectsTheTerminalSavedOnTheSettingsPage()
+        Using form = OpenTill("Xenta22", apps:="JCAH")
+            Dim handle = form.Handle
+            CType(Member(form, "TerminalIpNumberUltraMaskedEdit"), Control).Text = "127.0.0.1"
+            Run(form, "XentaSaveTable")
+            Run(form, "Bpti_Function", New MainForm.Bpti_FunctionParamenters With {.Command = MainForm.Bpti_FunctionParamenters.Commands.disconnect})
+            GetType(MainForm).GetField("myXentaTable", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(form, Nothing)
+            Press(form, "GetArticleByNumber(1001)")
+            Using answerer As New DialogAnswerer(AddressOf SayYes)
+                Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Card)
+                Assert.Equal({"Terminal ej ansluten"}, answerer.Titles)
+            End Using
+            Assert.True(WaitFor(Function()
+                                    Dim terminal = CType(Member(form, "bptiTerminal"), BelvoDex.Xenta.Emv.Client)
+                                    Return terminal IsNot Nothing AndAlso terminal.Status = BelvoDex.Xenta.Emv.Client.StatusValues.Opened
+                                End Function))
+            Run(form, "Bpti_Function", New MainForm.Bpti_FunctionParamenters With {.Command = MainForm.Bpti_FunctionParamenters.Commands.disconnect})
+        End Using
+    End Sub
+
+End Class
