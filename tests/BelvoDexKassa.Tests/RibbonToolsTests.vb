@@ -99,7 +99,7 @@ Public Class RibbonToolsTests
             End Using
         Finally
             service.Stop()
-            Tools.SetRegistryValue("BaseUrl", "", "Integration\Personalkollen", "BelvoDex")
+            My.Computer.Registry.CurrentUser.OpenSubKey("Software\BelvoDex\Integration\Personalkollen", True).DeleteValue("BaseUrl", False)
         End Try
     End Sub
 
@@ -121,6 +121,46 @@ Public Class RibbonToolsTests
                                     Return terminal IsNot Nothing AndAlso terminal.Status = BelvoDex.Xenta.Emv.Client.StatusValues.Opened
                                 End Function))
             Run(form, "Bpti_Function", New MainForm.Bpti_FunctionParamenters With {.Command = MainForm.Bpti_FunctionParamenters.Commands.disconnect})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ZReport_RunsTheDatabaseMaintenanceWithoutError_ThenAsksForABackup()
+        Using form = OpenTill("Underhåll22"), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, If(TypeOf f Is BackupQuestionDialog, DialogResult.No, DialogResult.OK)))
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "Payment(Cash)")
+            Tools.SetRegistryValue("FreeProc", True, "Sql", "BelvoDex")
+            Tool(form, "tabFile.PrintZSlip")
+            Tools.SetRegistryValue("FreeProc", False, "Sql", "BelvoDex")
+            ' With free processes allowed, the maintenance (SqlDatabase.SqlMaintenance on master) runs with no error reported.
+            Assert.Equal({"Z dagrapport", "Print", "Säkerhetskopiering"}, answerer.Titles)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ValnoniaPush_TheGuestOfThePickedKitchenTicketIsToldOnThePhone()
+        Dim url = $"http://127.0.0.1:{FreePort()}/Push/"
+        Dim settings = CType(GetType(MainForm).Assembly.GetType("BelvoDex.My.MySettings").GetProperty("Default", Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Configuration.ApplicationSettingsBase)
+        settings("BelvoDex_iPhone_Push") = url
+        Dim pushed As String = Nothing
+        Using listener As New Net.HttpListener
+            listener.Prefixes.Add(url)
+            listener.Start()
+            listener.BeginGetContext(Sub(result)
+                                         Dim context = listener.EndGetContext(result)
+                                         pushed = New IO.StreamReader(context.Request.InputStream).ReadToEnd
+                                         context.Response.Close()
+                                     End Sub, Nothing)
+            ' A ticket of a guest who ordered on the phone, as the Valnonia order service leaves it.
+            Using form = OpenTill("Push22", Articles & "; INSERT INTO BongTable (CashID, PrinterWord, Status, CreatedDateTime, TableNumber, DeviceToken, Category, TableState) VALUES (1, 'Kok', 1, GETDATE(), 7, 'phone-22', 'Kök', 1)", apps:="VALNONIA")
+                Run(form, "ValnoniaBongRefreshTimerCallback")
+                Dim grid = CType(Member(Member(form, "myValnoniaBongTabUserControl"), "UltraGrid1"), UltraGrid)
+                grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single
+                Tool(form, "Valnonia.Push")
+                Assert.True(WaitFor(Function() pushed IsNot Nothing))
+                Assert.Contains("""deviceToken"":""phone-22""", pushed)
+                Assert.Contains("din beställning är klar", pushed)
+            End Using
         End Using
     End Sub
 
