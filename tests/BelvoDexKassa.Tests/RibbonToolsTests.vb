@@ -164,4 +164,56 @@ Public Class RibbonToolsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CustomerOrder_TheVismaOrderPickedOnTheCustomersOrderTab_IsOpenedOnANewReceipt()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "adk-order22-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "company.xml"), "<Company Edition=""2"" Major=""2018"" Minor=""1""/>")
+        Dim adk As New Sync.Visma.VismaAdk(folder, IO.Path.GetTempPath())
+        Try
+            ' The company's settings, VAT rates and accounting code 01, as ServiceJobsTests seeds them.
+            Dim seed = GetType(ServiceJobsTests).GetMethod("Seed", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+            seed.Invoke(Nothing, {27, New Object() {0, "Visma AB", 67, "01"}})
+            seed.Invoke(Nothing, {58, New Object() {0, 25.0, 1, 12.0, 2, 6.0, 3, 0.0}})
+            seed.Invoke(Nothing, {23, New Object() {0, "01", 2, "3010", 5, "4010", 9, "1"}})
+            Assert.True(adk.UpdateCustomer("K1", "Kund Ett", "Gatan 1", "22100", "Lund", "", "", "", "", "", "") AndAlso adk.AddArticle("1002") AndAlso adk.UpdateArticle("1002", "Te", "", 5, 20, "10", "Dryck", "st", "1", 0D))
+            Dim rows As New DataTable
+            For Each c In {"Number", "Description", "SalesAccountNumber"} : rows.Columns.Add(c) : Next
+            For Each c In {"Quantity", "PriceInclVat", "TotalInclVat", "Discount"} : rows.Columns.Add(c, GetType(Double)) : Next
+            rows.Rows.Add("1002", "Te", "3010", 3, 20, 60, 0)
+            Assert.True(adk.CreateOrder(Today, "K1", "Kassa 1", "Anna", "", rows) > 0)
+        Finally
+            adk.Close()
+        End Try
+        Using form = OpenTill("Order22", Articles & "; INSERT INTO CustomersTable (Number, Name) VALUES ('K1', 'Kund Ett')", load:=True, apps:="VISMAADMIN")
+            Tools.SetRegistryValue("ConnectionString", Globals.ConnectionString, "Sync", "BelvoDex")
+            Tools.SetRegistryValue("CompanyPath", folder, "Integration\Visma Administration\Connection", "BelvoDex")
+            For Each node In {"", "Wow6432Node\"}
+                My.Computer.Registry.SetValue($"HKEY_LOCAL_MACHINE\SOFTWARE\{node}Microsoft\Windows\CurrentVersion\App Paths\SpcsAdm.exe", "CommonFiles", IO.Path.GetTempPath())
+            Next
+            Dim answerer As New DialogAnswerer
+            Try
+                Dim customers = Member(form, "myCustomersUserControl")
+                Run(customers, "ReloadGrid")
+                Dim grid = CType(Member(Member(customers, "FilterGrid"), "Grid"), UltraGrid)
+                grid.ActiveRow = grid.Rows.Cast(Of UltraGridRow).Single
+                grid.Selected.Rows.Add(grid.ActiveRow)
+                With CType(Member(customers, "UltraTabControl1"), Infragistics.Win.UltraWinTabControl.UltraTabControl)
+                    .SelectedTab = .Tabs("Orders")
+                End With
+                Dim orders = CType(Member(Member(customers, "OrderFilterGrid"), "Grid"), UltraGrid)
+                Assert.True(WaitFor(Function() orders.Rows.Count = 1))
+                orders.ActiveRow = orders.Rows(0)
+                Tool(form, "tabCustomers.Order")
+                Dim receipt = CType(Member(form, "RowsTable"), DataTable)
+                Assert.Equal({("1002", 3D)}, receipt.Rows.Cast(Of DataRow).Select(Function(r) (CStr(r("Number")), CDec(r("Quantity")))).ToArray)
+                Assert.Empty(answerer.Titles)
+            Finally
+                answerer.Dispose()
+                Tools.SetRegistryValue("ConnectionString", "", "Sync", "BelvoDex")
+                Tools.SetRegistryValue("CompanyPath", "", "Integration\Visma Administration\Connection", "BelvoDex")
+            End Try
+        End Using
+    End Sub
+
 End Class
