@@ -166,8 +166,7 @@ Public Class RibbonToolsTests
 
     <Fact>
     Public Sub CustomerOrder_TheVismaOrderPickedOnTheCustomersOrderTab_IsOpenedOnANewReceipt()
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "adk-order22-" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(folder)
+        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "adk-order22-" & Guid.NewGuid.ToString("N"))).FullName
         IO.File.WriteAllText(IO.Path.Combine(folder, "company.xml"), "<Company Edition=""2"" Major=""2018"" Minor=""1""/>")
         Dim adk As New Sync.Visma.VismaAdk(folder, IO.Path.GetTempPath())
         Try
