@@ -393,8 +393,8 @@ Partial Public Class TdsSession
                 Dim tv = TryCast(Vars(t.Text), TableValue)
                 r.Add(L(If(tv IsNot Nothing, QuoteName(tv.TableName), SqlLiteral(Vars(t.Text)))))
             ElseIf t.Kind = TK.Word AndAlso i + 1 < s.Count AndAlso s(i).IsOp("(") AndAlso s(i + 1).IsOp(")") AndAlso
-                   (t.Up = "SCOPE_IDENTITY" OrElse t.Up = "ERROR_MESSAGE" OrElse t.Up = "ERROR_NUMBER") Then
-                r.Add(L(If(t.Up = "SCOPE_IDENTITY", IdentityLiteral(), If(t.Up = "ERROR_NUMBER", LastErrorNumber.ToString(), SqlLiteral(LastErrorMessage)))))
+                   (t.Up = "SCOPE_IDENTITY" OrElse t.Up = "ERROR_MESSAGE" OrElse t.Up = "ERROR_NUMBER" OrElse t.Up = "HOST_NAME") Then
+                r.Add(L(If(t.Up = "SCOPE_IDENTITY", IdentityLiteral(), If(t.Up = "ERROR_NUMBER", LastErrorNumber.ToString(), SqlLiteral(If(t.Up = "HOST_NAME", HostName, LastErrorMessage))))))
                 i += 2
             Else
                 r.Add(t)

@@ -25,6 +25,8 @@ Partial Public Class TdsSession
     Private PacketSize As Integer = 4096
     Private Out As New MemoryStream()
     Private LoginDatabase As String = "master"
+    ''' <summary>The client's workstation name from its login, which HOST_NAME() answers.</summary>
+    Private HostName As String = ""
     Private TransactionId As Long = 0
     Private NextTransactionId As Long = 1
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
@@ -169,6 +171,7 @@ Partial Public Class TdsSession
         Dim size = BitConverter.ToInt32(msg, 8)
         If size >= 512 AndAlso size <= 32767 Then PacketSize = size
         Dim user = LoginString(msg, 40)
+        HostName = LoginString(msg, 36)
         Dim database = LoginString(msg, 68)
         If database = "" Then database = "master"
         Try

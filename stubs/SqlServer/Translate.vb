@@ -151,6 +151,8 @@ Public Module Translator
                 End If
             ElseIf t.Kind = TK.Word AndAlso (t.Up = "CURRENT_TIMESTAMP") Then
                 r.Add(L("NOW(3)")) : i += 1 : Continue While
+            ElseIf t.Kind = TK.Word AndAlso t.Up = "CURRENT_USER" Then
+                r.Add(L("'dbo'")) : i += 1 : Continue While
             End If
             r.Add(t) : i += 1
         End While
