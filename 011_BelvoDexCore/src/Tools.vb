@@ -151,7 +151,7 @@ Public Class Tools
                 Return currentValue
             End If
         Catch ex As Exception
-            Return defaultValue
+            Return Nothing
         End Try
     End Function
 

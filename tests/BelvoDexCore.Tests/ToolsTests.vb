@@ -18,8 +18,8 @@ Public Class ToolsTests
         ' Nothing deletes the value, and the default comes back.
         Assert.True(Tools.SetRegistryValue("Name", Nothing, "Tests", "BelvoDexTests"))
         Assert.Equal("saknas", Tools.GetRegistryValue("Name", "saknas", "Tests", "BelvoDexTests"))
-        ' A key that does not exist yet gives the default too.
-        Assert.Equal(30, Tools.GetRegistryValue("TimeOut", 30, "Saknas" & Guid.NewGuid.ToString("N"), "BelvoDexTests"))
+        ' A key that does not exist yet gives Nothing, which the till's first start looks for.
+        Assert.Null(Tools.GetRegistryValue("TimeOut", 30, "Saknas" & Guid.NewGuid.ToString("N"), "BelvoDexTests"))
     End Sub
 
     <Fact>

@@ -4,3 +4,4 @@ CREATE TABLE [dbo].[UserGroupsTable] (
     [Name] [nvarchar](255) NULL,
     CONSTRAINT [PK_UserGroupsTable] PRIMARY KEY CLUSTERED ([ID] ASC)
 )
+INSERT INTO [dbo].[UserGroupsTable] ([Name]) VALUES (N'Ansvarig'), (N'Kassör')

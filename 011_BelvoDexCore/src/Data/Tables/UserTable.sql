@@ -11,3 +11,5 @@ CREATE TABLE [dbo].[UserTable] (
     [UserGroupID] [int] NULL,
     CONSTRAINT [PK_UserTable] PRIMARY KEY CLUSTERED ([ID] ASC)
 )
+INSERT INTO [dbo].[UserTable] ([Name], [Password], [Picture], [CreatedDateTime], [CreatedBy], [ClientFileName], [NetsCashierId], [UserGroupID])
+VALUES (N'Användare', N'', 0, GETDATE(), N'', N'', 0, 1)
