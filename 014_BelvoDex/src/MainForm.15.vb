@@ -82,10 +82,10 @@ Partial Public Class MainForm
             Me.homeUserControl.HomeReceiptUltraPanel.ClientArea.Controls.Add(Me.ReceiptControl)
             Me.homeUserControl.Dock = DockStyle.Fill
 
-            ' If no width is stored, it falls back to 377.
-            Me.ReceiptUserControlWidthUltraNumericEditor.Value = Tools.GetRegistryValue("ReceiptUserControl.Width", 377, "Settings\Mainform", "BelvoDex")
+            ' If no width is stored, it falls back to 377 (also while the key itself is missing, which gives Nothing).
+            Me.ReceiptUserControlWidthUltraNumericEditor.Value = If(Tools.GetRegistryValue("ReceiptUserControl.Width", 377, "Settings\Mainform", "BelvoDex"), 377)
 
-            Dim BackgroundUrl As String = Tools.GetRegistryValue("BackgroundImage", "", "Settings\Mainform", "BelvoDex")
+            Dim BackgroundUrl As String = If(Tools.GetRegistryValue("BackgroundImage", "", "Settings\Mainform", "BelvoDex"), "")
             ' The background image is set only when a path is stored and the file exists. A
             ' missing file is skipped without any message.
             If BackgroundUrl.Length > 0 Then
