@@ -31,6 +31,17 @@ Public Class ArticleGroupsDialog
         OKButton.Enabled = True
     End Sub
 
+    ''' <summary>What was typed into the groups' grid (an account, a name) is saved when the dialog closes with OK.</summary>
+    Private Sub ArticleGroupsDialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            If DialogResult <> DialogResult.OK OrElse FilterGrid1.Table Is Nothing Then Return
+            FilterGrid1.Grid.UpdateData()
+            If FilterGrid1.Table.GetChanges IsNot Nothing Then FilterGrid1.Table.Save(False)
+        Catch ex As Exception
+            ErrorHandler(ex, "ArticleGroupsDialog.FormClosing")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Saves a new group with the name typed and chooses it.
     ''' </summary>
@@ -40,7 +51,12 @@ Public Class ArticleGroupsDialog
             If name.Length = 0 Then Return
             Dim groups As New SqlTable(Globals.ConnectionString, "ArticleGroupsTable", True, "*", "", "", True)
             Dim row As DataRow = groups.NewRow
+            row("Number") = ""
             row("Description") = name
+            ' Its accounts as the till's other new groups get them: sales 3051, cost 4010.
+            row("SalesAccountNumber") = 3051
+            row("CostAccountNumber") = 4010
+            row("NotifyMessage") = ""
             ' A new group gets the first VAT rate.
             Dim vat As DataRow = GetVatRow(0)
             If vat IsNot Nothing Then row("VatID") = vat("ID")

@@ -159,6 +159,12 @@ Partial Public Class ArticleUserControl
 
                     End If
                     myDataRow("ArticleGroupID") = 1
+                    ' A new article's bare row, inserted above for its ID, goes with the refused save.
+                    If newRow Then
+                        myDataRow.Delete()
+                        myTable.Save(False)
+                        ID = 0
+                    End If
                     Exit Sub
                 Else
 

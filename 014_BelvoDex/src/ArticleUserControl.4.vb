@@ -390,7 +390,7 @@ Partial Public Class ArticleUserControl
         End If
     End Sub
 
-    Private Sub ActiveUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ActiveUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles ActiveUltraCheckEditor.CheckedChanged
         If FormHasChanged() Then
             ActiveUltraCheckEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If

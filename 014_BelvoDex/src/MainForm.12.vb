@@ -239,4 +239,9 @@ Partial Public Class MainForm
     End Function
 
 
+    ''' <summary>Enter in the receipt rings up the barcode typed so far (MainForm_KeyPress leaves Enter to the receipt).</summary>
+    Private Sub ReceiptControl_BarCodeEnter() Handles ReceiptControl.BarCodeEnter
+        If myBarCodeBuffer.Length > 0 Then MainForm_BarCodeScanned(myBarCodeBuffer)
+    End Sub
+
 End Class

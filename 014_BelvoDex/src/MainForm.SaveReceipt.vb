@@ -109,12 +109,15 @@ Partial Public Class MainForm
             End If
 
             For Each payRow As DataRow In PayTable.Rows
-                If payRow.RowState = DataRowState.Added Or payRow.RowState = DataRowState.Modified Then
+                ' A payment not stored yet has no CashID; SetPayedAmount's and RemovePaymentRow's AcceptChanges
+                ' leave such rows Unchanged when another payment is removed (a cash row of too little, say).
+                Dim notStored As Boolean = payRow.RowState <> DataRowState.Deleted AndAlso IsDBNull(payRow("CashID"))
+                If payRow.RowState = DataRowState.Added Or payRow.RowState = DataRowState.Modified Or notStored Then
                     If IsDBNull(payRow("CreatedDateTime")) Then payRow("CreatedDateTime") = Date.Now
                     If IsDBNull(payRow("CreatedBy")) Then payRow("CreatedBy") = myCreatedBy
                     payRow("MeetingId") = wwMeetingID
                     ' A new row's ID is only the table's own counter, never a stored ID.
-                    StoreReceiptRow("CashPayTable", payRow, IIf(payRow.RowState = DataRowState.Added OrElse IsDBNull(payRow("ID")), 0, payRow("ID")), CashID)
+                    StoreReceiptRow("CashPayTable", payRow, IIf(payRow.RowState = DataRowState.Added OrElse notStored OrElse IsDBNull(payRow("ID")), 0, payRow("ID")), CashID)
                 End If
             Next
 

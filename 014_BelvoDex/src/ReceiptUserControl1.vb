@@ -17,6 +17,8 @@ Public Class ReceiptUserControl1
     Public Event KioskCloseEvent()
     Public Event KioskSetupEvent()
     Public Event KioskToolstripOpeningEvent()
+    ''' <summary>Enter, which ends a barcode typed on the till's keyboard (the till keeps the typed code).</summary>
+    Public Event BarCodeEnter()
 
     Private myReceiptTotal As SummarySettings
     Private myPaymentTotal As SummarySettings
@@ -173,6 +175,15 @@ Public Class ReceiptUserControl1
 #End Region
 
 #Region "Rows"
+    ''' <summary>Enter is the receipt's own: it ends the barcode the till's keys have typed, and the grid does not move on.</summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        If keyData = Keys.Enter Then
+            RaiseEvent BarCodeEnter()
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub UltraGrid1_AfterSelectChange(sender As Object, e As AfterSelectChangeEventArgs) Handles UltraGrid1.AfterSelectChange
         Dim row As UltraGridRow = UltraGrid1.ActiveRow
         If UltraGrid1.Selected.Rows.Count > 0 Then row = UltraGrid1.Selected.Rows(0)

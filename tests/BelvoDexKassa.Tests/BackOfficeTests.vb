@@ -50,7 +50,7 @@ Public Class BackOfficeTests
     End Sub
 
     <Fact>
-    Public Sub ArticleWithoutGroup_IsRefused_LeavingOnlyTheBareNewRow()
+    Public Sub ArticleWithoutGroup_IsRefused_LeavingNoRow()
         Using form = OpenTill("Kontoret", "", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             Tool(form, "tabArticle.New")
@@ -61,8 +61,8 @@ Public Class BackOfficeTests
                 Tool(form, "tabArticle.Save")
                 Assert.Contains("Spara", answerer.Titles)
             End Using
-            Dim row = Query("SELECT * FROM ArticlesTable WHERE ID=@id", articles.ID).Rows(0)
-            Assert.True(row.IsNull("Number"))
+            Assert.Equal(0, Query("SELECT * FROM ArticlesTable").Rows.Count)
+            Assert.Equal(0, articles.ID)
         End Using
     End Sub
 

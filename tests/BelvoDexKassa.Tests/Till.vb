@@ -11,12 +11,13 @@ Friend Module Till
 
     Private Const AnyMember As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    ''' <summary>Article group 1, articles 1001 Kaffe (49,50 incl. 25 % VAT) and 1002 Te (20,00), the gift card accounts, and the
-    ''' organisation number for which the till's control-unit code signs receipts without the unit (used with unit type 4).</summary>
+    ''' <summary>Article group 1, articles 1001 Kaffe (49,50 incl. 25 % VAT) and 1002 Te (20,00), and the organisation number for
+    ''' which the till's control-unit code signs receipts without the unit (used with unit type 4). The user 1, its group and the
+    ''' accounts are the new company's own.</summary>
     Public Const Articles As String =
         "INSERT INTO ArticleGroupsTable (Number, Description, VatID, SalesAccountNumber, CostAccountNumber, NotifyMessage) VALUES ('1', 'Drycker', 1, 3010, 4010, ''); " &
         "INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1001', '7310000000011', 'Kaffe', 10, 39.6, 49.5, 1, 1, 10, 0), (1, '1002', '7310000000028', 'Te', 5, 16, 20, 1, 1, 10, 0); " &
-        "UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421; UPDATE ClientTable SET OrgNumber='559999-0000'"
+        "UPDATE ClientTable SET OrgNumber='559999-0000'"
 
     ''' <summary>Till.Articles, a returned article 1003 at -20 and the company's organisation number.</summary>
     Public Const CardArticles As String = Till.Articles & "; INSERT INTO ArticlesTable (Active, Number, BarCode, Description, PurchasePrice, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, InStock, StockProduct) VALUES (1, '1003', '7310000000035', 'Retur', 0, -16, -20, 1, 1, 10, 0); UPDATE ClientTable SET OrgNumber='556000-0016'"

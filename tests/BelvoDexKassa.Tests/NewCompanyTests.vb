@@ -1,0 +1,151 @@
+Imports BelvoDex.Core
+Imports Infragistics.Win.UltraWinToolbars
+Imports Microsoft.Win32
+
+''' <summary>
+''' A company as the till's company page makes it, sold from as a new user would: its user, a button layer, a typed
+''' barcode, a sale's rows, a new article group, the article form, the first start's registry defaults and a split
+''' payment. Needs the SQL Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
+''' </summary>
+Public Class NewCompanyTests
+
+    ''' <summary>Answers a question Yes and an input box OK, with the text given or the one it holds.</summary>
+    Private Shared Function Answer(Optional text As String = Nothing) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim box = dialog.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of TextBox).FirstOrDefault
+                   If box IsNot Nothing AndAlso text IsNot Nothing Then box.Text = text
+                   dialog.DialogResult = If(box IsNot Nothing, DialogResult.OK, DialogResult.Yes)
+                   dialog.Close()
+               End Sub
+    End Function
+
+    Private Shared Function Rows(form As MainForm) As DataTable
+        Return CType(Member(form, "RowsTable"), DataTable)
+    End Function
+
+    <Fact>
+    Public Sub NewCompany_UserOneIsLoggedInAndGetsItsButton()
+        Using form = OpenTill("Användare20", ""), answerer As New DialogAnswerer
+            Run(form, "SetUser", 1)
+            Assert.Equal("Användare", Globals.UserName)
+            Assert.True(CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Tools.Exists("mnuUser.User1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewButtons_MakeALayerWithItsPaymentButton()
+        Using form = OpenTill("Knapplager20", ""), answerer As New DialogAnswerer(Answer())
+            Run(form, "CreateNewButtonsToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Dim buttons = Query("SELECT Name, Command, CreatedBy FROM CashButtonsTable WHERE LayerID=0")
+            Assert.Equal(29, buttons.Rows.Count)
+            Assert.Equal("Button29", buttons.Select("Command='PaymentDialog()'").Single()("Name"))
+            Assert.EndsWith("\dbo", CStr(buttons.Rows(0)("CreatedBy")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TypedBarcode_EnterInTheReceipt_RingsUpItsArticle()
+        Using form = OpenTill("Streckkod20"), answerer As New DialogAnswerer
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("homeTab")
+            For Each key As Char In "7310000000011"
+                Run(form, "MainForm_KeyPress", form, New KeyPressEventArgs(key))
+            Next
+            Run(Member(form, "ReceiptControl"), "ProcessCmdKey", New Message, Keys.Enter)
+            Assert.Equal("1001", CStr(Rows(form).Rows.Cast(Of DataRow).Single()("Number")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CashSale_OnANewCompany_StoresItsRows()
+        Using form = OpenTill("Rader20"), answerer As New DialogAnswerer
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "Payment(Cash)")
+            Dim cash = Query("SELECT * FROM CashTable WHERE State=@id", CInt(Globals.ReceiptStatus.Normal))
+            Dim rows = Query("SELECT * FROM CashRowsTable WHERE CashID=@id", CLng(cash.Rows.Cast(Of DataRow).Single()("ID")))
+            Assert.Equal("1001", CStr(rows.Rows.Cast(Of DataRow).Single()("Number")))
+            Assert.True(CBool(rows.Rows(0)("IncludeInStatitics")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewArticleGroup_GetsItsAccounts_AndAnAccountTypedInTheGridIsSaved()
+        Using form = OpenTill("Varugrupp20", "", load:=True)
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Tool(form, "tabArticle.New")
+            Dim pickNew As Action(Of Form) = Sub(dialog)
+                                                 If TypeOf dialog Is ArticleGroupsDialog Then
+                                                     ' Clicked after this answer returns, so that the answerer sees the input box the click opens.
+                                                     dialog.BeginInvoke(Sub() CType(Member(dialog, "NewUltraButton"), Infragistics.Win.Misc.UltraButton).PerformClick())
+                                                 Else
+                                                     Answer("Bakverk")(dialog)
+                                                 End If
+                                             End Sub
+            Using New DialogAnswerer(pickNew)
+                articles.ShowArticleGroups()
+            End Using
+            Dim group = Query("SELECT * FROM ArticleGroupsTable WHERE Description='Bakverk'").Rows(0)
+            Assert.Equal(3051, CInt(group("SalesAccountNumber")))
+            Assert.Equal(CInt(group("ID")), CInt(CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value))
+            Assert.Equal("3051", CType(Member(articles, "SalesAccountNumberLabel"), Control).Text)
+
+            Dim typeAnAccount As Action(Of Form) = Sub(dialog)
+                                                       Dim table = CType(Member(dialog, "FilterGrid1"), FilterGrid).Table
+                                                       table.Select("Description='Bakverk'")(0)("SalesAccountNumber") = 3052
+                                                       CType(Member(dialog, "OKButton"), IButtonControl).PerformClick()
+                                                   End Sub
+            Using New DialogAnswerer(typeAnAccount)
+                articles.ShowArticleGroups()
+            End Using
+            Assert.Equal(3052, CInt(Query("SELECT * FROM ArticleGroupsTable WHERE Description='Bakverk'").Rows(0)("SalesAccountNumber")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArticleForm_TickingActive_EnablesSave()
+        Using form = OpenTill("Aktiv20", load:=True)
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("ArticlesTab")
+            Dim grid = CType(Member(Member(articles, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
+            grid.ActiveRow = grid.Rows(0)
+            grid.Selected.Rows.Add(grid.Rows(0))
+            Dim save = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Tools("tabArticle.Save").SharedProps
+            save.Enabled = False
+            Dim active = CType(Member(articles, "ActiveUltraCheckEditor"), Infragistics.Win.UltraWinEditors.UltraCheckEditor)
+            active.Checked = Not active.Checked
+            Assert.True(save.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FirstStart_WritesTheLogDefaults()
+        Using form = OpenTill("Start20", "")
+            Registry.CurrentUser.DeleteSubKeyTree("Software\BelvoDex\Log", False)
+            Run(form, "CheckRegistry")
+            Assert.Equal(1, CInt(Tools.GetRegistryValue("Destination", 0, "Log", "BelvoDex")))
+            Assert.Equal(Globals.MyDocumentsLoggPath, Tools.GetRegistryValue("Path", "", "Log", "BelvoDex"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SplitPayment_GiftCardThenTooLittleCashThenCashAgain_KeepsTheGiftCardRow()
+        Using form = OpenTill("Delbetalning20"), answerer As New DialogAnswerer
+            CType(Member(form, "CashShowAmountDialogCheckBox"), CheckBox).Checked = True
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "GetArticleByNumber(1001)")
+            Run(form, "GiftCard", 50, "")
+            Dim amount = CType(Member(Member(form, "myPayAmountUserControl"), "AmountUltraCurrencyEditor"), Infragistics.Win.UltraWinEditors.UltraNumericEditor)
+            For Each cash As Decimal In {20D, 100D}
+                Press(form, "Payment(Cash)")
+                amount.Value = cash
+                Run(form, "myPayAmountUserControl_OkClicked", Globals.PayType.Cash)
+            Next
+            Dim receipt = Query("SELECT * FROM CashTable WHERE State=@id", CInt(Globals.ReceiptStatus.Normal)).Rows.Cast(Of DataRow).Single()
+            Dim pays = Query("SELECT * FROM CashPayTable WHERE CashID=@id ORDER BY PayType", CLng(receipt("ID")))
+            Assert.Equal({CInt(Globals.PayType.Cash), CInt(Globals.PayType.GiftCard), CInt(Globals.PayType.CashRefund)}.OrderBy(Function(t) t).ToArray, pays.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("PayType"))).ToArray)
+            Assert.Equal(99D, pays.Rows.Cast(Of DataRow).Sum(Function(r) CDec(r("Amount"))))
+        End Using
+    End Sub
+
+End Class
