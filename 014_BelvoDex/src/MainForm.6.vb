@@ -123,7 +123,8 @@ Partial Public Class MainForm
             If Height > Screen.PrimaryScreen.WorkingArea.Height Then Height = Screen.PrimaryScreen.WorkingArea.Height
 
             Try
-                Size = New Drawing.Size(CType(Tools.GetRegistryValue("Width", MinimumSize.Width, "Settings\Mainform", "BelvoDex"), Integer), CType(Tools.GetRegistryValue("Height", MinimumSize.Height, "Settings\Mainform", "BelvoDex"), Integer))
+                ' A first start has no Settings\Mainform key, whose reads give Nothing: the minimum size then.
+                Size = New Drawing.Size(CType(If(Tools.GetRegistryValue("Width", MinimumSize.Width, "Settings\Mainform", "BelvoDex"), MinimumSize.Width), Integer), CType(If(Tools.GetRegistryValue("Height", MinimumSize.Height, "Settings\Mainform", "BelvoDex"), MinimumSize.Height), Integer))
                 ' The location is restored only when the saved Top is above 0. A maximized
                 ' close saves Top 0, so that case keeps the default location.
                 If Tools.GetRegistryValue("Top", 0, "Settings\Mainform", "BelvoDex") > 0 Then
