@@ -82,7 +82,8 @@ Public Class SqlServerUserControl
             ' This overwrites the LocalDB name set above. The saved server is only applied if it
             ' matches, ignoring case, a name from the registry scan. If nothing matches, the text
             ' set earlier stays.
-            strLastServer = CStr(GetRegistryValue("ServerName", "", "Sql", "BelvoDex"))
+            ' Nothing while the Sql key itself is missing (a first start).
+            strLastServer = CStr(If(GetRegistryValue("ServerName", "", "Sql", "BelvoDex"), ""))
 
             If strLastServer.Length > 0 Then
                 For n As Integer = 0 To serverList.Count - 1
