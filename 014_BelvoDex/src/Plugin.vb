@@ -18,7 +18,8 @@ Public Class Plugin
     ''' <summary>Whether the till hands the plug-in its events; kept per key in the registry (Plugins).</summary>
     Public Property Active As Boolean
         Get
-            Return CBool(Global.BelvoDex.Core.Tools.GetRegistryValue(Key, True, "Plugins", "BelvoDex"))
+            ' Active also while the Plugins key itself is missing, where the registry read gives Nothing.
+            Return CBool(If(Global.BelvoDex.Core.Tools.GetRegistryValue(Key, True, "Plugins", "BelvoDex"), True))
         End Get
         Set(value As Boolean)
             Global.BelvoDex.Core.Tools.SetRegistryValue(Key, value, "Plugins", "BelvoDex")

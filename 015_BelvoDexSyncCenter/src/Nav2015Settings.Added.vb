@@ -12,20 +12,20 @@ Partial Public Class Nav2015Settings
     Private Sub Nav2015Settings_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             MyDocumentsCompanyFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BelvoDex\Företag"
-            myConnectionString = CStr(Tools.GetRegistryValue("ConnectionString", "", RegistryLocation & "\Client", Globals.OfficeApplicationName))
-            BelvoDexCompayRequiredTextEditor.Text = CStr(Tools.GetRegistryValue("ClientName", "", RegistryLocation & "\Client", Globals.OfficeApplicationName)).Replace("&", "&&")
+            myConnectionString = CStr(If(Tools.GetRegistryValue("ConnectionString", "", RegistryLocation & "\Client", Globals.OfficeApplicationName), ""))
+            BelvoDexCompayRequiredTextEditor.Text = CStr(If(Tools.GetRegistryValue("ClientName", "", RegistryLocation & "\Client", Globals.OfficeApplicationName), "")).Replace("&", "&&")
 
-            ConnectionUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupConnection", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            WebServicesUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupWebService", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            SettingsUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupSettings", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            PriceUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupPrice", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            BelvoDexUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupBelvoDex", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            ScheduleUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupSchedule", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            AccountsUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupAccounts", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            LogUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupLog", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            CustomerUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupCustomer", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            RepVatUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupRepVat", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName)
-            Me.Size = New Size(Tools.GetRegistryValue("Width", Me.Width, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), Tools.GetRegistryValue("Height", Me.Height, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName))
+            ConnectionUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupConnection", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            WebServicesUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupWebService", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            SettingsUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupSettings", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            PriceUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupPrice", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            BelvoDexUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupBelvoDex", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            ScheduleUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupSchedule", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            AccountsUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupAccounts", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            LogUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupLog", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            CustomerUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupCustomer", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            RepVatUltraExpandableGroupBox.Expanded = If(Tools.GetRegistryValue("ExpandGroupRepVat", True, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), True)
+            Me.Size = New Size(If(Tools.GetRegistryValue("Width", Me.Width, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), Me.Width), If(Tools.GetRegistryValue("Height", Me.Height, RegistryLocation & "\SettingsDialog", Globals.OfficeApplicationName), Me.Height))
 
             Schedule.FillCombos(ScheduleFromTimeUltraCombo, ScheduleToTimeUltraCombo, ScheduleIntervalUltraCombo, "Dynamics NAV")
             ScheduleActiveUltraCheckEditor.Checked = Tools.GetRegistryValue("Active", False, RegistryLocation & "\Schedule", Globals.OfficeApplicationName)

@@ -4,8 +4,8 @@ Partial Public Class VbsSettings
     Private Sub VbsSettings_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             MyDocumentsCompanyFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BelvoDex\Företag"
-            myConnectionString = CStr(GetRegistryValue("ConnectionString", "", "Integration\Visma Business\Client", "BelvoDex"))
-            BelvoDexCompayRequiredTextEditor.Text = CStr(GetRegistryValue("ClientName", "", "Integration\Visma Business\Client", "BelvoDex")).Replace("&", "&&")
+            myConnectionString = CStr(If(GetRegistryValue("ConnectionString", "", "Integration\Visma Business\Client", "BelvoDex"), ""))
+            BelvoDexCompayRequiredTextEditor.Text = CStr(If(GetRegistryValue("ClientName", "", "Integration\Visma Business\Client", "BelvoDex"), "")).Replace("&", "&&")
 
             Schedule.FillCombos(ScheduleFromTimeUltraCombo, ScheduleToTimeUltraCombo, ScheduleIntervalUltraCombo, "Visma Business")
             ScheduleActiveUltraCheckEditor.Checked = GetRegistryValue("Active", False, "Integration\Visma Business\Schedule", "BelvoDex")

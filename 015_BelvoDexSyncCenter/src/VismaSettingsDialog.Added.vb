@@ -6,16 +6,16 @@ Partial Public Class VismaSettingsDialog
 
     Private Sub VismaSettingsDialog_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
-            BelvoDexGroup.Expanded = GetRegistryValue("ExpandGroupBelvoDex", True, SettingsDialogLocation, "BelvoDex")
-            ConnectionGroup.Expanded = GetRegistryValue("ExpandGroupConnection", True, SettingsDialogLocation, "BelvoDex")
-            PaywayUltraExpandableGroupBox.Expanded = GetRegistryValue("ExpandGroupPayway", True, SettingsDialogLocation, "BelvoDex")
-            OtherUltraExpandableGroupBox.Expanded = GetRegistryValue("ExpandGroupOther", True, SettingsDialogLocation, "BelvoDex")
-            ScheduleGroup.Expanded = GetRegistryValue("ExpandGroupSchedule", True, SettingsDialogLocation, "BelvoDex")
-            LogGroup.Expanded = GetRegistryValue("ExpandGroupLog", True, SettingsDialogLocation, "BelvoDex")
-            Me.Size = New Size(GetRegistryValue("Width", Me.Width, SettingsDialogLocation, "BelvoDex"), GetRegistryValue("Height", Me.Height, SettingsDialogLocation, "BelvoDex"))
+            BelvoDexGroup.Expanded = If(GetRegistryValue("ExpandGroupBelvoDex", True, SettingsDialogLocation, "BelvoDex"), True)
+            ConnectionGroup.Expanded = If(GetRegistryValue("ExpandGroupConnection", True, SettingsDialogLocation, "BelvoDex"), True)
+            PaywayUltraExpandableGroupBox.Expanded = If(GetRegistryValue("ExpandGroupPayway", True, SettingsDialogLocation, "BelvoDex"), True)
+            OtherUltraExpandableGroupBox.Expanded = If(GetRegistryValue("ExpandGroupOther", True, SettingsDialogLocation, "BelvoDex"), True)
+            ScheduleGroup.Expanded = If(GetRegistryValue("ExpandGroupSchedule", True, SettingsDialogLocation, "BelvoDex"), True)
+            LogGroup.Expanded = If(GetRegistryValue("ExpandGroupLog", True, SettingsDialogLocation, "BelvoDex"), True)
+            Me.Size = New Size(If(GetRegistryValue("Width", Me.Width, SettingsDialogLocation, "BelvoDex"), Me.Width), If(GetRegistryValue("Height", Me.Height, SettingsDialogLocation, "BelvoDex"), Me.Height))
 
-            myConnectionString = CStr(GetRegistryValue("ConnectionString", "", "Integration\Visma Administration\Client", "BelvoDex"))
-            BelvoDexCompay.Text = CStr(GetRegistryValue("ClientName", "", "Integration\Visma Administration\Client", "BelvoDex")).Replace("&", "&&")
+            myConnectionString = CStr(If(GetRegistryValue("ConnectionString", "", "Integration\Visma Administration\Client", "BelvoDex"), ""))
+            BelvoDexCompay.Text = CStr(If(GetRegistryValue("ClientName", "", "Integration\Visma Administration\Client", "BelvoDex"), "")).Replace("&", "&&")
 
             ServerUltraTextEditor.Text = GetRegistryValue("Server", "", "Integration\Visma Administration\Connection", "BelvoDex")
             UserIDUltraTextEditor.Text = GetRegistryValue("User ID", "", "Integration\Visma Administration\Connection", "BelvoDex")
