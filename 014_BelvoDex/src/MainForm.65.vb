@@ -305,7 +305,7 @@ Partial Public Class MainForm
 						'Konvertera till Json
 						Dim jsonSerializer As New System.Web.Script.Serialization.JavaScriptSerializer
 						Dim data As String = jsonSerializer.Serialize(personalKollenSale)
-						Dim uri As String = Tools.GetRegistryValue("BaseUrl", "https://personalkollen.se/api/v1/", "Integration\Personalkollen", "BelvoDex").ToString & "sales/"
+						Dim uri As String = CStr(If(Tools.GetRegistryValue("BaseUrl", Nothing, "Integration\Personalkollen", "BelvoDex"), "https://personalkollen.se/api/v1/")) & "sales/"
 						Dim apiResponse As String = ""
 						Try
 							'Skicka till Personalkollen API
