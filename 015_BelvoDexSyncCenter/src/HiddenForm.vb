@@ -124,7 +124,11 @@ Public Class HiddenForm
 
     Private Sub ShowStatus(target As String, message As String, busy As Boolean)
         If InvokeRequired Then
-            BeginInvoke(Sub() ShowStatus(target, message, busy))
+            Try
+                BeginInvoke(Sub() ShowStatus(target, message, busy))
+            Catch ex As InvalidOperationException
+                ' The window closed while a sync still ran: there is no tray icon left to tell.
+            End Try
             Return
         End If
         Dim text As String = target & ": " & message

@@ -34,7 +34,7 @@ Public Class GalsarixTests
         Tools.SetRegistryValue("BaseUrl", $"http://127.0.0.1:{port}/", "Integration\Galsarix", "BelvoDex")
         UseCleanCash()
         Try
-            Using form As MainForm = OpenTill("Galsarix24", "UPDATE SettingsTable SET GiftCertificateAccountNumber=2420, GiftcardPurchaseAccountNumber=2421; UPDATE ClientTable SET OrgNumber='556000-0016'"), answerer As New DialogAnswerer(AddressOf Answer)
+            Using form As MainForm = OpenTill("Galsarix24", "UPDATE ClientTable SET OrgNumber='556000-0016'"), answerer As New DialogAnswerer(AddressOf Answer)
                 AddApps("GALSARIX")
                 Tool(form, "Galsarix.Settings")
                 Assert.Equal({"Korsord", "Tidning nr 50"}, Query("SELECT Description FROM ArticlesTable WHERE Number IN ('G100', 'ISSUE') ORDER BY Number").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))

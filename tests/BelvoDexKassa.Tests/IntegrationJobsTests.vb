@@ -16,7 +16,7 @@ Public Class IntegrationJobsTests
     Public Sub Kiosk_StartedFromTheRibbon_SellsAnArticlePaidWithAGiftCard()
         Tools.SetRegistryValue("IdleSeconds", 3600, "Kiosk", "BelvoDex")
         UseCleanCash()
-        Using form As MainForm = OpenTill("Kiosken24", SaleJobsTests.CardArticlesAndCashier)
+        Using form As MainForm = OpenTill("Kiosken24", CardArticles)
             ShutDownTimer(form)
             SaleJobsTests.LogInCashier(form)
             AddApps("KIOSK", "MAGCARD")

@@ -57,7 +57,7 @@ Public Class PaymentJobsTests
         Environment.SetEnvironmentVariable("BAXI_TERMINAL", folder)
         IO.File.WriteAllText(IO.Path.Combine(BBS.BAXI.BaxiCtrl.TerminalFolder, "card"), card)
         Tools.SetRegistryValue("Activate", True, "Baxi", "BelvoDex")
-        Dim form As MainForm = OpenTill("Netsbolaget", SaleJobsTests.CardArticlesAndCashier)
+        Dim form As MainForm = OpenTill("Netsbolaget", CardArticles)
         Dim handle = form.Handle
         SaleJobsTests.LogInCashier(form)
         Tools.SetRegistryValue("Path", myLogFolder, "Log", "BelvoDex")

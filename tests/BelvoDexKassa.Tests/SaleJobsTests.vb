@@ -68,7 +68,7 @@ Public Class SaleJobsTests
     <Fact>
     Public Sub GiftCardUsedUp_IsRefusedWithAMessage_AndPaysNothing()
         UseCleanCash()
-        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticles)
             LogInCashier(form)
             AddApps("MAGCARD")
             CreditGiftCard(form, "GC-24", 1)
@@ -141,11 +141,9 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
-    ''' <summary>Till.CardArticles and a cashier, whom LogInCashier logs in: a card movement is saved with who sold it.</summary>
-    Friend Const CardArticlesAndCashier As String = CardArticles & "; INSERT INTO UserTable (Name, Password, Picture, UserGroupID) VALUES ('Kassör', '', 1, 1)"
-
+    ''' <summary>Logs in the new company's user 1: a card movement is saved with who sold it.</summary>
     Friend Shared Sub LogInCashier(form As MainForm)
-        Run(form, "SetUser", CInt(Query("SELECT ID FROM UserTable WHERE Name='Kassör'").Rows(0)(0)))
+        Run(form, "SetUser", 1)
     End Sub
 
     ''' <summary>Swipes the card in the gift card dialog (MagneticCardDialog, the kiosk's GiftcardScanForm) and presses OK; other dialogs close.</summary>
@@ -172,7 +170,7 @@ Public Class SaleJobsTests
     <Fact>
     Public Sub GiftCardThenCash_TheCardPaysAtMostItsBalance_AndCashTheRest()
         UseCleanCash()
-        Using form As MainForm = OpenTill("Kassabolaget24", CardArticlesAndCashier)
+        Using form As MainForm = OpenTill("Kassabolaget24", CardArticles)
             LogInCashier(form)
             AddApps("MAGCARD")
             CreditGiftCard(form, "GC-24", 1)

@@ -146,6 +146,8 @@ Public Class ErpSyncTests
                 Threading.Thread.Sleep(100)
             End Try
         Next
+        ' Settings that other tests of the run left (other web services, another server) are not this run's.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\BelvoDex\Integration\Dynamics NAV", False)
         Dim location As String = "Integration\Dynamics NAV\Connection"
         For Each pair In New Dictionary(Of String, String) From {{"Server", "127.0.0.1"}, {"Port", CStr(port)}, {"Instance", "DynamicsNAV80"}, {"Company", "Test23 Cykel AB"}, {"Username", "kassa"}, {"Password", password}, {"Version", "2015"}}
             Tools.SetRegistryValue(pair.Key, pair.Value, location, "BelvoDex")
