@@ -37,10 +37,7 @@ Partial Public Class Sync
     ''' </summary>
     Private Function SyncVisma_eAccounting() As Boolean
         Try
-            If Globals.ConnectionString.Length = 0 Then
-                MsgBox("Inställningar saknas för integrationen. Högerklicka på BelvoDexSync Center och välj 'Öppna inställningar'.", MsgBoxStyle.Critical, "Inställningar saknas!")
-                Return False
-            End If
+            If SettingsMissing() Then Return False
             If Not CBool(Tools.GetRegistryValue("TransferReceipts", False, "Integration\Visma eEkonomi", "BelvoDex")) Then
                 RaiseEvent StatusEvent("Synkronisering klar", False)
                 Return True
@@ -78,10 +75,7 @@ Partial Public Class Sync
             RaiseEvent StatusEvent("Synkronisering klar", False)
             Return True
         Catch ex As Exception
-            ErrorHandler(ex, "BelvoDex.Sync.Center.Sync")
-            EmailSyncError("Visma eEkonomi", "Ett fel uppstod i BelvoDex Sync Center mot Visma eEkonomi", "Se bifogad loggfil för mer information" & vbNewLine & vbNewLine & ex.Message)
-            RaiseEvent StatusEvent("Synkronisering misslyckades", False)
-            Return False
+            Return Failed("Visma eEkonomi", ex)
         End Try
     End Function
 
