@@ -1135,7 +1135,7 @@ Public Class Globals
 
             Dim logInfo As UserLogInfo = param
             Dim backOffice As New wsLog.Log
-            backOffice.Save2(wsAuth, UserLogInfo.CreatedDateTime, UserLogInfo.CorporateNumber, UserLogInfo.UserName, UserLogInfo.Message, UserLogInfo.CompanyName, UserLogInfo.Address, UserLogInfo.City, UserLogInfo.CashID)
+            backOffice.Save2(wsAuth, logInfo.CreatedDateTime, logInfo.CorporateNumber, logInfo.UserName, logInfo.Message, logInfo.CompanyName, logInfo.Address, logInfo.City, logInfo.CashID)
         Catch ex As Exception
 
         End Try

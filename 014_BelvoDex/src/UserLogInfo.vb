@@ -3,15 +3,15 @@ Public Class UserLogInfo
     ''' <summary>
     ''' Assigning Nothing stores Date.MinValue, not an empty value.
     ''' </summary>
-    Public Shared Property CreatedDateTime As Date = Nothing
-    Public Shared Property CorporateNumber As String = ""
-    Public Shared Property UserName As String = ""
-    Public Shared Property Message As String = ""
-    Public Shared Property CompanyName As String = ""
-    Public Shared Property Address As String = ""
-    Public Shared Property City As String = ""
+    Public Property CreatedDateTime As Date = Nothing
+    Public Property CorporateNumber As String = ""
+    Public Property UserName As String = ""
+    Public Property Message As String = ""
+    Public Property CompanyName As String = ""
+    Public Property Address As String = ""
+    Public Property City As String = ""
     ''' <summary>
     ''' Nothing here becomes 0.
     ''' </summary>
-    Public Shared Property CashID As Int64 = Nothing
+    Public Property CashID As Int64 = Nothing
 End Class
