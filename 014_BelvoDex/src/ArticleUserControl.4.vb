@@ -309,7 +309,7 @@ Partial Public Class ArticleUserControl
         End If
     End Sub
 
-    Private Sub PlaceInStockUltraTextEditor_TextChanged(sender As Object, e As EventArgs)
+    Private Sub PlaceInStockUltraTextEditor_TextChanged(sender As Object, e As EventArgs) Handles PlaceInStockUltraTextEditor.TextChanged
         If FormHasChanged() Then
             PlaceInStockUltraTextEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
@@ -327,7 +327,7 @@ Partial Public Class ArticleUserControl
         End If
     End Sub
 
-    Private Sub Tags_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub Tags_ValueChanged(sender As Object, e As EventArgs) Handles TagsUltraTextEditor.TextChanged
         If FormHasChanged() Then
             TagsUltraTextEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
@@ -384,7 +384,7 @@ Partial Public Class ArticleUserControl
         End If
     End Sub
 
-    Private Sub AdvertisementUltraTextEditor_TextChanged(sender As Object, e As EventArgs)
+    Private Sub AdvertisementUltraTextEditor_TextChanged(sender As Object, e As EventArgs) Handles AdvertisementUltraTextEditor.TextChanged
         If FormHasChanged() Then
             AdvertisementUltraTextEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
@@ -397,7 +397,7 @@ Partial Public Class ArticleUserControl
     End Sub
 
 
-    Private Sub BongHotUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub BongHotUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles BongHotUltraCheckEditor.CheckedChanged
         If FormHasChanged() Then
             BongHotUltraCheckEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
             ' The hot-ticket panel is enabled only when the check box is ticked, and only when the
@@ -406,35 +406,35 @@ Partial Public Class ArticleUserControl
         End If
     End Sub
 
-    Private Sub HotValueStoveRadioButton_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub HotValueStoveRadioButton_CheckedChanged(sender As Object, e As EventArgs) Handles HotValueStoveRadioButton.CheckedChanged
         FormHasChanged()
     End Sub
 
-    Private Sub NeverDiscountThisArticleUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub NeverDiscountThisArticleUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles NeverDiscountThisArticleUltraCheckEditor.CheckedChanged
         If FormHasChanged() Then
             NeverDiscountThisArticleUltraCheckEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub DiscountQuantityUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DiscountQuantityUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles DiscountQuantityUltraNumericEditor.ValueChanged
         If FormHasChanged() Then
             DiscountQuantityUltraNumericEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub DiscountPriceUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DiscountPriceUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles DiscountPriceUltraNumericEditor.ValueChanged
         If FormHasChanged() Then
             DiscountPriceUltraNumericEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub PackageArticleNumberUltraTextEditor_TextChanged(sender As Object, e As EventArgs)
+    Private Sub PackageArticleNumberUltraTextEditor_TextChanged(sender As Object, e As EventArgs) Handles PackageArticleNumberUltraTextEditor.TextChanged
         If FormHasChanged() Then
             PackageArticleNumberUltraTextEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub CombiStartDateUltraDateTimeEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CombiStartDateUltraDateTimeEditor_ValueChanged(sender As Object, e As EventArgs) Handles CombiStartDateUltraDateTimeEditor.ValueChanged
         Try
             If FormHasChanged() Then
                 CombiStartDateUltraDateTimeEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
@@ -451,37 +451,37 @@ Partial Public Class ArticleUserControl
 
     End Sub
 
-    Private Sub CombiEndDateUltraDateTimeEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CombiEndDateUltraDateTimeEditor_ValueChanged(sender As Object, e As EventArgs) Handles CombiEndDateUltraDateTimeEditor.ValueChanged
         If FormHasChanged() Then
             CombiEndDateUltraDateTimeEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub CombiQuantityUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CombiQuantityUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles CombiQuantityUltraNumericEditor.ValueChanged
         If FormHasChanged() Then
             CombiQuantityUltraNumericEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub CombiDiscountAmountUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CombiDiscountAmountUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles CombiDiscountAmountUltraNumericEditor.ValueChanged
         If FormHasChanged() Then
             CombiDiscountAmountUltraNumericEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub LunchBongUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub LunchBongUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles LunchBongUltraCheckEditor.CheckedChanged
         If FormHasChanged() Then
             LunchBongUltraCheckEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub wwNotShowInSalesInfoUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub wwNotShowInSalesInfoUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles wwNotShowInSalesInfoUltraCheckEditor.CheckedChanged
         If FormHasChanged() Then
             wwNotShowInSalesInfoUltraCheckEditor.UseOsThemes = Infragistics.Win.DefaultableBoolean.False
         End If
     End Sub
 
-    Private Sub WeightArticleUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub WeightArticleUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles WeightArticleUltraCheckEditor.CheckedChanged
         Try
             ' A read-only number box with no load in progress means an existing article is only
             ' being viewed. In that case the weighing flag is written to the database at once

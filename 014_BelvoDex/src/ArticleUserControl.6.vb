@@ -419,7 +419,7 @@ Partial Public Class ArticleUserControl
     Private Sub CombiFilterGrid_Load(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub CombiUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CombiUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles CombiUltraCheckEditor.CheckedChanged
         Try
             ' The number fields are changed only under NAV2015 or VBS. Without those licences they
             ' keep whatever visibility they had.

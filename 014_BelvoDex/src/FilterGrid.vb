@@ -199,6 +199,9 @@ Public Class FilterGrid
                     Fetch(filter, False)
                     If activateFirstRow Then ActivateRow(0)
                 End Sub)
+        ' A filter run is a new load: its selection is raised also where it is the one raised before.
+        myLastItem = Nothing
+        myRaisedEmpty = False
         RaiseSelection()
     End Sub
 

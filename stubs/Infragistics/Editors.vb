@@ -232,6 +232,7 @@ Namespace Infragistics.Win.UltraWinEditors
     End Sub
 
     Private myIsNull As Boolean
+    Private mySetting As Boolean
     Private myFormatString As String
 
     Public Sub New()
@@ -244,27 +245,36 @@ Namespace Infragistics.Win.UltraWinEditors
         Return MyBase.Value
       End Get
       Set(value As Object)
-        If value Is Nothing OrElse value Is DBNull.Value OrElse (TypeOf value Is Date AndAlso CDate(value) = Date.MinValue) Then
-          If Not myIsNull Then
-            myIsNull = True
-            ShowFormat()
-            OnValueChanged(EventArgs.Empty)
-          End If
-        Else
-          Dim d = CDate(value)
-          Dim wasNull = myIsNull
-          myIsNull = False
-          ShowFormat()
-          If d < MinDate Then d = MinDate
-          If d > MaxDate Then d = MaxDate
-          If MyBase.Value = d Then
-            If wasNull Then OnValueChanged(EventArgs.Empty)
-          Else
-            MyBase.Value = d
-          End If
-        End If
+        mySetting = True
+        Try
+          SetValue(value)
+        Finally
+          mySetting = False
+        End Try
       End Set
     End Property
+
+    Private Sub SetValue(value As Object)
+      If value Is Nothing OrElse value Is DBNull.Value OrElse (TypeOf value Is Date AndAlso CDate(value) = Date.MinValue) Then
+        If Not myIsNull Then
+          myIsNull = True
+          ShowFormat()
+          OnValueChanged(EventArgs.Empty)
+        End If
+      Else
+        Dim d = CDate(value)
+        Dim wasNull = myIsNull
+        myIsNull = False
+        ShowFormat()
+        If d < MinDate Then d = MinDate
+        If d > MaxDate Then d = MaxDate
+        If MyBase.Value = d Then
+          If wasNull Then OnValueChanged(EventArgs.Empty)
+        Else
+          MyBase.Value = d
+        End If
+      End If
+    End Sub
 
     Public ReadOnly Property DateTime As Date
       Get
@@ -294,8 +304,9 @@ Namespace Infragistics.Win.UltraWinEditors
       End If
     End Sub
 
+    ' A date the user picks fills an empty editor (whether or not it has the focus); Value's own changes don't.
     Protected Overrides Sub OnValueChanged(eventargs As EventArgs)
-      If myIsNull AndAlso Focused Then
+      If myIsNull AndAlso Not mySetting Then
         myIsNull = False
         ShowFormat()
       End If

@@ -102,7 +102,7 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
-    Public Sub ArticleForm_TickingActive_EnablesSave()
+    Public Sub ArticleForm_EditingAFieldOfAShownArticle_EnablesSave()
         Using form = OpenTill("Aktiv20", load:=True)
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
@@ -111,10 +111,15 @@ Public Class NewCompanyTests
             grid.ActiveRow = grid.Rows(0)
             grid.Selected.Rows.Add(grid.Rows(0))
             Dim save = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Tools("tabArticle.Save").SharedProps
-            save.Enabled = False
-            Dim active = CType(Member(articles, "ActiveUltraCheckEditor"), Infragistics.Win.UltraWinEditors.UltraCheckEditor)
-            active.Checked = Not active.Checked
-            Assert.True(save.Enabled)
+            Dim edits As New Dictionary(Of String, Action(Of Control)) From {
+                {"ActiveUltraCheckEditor", Sub(c) CType(c, CheckBox).Checked = Not CType(c, CheckBox).Checked},
+                {"TagsUltraTextEditor", Sub(c) c.Text = "fika"},
+                {"CombiQuantityUltraNumericEditor", Sub(c) CType(c, Infragistics.Win.UltraWinEditors.UltraNumericEditor).Value = 2D}}
+            For Each edit In edits
+                save.Enabled = False
+                edit.Value.Invoke(CType(Member(articles, edit.Key), Control))
+                Assert.True(save.Enabled, edit.Key)
+            Next
         End Using
     End Sub
 

@@ -118,6 +118,11 @@ Public Class SaleJobsTests
             AddApps("COMBIDISCOUNT")
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             articles.ChangeClientDatabase()
+            ' An article is shown first, as in the register: its combi grid has already shown no rows.
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("ArticlesTab")
+            Dim grid = CType(Member(Member(articles, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
+            grid.ActiveRow = grid.Rows(0)
             Tool(form, "tabArticle.New")
             CType(Member(articles, "NumberTextBox"), Control).Text = "5001"
             CType(Member(articles, "DescriptionTextBox"), Control).Text = "Två kaffe"
