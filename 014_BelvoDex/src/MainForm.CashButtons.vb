@@ -4,14 +4,14 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Runs the command of a pressed touch button of the till (a left click; other buttons are
-    ''' for the button designer's menu). The command's Function picks the sub that does the job,
+    ''' Runs the command of a pressed touch button of the till (a left click outside design mode;
+    ''' other buttons are for the button designer's menu). The command's Function picks the sub that does the job,
     ''' with Argument1 and Argument2 as its values; a Macro runs each command of its macro code
     ''' in turn through this same dispatcher.
     ''' </summary>
     Private Sub myCashButtonPanel_CashButtonClick(ByRef button As CashTouchUltraButton, ByVal mouseButton As System.Windows.Forms.MouseButtons) Handles myCashButtonsPanel.CashButtonClick
         Try
-            If mouseButton <> System.Windows.Forms.MouseButtons.Left Then Return
+            If mouseButton <> System.Windows.Forms.MouseButtons.Left OrElse myDesignStateButtonTool.Checked Then Return
             If myShowSumOnDisplayTimer IsNot Nothing Then myShowSumOnDisplayTimer.Change(5000, 5000)
 
             Dim argument1 As String = CashButtonArgument(button.Command.Argument1)

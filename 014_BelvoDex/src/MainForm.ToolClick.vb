@@ -23,8 +23,18 @@ Partial Public Class MainForm
                         UltraToolbarsManager1_AfterRibbonTabSelected(UltraToolbarsManager1, New RibbonTabEventArgs(UltraToolbarsManager1.Ribbon.SelectedTab))
                     End If
                 Case "tabFile.DesignClick"
-                    ' Designing the cash buttons locks the till's tools; leaving design mode unlocks them.
+                    ' Designing the cash buttons locks the till's tools; leaving design mode unlocks them. While designing, every
+                    ' button shows and takes the designer's menu (ButtonContextMenuStrip_Opening), the empty ones a paste; after, the
+                    ' till's state hides and disables them again.
                     SetDesignMode(Not myDesignStateButtonTool.Checked)
+                    If myDesignStateButtonTool.Checked Then
+                        For Each button In myCashButtonsPanel.Buttons
+                            button.Enabled = True
+                        Next
+                        myCashButtonsPanel.ShowLayer(myCashButtonsPanel.ActiveLayerID)
+                    Else
+                        SetButtonState()
+                    End If
                 Case "tabFile.PrintXSlip"
                     ZPrintSlip(ZX_ReportType.X, ReceiptPrinterComboBox.Text)
                 Case "tabFile.PrintZSlip"

@@ -254,6 +254,8 @@ Public Class BackOfficeTests
         Using form = OpenTill("Knappar", Articles & "; " & Buttons, load:=True)
             Tool(form, "tabFile.DesignClick")
             Dim panel = CType(Member(form, "myCashButtonsPanel"), CashButtonPanel), menu = CType(Member(form, "ButtonContextMenuStrip"), ContextMenuStrip)
+            ' Designing enables the empty buttons, so that a right-click reaches them and not the panel behind.
+            Assert.All(panel.Buttons, Sub(b) Assert.True(b.Enabled, b.Name))
             ' A right-click (WM_CONTEXTMENU) on the button opens its menu, then the item is clicked.
             Dim onButton = Sub(name As String, item As String)
                                Dim button = panel.Buttons.First(Function(b) b.Name = name)
@@ -277,6 +279,8 @@ Public Class BackOfficeTests
             onButton("Button2", "ButtonPasteToolStripMenuItem")
             Dim saved = Query("SELECT Name, Text, Command, Position FROM CashButtonsTable WHERE ID>@id ORDER BY Name")
             Assert.Equal({"Button1  NotAssigned() 1,1", "Button2 Kaffe GetArticleByNumber('1001') 1,2"}, saved.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray)
+            Tool(form, "tabFile.DesignClick")
+            Assert.False(panel.Buttons.First(Function(b) b.Name = "Button1").Enabled)
         End Using
     End Sub
 
