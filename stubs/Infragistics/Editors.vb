@@ -232,7 +232,6 @@ Namespace Infragistics.Win.UltraWinEditors
     End Sub
 
     Private myIsNull As Boolean
-    Private mySetting As Boolean
     Private myFormatString As String
 
     Public Sub New()
@@ -245,36 +244,27 @@ Namespace Infragistics.Win.UltraWinEditors
         Return MyBase.Value
       End Get
       Set(value As Object)
-        mySetting = True
-        Try
-          SetValue(value)
-        Finally
-          mySetting = False
-        End Try
+        If value Is Nothing OrElse value Is DBNull.Value OrElse (TypeOf value Is Date AndAlso CDate(value) = Date.MinValue) Then
+          If Not myIsNull Then
+            myIsNull = True
+            ShowFormat()
+            MyBase.OnValueChanged(EventArgs.Empty)
+          End If
+        Else
+          Dim d = CDate(value)
+          Dim wasNull = myIsNull
+          myIsNull = False
+          ShowFormat()
+          If d < MinDate Then d = MinDate
+          If d > MaxDate Then d = MaxDate
+          If MyBase.Value = d Then
+            If wasNull Then OnValueChanged(EventArgs.Empty)
+          Else
+            MyBase.Value = d
+          End If
+        End If
       End Set
     End Property
-
-    Private Sub SetValue(value As Object)
-      If value Is Nothing OrElse value Is DBNull.Value OrElse (TypeOf value Is Date AndAlso CDate(value) = Date.MinValue) Then
-        If Not myIsNull Then
-          myIsNull = True
-          ShowFormat()
-          OnValueChanged(EventArgs.Empty)
-        End If
-      Else
-        Dim d = CDate(value)
-        Dim wasNull = myIsNull
-        myIsNull = False
-        ShowFormat()
-        If d < MinDate Then d = MinDate
-        If d > MaxDate Then d = MaxDate
-        If MyBase.Value = d Then
-          If wasNull Then OnValueChanged(EventArgs.Empty)
-        Else
-          MyBase.Value = d
-        End If
-      End If
-    End Sub
 
     Public ReadOnly Property DateTime As Date
       Get
@@ -304,9 +294,9 @@ Namespace Infragistics.Win.UltraWinEditors
       End If
     End Sub
 
-    ' A date the user picks fills an empty editor (whether or not it has the focus); Value's own changes don't.
+    ' A date the user picks fills an empty editor, whether or not it has the focus.
     Protected Overrides Sub OnValueChanged(eventargs As EventArgs)
-      If myIsNull AndAlso Not mySetting Then
+      If myIsNull Then
         myIsNull = False
         ShowFormat()
       End If
