@@ -231,6 +231,8 @@ Public Class StartPathTests
                 Assert.True(toolbars.Enabled)
             Finally
                 Globals.LicenseInfo = Nothing
+                ' The unlock starts the logout timer again, which would tick on into later tests' logs after the window is gone.
+                CType(Member(form, "myLogoutTimer"), Windows.Forms.Timer).Dispose()
             End Try
         End Using
     End Sub
