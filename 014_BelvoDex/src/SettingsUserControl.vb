@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The common part of the settings pages whose values live in the company's SettingsTable
 ''' (Klarna, Svea, Swish, Personalkollen, iPhone). A page writes each change into
-''' Globals.SettingsTable at once; MainForm's SettingsSave stores the row.
+''' Globals.SettingsTable and the company's SettingsTable at once.
 ''' </summary>
 Public Class SettingsUserControl
     Inherits System.Windows.Forms.UserControl
@@ -9,7 +9,7 @@ Public Class SettingsUserControl
     ' While True, changes of the page's boxes are not written (the page is being filled).
     Protected Loading As Boolean = False
 
-    ''' <summary>Writes a value into the settings row when it differs from what is there.</summary>
+    ''' <summary>Writes a value into the settings row, in memory and in the database, when it differs from what is there.</summary>
     Protected Sub SaveSetting(columnName As String, value As Object)
         If Loading OrElse DesignMode Then Exit Sub
         Try
@@ -17,7 +17,14 @@ Public Class SettingsUserControl
             If Not Globals.SettingsTable.Columns.Contains(columnName) Then Exit Sub
             If value Is Nothing Then value = DBNull.Value
             Dim row As DataRow = Globals.SettingsTable.Rows(0)
-            If Not row(columnName).Equals(value) Then row(columnName) = value
+            If row(columnName).Equals(value) Then Exit Sub
+            row(columnName) = value
+            ' Stored at once, as the till's own pages store theirs: SettingsSave and a Svea payment read the row anew.
+            Using connection As New SqlClient.SqlConnection(Globals.ConnectionString), command As New SqlClient.SqlCommand($"UPDATE SettingsTable SET {columnName}=@value", connection)
+                command.Parameters.AddWithValue("@value", value)
+                connection.Open()
+                command.ExecuteNonQuery()
+            End Using
         Catch ex As Exception
             ErrorHandler(ex, $"{Name}.SaveSetting {columnName}")
         End Try

@@ -158,6 +158,16 @@ Public Class BackOfficeTests
     End Sub
 
     <Fact>
+    Public Sub SettingsPage_TheTokenTypedOnItsPageStaysInTheCompanyWhenSettingsAreSaved()
+        Using form = OpenTill("Kontoret", "", load:=True, apps:="PERSONALKOLLEN")
+            CType(Member(Member(form, "myPersonalkollenSettingsUserControl"), "Token"), TextBox).Text = "tok29"
+            Invoke(form, "SettingsCashReceiptAdvertisingTextOnBottomTextBox_Leave")
+            Assert.Equal("tok29", Query("SELECT PersonalkollenToken FROM SettingsTable WHERE ID>@id", 0).Rows(0)(0))
+            Assert.Equal("tok29", Globals.SettingsTable.Rows(0)("PersonalkollenToken"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Backup_WritesTheCompanysZipFile_WhichRestoresTheData()
         Using form = OpenTill("Kontoret", "", load:=True)
             Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "kassa-backup-" & DateTime.Now.ToString("HHmmssfff"))
