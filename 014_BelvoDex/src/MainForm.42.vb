@@ -171,6 +171,8 @@ Partial Public Class MainForm
             myResultStatusPanel1.Text = ""
 
             myHistoryTabUserControl.HistoryFilterGrid.Grid.BeginUpdate()
+            ' The list follows the history's own tools again, no longer a customer's receipts.
+            CustomerUserControlShowsHistory = False
             If HistoryTodayStateButtonTool.Checked Then
 
                 ' The business day runs from 06:00 to 05:59 the next morning, and the upper bound

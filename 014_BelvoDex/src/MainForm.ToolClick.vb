@@ -327,6 +327,19 @@ Partial Public Class MainForm
                         myVismaCreateOrderGuideDialog_CustomerChanged(CInt(customer.Cells("ID").Value), customer.Cells("Number").Value.ToString, customer.Cells("Name").Value.ToString)
                         UltraToolbarsManager1.Ribbon.SelectedTab = UltraToolbarsManager1.Ribbon.Tabs("HomeTab")
                     End If
+                Case "tabCustomers.Receipts"
+                    ' The history tab lists the receipts of the customer shown, which entering it then keeps.
+                    Dim customer As UltraGridRow = myCustomersUserControl.FilterGrid.Grid.ActiveRow
+                    If customer IsNot Nothing Then
+                        Dim receipts As Core.SqlTable = myHistoryTabUserControl.HistoryFilterGrid.Table
+                        receipts.Rows.Clear()
+                        Using adapter As New SqlClient.SqlDataAdapter("SELECT * FROM CashTable WHERE CustomerID=@id ORDER BY ID DESC", ConnectionString)
+                            adapter.SelectCommand.Parameters.AddWithValue("@id", CInt(customer.Cells("ID").Value))
+                            adapter.Fill(receipts)
+                        End Using
+                        CustomerUserControlShowsHistory = True
+                        UltraToolbarsManager1.Ribbon.SelectedTab = UltraToolbarsManager1.Ribbon.Tabs("HistoryTab")
+                    End If
 
                 Case Else
                     ' The users' buttons (AddUsersToRibbon): the one pressed becomes the user, after its PIN.

@@ -98,6 +98,31 @@ Public Class BackOfficeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CustomerReceipts_TheHistoryTabListsOnlyTheShownCustomersReceipts()
+        Using form = OpenTill("Kunden29", load:=True)
+            Dim customers = CType(Member(form, "myCustomersUserControl"), CustomersUserControl)
+            Tool(form, "tabCustomers.New")
+            CType(Member(customers, "NameTextBox"), Control).Text = "Eva Ek"
+            Tool(form, "tabCustomers.Save")
+            Dim grid = CType(Member(Member(customers, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
+            Dim eva = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Single(Function(r) CStr(r.Cells("Name").Value) = "Eva Ek")
+            grid.ActiveRow = eva
+            Tool(form, "tabCustomers.Purchase")
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "Payment(Cash)")
+            Press(form, "GetArticleByNumber(1002)")
+            Press(form, "Payment(Cash)")
+            Assert.Equal(2, Query("SELECT ID FROM CashTable WHERE ID>@id", 0).Rows.Count)
+            grid.ActiveRow = eva
+            Tool(form, "tabCustomers.Receipts")
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            Assert.Equal("HistoryTab", ribbon.SelectedTab.Key)
+            Dim listed = CType(Member(Member(form, "myHistoryTabUserControl"), "HistoryFilterGrid"), FilterGrid).Table
+            Assert.Equal({CInt(eva.Cells("ID").Value)}, listed.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("CustomerID"))).ToArray)
+        End Using
+    End Sub
+
     Private Shared Sub Invoke(form As MainForm, name As String)
         GetType(MainForm).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty})
     End Sub
