@@ -4,8 +4,9 @@ Imports System.Data.SqlClient
 ''' The table buttons of the table-note till: a number pad for the table number, the open tables
 ''' as buttons, and the functions open, new, move, split, print bong and proforma. A function is
 ''' chosen first and done with OK, or done at once when a number is already typed. The functions
-''' are handed to MainForm as events; SetTableNumber tells the control the table whose note is in
-''' the till.
+''' are handed to MainForm as events, and after each but open (which MainForm ends by hiding the
+''' control once the table is found) the control hides itself, giving the till back; SetTableNumber
+''' tells the control the table whose note is in the till.
 ''' </summary>
 Public Class TableButtonUserControl2
 
@@ -173,6 +174,7 @@ Public Class TableButtonUserControl2
                     Execute()
                 End If
         End Select
+        If state <> SelectedButton.None AndAlso state <> SelectedButton.Open Then Visible = False
     End Sub
 
     Private Sub Reset()
@@ -227,6 +229,7 @@ Public Class TableButtonUserControl2
     Private Sub ProformaUltraButton_Click(sender As Object, e As EventArgs) Handles ProformaUltraButton.Click
         Reset()
         RaiseEvent Proforma()
+        Visible = False
     End Sub
 
     Private Sub KeyButton_Click(sender As Object, e As EventArgs) Handles Key0Button.Click, Key1Button.Click, Key2Button.Click, Key3Button.Click, Key4Button.Click, Key5Button.Click, Key6Button.Click, Key7Button.Click, Key8Button.Click, Key9Button.Click, KeyCommaButton.Click

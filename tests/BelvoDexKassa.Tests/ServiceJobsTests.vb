@@ -96,6 +96,24 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TablePanel_GivesTheTillBackAfterANewTableAndAProforma()
+        Using form As MainForm = Till.OpenTill("Bordsbolaget", apps:="TABLENOTE")
+            Dim panel = CType(Member(form, "TableButtonUserControl"), TableButtonUserControl2)
+            ' The control's own Visible, which its window, not shown in a test, leaves out of Visible (Mono's field).
+            Dim shown = Function() CBool(GetType(Control).GetField("is_visible", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(panel))
+            Press(form, "TableNoteShowTableButtonLayer()")
+            Run(panel, "KeyButton_Click", Member(panel, "Key6Button"), EventArgs.Empty)
+            Run(panel, "AddUltraButton_Click", panel, EventArgs.Empty)
+            Assert.Equal(1, Query("SELECT * FROM CashTable WHERE TableNumber=6 AND TableState>0").Rows.Count)
+            Assert.False(shown())
+            Press(form, "TableNoteShowTableButtonLayer()")
+            Assert.True(shown())
+            Run(panel, "ProformaUltraButton_Click", panel, EventArgs.Empty)
+            Assert.False(shown())
+        End Using
+    End Sub
+
     Private Shared Sub Seed(table As Integer, ParamArray fields As Object())
         Dim h = AdkNetWrapper.Api.AdkCreateData(table)
         For i = 0 To fields.Length - 1 Step 2
