@@ -135,7 +135,8 @@ Partial Public Class MainForm
             Dim articleGroupRow As DataRow = Nothing
 
             ' An explicit vatID replaces the article group lookup. In that case articleGroupRow
-            ' stays Nothing, so the cost account falls back to 4010 and no group message is shown.
+            ' stays Nothing (but for the kitchen-ticket apps below, which read the group's
+            ' category), so the cost account falls back to 4010 and no group message is shown.
             If vatID > 0 Then
                 tempRow.Item("VatID") = vatID
             Else
@@ -186,7 +187,7 @@ Partial Public Class MainForm
                 End If
 
                 If articleGroupRow Is Nothing Then
-                    GetArticleGroupRow(groupID)
+                    articleGroupRow = GetArticleGroupRow(groupID)
                 End If
 
                 Try

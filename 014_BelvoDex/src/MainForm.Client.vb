@@ -47,6 +47,7 @@ Partial Public Class MainForm
 
             Globals.ClientTable = New SqlTable(connectionString, "ClientTable", True, "*", "", "", False)
             Globals.VatTable = New SqlTable(connectionString, "VatTable", True, "*", "", "", False)
+            Globals.ArticleGroupCategoryTable = New SqlTable(connectionString, "ArticleGroupCategoryTable", True, "*", "", "", False)
             Globals.AccountTable = Nothing
             Globals.ArticlesTableFields = Globals.GetArticlesTableFields()
             Globals.GetArticlesTable()

@@ -114,6 +114,21 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub KitchenTicket_OfATableNote_PrintsOnThePrinterItsGroupsCategoryNames()
+        Using form As MainForm = Till.OpenTill("Köksbolaget", Articles & "; INSERT INTO ArticleGroupCategoryTable (Description, BongPrinterName) VALUES ('Kök', 'PDF'); UPDATE ArticleGroupsTable SET CategoryID=1", apps:="TABLENOTE")
+            SaleJobsTests.LogInCashier(form)
+            Run(form, "TableButtonUserControl_AddTable", 38D)
+            Run(form, "TableButtonUserControl_OpenTable", 38D)
+            Press(form, "GetArticleByNumber(1001)")
+            Dim since As Date = Date.Now
+            Run(form, "TableButtonUserControl_PrintBong", 38D)
+            Dim tickets = PrintedTexts(since, "Bord 38", 1)
+            Assert.Single(tickets)
+            Assert.Contains("Kaffe", tickets(0))
+        End Using
+    End Sub
+
     Private Shared Sub Seed(table As Integer, ParamArray fields As Object())
         Dim h = AdkNetWrapper.Api.AdkCreateData(table)
         For i = 0 To fields.Length - 1 Step 2
