@@ -471,6 +471,13 @@ Partial Public Class MainForm
                                     End If
                                 Next
                                 PrintOneReceipt(CashID, True, True, True, True, False, False, False, True, False, "", False, Nothing)
+                                ' The rows marked for a lunch ticket print on the lunch printer, under the day's next ticket number.
+                                Dim lunchRows As DataTable = New DataView(RowsTable, "PrintLunchBong=True AND ISNULL(State, 0)<>2", "", DataViewRowState.CurrentRows).ToTable(False, "Quantity", "Description")
+                                If lunchRows.Rows.Count > 0 Then
+                                    lunchRows.Columns.Add("BongNo", GetType(Integer), CStr(GetBongNo()))
+                                    lunchRows.Columns.Add("TableState", GetType(Integer), CStr(myTableState))
+                                    PrintLunchBong(lunchRows)
+                                End If
                                 If myIsInRefundState Then
                                     ' The refund store copy follows the customer copy.
                                     PrintOneReceipt(CashID, True, True, True, True, False, False, True, True, False, "BUTIKENS EXEMPLAR", False, Nothing)

@@ -10,9 +10,9 @@ Public Class ReportJobsTests
         CType(New DeviceJobsTests, IDisposable).Dispose()
     End Sub
 
-    Private Shared Function OpenSignedTill() As MainForm
+    Private Shared Function OpenSignedTill(Optional setupSql As String = CardArticles) As MainForm
         UseCleanCash()
-        Dim form = OpenTill("Dagbolaget", CardArticles)
+        Dim form = OpenTill("Dagbolaget", setupSql)
         ' The receipt printer chosen as in Inställningar > Kvittoskrivare: the stand-in printer PDF.
         CType(Member(form, "ReceiptPrinterCheckBox"), CheckBox).Checked = True
         Dim printers = CType(Member(form, "ReceiptPrinterComboBox"), ComboBox)
@@ -35,6 +35,18 @@ Public Class ReportJobsTests
         Press(form, $"Payment({payWay})")
         Return Query("SELECT * FROM CashTable WHERE ID=(SELECT MAX(ID) FROM CashTable)").Rows(0)
     End Function
+
+    <Fact>
+    Public Sub LunchTicket_OfAPaidReceipt_PrintsItsMarkedRowsOnTheLunchPrinter()
+        Using form = OpenSignedTill(CardArticles & "; UPDATE ArticlesTable SET PrintLunchBong=1 WHERE Number='1002'"), answerer As New DialogAnswerer
+            Dim since As Date = Date.Now
+            Sell(form, "Cash", "1001", "1002")
+            Dim tickets = PrintedTexts(since, "Bong ", 1)
+            Assert.Single(tickets)
+            Assert.Contains("1x Te" & vbLf, tickets(0))
+            Assert.DoesNotContain("Kaffe", tickets(0))
+        End Using
+    End Sub
 
     <Fact>
     Public Sub RefundFromHistory_PaysTheSaleBackRoundedAsItWasPaid()
