@@ -129,6 +129,27 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BackupUpload_HandsTheLastBackupToTheUploadProgram()
+        Dim cloud As String = IO.Path.Combine(IO.Path.GetTempPath(), "cloud-" & Guid.NewGuid.ToString("N"))
+        Dim backup As String = IO.Path.Combine(IO.Path.GetTempPath(), "Molnbolaget " & Guid.NewGuid.ToString("N") & ".zip")
+        IO.File.WriteAllText(backup, "backup")
+        Environment.SetEnvironmentVariable("BELVODEX_BACKUP_CLOUD", cloud)
+        Try
+            NoApps()
+            Globals.LicenseInfo.Email = "kund@example.se"
+            Tools.SetRegistryValue("LastBackup", backup, "Backup", "BelvoDex")
+            Globals.SendLastBackup()
+            Dim sent As String = IO.Path.Combine(cloud, "kund@example.se", IO.Path.GetFileName(backup))
+            Assert.True(WaitFor(Function() IO.File.Exists(sent), 20))
+            Assert.Equal("backup", IO.File.ReadAllText(sent))
+        Finally
+            Environment.SetEnvironmentVariable("BELVODEX_BACKUP_CLOUD", Nothing)
+            Tools.SetRegistryValue("LastBackup", "", "Backup", "BelvoDex")
+            IO.File.Delete(backup)
+        End Try
+    End Sub
+
     Private Shared Sub Seed(table As Integer, ParamArray fields As Object())
         Dim h = AdkNetWrapper.Api.AdkCreateData(table)
         For i = 0 To fields.Length - 1 Step 2
