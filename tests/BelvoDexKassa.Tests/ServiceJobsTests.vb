@@ -96,6 +96,60 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TablePanel_GivesTheTillBackAfterANewTableAndAProforma()
+        Using form As MainForm = Till.OpenTill("Bordsbolaget", apps:="TABLENOTE")
+            Dim panel = CType(Member(form, "TableButtonUserControl"), TableButtonUserControl2)
+            ' The control's own Visible, which its window, not shown in a test, leaves out of Visible (Mono's field).
+            Dim shown = Function() CBool(GetType(Control).GetField("is_visible", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(panel))
+            Press(form, "TableNoteShowTableButtonLayer()")
+            Run(panel, "KeyButton_Click", Member(panel, "Key6Button"), EventArgs.Empty)
+            Run(panel, "AddUltraButton_Click", panel, EventArgs.Empty)
+            Assert.Equal(1, Query("SELECT * FROM CashTable WHERE TableNumber=6 AND TableState>0").Rows.Count)
+            Assert.False(shown())
+            Press(form, "TableNoteShowTableButtonLayer()")
+            Assert.True(shown())
+            Run(panel, "ProformaUltraButton_Click", panel, EventArgs.Empty)
+            Assert.False(shown())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KitchenTicket_OfATableNote_PrintsOnThePrinterItsGroupsCategoryNames()
+        Using form As MainForm = Till.OpenTill("Köksbolaget", Articles & "; INSERT INTO ArticleGroupCategoryTable (Description, BongPrinterName) VALUES ('Kök', 'PDF'); UPDATE ArticleGroupsTable SET CategoryID=1", apps:="TABLENOTE")
+            SaleJobsTests.LogInCashier(form)
+            Run(form, "TableButtonUserControl_AddTable", 38D)
+            Run(form, "TableButtonUserControl_OpenTable", 38D)
+            Press(form, "GetArticleByNumber(1001)")
+            Dim since As Date = Date.Now
+            Run(form, "TableButtonUserControl_PrintBong", 38D)
+            Dim tickets = PrintedTexts(since, "Bord 38", 1)
+            Assert.Single(tickets)
+            Assert.Contains("Kaffe", tickets(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackupUpload_HandsTheLastBackupToTheUploadProgram()
+        Dim cloud As String = IO.Path.Combine(IO.Path.GetTempPath(), "cloud-" & Guid.NewGuid.ToString("N"))
+        Dim backup As String = IO.Path.Combine(IO.Path.GetTempPath(), "Molnbolaget " & Guid.NewGuid.ToString("N") & ".zip")
+        IO.File.WriteAllText(backup, "backup")
+        Environment.SetEnvironmentVariable("BELVODEX_BACKUP_CLOUD", cloud)
+        Try
+            NoApps()
+            Globals.LicenseInfo.Email = "kund@example.se"
+            Tools.SetRegistryValue("LastBackup", backup, "Backup", "BelvoDex")
+            Globals.SendLastBackup()
+            Dim sent As String = IO.Path.Combine(cloud, "kund@example.se", IO.Path.GetFileName(backup))
+            Assert.True(WaitFor(Function() IO.File.Exists(sent), 20))
+            Assert.Equal("backup", IO.File.ReadAllText(sent))
+        Finally
+            Environment.SetEnvironmentVariable("BELVODEX_BACKUP_CLOUD", Nothing)
+            Tools.SetRegistryValue("LastBackup", "", "Backup", "BelvoDex")
+            IO.File.Delete(backup)
+        End Try
+    End Sub
+
     Private Shared Sub Seed(table As Integer, ParamArray fields As Object())
         Dim h = AdkNetWrapper.Api.AdkCreateData(table)
         For i = 0 To fields.Length - 1 Step 2
