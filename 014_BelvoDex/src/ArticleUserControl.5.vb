@@ -386,7 +386,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub BarCodeCopyToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BarCodeCopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BarCodeCopyToolStripMenuItem.Click
         Try
             My.Computer.Clipboard.SetText(BarCodeTextEditor.Text)
         Catch ex As Exception
@@ -394,7 +394,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub BarCodePasteToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub BarCodePasteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BarCodePasteToolStripMenuItem.Click
         Try
             BarCodeTextEditor.Text = My.Computer.Clipboard.GetText
         Catch ex As Exception
@@ -473,7 +473,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Function
 
-    Private Sub Ean13SettingsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub Ean13SettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Ean13SettingsToolStripMenuItem.Click
         Try
             Dim myDlgBox As New BelvoDex.BarCodeEan13Dialog
             myDlgBox.ShowDialog()

@@ -14,7 +14,7 @@ Partial Public Class ArticleUserControl
     ''' <summary>
     ''' Visar/gömmer inköpspris
     ''' </summary>
-    Private Sub HidePurchasePriceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HidePurchasePriceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HidePurchasePriceToolStripMenuItem.Click
         Try
             ' The editor is visible when the menu item is unchecked, and the grid column is hidden
             ' when it is checked.
@@ -46,7 +46,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub ImageUltraButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImageUltraButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageUltraButton.Click
 
         Try
             SelectPicture("Lägg till bild på vara")
@@ -127,7 +127,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub ImageChangeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImageChangeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageChangeToolStripMenuItem.Click
         Try
             SelectPicture("Ändra bild på vara")
         Catch ex As Exception
@@ -135,7 +135,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub ImageRemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImageRemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageRemoveToolStripMenuItem.Click
         Try
             With PhotoUltraPictureBox
                 .Image = Nothing
@@ -151,7 +151,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub ImageCopyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImageCopyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageCopyToolStripMenuItem.Click
         Try
             ' With no picture loaded, SetImage receives Nothing and throws. ErrorHandler then
             ' reports it.
@@ -161,7 +161,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub PhotoUltraPictureBox_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PhotoUltraPictureBox_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles PhotoUltraPictureBox.MouseHover
         Try
             With PhotoUltraPictureBox
                 .BorderStyle = Infragistics.Win.UIElementBorderStyle.Rounded4
@@ -171,7 +171,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub PhotoUltraPictureBox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PhotoUltraPictureBox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PhotoUltraPictureBox.MouseLeave
         Try
             With PhotoUltraPictureBox
                 .BorderStyle = Infragistics.Win.UIElementBorderStyle.None
@@ -181,7 +181,7 @@ Partial Public Class ArticleUserControl
     End Sub
 
 #Region "KombinationsRabatt"
-    Private Sub UltraTabControl1_ActiveTabChanging(sender As Object, e As Infragistics.Win.UltraWinTabControl.ActiveTabChangingEventArgs)
+    Private Sub UltraTabControl1_ActiveTabChanging(sender As Object, e As Infragistics.Win.UltraWinTabControl.ActiveTabChangingEventArgs) Handles UltraTabControl1.ActiveTabChanging
         Try
             If e.Tab.Key = "Combi" And Not myCombiHasInitilizeGrid Then
             End If
@@ -416,7 +416,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub CombiFilterGrid_Load(sender As Object, e As EventArgs)
+    Private Sub CombiFilterGrid_Load(sender As Object, e As EventArgs) Handles CombiFilterGrid.Load
     End Sub
 
     Private Sub CombiUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles CombiUltraCheckEditor.CheckedChanged

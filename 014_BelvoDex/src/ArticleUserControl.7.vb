@@ -193,7 +193,7 @@ Partial Public Class ArticleUserControl
 
 #End Region
 
-    Private Sub HotBongPrinterNameComboBox_Leave(sender As Object, e As System.EventArgs)
+    Private Sub HotBongPrinterNameComboBox_Leave(sender As Object, e As System.EventArgs) Handles HotBongPrinterNameComboBox.Leave
         Try
             ' Skips the save while the stock label is being updated from DynamicsGetStockQuantity.
             If myIsInProgress Then Return
@@ -210,7 +210,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub StockQuantityLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub StockQuantityLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles StockQuantityLinkLabel.LinkClicked
         Try
             ' The registry flag defaults to False. The all-locations dialog opens only when the
             ' Item_Ledger_Entries web service is switched on.
@@ -291,10 +291,10 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub StockPictureBox_MouseHover(sender As Object, e As EventArgs)
+    Private Sub StockPictureBox_MouseHover(sender As Object, e As EventArgs) Handles StockPictureBox.MouseHover
     End Sub
 
-    Private Sub ArticleUserControl_Resize(sender As Object, e As EventArgs)
+    Private Sub ArticleUserControl_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         Try
             ' The splitter is placed at 70% of the width, for example 1000 gives 700.
             ' SplitterDistance can throw when it breaks the panels' minimum sizes, and such
@@ -304,7 +304,7 @@ Partial Public Class ArticleUserControl
         End Try
     End Sub
 
-    Private Sub CampaignDiscountUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CampaignDiscountUltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles CampaignDiscountUltraCheckEditor.CheckedChanged
         Try
             CampaignDiscountAmountUltraNumericEditor.Enabled = CampaignDiscountUltraCheckEditor.Checked
             CampaignDiscountPercentUltraNumericEditor.Enabled = CampaignDiscountUltraCheckEditor.Checked
@@ -322,11 +322,11 @@ Partial Public Class ArticleUserControl
         FormHasChanged()
     End Sub
 
-    Private Sub CampaignDiscountAmountUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CampaignDiscountAmountUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles CampaignDiscountAmountUltraNumericEditor.ValueChanged
         FormHasChanged()
     End Sub
 
-    Private Sub CampaignDiscountPercentUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub CampaignDiscountPercentUltraNumericEditor_ValueChanged(sender As Object, e As EventArgs) Handles CampaignDiscountPercentUltraNumericEditor.ValueChanged
         FormHasChanged()
     End Sub
 

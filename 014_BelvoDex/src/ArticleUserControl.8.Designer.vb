@@ -604,6 +604,7 @@ Partial Class ArticleUserControl
         Me.ImageCopyToolStripMenuItem.Text = "Kopiera bild"
         Me.PurchasePriceContextMenuStrip.Items.Add(Me.HidePurchasePriceToolStripMenuItem)
         Me.HidePurchasePriceToolStripMenuItem.Text = "Dölj inköpspriset"
+        Me.HidePurchasePriceToolStripMenuItem.CheckOnClick = True
         Me.SplitContainerNameHeadingLabel.Panel2.Controls.Add(fields)
         Me.BarCodeTextEditor.ContextMenuStrip = Me.BarCodeContextMenuStrip
         Me.UnitUltraComboEditor.ContextMenuStrip = Me.UnitContextMenuStrip

@@ -124,6 +124,20 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
+    Public Sub ArticleForm_ChooseAPhotoOpensItsFileDialog_AndTheHotKitchenPrinterIsStored()
+        Using form = OpenTill("Bild20", load:=True), answerer As New DialogAnswerer
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Tool(form, "tabArticle.New")
+            Run(Member(articles, "ImageUltraButton"), "OnClick", EventArgs.Empty)
+            Assert.Contains("Lägg till bild på vara", answerer.Titles)
+            Dim printer = CType(Member(articles, "HotBongPrinterNameComboBox"), ComboBox)
+            printer.Text = "PDF"
+            Run(printer, "OnLeave", EventArgs.Empty)
+            Assert.Equal("PDF", CStr(Query("SELECT BongHotPrinterName FROM SettingsTable").Rows(0)(0)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FirstStart_WritesTheLogDefaults()
         Using form = OpenTill("Start20", "")
             Registry.CurrentUser.DeleteSubKeyTree("Software\BelvoDex\Log", False)
