@@ -121,6 +121,7 @@ Partial Public Class ArticleUserControl
 
                 Dim myDataRow As DataRow = myTable.NewRow
                 myDataRow("Active") = True
+                myDataRow("StockProduct") = False
                 myDataRow("CreatedBy") = Environment.MachineName & "\" & Environment.UserName
                 myDataRow("CreatedDateTime") = DateTime.Now
 

@@ -29,6 +29,7 @@ Public Class BackOfficeTests
             Assert.Equal(1, CInt(saved.Rows(0)("ArticleGroupID")))
             Assert.Equal("st", saved.Rows(0)("UnitCode"))
             Assert.Equal(25D, CDec(saved.Rows(0)("SellPriceInclVat")))
+            Assert.False(CBool(saved.Rows(0)("StockProduct")))
             Dim id As Integer = CInt(saved.Rows(0)("ID"))
 
             Dim grid = CType(Member(Member(articles, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
