@@ -60,6 +60,9 @@ Public Class ArticleGroupsDialog
             ' A new group gets the first VAT rate.
             Dim vat As DataRow = GetVatRow(0)
             If vat IsNot Nothing Then row("VatID") = vat("ID")
+            ' Take away as the groups made per VAT rate get it (Globals.CreateArticleGroupsByVat).
+            row("TakeAwayVatID") = 1
+            row("TakeAwaySalesAccountNumber") = 3051
             row("CreatedBy") = Environment.MachineName & "\" & Environment.UserName
             row("CreatedDateTime") = Now
             groups.Rows.Add(row)

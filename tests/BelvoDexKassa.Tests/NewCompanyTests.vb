@@ -86,6 +86,8 @@ Public Class NewCompanyTests
             End Using
             Dim group = Query("SELECT * FROM ArticleGroupsTable WHERE Description='Bakverk'").Rows(0)
             Assert.Equal(3051, CInt(group("SalesAccountNumber")))
+            Assert.Equal(1, CInt(group("TakeAwayVatID")))
+            Assert.Equal(3051, CInt(group("TakeAwaySalesAccountNumber")))
             Assert.Equal(CInt(group("ID")), CInt(CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value))
             Assert.Equal("3051", CType(Member(articles, "SalesAccountNumberLabel"), Control).Text)
 
