@@ -443,7 +443,7 @@ Partial Class ArticleUserControl
         Me.Label16.Location = New System.Drawing.Point(8, 39)
         Me.Label16.Size = New System.Drawing.Size(110, 18)
         Me.Label16.Name = "Label16"
-        Me.Label16.Text = "Pris per st:"
+        Me.Label16.Text = "Pris för antalet:"
         Me.UltraTabPageControl4.Controls.Add(Me.Label16)
         Me.DiscountPriceUltraNumericEditor.Location = New System.Drawing.Point(120, 36)
         Me.DiscountPriceUltraNumericEditor.Size = New System.Drawing.Size(100, 22)
