@@ -150,10 +150,9 @@ Partial Class ArticleUserControl
         Me.SuspendLayout()
         Me.FilterGrid.Dock = System.Windows.Forms.DockStyle.Left
         Me.FilterGrid.Width = 420
-        Me.SplitContainerNameHeadingLabel.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SplitContainerNameHeadingLabel.Orientation = System.Windows.Forms.Orientation.Horizontal
-        Me.SplitContainerNameHeadingLabel.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
-        Me.SplitContainerNameHeadingLabel.SplitterDistance = 40
+        ' The heading bar: the article's name on the left, where the control's Resize puts the splitter.
+        Me.SplitContainerNameHeadingLabel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.SplitContainerNameHeadingLabel.Height = 40
         Me.SplitContainerNameHeadingLabel.Panel1.Controls.Add(Me.NameHeadingLabel)
         Me.NameHeadingLabel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.NameHeadingLabel.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.0!, System.Drawing.FontStyle.Bold)
@@ -605,7 +604,6 @@ Partial Class ArticleUserControl
         Me.PurchasePriceContextMenuStrip.Items.Add(Me.HidePurchasePriceToolStripMenuItem)
         Me.HidePurchasePriceToolStripMenuItem.Text = "Dölj inköpspriset"
         Me.HidePurchasePriceToolStripMenuItem.CheckOnClick = True
-        Me.SplitContainerNameHeadingLabel.Panel2.Controls.Add(fields)
         Me.BarCodeTextEditor.ContextMenuStrip = Me.BarCodeContextMenuStrip
         Me.UnitUltraComboEditor.ContextMenuStrip = Me.UnitContextMenuStrip
         Me.BarCodeContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BarCodeCopyToolStripMenuItem, Me.BarCodePasteToolStripMenuItem, Me.BarCodeCutToolStripMenuItem, Me.BarCodeLine1ToolStripMenuItem, Me.CreateEAN13CodeToolStripMenuItem, Me.Ean13SettingsToolStripMenuItem})
@@ -617,6 +615,7 @@ Partial Class ArticleUserControl
         Me.UnitContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UnitShowListToolStripMenuItem, Me.UnitDeleteThisToolStripMenuItem})
         Me.UnitShowListToolStripMenuItem.Text = "Visa enheter..."
         Me.UnitDeleteThisToolStripMenuItem.Text = "Ta bort enheten"
+        Me.Controls.Add(fields)
         Me.Controls.Add(Me.SplitContainerNameHeadingLabel)
         Me.Controls.Add(Me.FilterGrid)
         Me.Name = "ArticleUserControl"
