@@ -126,7 +126,7 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
-    Public Sub ArticleForm_ChooseAPhotoOpensItsFileDialog_AndTheHotKitchenPrinterIsStored()
+    Public Sub ArticleForm_ChooseAPhotoOpensItsFileDialog_TheHotKitchenPrinterIsStored_AndABarcodeIsCopiedAndPasted()
         Using form = OpenTill("Bild20", load:=True), answerer As New DialogAnswerer
             Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
             Tool(form, "tabArticle.New")
@@ -136,6 +136,12 @@ Public Class NewCompanyTests
             printer.Text = "PDF"
             Run(printer, "OnLeave", EventArgs.Empty)
             Assert.Equal("PDF", CStr(Query("SELECT BongHotPrinterName FROM SettingsTable").Rows(0)(0)))
+            Dim barCode = CType(Member(articles, "BarCodeTextEditor"), Control)
+            barCode.Text = "7350000000101"
+            CType(Member(articles, "BarCodeCopyToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            barCode.Text = ""
+            CType(Member(articles, "BarCodePasteToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            Assert.Equal("7350000000101", barCode.Text)
         End Using
     End Sub
 
