@@ -86,6 +86,8 @@ Public Class NewCompanyTests
             End Using
             Dim group = Query("SELECT * FROM ArticleGroupsTable WHERE Description='Bakverk'").Rows(0)
             Assert.Equal(3051, CInt(group("SalesAccountNumber")))
+            Assert.Equal(1, CInt(group("TakeAwayVatID")))
+            Assert.Equal(3051, CInt(group("TakeAwaySalesAccountNumber")))
             Assert.Equal(CInt(group("ID")), CInt(CType(Member(articles, "GroupUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).Value))
             Assert.Equal("3051", CType(Member(articles, "SalesAccountNumberLabel"), Control).Text)
 
@@ -120,6 +122,26 @@ Public Class NewCompanyTests
                 edit.Value.Invoke(CType(Member(articles, edit.Key), Control))
                 Assert.True(save.Enabled, edit.Key)
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ArticleForm_ChooseAPhotoOpensItsFileDialog_TheHotKitchenPrinterIsStored_AndABarcodeIsCopiedAndPasted()
+        Using form = OpenTill("Bild20", load:=True), answerer As New DialogAnswerer
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Tool(form, "tabArticle.New")
+            Run(Member(articles, "ImageUltraButton"), "OnClick", EventArgs.Empty)
+            Assert.Contains("Lägg till bild på vara", answerer.Titles)
+            Dim printer = CType(Member(articles, "HotBongPrinterNameComboBox"), ComboBox)
+            printer.Text = "PDF"
+            Run(printer, "OnLeave", EventArgs.Empty)
+            Assert.Equal("PDF", CStr(Query("SELECT BongHotPrinterName FROM SettingsTable").Rows(0)(0)))
+            Dim barCode = CType(Member(articles, "BarCodeTextEditor"), Control)
+            barCode.Text = "7350000000101"
+            CType(Member(articles, "BarCodeCopyToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            barCode.Text = ""
+            CType(Member(articles, "BarCodePasteToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            Assert.Equal("7350000000101", barCode.Text)
         End Using
     End Sub
 
