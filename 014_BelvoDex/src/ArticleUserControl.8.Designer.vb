@@ -451,7 +451,7 @@ Partial Class ArticleUserControl
         Me.Label7.Location = New System.Drawing.Point(8, 66)
         Me.Label7.Size = New System.Drawing.Size(530, 36)
         Me.Label7.Name = "Label7"
-        Me.Label7.Text = "Köps minst antalet av varan gäller priset per st för alla."
+        Me.Label7.Text = "Köps antalet av varan gäller priset för dem tillsammans."
         Me.UltraTabPageControl4.Controls.Add(Me.Label7)
         Me.Label17.Location = New System.Drawing.Point(8, 11)
         Me.Label17.Size = New System.Drawing.Size(150, 18)
