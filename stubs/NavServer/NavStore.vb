@@ -1,7 +1,7 @@
 ' Part of the Dynamics NAV stand-in (see Program.vb): the records of every page, kept in memory and,
 ' when a data file is given, loaded from and saved to it after each change. A record is an element
 ' of field elements (name -> value); a field holding elements (SalesLines) holds the lines of a
-' sub-page. Data file: <NavData><Page name="Item_Card" series="IT1000"><Item_Card><No>..</No>..</Item_Card></Page></NavData>
+' sub-page. Data file: <NavData company=".."><Page name="Item_Card" series="IT1000"><Item_Card><No>..</No>..</Item_Card></Page></NavData>
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 
@@ -18,6 +18,8 @@ Public Class NavStore
     Private ReadOnly Faults As New List(Of String())
     Private ReadOnly DataFile As String
     Private LastId As Integer
+    ''' <summary>The company the system service lists.</summary>
+    Public ReadOnly Company As String = "CRONUS Sverige AB"
 
     ''' <summary>The option fields filtered by index: the index of a value is its place in the list that holds it.</summary>
     Private Shared ReadOnly Options As New Dictionary(Of String, String()())(StringComparer.OrdinalIgnoreCase) From {
@@ -30,7 +32,9 @@ Public Class NavStore
     Public Sub New(dataFile As String)
         Me.DataFile = dataFile
         If dataFile Is Nothing OrElse Not IO.File.Exists(dataFile) Then Return
-        For Each p In XDocument.Load(dataFile).Root.Elements("Page")
+        Dim root = XDocument.Load(dataFile).Root
+        Company = If(CStr(root.Attribute("company")), Company)
+        For Each p In root.Elements("Page")
             Dim page = GetPage(CStr(p.Attribute("name")))
             page.Kind = If(CStr(p.Attribute("kind")), page.Kind)
             page.Series = If(CStr(p.Attribute("series")), page.Series)
@@ -52,7 +56,7 @@ Public Class NavStore
 
     Private Sub Save()
         If DataFile Is Nothing Then Return
-        Call New XElement("NavData", Pages.Values.Select(Function(p) New XElement("Page", New XAttribute("name", p.Name), New XAttribute("kind", p.Kind),
+        Call New XElement("NavData", New XAttribute("company", Company), Pages.Values.Select(Function(p) New XElement("Page", New XAttribute("name", p.Name), New XAttribute("kind", p.Kind),
                                                                                    New XAttribute("series", p.Series), p.Records))).Save(DataFile)
     End Sub
 

@@ -2,9 +2,11 @@
 ' that 019 and 008 talk to). It answers on 127.0.0.1 the page operations ReadMultiple, Create, Update
 ' and Delete, and the Post_Sales_Doc codeunit's PostSalesInvoice and PostSalesOrder, over
 '   http://127.0.0.1:<port>/<instance>/WS/<company>/Page/<name>  and  .../Codeunit/<name>
+' and the SystemService's Companies (http://127.0.0.1:<port>/<instance>/WS/SystemService): its company.
 ' Records live in NavStore (in memory, and in the data file when one is given).
 '
 ' Start: NavServer.exe <port> [<data file>] [<user> <password>]
+' The company is the data file's <NavData company="...">, else CRONUS Sverige AB.
 ' With a user and password every call must sign in with them (Basic); without, any sign-in passes.
 ' POST /_fault?page=<name>&op=<operation>&count=<n> with the message as body makes the next n calls
 ' of that operation on that page answer with that fault, as NAV does on a deadlock or a locked table.
@@ -59,15 +61,16 @@ Module Program
             Return
         End If
 
-        ' /<instance>/WS/<company>/<Page|Codeunit>/<name>
+        ' /<instance>/WS/<company>/<Page|Codeunit>/<name>, or /<instance>/WS/SystemService
         Dim parts = path.Trim("/"c).Split("/"c)
         Dim ws = Array.FindIndex(parts, Function(p) p.Equals("WS", StringComparison.OrdinalIgnoreCase))
-        If request.HttpMethod <> "POST" OrElse ws < 0 OrElse parts.Length <> ws + 4 Then
+        Dim system = ws >= 0 AndAlso parts.Length = ws + 2 AndAlso parts(ws + 1).Equals("SystemService", StringComparison.OrdinalIgnoreCase)
+        If request.HttpMethod <> "POST" OrElse ws < 0 OrElse (parts.Length <> ws + 4 AndAlso Not system) Then
             Send(context, 404, "text/plain", "Not found")
             Return
         End If
-        Dim kind = parts(ws + 2)
-        Dim name = Uri.UnescapeDataString(parts(ws + 3))
+        Dim kind = If(system, "SystemService", parts(ws + 2))
+        Dim name = If(system, "SystemService", Uri.UnescapeDataString(parts(ws + 3)))
 
         Dim body As XElement
         Using reader As New StreamReader(request.InputStream, Encoding.UTF8)
@@ -79,7 +82,10 @@ Module Program
             Dim fault = Store.TakeFault(name, op)
             If fault IsNot Nothing Then Throw New NavException(fault)
             Dim result As XElement
-            If kind.Equals("Codeunit", StringComparison.OrdinalIgnoreCase) Then
+            If system Then
+                If op <> "Companies" Then Throw New NavException($"The operation {op} is not supported on the system service.")
+                result = New XElement(ns + "Companies_Result", New XElement(ns + "return_value", Store.Company))
+            ElseIf kind.Equals("Codeunit", StringComparison.OrdinalIgnoreCase) Then
                 result = Codeunit(name, op, body, ns)
             Else
                 result = Page(name, op, body, ns)
