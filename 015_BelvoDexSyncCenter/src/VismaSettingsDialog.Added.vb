@@ -30,6 +30,8 @@ Partial Public Class VismaSettingsDialog
             PrintStockPlaceOnDeliveryNoteUltraCheckEditor.Checked = GetRegistryValue("StockPlaceOnDeliveryNote", False, "Integration\Visma Administration\Other", "BelvoDex")
             HowToInvoiceUltraOptionSet.Value = GetRegistryValue("TransferReceiptsToVisma", Nothing, "Integration\Visma Administration\Other", "BelvoDex")
             GiftcardAccountRequiredTextEditor.Text = GetRegistryValue("GiftcardAccount", "", "Integration\Visma Administration\Other", "BelvoDex")
+            ' The company's gift card and outlay (Utlägg) accounts, as the company file's Bläddra shows them.
+            If myConnectionString.Length > 0 Then GetBelvoDexAccounts()
 
             Schedule.FillCombos(ScheduleFromTimeUltraCombo, ScheduleToTimeUltraCombo, ScheduleIntervalUltraCombo, "Visma Administration")
             ScheduleActiveUltraCheckEditor.Checked = GetRegistryValue("Active", False, "Integration\Visma Administration\Schedule", "BelvoDex")

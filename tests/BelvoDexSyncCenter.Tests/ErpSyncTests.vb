@@ -110,6 +110,30 @@ Public Class ErpSyncTests
         End Try
     End Sub
 
+    ''' <summary>Reopened on the company, the dialog shows its outlay account (Utlägg), so a change is saved into the company again.</summary>
+    <Fact>
+    Public Sub VismaAdministrationDialogReopenedShowsTheCompanysOutlayAccountAndSavesAChange()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Try
+            Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Visma Administration\Client", "BelvoDex")
+            Dim shown As String = Nothing
+            Using hidden As New HiddenForm
+                Assert.Equal(DialogResult.OK, WhileOpen(Of Form, DialogResult)(Function() hidden.OpenSettings("Visma Administration"),
+                    Sub(dialog)
+                        shown = Find(Of Control)(dialog, "AbstractionAccountRequiredTextEditor").Text
+                        Find(Of Control)(dialog, "GiftcardAccountRequiredTextEditor").Text = "2422"
+                        Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+                    End Sub, New List(Of String)))
+            End Using
+            Assert.Equal("1689", shown)
+            Dim settings = Rows(db.ConnectionString, "SettingsTable", "").First()
+            Assert.Equal({2422, 1689}, {CInt(settings("GiftCertificateAccountNumber")), CInt(settings("AbstractionAccountNumber"))})
+        Finally
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VismaAdministrationWithoutItsCompanyFailsAndLeavesTheCompanyAsItWas()
         Dim db As SqlDatabase = Nothing
