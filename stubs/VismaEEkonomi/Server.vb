@@ -4,10 +4,11 @@
 '   token (the old refresh token is spent); any other is refused with 400 invalid_grant.
 ' - /v1/... and /v2/... need "Authorization: Bearer <access token>" (the one given at start or one handed out since).
 '   The data are one JSON array per resource in the data folder (fiscalyears.json, accounts.json, articles.json,
-'   articleaccountcodings.json, ...). GET <resource> lists it (v1 a plain array, v2 {Meta, Data}; "$filter=Field eq
-'   'value'" filters), GET <resource>/<Id or Number> gives one record, GET accounts/<fiscal year id> the chart of
-'   accounts of a fiscal year that exists. POST vouchers keeps a voucher whose rows balance and whose accounts are in
-'   the chart, numbered A1, A2, ...; another POST keeps what is posted. PUT <resource>/<Id> changes that record.
+'   articleaccountcodings.json, ...). GET <resource> lists it in the form the client reads (a plain array at v1 for
+'   PlainAtV1, else {Meta, Data}; "$filter=Field eq 'value'" filters), GET <resource>/<Id or Number> gives one record,
+'   GET accounts/<fiscal year id> the chart of accounts of a fiscal year that exists. POST vouchers keeps a voucher
+'   whose rows balance and whose accounts are in the chart, numbered A1, A2, ...; another POST keeps what is
+'   posted. PUT <resource>/<Id> changes that record.
 ' Usage: VismaEEkonomi.exe <port> <data folder> <access token> <refresh token>; point
 ' HKCU\Software\BelvoDex\Integration\Visma eEkonomi\Connection BaseUrl at http://127.0.0.1:<port>/v1/ (or v2) and
 ' TokenUrl at http://127.0.0.1:<port>/connect/token.
@@ -18,6 +19,9 @@ Imports System.Web.Script.Serialization
 
 Public Class Server
     Inherits HttpStandIn
+    ' The lists the client reads as a plain array at v1; it reads the others (bankaccounts, costcenters, customerinvoices,
+    ' customerledgeritems, vouchers) as {Meta, Data} there too.
+    Private Shared ReadOnly PlainAtV1 As String() = {"fiscalyears", "accounts", "articles", "articleaccountcodings", "customerlistitems", "customers"}
     Private ReadOnly accessTokens As New HashSet(Of String)
     Private refreshToken As String
 
@@ -59,7 +63,7 @@ Public Class Server
                     Dim filter = If(request.QueryString("$filter"), "").Split({" eq "}, StringSplitOptions.None)
                     If filter.Length = 2 Then records = records.Where(Function(r) String.Equals(CStr(Member(r, filter(0))), filter(1).Trim("'"c), StringComparison.OrdinalIgnoreCase)).ToList
                     If (If(request.QueryString("$page"), "1")) <> "1" Then records.Clear()
-                    If version = "v1" Then Return records
+                    If version = "v1" AndAlso PlainAtV1.Contains(resource) Then Return records
                     Return New Dictionary(Of String, Object) From {
                         {"Meta", New Dictionary(Of String, Object) From {{"CurrentPage", 1}, {"PageSize", 1000}, {"TotalNumberOfPages", 1}, {"TotalNumberOfResults", records.Count}}},
                         {"Data", records}}

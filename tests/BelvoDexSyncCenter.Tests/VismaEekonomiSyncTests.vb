@@ -191,6 +191,35 @@ Public Class VismaEekonomiSyncTests
         End Try
     End Sub
 
+    ''' <summary>At the /v1/ address the dialog lists the company's bank accounts, and stores the one chosen for cash payments.</summary>
+    <Fact>
+    Public Sub DialogListsTheBankAccountsAtV1AndStoresTheOneChosen()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim bank As Guid = Guid.NewGuid
+        Dim eEkonomi = StartEekonomi(db.ConnectionString, files:=New Dictionary(Of String, Byte()) From {
+            {"bankaccounts.json", Utf8(String.Format("[{{""Id"":""{0}"",""Name"":""Företagskonto"",""IsActive"":true}}]", bank))}})
+        Try
+            SetLogFolder()
+            ' As a first OK with receipts as invoices stored it: the bank accounts are listed for that choice.
+            Tools.SetRegistryValue("HowToTransferReceipts", "invoice", "Integration\Visma eEkonomi", "BelvoDex")
+            Dim messages As New List(Of String)
+            Using hidden As New HiddenForm
+                Assert.Equal(DialogResult.OK, WhileOpen(Of Form, DialogResult)(Function() hidden.OpenSettings("Visma eEkonomi"),
+                    Sub(dialog)
+                        Dim cash = Find(Of Infragistics.Win.UltraWinGrid.UltraCombo)(dialog, "BankCashUltraCombo")
+                        cash.ActiveRow = cash.Rows(1)
+                        Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+                    End Sub, messages))
+            End Using
+            Assert.Empty(messages)
+            Assert.Equal(bank.ToString, Setting("BankAccountForCash", "Integration\Visma eEkonomi\BankAccounts"))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PaidCustomerInvoiceChoiceSendsTheReceiptAsAnInvoiceAndItsPayment()
         Dim db As SqlDatabase = Nothing
