@@ -30,8 +30,8 @@ Partial Public Class Nav2015Settings
             Schedule.FillCombos(ScheduleFromTimeUltraCombo, ScheduleToTimeUltraCombo, ScheduleIntervalUltraCombo, "Dynamics NAV")
             ScheduleActiveUltraCheckEditor.Checked = Tools.GetRegistryValue("Active", False, RegistryLocation & "\Schedule", Globals.OfficeApplicationName)
 
-            FetchSizeRequiredTextEditor.Text = Tools.GetRegistryValue("FetchSize", 1000, RegistryLocation & "\Connection", Globals.OfficeApplicationName)
-            Timeout.Text = Tools.GetRegistryValue("Timeout", 10, RegistryLocation & "\Connection", Globals.OfficeApplicationName)
+            FetchSizeRequiredTextEditor.Text = If(Tools.GetRegistryValue("FetchSize", 1000, RegistryLocation & "\Connection", Globals.OfficeApplicationName), 1000)
+            Timeout.Text = If(Tools.GetRegistryValue("Timeout", 10, RegistryLocation & "\Connection", Globals.OfficeApplicationName), 10)
             ServerUltraTextEditor.Text = Tools.GetRegistryValue("Server", "", RegistryLocation & "\Connection", Globals.OfficeApplicationName)
             PortUltraTextEditor.Text = Tools.GetRegistryValue("Port", "", RegistryLocation & "\Connection", Globals.OfficeApplicationName)
             DomainRequiredTextEditor.Text = Tools.GetRegistryValue("Domain", "", RegistryLocation & "\Connection", Globals.OfficeApplicationName)

@@ -155,10 +155,10 @@ Public Class ErpSyncTests
 
     ''' <summary>
     ''' The NAV stand-in on a free port with the company, items, customers and VAT setup of the run, signing in as kassa/hemligt,
-    ''' and the settings that point the sync at it (with dialogOnly, only the connection fields the dialog shows).
+    ''' and the settings that point the sync at it (none when it is to be set up in the dialog, on dialogPort).
     ''' </summary>
-    Private Shared Function StartNav(password As String, Optional dialogOnly As Boolean = False) As Process
-        Dim port As Integer = FreePort()
+    Private Shared Function StartNav(password As String, Optional dialogPort As Integer = 0) As Process
+        Dim port As Integer = If(dialogPort > 0, dialogPort, FreePort())
         Dim data As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte()) From {{"nav.xml", Utf8(
             "<NavData company=""Test23 Cykel AB""><Page name=""Item_Card""><Item_Card><No>1000</No><Description>Cykel</Description><Unit_Price>4000</Unit_Price><VAT_Prod_Posting_Group>VARA25</VAT_Prod_Posting_Group><Blocked>false</Blocked></Item_Card></Page>" &
             "<Page name=""Customer_Card""><Customer_Card><No>10000</No><Name>Cykelhuset AB</Name><City>Lund</City><Phone_No>070-1111111</Phone_No></Customer_Card></Page>" &
@@ -175,12 +175,11 @@ Public Class ErpSyncTests
         Next
         ' Settings that other tests of the run left (other web services, another server) are not this run's.
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\BelvoDex\Integration\Dynamics NAV", False)
+        If dialogPort > 0 Then Return server
         Dim location As String = "Integration\Dynamics NAV\Connection"
-        For Each pair In New Dictionary(Of String, String) From {{"Server", "127.0.0.1"}, {"Port", CStr(port)}, {"Instance", "DynamicsNAV80"}, {"Username", "kassa"}, {"Password", password}, {"Version", "2015"}}
+        For Each pair In New Dictionary(Of String, String) From {{"Server", "127.0.0.1"}, {"Port", CStr(port)}, {"Instance", "DynamicsNAV80"}, {"Company", "Test23 Cykel AB"}, {"Username", "kassa"}, {"Password", password}, {"Version", "2015"}}
             Tools.SetRegistryValue(pair.Key, pair.Value, location, "BelvoDex")
         Next
-        If dialogOnly Then Return server
-        Tools.SetRegistryValue("Company", "Test23 Cykel AB", location, "BelvoDex")
         For Each service In {"Item_Card", "Customer_Card", "VAT_Posting_Setup", "Sales_Invoice"}
             Tools.SetRegistryValue(service, True, "Integration\Dynamics NAV\WebServices", "BelvoDex")
             Tools.SetRegistryValue(service, service, "Integration\Dynamics NAV\WebServices\Names", "BelvoDex")
@@ -220,20 +219,24 @@ Public Class ErpSyncTests
     End Sub
 
     ''' <summary>
-    ''' The NAV dialog lists the server's companies (its SystemService) and stores the web services' standard names, so
-    ''' the sync runs on what its fields alone set.
+    ''' The NAV dialog on a new setup lists the server's companies (its SystemService) and stores the web services' standard
+    ''' names and its fetch size and timeout, so the sync runs on what its fields alone set.
     ''' </summary>
     <Fact>
     Public Sub NavDialogListsTheServersCompanyAndStoresTheSettingsTheSyncRunsOn()
         Dim db As SqlDatabase = Nothing
         Dim name As String = NewCompany(db)
-        Dim nav = StartNav("hemligt", dialogOnly:=True)
+        Dim port As Integer = FreePort()
+        Dim nav = StartNav("hemligt", port)
         Try
             Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Dynamics NAV\Client", "BelvoDex")
             VismaEekonomiSyncTests.Receipt(db.ConnectionString, 1, 0, False, {"Cykel", "1000", 1, 5000D, 1000D, 25})
             Using hidden As New HiddenForm
                 Assert.Equal(DialogResult.OK, WhileOpen(Of Form, DialogResult)(Function() hidden.OpenSettings("Dynamics NAV"),
                     Sub(dialog)
+                        For Each field In New Dictionary(Of String, String) From {{"ServerUltraTextEditor", "127.0.0.1"}, {"PortUltraTextEditor", CStr(port)}, {"InstanceUltraTextEditor", "DynamicsNAV80"}, {"UserNameUltraTextEditor", "kassa"}, {"PasswordUltraTextEditor", "hemligt"}}
+                            Find(Of Control)(dialog, field.Key).Text = field.Value
+                        Next
                         Dim companies = Find(Of Infragistics.Win.UltraWinGrid.UltraCombo)(dialog, "CompaniesUltraCombo")
                         companies.Controls.OfType(Of ComboBox).Single.DroppedDown = True
                         companies.ActiveRow = companies.Rows(0)
@@ -243,6 +246,8 @@ Public Class ErpSyncTests
                         Find(Of Control)(dialog, "CustomerNumberUltraTextEditor").Text = "10000"
                         Find(Of Control)(dialog, "CashAccountNoRequiredTextEditor").Text = "1910"
                         Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+                        ' An OK that fails leaves the dialog open: closed, it fails the test instead of waiting.
+                        If dialog.Visible Then dialog.Close()
                     End Sub, New List(Of String)))
             End Using
             Assert.Equal("Test23 Cykel AB", Setting("Company", "Integration\Dynamics NAV\Connection"))
