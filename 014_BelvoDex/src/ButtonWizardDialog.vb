@@ -39,6 +39,7 @@ Public Class ButtonWizardDialog
                     Argument1TextBox.Text = dialog.ID.ToString
                 End If
                 Argument2TextBox.Text = ""
+                CaptionTextBox.Text = dialog.Description
                 If myArticles IsNot Nothing Then
                     Dim rows() As DataRow = myArticles.Select(String.Format("ID={0}", dialog.ID))
                     If rows.Length > 0 Then CaptionTextBox.Text = rows(0)("Description").ToString
@@ -59,6 +60,8 @@ Public Class ButtonWizardDialog
         With myButton
             .Caption = CaptionTextBox.Text
             If .Appearance.ImageBackground Is Nothing Then .Text = .Caption
+            ' The empty buttons of a new layer have their text in their back colour.
+            If .Appearance.ForeColor = .Appearance.BackColor Then .Appearance.ForeColor = SystemColors.ControlText
             .Command.Function = FunctionComboBox.SelectedItem.ToString
             .Command.Argument1 = Argument1TextBox.Text
             .Command.Argument2 = Argument2TextBox.Text

@@ -70,7 +70,7 @@ Public Class CashTouchUltraButton
         End Function
     End Class
 
-    ''' <summary>The row the button is made from; Nothing for a button that stands for none.</summary>
+    ''' <summary>The row the button is made from; Nothing for a button that stands for none, which is disabled.</summary>
     Public Property Template As DataRow
     Public Property Command As New ButtonCommand
     Public Property Type As ButtonType = ButtonType.Command
@@ -103,6 +103,7 @@ Public Class CashTouchUltraButton
         Else
             Command = New ButtonCommand("")
             Command.Function = ""
+            Enabled = False
         End If
     End Sub
 

@@ -475,6 +475,13 @@ Partial Public Class MainForm
                     e.Handled = True
                     Exit Sub
                 End If
+            ElseIf e.KeyCode = Keys.F5 AndAlso UltraToolbarsManager1.Ribbon.SelectedTab.Key = "HomeTab" Then
+                ' F5 on the till's tab reads the button layer again, e.g. after "Skapa nya knappar".
+                myCashButtonsTable = New SqlTable(ConnectionString, "CashButtonsTable", True, "*", "LayerID=0", "", False)
+                myCashButtonsPanel.ButtonTable = myCashButtonsTable
+                SetButtonState()
+                e.Handled = True
+                Exit Sub
             End If
 
             If Debugger.IsAttached Then

@@ -27,8 +27,9 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Opens the company database that the client file names: the schema is brought up to date, the
-    ''' company's tables and screens are loaded and the file is remembered as RecentDatabase. False when
-    ''' the file names no database that can be opened.
+    ''' company's tables and screens are loaded, the recent user (user 1 at first) is logged in as at the
+    ''' start and the file is remembered as RecentDatabase. False when the file names no database that
+    ''' can be opened.
     ''' </summary>
     Private Function ChangeClientDatabase(ByVal clientFile As String) As Boolean
         Try
@@ -63,6 +64,7 @@ Partial Public Class MainForm
             SetClientClosed(True)
             Text = GetMyTitle()
             NewReceipt()
+            SetUser(CType(Tools.GetRegistryValue("RecentUser", 1, "Cash", "BelvoDex"), Integer))
             Return True
         Catch ex As Exception
             Globals.ErrorHandler(ex, "ChangeClientDatabase")

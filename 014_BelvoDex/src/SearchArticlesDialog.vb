@@ -2,7 +2,7 @@ Imports BelvoDex.Core
 
 ''' <summary>
 ''' Lists the articles and lets the user pick one; the list narrows to the rows whose number,
-''' bar code or description contain the text typed. ID and Number give the chosen article after OK.
+''' bar code or description contain the text typed. ID, Number and Description give the chosen article after OK.
 ''' </summary>
 Public Class SearchArticlesDialog
 
@@ -17,6 +17,10 @@ Public Class SearchArticlesDialog
     ''' The chosen article's number.
     ''' </summary>
     Public Number As String = ""
+    ''' <summary>
+    ''' The chosen article's description.
+    ''' </summary>
+    Public Description As String = ""
 
     ''' <param name="onlyActive">True lists only the active articles.</param>
     Public Sub New(onlyActive As Boolean)
@@ -91,6 +95,7 @@ Public Class SearchArticlesDialog
         End If
         ID = CInt(row.Cells("ID").Value)
         Number = row.Cells("Number").Value.ToString
+        Description = row.Cells("Description").Value.ToString
     End Sub
 
 End Class

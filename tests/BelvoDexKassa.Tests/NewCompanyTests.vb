@@ -33,13 +33,59 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
-    Public Sub NewButtons_MakeALayerWithItsPaymentButton()
+    Public Sub NewButtons_MakeALayerWithItsPaymentButton_WhichF5OnTheTillsTabShows()
         Using form = OpenTill("Knapplager20", ""), answerer As New DialogAnswerer(Answer())
             Run(form, "CreateNewButtonsToolStripMenuItem_Click", Nothing, EventArgs.Empty)
             Dim buttons = Query("SELECT Name, Command, CreatedBy FROM CashButtonsTable WHERE LayerID=0")
             Assert.Equal(29, buttons.Rows.Count)
             Assert.Equal("Button29", buttons.Select("Command='PaymentDialog()'").Single()("Name"))
             Assert.EndsWith("\dbo", CStr(buttons.Rows(0)("CreatedBy")))
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("HomeTab")
+            Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F5))
+            Assert.Equal(29, CType(Member(form, "myCashButtonsPanel"), CashButtonPanel).Buttons.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChangeButton_AnArticlePickedForAnEmptyButtonOfANewLayer_IsItsReadableCaption()
+        Const Empty As String = "; INSERT INTO CashButtonsTable (LayerID, LayerParentID, Type, Enabled, Name, Text, Position, Size, LayerSize, Font, ForeColor, BackColor, BackColor2, Command) " &
+            "VALUES (0, -1, 1, 1, 'Button1', '', '1,1', '1,1', '1,1', 'MS Sans Serif,13,False', '218,218,218', '218,218,218', '218,218,218', 'NotAssigned()')"
+        Using form = OpenTill("Knapptext20", Articles & Empty, load:=True)
+            Tool(form, "tabFile.DesignClick")
+            Dim button = CType(Member(form, "myCashButtonsPanel"), CashButtonPanel).Buttons.Single()
+            ' A right-click (WM_CONTEXTMENU) opens the button's menu; its "Ändra knapp…" opens the wizard, whose "Välj vara…" picks Te.
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(button, {Message.Create(button.Handle, &H7B, button.Handle, New IntPtr(-1))})
+            Dim pickTe As Action(Of Form) = Sub(dialog)
+                                                If TypeOf dialog Is SearchArticlesDialog Then
+                                                    CType(Member(dialog, "SearchUltraTextEditor"), Control).Text = "Te"
+                                                    dialog.DialogResult = DialogResult.OK
+                                                Else
+                                                    dialog.BeginInvoke(Sub()
+                                                                           CType(Member(dialog, "ArticleUltraButton"), Button).PerformClick()
+                                                                           dialog.DialogResult = DialogResult.OK
+                                                                       End Sub)
+                                                End If
+                                            End Sub
+            Using New DialogAnswerer(pickTe)
+                CType(Member(form, "ButtonChangePopUpToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            End Using
+            CType(Member(form, "ButtonContextMenuStrip"), ContextMenuStrip).Close()
+            Assert.Equal("Te", button.Text)
+            Assert.NotEqual(button.Appearance.BackColor, button.Appearance.ForeColor)
+            Assert.Equal("Te", CStr(Query("SELECT Text FROM CashButtonsTable").Rows(0)(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Lock_OnALayerWithoutACancelReceiptButton_AsksForThePin()
+        ' User 1 has no pin code, so an empty one unlocks.
+        Using form = OpenTill("Lås20", ""), answerer As New DialogAnswerer(Sub(dialog) CType(Member(dialog, "OKDialogButton"), Button).PerformClick())
+            Tool(form, "tabHome.Logout")
+            ' The unlock starts the logout timer again, which would tick on into later tests' logs after the window is gone.
+            CType(Member(form, "myLogoutTimer"), Windows.Forms.Timer).Dispose()
+            Assert.Equal({"Ange pinkod för att låsa upp programmet"}, answerer.Titles)
+            Assert.Equal("Lås", CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Tools("tabHome.Logout").SharedProps.Caption)
         End Using
     End Sub
 

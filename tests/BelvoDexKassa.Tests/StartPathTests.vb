@@ -4,7 +4,7 @@ Imports BelvoDex.Core
 
 ''' <summary>
 ''' The till's start path through MainForm's own code: its labels, the window's Load, the update-token gate, the company
-''' database the company dialog creates and the recent one that Load opens, the licence check that asks for an
+''' database the company dialog creates (with its user logged in) and the recent one that Load opens, the licence check that asks for an
 ''' activation the maker's service refuses, logging in, changing user and unlocking with a pin code, and the window's place
 ''' saved on closing. Needs the SQL Server stand-in (stubs/SqlServer/start.sh) and a display (Xvfb).
 ''' </summary>
@@ -56,9 +56,10 @@ Public Class StartPathTests
     End Sub
 
     <Fact>
-    Public Sub ShowClientDialog_CreatesACompanyAndTheTillOpensIt()
+    Public Sub ShowClientDialog_CreatesACompanyAndTheTillOpensItWithItsUser()
         ClearStart()
         SetSqlServer()
+        Tools.SetRegistryValue("RecentUser", 1, "Cash", "BelvoDex")
         Dim name As String = "Testbolaget " & DateTime.Now.ToString("HHmmssfff")
 
         Using form = NewMainForm()
@@ -81,6 +82,7 @@ Public Class StartPathTests
             Dim clientFile = CStr(My.Computer.Registry.GetValue(Globals.RegistryKeyName, "RecentDatabase", ""))
             Assert.Equal(name, Globals.ClientTable.Rows(0)("Name"))
             Assert.Equal(New SqlDatabase().GetConnectionStringFromClientFile(clientFile), Globals.ConnectionString)
+            Assert.Equal("Användare", CType(Member(form, "myUserNameStatusPanel"), Infragistics.Win.UltraWinStatusBar.UltraStatusPanel).Text)
         End Using
     End Sub
 
