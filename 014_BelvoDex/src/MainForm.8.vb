@@ -121,7 +121,7 @@ Partial Public Class MainForm
 
             ' All tab shortcuts are cleared first and then set again only for the active tab.
             ' Articles and customers can then share Ctrl+N, Ctrl+S, Ctrl+Z and F5 without
-            ' clashing.
+            ' clashing, and F5 on the till's tab reaches MainForm_KeyDown.
             UltraToolbarsManager1.Tools("tabArticle.New").SharedProps.Shortcut = Shortcut.None
             UltraToolbarsManager1.Tools("tabArticle.Save").SharedProps.Shortcut = Shortcut.None
             UltraToolbarsManager1.Tools("tabArticle.Undo").SharedProps.Shortcut = Shortcut.None
@@ -133,6 +133,8 @@ Partial Public Class MainForm
             UltraToolbarsManager1.Tools("tabCustomers.Refresh").SharedProps.Shortcut = Shortcut.None
 
             UltraToolbarsManager1.Tools("tabHistory.Refresh").SharedProps.Shortcut = Shortcut.None
+            UltraToolbarsManager1.Tools("Bong.Refresh").SharedProps.Shortcut = Shortcut.None
+            UltraToolbarsManager1.Tools("Valnonia.Refresh").SharedProps.Shortcut = Shortcut.None
 
             DebugLogg("Entering Ribbon Tab " & e.Tab.Key)
 
@@ -245,6 +247,7 @@ Partial Public Class MainForm
                         .Active = True
                         .Selected = True
                     End With
+                    UltraToolbarsManager1.Tools("Bong.Refresh").SharedProps.Shortcut = Shortcut.F5
                     With myBongTabUserControl
                         .AddFilters()
                         .RefreshGrid(0)
@@ -285,6 +288,7 @@ Partial Public Class MainForm
                 ' HomeTab and any tab not listed above land in the sale area. Only here is the
                 ' logout timer enabled again, according to LogoutCheckBox.
                 Case Else
+                    If e.Tab.Key = "ValnoniaRibbonTab" Then UltraToolbarsManager1.Tools("Valnonia.Refresh").SharedProps.Shortcut = Shortcut.F5
                     'Reset Logout timer
                     myLogoutTimer.Enabled = LogoutCheckBox.Checked
                     With FileUltraTabControl.Tabs("Sale")

@@ -34,16 +34,26 @@ Public Class NewCompanyTests
 
     <Fact>
     Public Sub NewButtons_MakeALayerWithItsPaymentButton_WhichF5OnTheTillsTabShows()
-        Using form = OpenTill("Knapplager20", ""), answerer As New DialogAnswerer(Answer())
-            Run(form, "CreateNewButtonsToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        Using form = OpenTill("Knapplager20", "")
+            Using New DialogAnswerer(Answer())
+                Run(form, "CreateNewButtonsToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            End Using
             Dim buttons = Query("SELECT Name, Command, CreatedBy FROM CashButtonsTable WHERE LayerID=0")
             Assert.Equal(29, buttons.Rows.Count)
             Assert.Equal("Button29", buttons.Select("Command='PaymentDialog()'").Single()("Name"))
             Assert.EndsWith("\dbo", CStr(buttons.Rows(0)("CreatedBy")))
-            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
-            ribbon.SelectedTab = ribbon.Tabs("HomeTab")
-            Run(form, "MainForm_KeyDown", form, New KeyEventArgs(Keys.F5))
-            Assert.Equal(29, CType(Member(form, "myCashButtonsPanel"), CashButtonPanel).Buttons.Count)
+            ' F5 typed on the till's tab of the shown window, with the keyboard in it as in CtrlF5_TypedOnTheTill_OpensTheSqlWindow.
+            Using New DialogAnswerer
+                Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+                form.Show()
+                ribbon.SelectedTab = ribbon.Tabs("HomeTab")
+                form.Focus()
+                form.SelectNextControl(form, True, True, True, True)
+                WaitFor(Function() False, 1)
+                Dim middle = form.PointToScreen(New Drawing.Point(form.ClientSize.Width \ 2, form.ClientSize.Height \ 2))
+                Process.Start("xdotool", $"mousemove {middle.X} {middle.Y} key F5").WaitForExit()
+                Assert.True(WaitFor(Function() CType(Member(form, "myCashButtonsPanel"), CashButtonPanel).Buttons.Count = 29))
+            End Using
         End Using
     End Sub
 
