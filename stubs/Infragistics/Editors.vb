@@ -53,6 +53,12 @@ Namespace Infragistics.Win.UltraWinEditors
       RaiseEvent AfterExitEditMode(Me, EventArgs.Empty)
     End Sub
 
+    ''' <summary>A menu strip set on the box opens on a right-click (Mono's text box shows its own menu before it).</summary>
+    Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
+      MyBase.OnContextMenuStripChanged(e)
+      If ContextMenuStrip IsNot Nothing Then ContextMenu = Nothing
+    End Sub
+
     Private ReadOnly myAppearance As AppearanceHolder
     Private ReadOnly myImageBox As New PictureBox With {.Dock = DockStyle.Right, .Width = 18, .SizeMode = PictureBoxSizeMode.CenterImage, .Visible = False}
     Private myBorderStyle As UIElementBorderStyle
@@ -130,6 +136,12 @@ Namespace Infragistics.Win.UltraWinEditors
     Public Sub New()
       myAppearance = New AppearanceHolder(Me)
       TextAlign = HorizontalAlignment.Right
+    End Sub
+
+    ''' <summary>A menu strip set on the box opens on a right-click (Mono's text box shows its own menu before it).</summary>
+    Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
+      MyBase.OnContextMenuStripChanged(e)
+      If ContextMenuStrip IsNot Nothing Then ContextMenu = Nothing
     End Sub
 
     Public Property Appearance As Appearance

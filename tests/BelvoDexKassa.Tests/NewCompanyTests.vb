@@ -138,6 +138,14 @@ Public Class NewCompanyTests
             Assert.Equal("PDF", CStr(Query("SELECT BongHotPrinterName FROM SettingsTable").Rows(0)(0)))
             Dim barCode = CType(Member(articles, "BarCodeTextEditor"), Control)
             barCode.Text = "7350000000101"
+            ' A right-click (WM_CONTEXTMENU) opens the box's own menu; Mono's text box menu, where it opens instead, holds the call until the guard clicks beside it.
+            Dim clickBeside As New Action(Sub() Run(form, "WndProc", Message.Create(form.Handle, &H201, New IntPtr(1), IntPtr.Zero)))
+            Using guard As New Threading.Timer(Sub() form.BeginInvoke(clickBeside), Nothing, 3000, Threading.Timeout.Infinite)
+                Run(barCode, "WndProc", Message.Create(barCode.Handle, &H7B, barCode.Handle, New IntPtr(-1)))
+            End Using
+            Dim menu = CType(Member(articles, "BarCodeContextMenuStrip"), ContextMenuStrip)
+            Assert.True(menu.Visible)
+            menu.Close()
             CType(Member(articles, "BarCodeCopyToolStripMenuItem"), ToolStripMenuItem).PerformClick()
             barCode.Text = ""
             CType(Member(articles, "BarCodePasteToolStripMenuItem"), ToolStripMenuItem).PerformClick()
