@@ -86,7 +86,7 @@ Public Class NavCreateOrderGuideDialog
 
     Private Sub FilterGrid_SelectionChanged(ByRef row As DataRow) Handles FilterGrid.SelectionChanged
         Try
-            If myLoading OrElse row Is Nothing Then Return
+            If (myLoading AndAlso myCustomerNumber.Length > 0) OrElse row Is Nothing Then Return
             myCustomerID = CInt(row("ID"))
             myCustomerNumber = row("Number").ToString
             myCustomerName = row("Name").ToString

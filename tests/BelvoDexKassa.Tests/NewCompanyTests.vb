@@ -57,6 +57,21 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
+    Public Sub NavOrderGuide_WithOneCustomer_CanCreateTheOrder()
+        Using form = OpenTill("NavKund20", Articles & "; INSERT INTO CustomersTable (Number, Name) VALUES ('K1', 'Kund Ett')", apps:="NAV2015")
+            Dim picked As String = Nothing
+            Using New DialogAnswerer(Sub(dialog)
+                                         Dim guide = TryCast(dialog, NavCreateOrderGuideDialog)
+                                         If guide IsNot Nothing AndAlso CType(Member(guide, "OKUltraButton"), Control).Enabled Then picked = guide.CustomerNumber
+                                         dialog.Close()
+                                     End Sub)
+                Run(form, "NavCreateSalesOrder")
+            End Using
+            Assert.Equal("K1", picked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CashSale_OnANewCompany_StoresItsRows()
         Using form = OpenTill("Rader20"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
