@@ -239,7 +239,7 @@ Partial Public Class MainForm
     End Function
 
 
-    ''' <summary>Enter in the receipt rings up the barcode typed so far (MainForm_KeyPress leaves Enter to the receipt).</summary>
+    ''' <summary>Enter rings up the barcode typed so far: in the receipt, or through MainForm_KeyPress where the focus is elsewhere.</summary>
     Private Sub ReceiptControl_BarCodeEnter() Handles ReceiptControl.BarCodeEnter
         If myBarCodeBuffer.Length > 0 Then MainForm_BarCodeScanned(myBarCodeBuffer)
     End Sub

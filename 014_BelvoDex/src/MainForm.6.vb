@@ -602,7 +602,10 @@ Partial Public Class MainForm
                     ElseIf Not myDisableKeyPressEvent Then
 
                         Select Case e.KeyChar
-                            Case Chr(13) 'ENTER will be handled by ReceiptControl CellListSelect
+                            Case Chr(13)
+                                ' Enter ends a typed barcode also where the receipt does not hold the focus (there its ProcessCmdKey takes Enter first).
+                                e.Handled = myBarCodeBuffer.Length > 0
+                                ReceiptControl_BarCodeEnter()
                             Case Chr(8) 'Backspace
                                 ' On an empty buffer, Backspace does nothing but is still
                                 ' marked handled.

@@ -57,6 +57,18 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
+    Public Sub TypedBarcode_EnterWhereTheReceiptHasNoFocus_RingsUpItsArticle()
+        Using form = OpenTill("Streckkod21"), answerer As New DialogAnswerer
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("homeTab")
+            For Each key As Char In "7310000000011" & vbCr
+                Run(form, "MainForm_KeyPress", form, New KeyPressEventArgs(key))
+            Next
+            Assert.Equal("1001", CStr(Rows(form).Rows.Cast(Of DataRow).Single()("Number")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NavOrderGuide_WithOneCustomer_CanCreateTheOrder()
         Using form = OpenTill("NavKund20", Articles & "; INSERT INTO CustomersTable (Number, Name) VALUES ('K1', 'Kund Ett')", apps:="NAV2015")
             Dim picked As String = Nothing
