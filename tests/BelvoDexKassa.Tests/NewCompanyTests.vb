@@ -113,6 +113,33 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
+    Public Sub TypedBarcode_EnterWhereTheReceiptHasNoFocus_RingsUpItsArticle()
+        Using form = OpenTill("Streckkod21"), answerer As New DialogAnswerer
+            Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+            ribbon.SelectedTab = ribbon.Tabs("homeTab")
+            For Each key As Char In "7310000000011" & vbCr
+                Run(form, "MainForm_KeyPress", form, New KeyPressEventArgs(key))
+            Next
+            Assert.Equal("1001", CStr(Rows(form).Rows.Cast(Of DataRow).Single()("Number")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NavOrderGuide_WithOneCustomer_CanCreateTheOrder()
+        Using form = OpenTill("NavKund20", Articles & "; INSERT INTO CustomersTable (Number, Name) VALUES ('K1', 'Kund Ett')", apps:="NAV2015")
+            Dim picked As String = Nothing
+            Using New DialogAnswerer(Sub(dialog)
+                                         Dim guide = TryCast(dialog, NavCreateOrderGuideDialog)
+                                         If guide IsNot Nothing AndAlso CType(Member(guide, "OKUltraButton"), Control).Enabled Then picked = guide.CustomerNumber
+                                         dialog.Close()
+                                     End Sub)
+                Run(form, "NavCreateSalesOrder")
+            End Using
+            Assert.Equal("K1", picked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CashSale_OnANewCompany_StoresItsRows()
         Using form = OpenTill("Rader20"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
@@ -194,6 +221,14 @@ Public Class NewCompanyTests
             Assert.Equal("PDF", CStr(Query("SELECT BongHotPrinterName FROM SettingsTable").Rows(0)(0)))
             Dim barCode = CType(Member(articles, "BarCodeTextEditor"), Control)
             barCode.Text = "7350000000101"
+            ' A right-click (WM_CONTEXTMENU) opens the box's own menu; Mono's text box menu, where it opens instead, holds the call until the guard clicks beside it.
+            Dim clickBeside As New Action(Sub() Run(form, "WndProc", Message.Create(form.Handle, &H201, New IntPtr(1), IntPtr.Zero)))
+            Using guard As New Threading.Timer(Sub() form.BeginInvoke(clickBeside), Nothing, 3000, Threading.Timeout.Infinite)
+                Run(barCode, "WndProc", Message.Create(barCode.Handle, &H7B, barCode.Handle, New IntPtr(-1)))
+            End Using
+            Dim menu = CType(Member(articles, "BarCodeContextMenuStrip"), ContextMenuStrip)
+            Assert.True(menu.Visible)
+            menu.Close()
             CType(Member(articles, "BarCodeCopyToolStripMenuItem"), ToolStripMenuItem).PerformClick()
             barCode.Text = ""
             CType(Member(articles, "BarCodePasteToolStripMenuItem"), ToolStripMenuItem).PerformClick()
