@@ -77,6 +77,9 @@ Partial Public Class MainForm
                 ButtonCutToolStripMenuItem.Enabled = False
                 ButtonPasteToolStripMenuItem.Enabled = False
                 ButtonRemovePopUpToolStripMenuItem.Enabled = False
+                ' On the panel behind the buttons (a layer with none yet) only the Shift items apply.
+                ButtonChangePopUpToolStripMenuItem.Enabled = TypeOf DirectCast(sender, ContextMenuStrip).SourceControl Is CashTouchUltraButton
+                If Not ButtonChangePopUpToolStripMenuItem.Enabled Then Exit Sub
                 Dim myButton As CashTouchUltraButton = DirectCast(sender, ContextMenuStrip).SourceControl
                 ' The payment button named Button29 can only get a macro or be copied, never cut
                 ' or removed.

@@ -88,6 +88,17 @@ Public Class NewCompanyTests
     End Sub
 
     <Fact>
+    Public Sub ButtonMenu_OnThePanelOfALayerWithNoButtons_OffersNoButtonChange()
+        Using form = OpenTill("Panelmeny20", "", load:=True)
+            Tool(form, "tabFile.DesignClick")
+            Dim panel = CType(Member(form, "myCashButtonsPanel"), CashButtonPanel)
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(panel, {Message.Create(panel.Handle, &H7B, panel.Handle, New IntPtr(-1))})
+            CType(Member(form, "ButtonContextMenuStrip"), ContextMenuStrip).Close()
+            Assert.False(CType(Member(form, "ButtonChangePopUpToolStripMenuItem"), ToolStripMenuItem).Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Lock_OnALayerWithoutACancelReceiptButton_AsksForThePin()
         ' User 1 has no pin code, so an empty one unlocks.
         Using form = OpenTill("Lås20", ""), answerer As New DialogAnswerer(Sub(dialog) CType(Member(dialog, "OKDialogButton"), Button).PerformClick())
