@@ -93,7 +93,7 @@ Partial Public Class Nav2015Settings
             CheckSalesLineDiscountUltraCheckEditor.Checked = Tools.GetRegistryValue("CheckSalesLineDiscounts", False, RegistryLocation, Globals.OfficeApplicationName)
             SearchDescriptionUltraCheckEditor.Checked = Tools.GetRegistryValue("GetSearchDescription", False, RegistryLocation, Globals.OfficeApplicationName)
             ShopItemUltraCheckEditor.Checked = Tools.GetRegistryValue("UseShopItemFieldFilterOnItemCard", False, RegistryLocation, Globals.OfficeApplicationName)
-            CreateOrderInRealtimeUltraCheckEditor.Checked = Tools.GetRegistryValue("CreateOrderInRealtime", False, RegistryLocation, Globals.OfficeApplicationName)
+            CreateOrderInRealtimeUltraCheckEditor.Checked = If(Tools.GetRegistryValue("CreateOrderInRealtime", True, RegistryLocation, Globals.OfficeApplicationName), True)
             StockPlaceOnDeliveryNoteUltraCheckEditor.Checked = Tools.GetRegistryValue("StockPlaceOnDeliveryNote", False, RegistryLocation, Globals.OfficeApplicationName)
             CashAccountNoRequiredTextEditor.Text = Tools.GetRegistryValue("CashAtPayment", "", RegistryLocation & "\Accounts", Globals.OfficeApplicationName)
             CardAccountNoRequiredTextEditor.Text = Tools.GetRegistryValue("CreditcardAtPayment", "", RegistryLocation & "\Accounts", Globals.OfficeApplicationName)

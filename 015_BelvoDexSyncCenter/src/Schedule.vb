@@ -17,7 +17,7 @@ Public Class Schedule
         Dim location As String = "Integration\" & target & "\Schedule"
         Dim schedule As New Schedule With {.Target = target}
         schedule.Active = CBool(Tools.GetRegistryValue("Active", False, location, "BelvoDex"))
-        schedule.Interval = CInt(Tools.GetRegistryValue("Interval", 60, location, "BelvoDex"))
+        schedule.Interval = CInt(If(Tools.GetRegistryValue("Interval", 60, location, "BelvoDex"), 60))
         schedule.Start = ParseTime(Tools.GetRegistryValue("Start", "09:00", location, "BelvoDex"), schedule.Start)
         schedule.Stop = ParseTime(Tools.GetRegistryValue("Stop", "19:00", location, "BelvoDex"), schedule.Stop)
         Return schedule
@@ -55,8 +55,8 @@ Public Class Schedule
             combo.ValueMember = "Hour"
             combo.DisplayMember = "Hour"
         Next
-        fromCombo.Value = Tools.GetRegistryValue("Start", "09:00", "Integration\" & target & "\Schedule", "BelvoDex")
-        toCombo.Value = Tools.GetRegistryValue("Stop", "19:00", "Integration\" & target & "\Schedule", "BelvoDex")
+        fromCombo.Value = If(Tools.GetRegistryValue("Start", "09:00", "Integration\" & target & "\Schedule", "BelvoDex"), "09:00")
+        toCombo.Value = If(Tools.GetRegistryValue("Stop", "19:00", "Integration\" & target & "\Schedule", "BelvoDex"), "19:00")
         Dim minutes As New DataTable("Minutes")
         minutes.Columns.Add("Minutes", GetType(Int16))
         minutes.Columns.Add("HourMinute", GetType(String))

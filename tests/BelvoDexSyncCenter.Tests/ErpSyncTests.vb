@@ -251,6 +251,9 @@ Public Class ErpSyncTests
                     End Sub, New List(Of String)))
             End Using
             Assert.Equal("Test23 Cykel AB", Setting("Company", "Integration\Dynamics NAV\Connection"))
+            ' The defaults the till and the schedule read: orders in real time, 09:00-19:00 every hour.
+            Assert.True(CBool(Setting("CreateOrderInRealtime", "Integration\Dynamics NAV")))
+            Assert.Equal({"60", "09:00", "19:00"}, {"Interval", "Start", "Stop"}.Select(Function(v) CStr(Setting(v, "Integration\Dynamics NAV\Schedule"))))
 
             Assert.True(New Sync().Run("Dynamics NAV"))
 
