@@ -189,6 +189,8 @@ Partial Public Class ArticleUserControl
                 End If
                 Globals.ArticlesTableView = New SqlTable(Globals.ConnectionString, "ArticlesTableView", Globals.ArticleGridSqlString, True)
                 .Table = Globals.ArticlesTableView
+                HidePurchasePriceToolStripMenuItem.Checked = If(GetRegistryValue("HidePurchasePrice", False, "Settings", "BelvoDex"), False)
+                If HidePurchasePriceToolStripMenuItem.Checked Then PurchasePriceNumericEditor.Visible = False
                 ' The purchase price column follows the menu setting only when none of these
                 ' integrations is licensed.
                 If Not Globals.LicenseInfo.IsAppPresent("NAV2015") And Not Globals.LicenseInfo.IsAppPresent("VBS") And Not Globals.LicenseInfo.IsAppPresent("ASW") And Not Globals.LicenseInfo.IsAppPresent("EEKONOMI") Then
@@ -323,6 +325,7 @@ Partial Public Class ArticleUserControl
 
     Private Sub ArticlesFilterGrid_InitializeLayout(ByRef grid As UltraGrid) Handles FilterGrid.InitializeLayout
         Globals.ArticlesFilterGrid_InitializeLayout(grid)
+        If Not Globals.LicenseInfo.IsAppPresent("NAV2015") And Not Globals.LicenseInfo.IsAppPresent("VBS") And Not Globals.LicenseInfo.IsAppPresent("ASW") And Not Globals.LicenseInfo.IsAppPresent("EEKONOMI") Then grid.DisplayLayout.Bands(0).Columns("PurchasePrice").Hidden = HidePurchasePriceToolStripMenuItem.Checked
     End Sub
 
 #Region "Controls"

@@ -445,7 +445,7 @@ Partial Public Class ArticleUserControl
             PlaceInStockLabel.Visible = IIf(LicenseInfo.IsAppPresent("NAV2015") Or LicenseInfo.IsAppPresent("VBS"), False, Not CombiUltraCheckEditor.Checked)
             PlaceInStockUltraTextEditor.Visible = IIf(LicenseInfo.IsAppPresent("NAV2015") Or LicenseInfo.IsAppPresent("VBS"), False, Not CombiUltraCheckEditor.Checked)
             PurchaseLabel.Visible = IIf(LicenseInfo.IsAppPresent("NAV2015") Or LicenseInfo.IsAppPresent("VBS"), False, Not CombiUltraCheckEditor.Checked)
-            PurchasePriceNumericEditor.Visible = IIf(LicenseInfo.IsAppPresent("NAV2015") Or LicenseInfo.IsAppPresent("VBS"), False, Not CombiUltraCheckEditor.Checked)
+            PurchasePriceNumericEditor.Visible = IIf(LicenseInfo.IsAppPresent("NAV2015") Or LicenseInfo.IsAppPresent("VBS") Or HidePurchasePriceToolStripMenuItem.Checked, False, Not CombiUltraCheckEditor.Checked)
             SellPriceLabel.Visible = Not CombiUltraCheckEditor.Checked
             SellPriceInclNumericEditor.Visible = Not CombiUltraCheckEditor.Checked
         Catch ex As Exception

@@ -229,6 +229,7 @@ Partial Class ArticleUserControl
         Me.PurchaseLabel.Size = New System.Drawing.Size(110, 18)
         Me.PurchaseLabel.Name = "PurchaseLabel"
         Me.PurchaseLabel.Text = "Inköpspris:"
+        Me.PurchaseLabel.ContextMenuStrip = Me.PurchasePriceContextMenuStrip
         fields.Controls.Add(Me.PurchaseLabel)
         Me.PurchasePriceNumericEditor.Location = New System.Drawing.Point(125, 194)
         Me.PurchasePriceNumericEditor.Size = New System.Drawing.Size(120, 22)

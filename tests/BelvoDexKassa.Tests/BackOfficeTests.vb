@@ -511,4 +511,24 @@ Public Class BackOfficeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub HidePurchasePrice_TheLabelsMenuShowsItAgain_AndTheLastChoiceHoldsAtTheNextStart()
+        Dim column = Function(articles As Object) CType(Member(Member(articles, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid).DisplayLayout.Bands(0).Columns("PurchasePrice")
+        Tools.SetRegistryValue("HidePurchasePrice", False, "Settings", "BelvoDex")
+        Using form = OpenTill("HC Inköp", load:=True)
+            Dim articles = Member(form, "myArticlesUserControl"), hide = CType(Member(articles, "HidePurchasePriceToolStripMenuItem"), ToolStripMenuItem)
+            Assert.Same(hide.Owner, CType(Member(articles, "PurchaseLabel"), Label).ContextMenuStrip)
+            hide.PerformClick()
+            Assert.True(column(articles).Hidden)
+            hide.PerformClick()
+            Assert.False(column(articles).Hidden)
+            hide.PerformClick()
+        End Using
+        Using form = OpenTill("HC Inköp", load:=True)
+            Dim articles = Member(form, "myArticlesUserControl")
+            Assert.True(column(articles).Hidden)
+            CType(Member(articles, "HidePurchasePriceToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+        End Using
+    End Sub
+
 End Class
