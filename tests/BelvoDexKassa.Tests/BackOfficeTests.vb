@@ -111,9 +111,9 @@ Public Class BackOfficeTests
             grid.ActiveRow = eva
             Tool(form, "tabCustomers.Purchase")
             Press(form, "GetArticleByNumber(1001)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             Press(form, "GetArticleByNumber(1002)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             Assert.Equal(2, Query("SELECT ID FROM CashTable WHERE ID>@id", 0).Rows.Count)
             grid.ActiveRow = eva
             Tool(form, "tabCustomers.Receipts")

@@ -103,7 +103,7 @@ Public Class DeviceJobsTests
                 Tools.SetRegistryValue("Type", 5, "ControlUnit", "BelvoDex")
                 Run(form, "ControlUnitGetInfo")
                 Press(form, "GetArticleByNumber(1001)")
-                Press(form, "Payment(Cash)")
+                PayCash(form)
 
                 Assert.True(WaitFor(Function() Query("SELECT ControlBoxCode FROM CashTable WHERE ControlBoxCode<>''").Rows.Count = 1))
                 Dim cash As DataRow = Query("SELECT * FROM CashTable").Rows(0)

@@ -42,7 +42,7 @@ Public Class GalsarixTests
                 Tool(form, "Galsarix.Seller")
                 Press(form, "GetArticleByNumber(G100)")
                 Press(form, "GetArticleByNumber(ISSUE)")
-                Press(form, "Payment(Cash)")
+                PayCash(form)
 
                 Assert.True(WaitFor(Function() service.Sales.Count = 1))
                 Dim sale = service.Sales.Single

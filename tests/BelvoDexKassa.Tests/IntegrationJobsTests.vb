@@ -114,7 +114,7 @@ Public Class IntegrationJobsTests
         Tools.SetRegistryValue("PartyId", "4711", "Sparakvittot", "BelvoDex")
         Using form As MainForm = OpenTill("Kvittobolaget")
             Press(form, "GetArticleByNumber(1001)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             ShowTodaysHistory(form)
             Using New DialogAnswerer(Sub(dialog)
                                          CType(Member(dialog, "AccountTextBox"), TextBox).Text = "4670123456"

@@ -154,11 +154,31 @@ Public Class NewCompanyTests
     Public Sub CashSale_OnANewCompany_StoresItsRows()
         Using form = OpenTill("Rader20"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             Dim cash = Query("SELECT * FROM CashTable WHERE State=@id", CInt(Globals.ReceiptStatus.Normal))
             Dim rows = Query("SELECT * FROM CashRowsTable WHERE CashID=@id", CLng(cash.Rows.Cast(Of DataRow).Single()("ID")))
             Assert.Equal("1001", CStr(rows.Rows.Cast(Of DataRow).Single()("Number")))
             Assert.True(CBool(rows.Rows(0)("IncludeInStatitics")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Cash_OnANewCompany_OpensTheAmountPage_WhichShowsTheChange()
+        Using form = OpenTill("HBKontant"), answerer As New DialogAnswerer
+            form.Show()
+            With CType(Member(form, "UltraToolbarsManager1"), UltraToolbarsManager).Ribbon
+                .SelectedTab = .Tabs("homeTab")
+            End With
+            For i As Integer = 1 To 3
+                Press(form, "GetArticleByNumber(1002)")
+            Next
+            Press(form, "Payment(Cash)")
+            Dim page = CType(Member(form, "myPayAmountUserControl"), PayAmountUserControl)
+            Assert.True(page.Visible)
+            For Each key As Char In "100"
+                CType(Member(page, $"Key{key}UltraButton"), Button).PerformClick()
+            Next
+            Assert.EndsWith("Tillbaka: 40,00 SEK", CType(Member(page, "InfoLabel"), Control).Text)
         End Using
     End Sub
 
@@ -260,7 +280,6 @@ Public Class NewCompanyTests
     <Fact>
     Public Sub SplitPayment_GiftCardThenTooLittleCashThenCashAgain_KeepsTheGiftCardRow()
         Using form = OpenTill("Delbetalning20"), answerer As New DialogAnswerer
-            CType(Member(form, "CashShowAmountDialogCheckBox"), CheckBox).Checked = True
             Press(form, "GetArticleByNumber(1001)")
             Press(form, "GetArticleByNumber(1001)")
             Run(form, "GiftCard", 50, "")

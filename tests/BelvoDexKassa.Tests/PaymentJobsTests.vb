@@ -193,7 +193,7 @@ Public Class PaymentJobsTests
             Assert.Equal({"1231181189", "46701234567", "20", "Te"}, {payment("payeeAlias"), payment("payerAlias"), payment("amount"), payment("message")})
             Assert.Equal(20D, CDec(PayRows(form, Globals.PayType.Swish).Single()("Amount")))
 
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             Dim pays As DataTable = Query("SELECT * FROM CashPayTable WHERE PayType=@id", CInt(Globals.PayType.Swish))
             Assert.Equal(20D, CDec(pays.Rows(0)("Amount")))
         End Using

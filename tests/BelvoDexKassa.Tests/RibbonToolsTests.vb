@@ -38,6 +38,7 @@ Public Class RibbonToolsTests
             Assert.False(CBool(Tools.GetRegistryValue("Active", True, "ExternalDisplay", "BelvoDex")))
 
             Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Cash)
+            TakeTheAmount(form)
             Dim listed As Integer = -1
             Using New DialogAnswerer(Sub(dialog)
                                          listed = CType(CType(Member(dialog, "UltraGrid1"), UltraGrid).DataSource, DataTable).Rows.Count
@@ -86,6 +87,7 @@ Public Class RibbonToolsTests
                 CType(Member(Member(form, "myPersonalkollenSettingsUserControl"), "Token"), TextBox).Text = "tok22"
                 Press(form, "GetArticleByNumber(1001)")
                 Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.Cash)
+                TakeTheAmount(form)
                 Dim timer = CType(Member(form, "myPersonalkollenTimer"), Windows.Forms.Timer)
                 Assert.True(timer.Enabled)
                 Run(form, "myPersonalkollenTimer_Tick", timer, EventArgs.Empty)
@@ -128,7 +130,7 @@ Public Class RibbonToolsTests
     Public Sub ZReport_RunsTheDatabaseMaintenanceWithoutError_ThenAsksForABackup()
         Using form = OpenTill("Underhåll22"), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, If(TypeOf f Is BackupQuestionDialog, DialogResult.No, DialogResult.OK)))
             Press(form, "GetArticleByNumber(1001)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             Tools.SetRegistryValue("FreeProc", True, "Sql", "BelvoDex")
             Tool(form, "tabFile.PrintZSlip")
             Tools.SetRegistryValue("FreeProc", False, "Sql", "BelvoDex")

@@ -183,7 +183,7 @@ Public Class SaleJobsTests
             Press(form, "GetArticleByNumber(1001)")
             Using New DialogAnswerer(Sub(dialog) SwipeCard(dialog, "GC-24"))
                 Run(form, "myPaywayUserControl_ButtonClicked", Globals.PayType.GiftCard)
-                Press(form, "Payment(Cash)")
+                PayCash(form)
             End Using
             Dim cash As DataTable = Query("SELECT * FROM CashTable WHERE Total>0")
             Assert.Equal(1, cash.Rows.Count)

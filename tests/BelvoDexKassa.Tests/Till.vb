@@ -106,6 +106,17 @@ Friend Module Till
         Return button
     End Function
 
+    ''' <summary>Kontant, then OK on the amount page it opens (TakeTheAmount).</summary>
+    Public Sub PayCash(form As MainForm)
+        Press(form, "Payment(Cash)")
+        TakeTheAmount(form)
+    End Sub
+
+    ''' <summary>OK on the open amount page, which takes the amount proposed: what is left to pay.</summary>
+    Public Sub TakeTheAmount(form As MainForm)
+        Run(Member(form, "myPayAmountUserControl"), "OkUltraButton_Click", Nothing, EventArgs.Empty)
+    End Sub
+
     Public Sub SetSqlServer()
         Tools.SetRegistryValue("ServerName", "127.0.0.1", "Sql", "BelvoDex")
         Tools.SetRegistryValue("Username", "sa", "Sql", "BelvoDex")

@@ -31,7 +31,7 @@ Public Class TillScreensTests
         UseCleanCash()
         Using form = OpenTill("Dagslut", CardArticles), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
             Press(form, "GetArticleByNumber(1001)")
-            Press(form, "Payment(Cash)")
+            PayCash(form)
             ShowTodaysHistory(form)
             Tool(form, "tabFile.PrintZSlip")
             Assert.Equal(1, Query("SELECT * FROM CashTable WHERE JournalNumber=1").Rows.Count)
@@ -66,7 +66,7 @@ Public Class TillScreensTests
         Using form = OpenTill("Historiken", Articles)
             For Each number In {"1001", "1002"}
                 Press(form, $"GetArticleByNumber({number})")
-                Press(form, "Payment(Cash)")
+                PayCash(form)
             Next
             ShowTodaysHistory(form)
             Dim history = Member(form, "myHistoryTabUserControl"), rows = Member(history, "HistoryFilterGrid")

@@ -77,5 +77,5 @@ CREATE TABLE [dbo].[SettingsTable] (
     [SilentOrderNextDayAccountNumber] [int] NULL,
     CONSTRAINT [PK_SettingsTable] PRIMARY KEY CLUSTERED ([ID] ASC)
 )
-INSERT INTO [dbo].[SettingsTable] ([DatabaseVersion], [CashSalesInclVAT], [CashWelcomeMessage], [CashReceiptAdvertisingTextOnTop], [CashReceiptAdvertisingTextOnBottom], [CustomerOrderOurReference], [CashAccountNumber], [CardAccountNumber], [GiftCertificateAccountNumber], [AbstractionAccountNumber], [RoundOffAccountNumber], [Vat1AccountNumber], [Vat2AccountNumber], [Vat3AccountNumber], [ReceiptLogoFontSize], [GiftcardPurchaseAccountNumber], [InvoiceAccountNumber])
-VALUES (64, 1, N'Välkommen', N'Öppettider...', N'Välkommen åter!', N'', 1910, 1580, 2421, 1689, 3740, 2610, 2620, 2630, 25, 2421, 1510)
+INSERT INTO [dbo].[SettingsTable] ([DatabaseVersion], [CashSalesInclVAT], [CashWelcomeMessage], [CashReceiptAdvertisingTextOnTop], [CashReceiptAdvertisingTextOnBottom], [CustomerOrderOurReference], [CashAccountNumber], [CardAccountNumber], [GiftCertificateAccountNumber], [AbstractionAccountNumber], [RoundOffAccountNumber], [Vat1AccountNumber], [Vat2AccountNumber], [Vat3AccountNumber], [ReceiptLogoFontSize], [GiftcardPurchaseAccountNumber], [InvoiceAccountNumber], [CashShowAmount])
+VALUES (64, 1, N'Välkommen', N'Öppettider...', N'Välkommen åter!', N'', 1910, 1580, 2421, 1689, 3740, 2610, 2620, 2630, 25, 2421, 1510, 1)
