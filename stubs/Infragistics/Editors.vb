@@ -177,8 +177,7 @@ Namespace Infragistics.Win.UltraWinEditors
     Public Property Value As Object
       Get
         Dim d As Decimal
-        If Not Decimal.TryParse(Text.Trim, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, d) AndAlso
-           Not Decimal.TryParse(Text.Trim, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, d) Then
+        If Not Decimal.TryParse(Text.Trim, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, d) Then
           If Nullable Then Return Nothing
           d = 0
         End If
@@ -198,6 +197,7 @@ Namespace Infragistics.Win.UltraWinEditors
           If NumericType = NumericType.Integer Then d = Math.Round(d)
           Text = If(String.IsNullOrEmpty(FormatString), d.ToString(Globalization.CultureInfo.CurrentCulture), d.ToString(FormatString))
         End If
+        mySelectOnClick = True
       End Set
     End Property
 
@@ -215,9 +215,26 @@ Namespace Infragistics.Win.UltraWinEditors
       RaiseEvent ValueChanged(Me, EventArgs.Empty)
     End Sub
 
+    Private mySelectOnClick As Boolean
+
+    ''' <summary>A value the box is given or shows on taking the focus is selected, also by the click that follows (Mono's click
+    ''' places the caret), so what is typed replaces it.</summary>
+    Protected Overrides Sub OnEnter(e As EventArgs)
+      MyBase.OnEnter(e)
+      SelectAll()
+      mySelectOnClick = True
+    End Sub
+
+    Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+      MyBase.OnMouseUp(e)
+      If mySelectOnClick AndAlso SelectionLength = 0 Then SelectAll()
+      mySelectOnClick = False
+    End Sub
+
     Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
       ' Only digits, sign, separators and control keys are typed.
       If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-+.,".IndexOf(e.KeyChar) < 0 Then e.Handled = True
+      mySelectOnClick = False
       MyBase.OnKeyPress(e)
     End Sub
   End Class
