@@ -33,6 +33,7 @@ Public Class ReportJobsTests
             Press(form, $"GetArticleByNumber({number})")
         Next
         Press(form, $"Payment({payWay})")
+        If payWay = "Cash" Then TakeTheAmount(form)
         Return Query("SELECT * FROM CashTable WHERE ID=(SELECT MAX(ID) FROM CashTable)").Rows(0)
     End Function
 
