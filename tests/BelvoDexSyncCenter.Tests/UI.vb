@@ -19,9 +19,16 @@ Friend Module UI
         ' message box it opens.
         Dim stepTimer As New Timer With {.Interval = 200}
         Dim closeTimer As New Timer With {.Interval = 200}
+        ' A dialog that is not shown within a minute (a message box in its Load, say) or still open a minute on fails the test
+        ' with the texts of the message boxes then open, instead of waiting for ever.
+        Dim deadline As DateTime = Now.AddMinutes(1)
         AddHandler closeTimer.Tick, Sub()
+                                        Dim late As Boolean = Now > deadline
+                                        If late AndAlso failure Is Nothing Then failure = New TimeoutException(GetType(TForm).Name & If(done, " still open after the step", " not shown"))
+                                        done = done OrElse late
                                         If Not done Then Return
                                         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
+                                            If late AndAlso TypeOf open Is TForm AndAlso open.Modal Then open.Close()
                                             If Not TypeOf open Is TForm AndAlso open.Modal Then
                                                 ' A message box draws its text itself: its string fields hold it.
                                                 messages.Add(open.Text & " " & String.Join(" ", open.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(open))))
@@ -45,7 +52,7 @@ Friend Module UI
         closeTimer.Start()
         Try
             Dim result As TResult = show()
-            If failure IsNot Nothing Then Throw New Exception("step failed", failure)
+            If failure IsNot Nothing Then Throw New Exception("step failed: " & String.Join(" | ", messages), failure)
             Return result
         Finally
             stepTimer.Stop()
