@@ -22,24 +22,26 @@ Friend Module UI
         ' A dialog that is not shown within a minute (a message box in its Load, say) or still open a minute on fails the test
         ' with the texts of the message boxes then open, instead of waiting for ever.
         Dim deadline As DateTime = Now.AddMinutes(1)
+        Dim dialog As TForm = Nothing
         AddHandler closeTimer.Tick, Sub()
                                         Dim late As Boolean = Now > deadline
                                         If late AndAlso failure Is Nothing Then failure = New TimeoutException(GetType(TForm).Name & If(done, " still open after the step", " not shown"))
                                         done = done OrElse late
                                         If Not done Then Return
                                         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
-                                            If late AndAlso TypeOf open Is TForm AndAlso open.Modal Then open.Close()
-                                            If Not TypeOf open Is TForm AndAlso open.Modal Then
-                                                ' A message box draws its text itself: its string fields hold it.
-                                                messages.Add(open.Text & " " & String.Join(" ", open.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(open))))
-                                                open.Close()
-                                            End If
+                                            If Not open.Modal OrElse (open Is dialog AndAlso Not late) Then Continue For
+                                            ' A message box draws its text itself: its string fields hold it.
+                                            If open IsNot dialog Then messages.Add(open.Text & " " & String.Join(" ", open.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(open))))
+                                            open.Close()
                                         Next
                                     End Sub
         AddHandler stepTimer.Tick, Sub()
                                        If done Then Return
-                                       Dim dialog = Application.OpenForms.OfType(Of TForm).FirstOrDefault
+                                       dialog = Application.OpenForms.OfType(Of TForm).FirstOrDefault
                                        If dialog Is Nothing OrElse Not dialog.Visible Then Return
+                                       ' Not inside the dialog's Load: a Load that reports an error pumps messages there (ErrorHandler's
+                                       ' DoEvents), and the step would run on half-filled fields. Mono's Form marks the Shown that follows Load.
+                                       If Not CBool(If(GetType(Form).GetField("shown_raised", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(dialog), True)) Then Return
                                        done = True
                                        Try
                                            stepOnForm(dialog)
