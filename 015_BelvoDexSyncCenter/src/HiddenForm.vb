@@ -76,6 +76,10 @@ Public Class HiddenForm
     Private Sub HiddenForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
         TrayIcon.Visible = False
         TrayIcon.Dispose()
+        ' The timers go with the window too: one left ticking would start its target's sync beside a later window's.
+        For Each timer In ScheduleTimers.Values
+            timer.Dispose()
+        Next
     End Sub
 
     ''' <summary>
