@@ -246,8 +246,6 @@ Public Class ErpSyncTests
                         Find(Of Control)(dialog, "CustomerNumberUltraTextEditor").Text = "10000"
                         Find(Of Control)(dialog, "CashAccountNoRequiredTextEditor").Text = "1910"
                         Find(Of Button)(dialog, "OkUltraButton").PerformClick()
-                        ' An OK that fails leaves the dialog open: closed, it fails the test instead of waiting.
-                        If dialog.Visible Then dialog.Close()
                     End Sub, New List(Of String)))
             End Using
             Assert.Equal("Test23 Cykel AB", Setting("Company", "Integration\Dynamics NAV\Connection"))
