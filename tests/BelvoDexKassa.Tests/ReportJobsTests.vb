@@ -72,11 +72,11 @@ Public Class ReportJobsTests
             Dim sale As DataRow = Sell(form, "Card", "1002")
             ShowTodaysHistory(form)
             Tool(form, "tabHistory.Correction")
-            Dim corrected As DataRow = Query("SELECT * FROM CashTable WHERE ID=@id", CLng(sale("ID"))).Rows(0)
-            Assert.Equal(CInt(Globals.ReceiptStatus.Corrected), CInt(corrected("State")))
-            Assert.Equal(20D, CDec(corrected("Total")))
-            Assert.Equal(2, CInt(Query("SELECT State FROM CashRowsTable WHERE CashID=@id", CLng(sale("ID"))).Rows(0)(0)))
-            Assert.Equal(CInt(Globals.ReceiptStatus.Corrected), CInt(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("State")))
+            ' The till sends the receipt's and its rows' UPDATE each on a background thread of its own (RunSqlQuery).
+            Assert.True(WaitFor(Function() CInt(Query("SELECT State FROM CashTable WHERE ID=@id", CLng(sale("ID"))).Rows(0)(0)) = Globals.ReceiptStatus.Corrected))
+            Assert.True(WaitFor(Function() CInt(Query("SELECT State FROM CashRowsTable WHERE CashID=@id", CLng(sale("ID"))).Rows(0)(0)) = 2))
+            Assert.Equal(20D, CDec(Query("SELECT Total FROM CashTable WHERE ID=@id", CLng(sale("ID"))).Rows(0)(0)))
+            Assert.False(CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Tools("tabHistory.Correction").SharedProps.Enabled)
         End Using
     End Sub
 
