@@ -127,10 +127,12 @@ Public Class HistoryReciptUserControl
 
     Private Sub HistoryFilterGrid_SelectionChanged(ByRef row As DataRow) Handles HistoryFilterGrid.SelectionChanged
         RaiseEvent SelectionChanged(row, HistoryFilterGrid.RowCount)
-        ' The chosen receipt is drawn into the bitmap the picture shows; hidden and shown again, the picture paints it anew
-        ' (Mono repaints it on exposure, not on Refresh).
-        HistoryReceiptPictureBox.Visible = False
-        HistoryReceiptPictureBox.Visible = True
+    End Sub
+
+    ''' <summary>Under Mono the picture paints into its double buffer, an X pixmap, and Mono copies that to the screen before
+    ''' the drawing has reached the pixmap: flushed here first, the receipt is shown and not the white of the buffer.</summary>
+    Private Sub HistoryReceiptPictureBox_Paint(sender As Object, e As PaintEventArgs) Handles HistoryReceiptPictureBox.Paint
+        e.Graphics.Flush()
     End Sub
 
 End Class

@@ -62,22 +62,56 @@ Public Class TillScreensTests
     End Sub
 
     <Fact>
-    Public Sub History_AChosenReceiptIsDrawnInThePreview_WithItsAmounts()
-        Using form = OpenTill("Historiken", Articles)
+    Public Sub History_AChosenReceiptIsShownInThePreview_WithItsAmounts()
+        Using form = OpenTill("Historiken", Articles), answerer As New DialogAnswerer
             For Each number In {"1001", "1002"}
                 Press(form, $"GetArticleByNumber({number})")
                 PayCash(form)
             Next
+            form.Show()
             ShowTodaysHistory(form)
             Dim history = Member(form, "myHistoryTabUserControl"), rows = Member(history, "HistoryFilterGrid")
-            Dim first = CType(Run(rows, "DataRows"), List(Of Infragistics.Win.UltraWinGrid.UltraGridRow)).First(Function(r) CLng(r.Cells("Number").Value) = 1)
-            CType(Member(rows, "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid).ActiveRow = first
-            Assert.Equal(1L, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
-            ' The amounts stand in the right half of the drawn receipt.
-            Dim preview = CType(CType(Member(history, "HistoryReceiptPictureBox"), PictureBox).Image, Drawing.Bitmap)
-            Assert.Contains(Enumerable.Range(preview.Width \ 2, preview.Width \ 2).SelectMany(Function(x) Enumerable.Range(0, preview.Height \ 2).Select(Function(y) preview.GetPixel(x, y).GetBrightness)), Function(b) b < 0.5)
+            Dim box = CType(Member(history, "HistoryReceiptPictureBox"), PictureBox)
+            ' Show ran the window's Load, whose Initialize made the pages' controls once more: MainForm's history goes on top.
+            CType(history, Control).BringToFront()
+            For Each number In {1L, 2L}
+                CType(Member(rows, "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid).ActiveRow = CType(Run(rows, "DataRows"), List(Of Infragistics.Win.UltraWinGrid.UltraGridRow)).First(Function(r) CLng(r.Cells("Number").Value) = number)
+                Assert.Equal(number, CLng(CType(Member(form, "PrintCashTable"), DataTable).Rows(0)("Number")))
+                Assert.True(WaitFor(Function() IsOnScreen(box)), $"receipt {number} is not on the screen")
+            Next
+            form.Hide()
         End Using
     End Sub
+
+    ''' <summary>The screen shows the picture's receipt: the right half of its top, where the amounts stand, is dark where the
+    ''' drawn receipt is, read back from the X server's screen.</summary>
+    Private Shared Function IsOnScreen(box As PictureBox) As Boolean
+        Dim image = CType(box.Image, Drawing.Bitmap), half As New Drawing.Rectangle(box.Width \ 2, 0, box.Width \ 2, box.Height \ 2)
+        Dim dark = Function(c As Drawing.Color) c.A > 127 AndAlso c.GetBrightness < 0.5
+        Dim display = XOpenDisplay(IntPtr.Zero), origin = box.PointToScreen(half.Location)
+        Dim shot = XGetImage(display, XDefaultRootWindow(display), origin.X, origin.Y, CUInt(half.Width), CUInt(half.Height), ULong.MaxValue, 2)
+        Try
+            Dim points = Enumerable.Range(0, half.Width).SelectMany(Function(x) Enumerable.Range(0, half.Height).Select(Function(y) New Drawing.Point(x, y))).ToList
+            Return points.Any(Function(p) dark(image.GetPixel(half.X + p.X, p.Y))) AndAlso
+                points.All(Function(p) dark(Drawing.Color.FromArgb(255, Drawing.Color.FromArgb(CInt(XGetPixel(shot, p.X, p.Y) And &HFFFFFFUL)))) = dark(image.GetPixel(half.X + p.X, p.Y)))
+        Finally
+            XDestroyImage(shot)
+            XCloseDisplay(display)
+        End Try
+    End Function
+
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDefaultRootWindow(display As IntPtr) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XGetImage(display As IntPtr, drawable As IntPtr, x As Integer, y As Integer, width As UInteger, height As UInteger, planes As ULong, format As Integer) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XGetPixel(image As IntPtr, x As Integer, y As Integer) As ULong
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XDestroyImage(image As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11")> Private Shared Function XCloseDisplay(display As IntPtr) As Integer
+    End Function
 
     <Fact>
     Public Sub CtrlF5_TypedOnTheTill_OpensTheSqlWindow()
