@@ -199,11 +199,11 @@ namespace BelvoDex.Common
                             this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(dr["SalesAccountNumber"]), "", (decimal)(amount * (-1)), thisJournalNumber, false);
 
                             if (moms1Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["ID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(1)["AccountNumber"]), "", (decimal)(moms1Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(1)["AccountNumber"]), "", (decimal)(moms1Amount * (-1)), thisJournalNumber, false);
                             if (moms2Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["ID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(2)["AccountNumber"]), "", (decimal)(moms2Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(2)["AccountNumber"]), "", (decimal)(moms2Amount * (-1)), thisJournalNumber, false);
                             if (moms3Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["ID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(3)["AccountNumber"]), "", (decimal)(moms3Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(3)["AccountNumber"]), "", (decimal)(moms3Amount * (-1)), thisJournalNumber, false);
 
                         }
 
@@ -217,7 +217,7 @@ namespace BelvoDex.Common
                             if (costAmount != 0)
                             {
                                 this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(dr["CostAccountNumber"]), "", costAmount, thisJournalNumber, true);
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["ID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(SettingsTable.Rows[0]["StockAccountNumber"]), "", (decimal)(costAmount * (-1)), thisJournalNumber, true);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(SettingsTable.Rows[0]["StockAccountNumber"]), "", (decimal)(costAmount * (-1)), thisJournalNumber, true);
                             }
 
                         }
