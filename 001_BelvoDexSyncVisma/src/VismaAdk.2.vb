@@ -52,7 +52,7 @@ Partial Public Class VismaAdk
 
                     counter += 1
                     Dim artnr As String = New String(" "c, 16)
-                    AdkGetStr(adk, 0, artnr, artnr.Length)
+                    [error] = AdkGetStr(adk, 0, artnr, artnr.Length)
                     If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
                     If artnr.Length > 0 Then
 
@@ -77,11 +77,11 @@ Partial Public Class VismaAdk
                         Dim isInactive As Boolean = False
 
                         ' Get info
-                        AdkGetStr(adk, 1, desc, desc.Length)
+                        [error] = AdkGetStr(adk, 1, desc, desc.Length)
                         If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                         ' Get group
-                        AdkGetStr(adk, 4, artGrpCode, artGrpCode.Length)
+                        [error] = AdkGetStr(adk, 4, artGrpCode, artGrpCode.Length)
                         If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                         ' This breaks only when a debugger is attached and the group is "106".
@@ -98,7 +98,7 @@ Partial Public Class VismaAdk
                         If artGrpCode.Length > 0 Then
 
                             ' Get unit
-                            AdkGetStr(adk, 7, unit, unit.Length)
+                            [error] = AdkGetStr(adk, 7, unit, unit.Length)
                             If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                             ' Get unit amount
@@ -107,30 +107,30 @@ Partial Public Class VismaAdk
                                 ' The unit amount sits in field 47 on Admin1000/2000 and in field
                                 ' 9 on Admin500.
                                 If AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                                    AdkGetDouble(adk, 47, unitAmount)
+                                    [error] = AdkGetDouble(adk, 47, unitAmount)
                                     If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
                                 Else
-                                    AdkGetDouble(adk, 9, unitAmount)
+                                    [error] = AdkGetDouble(adk, 9, unitAmount)
                                     If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
                                 End If
 
 
                                 ' Get purchase price
-                                AdkGetDouble(adk, 39, purchasePrice)
+                                [error] = AdkGetDouble(adk, 39, purchasePrice)
                                 If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                                 ' Get place in stock
                                 If AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                                    AdkGetStr(adk, 16, placeInStock, placeInStock.Length)
+                                    [error] = AdkGetStr(adk, 16, placeInStock, placeInStock.Length)
                                     If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
                                 End If
 
                                 ' Get barcode
-                                AdkGetStr(adk, 67, barCode, barCode.Length)
+                                [error] = AdkGetStr(adk, 67, barCode, barCode.Length)
                                 If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                                 ' Get accounting account
-                                AdkGetStr(adk, 5, accountingPlanCode, accountingPlanCode.Length)
+                                [error] = AdkGetStr(adk, 5, accountingPlanCode, accountingPlanCode.Length)
                                 If [error].lRc <> ADKE_OK Then ErrorHandler(artnr)
 
                                 ' An exception from this read is swallowed. isInactive then stays
@@ -234,7 +234,7 @@ Partial Public Class VismaAdk
 
                     ' Code 79 from AdkNext is not reported, while any other code goes to
                     ' ErrorHandler and sets SyncAll to False. Either way a non-OK code ends the
-                    ' While loop. An exception here is swallowed and leaves [error] as it was.
+                    ' While loop. An exception here is passed on to the outer Catch.
                     Try
                         [error] = AdkNext(adk)
                         If [error].lRc <> ADKE_OK Then
@@ -246,6 +246,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 End While
             End If
@@ -372,9 +373,9 @@ Partial Public Class VismaAdk
             End If
 
             Dim cnt As Integer = 0
-            ' Only code 79 ends this loop. Other codes from AdkNext are reported and the loop
-            ' continues with the next read.
-            While [error].lRc <> 79
+            ' Any non-OK code ends this loop. Codes other than 79 from AdkNext are reported
+            ' first.
+            While [error].lRc = ADKE_OK
                 Dim Code As String = New String(" "c, 8)
                 AdkGetStr(adk, 0, Code, Code.Length)
 
@@ -541,6 +542,7 @@ Partial Public Class VismaAdk
                         End Select
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
             End While
 
@@ -738,6 +740,7 @@ Partial Public Class VismaAdk
                         If [error].lRc <> ADKE_OK Then ErrorHandler(msg)
                         [error] = AdkAdd(adk)
                         If [error].lRc <> ADKE_OK Then ErrorHandler(msg)
+                        If [error].lRc = ADKE_OK Then Return True
                     End If
                 End If
 
