@@ -182,11 +182,11 @@ Partial Public Class VismaAdk
             If [error].lRc <> adkOk Then ErrorHandler("")
 
             Dim cTotal As Double = 0
-            AdkGetDouble(invoiceStruct, 61, cTotal)
+            [error] = AdkGetDouble(invoiceStruct, 61, cTotal)
             If [error].lRc <> adkOk Then ErrorHandler("")
 
             Dim cBalance As Double = 0
-            AdkGetDouble(invoiceStruct, 62, cBalance)
+            [error] = AdkGetDouble(invoiceStruct, 62, cBalance)
             If [error].lRc <> adkOk Then ErrorHandler("")
 
             Dim invoiceDate As Int32 = 0
@@ -359,8 +359,8 @@ Partial Public Class VismaAdk
                     [error] = AdkGetStr(InvoiceHead, 14, cNumber, cNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
                     ' The scan stops at the first record whose field 14 differs from
-                    ' customerNumber, compared using the padded 16-character buffer.
-                    If Not cNumber = customerNumber Then Exit While
+                    ' customerNumber, compared with surrounding spaces trimmed.
+                    If Not Trim(cNumber) = Trim(customerNumber) Then Exit While
 
                     Dim orderNumber As Double = 0
                     [error] = AdkGetDouble(InvoiceHead, 0, orderNumber)
@@ -414,9 +414,10 @@ Partial Public Class VismaAdk
                     row("YourOrderNumber") = cYourOrderNumber
 
                     t.Rows.Add(row)
+                    rowsTotal += 1
 
-                    ' Anything thrown while advancing, including by ErrorHandler, is swallowed
-                    ' here. The loop condition then tests whatever status [error] holds.
+                    ' Anything thrown while advancing, including by ErrorHandler, is passed
+                    ' on to the caller.
                     Try
                         [error] = AdkNext(InvoiceHead)
                         If [error].lRc <> adkOk Then
@@ -429,6 +430,7 @@ Partial Public Class VismaAdk
                         End If
                     Catch ex As Exception
                         'adkErrFileRecordLocked
+                        Throw
                     End Try
                 End While
 
@@ -523,8 +525,8 @@ Partial Public Class VismaAdk
 
                     Dim vatPercent As Double = 0
                     ' The article's own VAT rate is used whenever the article-number buffer is
-                    ' non-empty. Rows without it fall back to 25%.
-                    If cArticleNumber.Length > 0 Then
+                    ' not blank. Rows without it fall back to 25%.
+                    If cArticleNumber.Trim.Length > 0 Then
                         [error] = AdkGetVatpercentOnArticle(cArticleNumber, vatPercent)
                         If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
                     ElseIf cPrice > 0 And Not includeVat Then
@@ -602,6 +604,7 @@ Partial Public Class VismaAdk
                 Next
 
                 AdkDeleteStruct(orderRowStructKey)
+                orderRowStructKey = 0
 
                 Return t
             End If
