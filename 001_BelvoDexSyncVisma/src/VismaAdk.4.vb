@@ -316,6 +316,7 @@ Partial Public Class VismaAdk
 
             [error] = AdkNetWrapper.Api.AdkSetData(hDataInvoice, 103, hDataInvoiceRows)
             If [error].lRc <> 0 Then ErrorHandler("ADK_OOI_HEAD_ROWS")
+            If [error].lRc = 0 Then hDataInvoiceRows = 0
 
             ' Only the item rows, plus the rounding row when SetOren is set, are declared. Any
             ' extra slots allocated in the row buffer stay outside the count.
@@ -346,33 +347,33 @@ Partial Public Class VismaAdk
             If [error].lRc <> 0 Then ErrorHandler("ADK_OOI_HEAD_DOCUMENT_NUMBER")
 
             RaiseEvent InvoiceRowAdded(-1)
-            ' Zero amounts are skipped, while negative amounts are still posted. saved keeps only
-            ' the result of the last payment call.
+            ' Zero amounts are skipped, while negative amounts are still posted. saved turns False
+            ' when any payment call does not report success.
             Dim saved As Boolean = True
             If cashAmount <> 0 Then
                 ' Every payment is dated with the invoice's own date. Datum is parsed back from
                 ' the yyyy-MM-dd text.
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), cashAmount, "K")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), cashAmount, "K") And saved
             End If
             If cardAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), cardAmount, "T")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), cardAmount, "T") And saved
             End If
             If giftCardAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), giftCardAmount, "P")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), giftCardAmount, "P") And saved
             End If
             If invoiceAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), invoiceAmount, "I")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), invoiceAmount, "I") And saved
             End If
             If couponAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), couponAmount, "C")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), couponAmount, "C") And saved
             End If
             If autogiroAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), autogiroAmount, "A")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), autogiroAmount, "A") And saved
             End If
             If seqrAmount <> 0 Then
-                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), seqrAmount, "Q")
+                saved = SetPaymentToInvoice(documentNumber, CDate(Datum), seqrAmount, "Q") And saved
             End If
-            ' Returns 0 when the last payment call did not report success.
+            ' Returns 0 when a payment call did not report success.
             If saved Then Return documentNumber
             Return 0
 
@@ -380,6 +381,7 @@ Partial Public Class VismaAdk
             Throw ex
         Finally
             If hDataInvoice > 0 Then AdkNetWrapper.Api.AdkDeleteStruct(hDataInvoice)
+            If hDataInvoiceRows > 0 Then AdkNetWrapper.Api.AdkDeleteStruct(hDataInvoiceRows)
         End Try
     End Function
 
@@ -415,8 +417,9 @@ Partial Public Class VismaAdk
                     'Försök att lägga in en post som redan fanns
                 Case Else
                     ErrorHandler($"när betalning las till på faktura {invoiceNumber} den {payDate:yyyy-MM-dd} med {amount}kr {type}")
+                    Return False
             End Select
-            ' Reached for every result code once ErrorHandler has returned.
+            ' Reached for success and for a duplicate entry.
             Return True
         Catch ex As Exception
             Throw ex
