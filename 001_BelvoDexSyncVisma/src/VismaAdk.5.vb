@@ -56,7 +56,7 @@ Partial Public Class VismaAdk
                     ' Each buffer is pre-filled with spaces to the width passed to AdkGetStr.
                     ' The returned values are stored in the table without trimming.
                     Dim customerNumber As String = New String(" "c, 16)
-                    Api.AdkGetStr(structHandle, 0, customerNumber, customerNumber.Length)
+                    [error] = Api.AdkGetStr(structHandle, 0, customerNumber, customerNumber.Length)
 
                     If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
@@ -89,37 +89,37 @@ Partial Public Class VismaAdk
                         Dim mobile As String = New String(" "c, 20)
                         Dim notes As String = New String(" "c, 1000)
 
-                        Api.AdkGetStr(structHandle, 0, customerNumber, customerNumber.Length)
+                        [error] = Api.AdkGetStr(structHandle, 0, customerNumber, customerNumber.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 1, name, name.Length)
+                        [error] = Api.AdkGetStr(structHandle, 1, name, name.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 3, address, address.Length)
+                        [error] = Api.AdkGetStr(structHandle, 3, address, address.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 6, zipcode, zipcode.Length)
+                        [error] = Api.AdkGetStr(structHandle, 6, zipcode, zipcode.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 7, city, city.Length)
+                        [error] = Api.AdkGetStr(structHandle, 7, city, city.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 22, reference, reference.Length)
+                        [error] = Api.AdkGetStr(structHandle, 22, reference, reference.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 25, orgNumber, orgNumber.Length)
+                        [error] = Api.AdkGetStr(structHandle, 25, orgNumber, orgNumber.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 62, email, email.Length)
+                        [error] = Api.AdkGetStr(structHandle, 62, email, email.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 88, mobile, mobile.Length)
+                        [error] = Api.AdkGetStr(structHandle, 88, mobile, mobile.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 9, phone, phone.Length)
+                        [error] = Api.AdkGetStr(structHandle, 9, phone, phone.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
-                        Api.AdkGetStr(structHandle, 91, notes, notes.Length)
+                        [error] = Api.AdkGetStr(structHandle, 91, notes, notes.Length)
                         If [error].lRc <> 0 Then ErrorHandler(customerNumber)
 
                         If customerNumber.Length > 0 Then
@@ -149,9 +149,9 @@ Partial Public Class VismaAdk
                         End If
                     End If
 
-                    ' Any exception raised while advancing is discarded. The loop still ends
-                    ' because [error] is then nonzero, and return code 79 ends it without
-                    ' being passed to ErrorHandler.
+                    ' Any exception raised while advancing is passed on to the outer Catch,
+                    ' which logs it. Return code 79 ends the loop without being passed to
+                    ' ErrorHandler.
                     Try
                         [error] = Api.AdkNext(structHandle)
 
@@ -163,7 +163,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                 End While
@@ -258,37 +258,37 @@ Partial Public Class VismaAdk
                     If [error].lRc <> 0 Then ErrorHandler(errorReference)
                 End If
 
-                Api.AdkSetStr(Handle, 1, name.PadRight(50).Substring(0, 50).Trim)
+                [error] = Api.AdkSetStr(Handle, 1, name.PadRight(50).Substring(0, 50).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 3, address.PadRight(35).Substring(0, 35).Trim)
+                [error] = Api.AdkSetStr(Handle, 3, address.PadRight(35).Substring(0, 35).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 6, zipcode.PadRight(12).Substring(0, 12).Trim)
+                [error] = Api.AdkSetStr(Handle, 6, zipcode.PadRight(12).Substring(0, 12).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 7, city.PadRight(24).Substring(0, 24).Trim)
+                [error] = Api.AdkSetStr(Handle, 7, city.PadRight(24).Substring(0, 24).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 25, corporateNumber.PadRight(14).Substring(0, 14).Trim)
+                [error] = Api.AdkSetStr(Handle, 25, corporateNumber.PadRight(14).Substring(0, 14).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 9, phone.PadRight(20).Substring(0, 20).Trim)
+                [error] = Api.AdkSetStr(Handle, 9, phone.PadRight(20).Substring(0, 20).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
-                Api.AdkSetStr(Handle, 91, notes.PadRight(1000).Substring(0, 1000).Trim)
+                [error] = Api.AdkSetStr(Handle, 91, notes.PadRight(1000).Substring(0, 1000).Trim)
                 If [error].lRc <> 0 Then ErrorHandler(errorReference)
 
                 ' Price list and reference are written only when supplied, so an existing
                 ' value is kept when none is given. The other fields are always overwritten,
                 ' even with empty text.
                 If Not priceListCode Is Nothing Then
-                    Api.AdkSetStr(Handle, 43, priceListCode.PadRight(8).Substring(0, 8).Trim)
+                    [error] = Api.AdkSetStr(Handle, 43, priceListCode.PadRight(8).Substring(0, 8).Trim)
                     If [error].lRc <> 0 Then ErrorHandler(errorReference)
                 End If
 
                 If reference.Length > 0 Then
-                    Api.AdkSetStr(Handle, 22, reference.PadRight(50).Substring(0, 50).Trim)
+                    [error] = Api.AdkSetStr(Handle, 22, reference.PadRight(50).Substring(0, 50).Trim)
                     If [error].lRc <> 0 Then ErrorHandler(errorReference)
                 End If
 
@@ -361,7 +361,7 @@ Partial Public Class VismaAdk
                 If [error].lRc <> 0 Then ErrorHandler("")
 
                 [error] = Api.AdkAdd(Handle)
-
+                If [error].lRc <> 0 Then ErrorHandler("")
             End If
 
             [error] = Api.AdkSetStr(Handle, 1, customer.Name.PadRight(50).Substring(0, 50).Trim)
@@ -554,7 +554,7 @@ Partial Public Class VismaAdk
             If [error].lRc <> 0 Then
                 ErrorHandler("")
 
-                Debugger.Break()
+                If Debugger.IsAttached Then Debugger.Break()
 
                 Return invoice
             End If
@@ -616,7 +616,7 @@ Partial Public Class VismaAdk
                 If [error].lRc <> 0 Then ErrorHandler("")
 
                 [error] = Api.AdkAdd(Handle)
-
+                If [error].lRc <> 0 Then ErrorHandler("")
             End If
 
             [error] = Api.AdkSetStr(Handle, 1, JobTransportCustomer.Name.PadRight(50).Substring(0, 50).Trim)
