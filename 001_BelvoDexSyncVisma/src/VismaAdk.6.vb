@@ -124,6 +124,7 @@ Partial Public Class VismaAdk
             Next
             [error] = Api.AdkSetData(iDataInvoiceStruct, 103, iDataInvoiceRowStruct)
             If [error].lRc <> 0 Then ErrorHandler("")
+            If [error].lRc = 0 Then iDataInvoiceRowStruct = 0
 
             [error] = Api.AdkSetDouble(iDataInvoiceStruct, 104, numberOfRows)
             If [error].lRc <> 0 Then ErrorHandler("")
@@ -135,7 +136,7 @@ Partial Public Class VismaAdk
             [error] = Api.AdkAdd(iDataInvoiceStruct)
             If [error].lRc <> 0 Then
                 ErrorHandler("")
-                Debugger.Break()
+                If Debugger.IsAttached Then Debugger.Break()
             Else
                 If JobTransportCustomerInvoice.IsPrinted Then
                     [error] = Api.AdkSetBool(iDataInvoiceStruct, 6, 1)
@@ -171,6 +172,7 @@ Partial Public Class VismaAdk
         Catch ex As Exception
             Throw ex
         Finally
+            If iDataInvoiceRowStruct > 0 Then Api.AdkDeleteStruct(iDataInvoiceRowStruct)
             If iDataInvoiceStruct > 0 Then Api.AdkDeleteStruct(iDataInvoiceStruct)
         End Try
     End Function
@@ -291,13 +293,13 @@ Partial Public Class VismaAdk
             Dim newQty As Double = Nothing
             ' The value returned is field 7 read after the update, not the field 5 value just
             ' written.
-            Call Api.AdkGetDouble(iData, 7, newQty)
+            [error] = Api.AdkGetDouble(iData, 7, newQty)
             If [error].lRc <> 0 Then ErrorHandler("")
             Return newQty
         Catch ex As Exception
-            ' After a logged exception the function ends without Return, so the caller gets 0, the
-            ' same as for a missing article.
+            ' A logged exception is passed on to the caller.
             Tools.WriteEventLog(ex.Message.ToString(), EventLogEntryType.Error, 0, 0, "Sync Center")
+            Throw
         Finally
             If iData > 0 Then Api.AdkDeleteStruct(iData)
         End Try
@@ -329,7 +331,7 @@ Partial Public Class VismaAdk
                         End If
                         tempnr = number.Trim
                     Else
-                        Call Api.AdkGetStr(iData, 0, tempnr, tempnr.Length)
+                        [error] = Api.AdkGetStr(iData, 0, tempnr, tempnr.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
                     End If
                     If tempnr.Length > 0 Then
@@ -349,15 +351,15 @@ Partial Public Class VismaAdk
                         Dim tempAccuminvDif As Double = Nothing
                         Dim tempInvStorage As Boolean = False
                         Dim recieveBarcode = New String(" ", 20)
-                        Call Api.AdkGetStr(iData, 1, tempname, tempname.Length)
+                        [error] = Api.AdkGetStr(iData, 1, tempname, tempname.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetStr(iData, 2, tempGroup, tempGroup.Length)
+                        [error] = Api.AdkGetStr(iData, 2, tempGroup, tempGroup.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetStr(iData, 3, tempPlaceInStock, tempPlaceInStock.Length)
+                        [error] = Api.AdkGetStr(iData, 3, tempPlaceInStock, tempPlaceInStock.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetStr(iData, 4, tempUnitCode, tempUnitCode.Length)
+                        [error] = Api.AdkGetStr(iData, 4, tempUnitCode, tempUnitCode.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetDouble(iData, 5, tempQuantity)
+                        [error] = Api.AdkGetDouble(iData, 5, tempQuantity)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
                         Dim iDate As Integer = 0
                         [error] = Api.AdkGetDate(iData, 6, iDate)
@@ -368,9 +370,9 @@ Partial Public Class VismaAdk
                         ' The date text becomes a Date by implicit conversion, which follows the
                         ' current culture.
                         tempInvDate = tempDateResult
-                        Call Api.AdkGetDouble(iData, 7, tempQuantityInStock)
+                        [error] = Api.AdkGetDouble(iData, 7, tempQuantityInStock)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetDouble(iData, 8, tempDifference)
+                        [error] = Api.AdkGetDouble(iData, 8, tempDifference)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
                         iDate = 0
                         [error] = Api.AdkGetDate(iData, 9, iDate)
@@ -379,13 +381,13 @@ Partial Public Class VismaAdk
                         [error] = Api.AdkLongToDateTime(iDate, tempDateResult, tempDateResult.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
                         tempEndInvDate = tempDateResult
-                        Call Api.AdkGetDouble(iData, 10, tempLastEndInvDif)
+                        [error] = Api.AdkGetDouble(iData, 10, tempLastEndInvDif)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetDouble(iData, 11, tempAccuminvDif)
+                        [error] = Api.AdkGetDouble(iData, 11, tempAccuminvDif)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetBool(iData, 12, tempInvStorage)
+                        [error] = Api.AdkGetBool(iData, 12, tempInvStorage)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
-                        Call Api.AdkGetStr(iData, 13, recieveBarcode, recieveBarcode.Length)
+                        [error] = Api.AdkGetStr(iData, 13, recieveBarcode, recieveBarcode.Length)
                         If [error].lRc <> 0 Then ErrorHandler(tempnr)
                         Dim ia As New InventoryArticle
                         With ia
@@ -424,8 +426,8 @@ Partial Public Class VismaAdk
                     If ibufferCount >= bufferCount Then
                         Exit While
                     End If
-                    ' An exception in this block is swallowed and does not reach the outer Catch.
-                    ' The loop then tests [error] as AdkNext left it.
+                    ' An exception in this block is passed on to the outer Catch.
+                    ' Otherwise the loop tests [error] as AdkNext left it.
                     Try
                         [error] = Api.AdkNext(iData)
                         Select Case [error].lRc
@@ -436,13 +438,15 @@ Partial Public Class VismaAdk
                         End Select
                     Catch ex As Exception
                         ' did not work to move next
+                        Throw
                     End Try
                 End While
             End If
             Return out
         Catch ex As Exception
-            ' After a logged exception the function returns Nothing rather than a list.
+            ' A logged exception is passed on to the caller.
             Tools.WriteEventLog(ex.Message.ToString(), EventLogEntryType.Error, 0, 0, "Sync Center")
+            Throw
         Finally
             If iData > 0 Then Api.AdkDeleteStruct(iData)
         End Try
