@@ -59,7 +59,7 @@ Partial Public Class VismaAdk
                     ' length passed caps the value read. Only PlaceInStock is trimmed later; the
                     ' other values are stored as read.
                     Dim articleNo As String = New String(CChar(" "), 16)
-                    AdkNetWrapper.Api.AdkGetStr(hArticle, 0, articleNo, articleNo.Length)
+                    [error] = AdkNetWrapper.Api.AdkGetStr(hArticle, 0, articleNo, articleNo.Length)
                     If [error].lRc <> 0 Then ErrorHandler(articleNo)
 
                     Dim name As String = New String(CChar(" "), 60)
@@ -187,6 +187,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 End While
             End If
@@ -206,7 +207,7 @@ Partial Public Class VismaAdk
 
     Public Function UpdateArticle(article As Article, articlePrice As ArticlePrice) As Boolean
         'ASSUMES: Visma SPCS1000.Artiklar
-        Dim hArticle As Integer = AdkNetWrapper.Api.AdkCreateData(1)
+        Dim hArticle As Integer = 0
 
         Try
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
@@ -295,8 +296,8 @@ Partial Public Class VismaAdk
                 End Select
             End If
             Dim i As Integer = 0
-            ' The loop ends only when AdkNext returns 79. Every other code keeps reading.
-            While [error].lRc <> 79
+            ' The loop reads only while the last call succeeded; any nonzero code ends it.
+            While [error].lRc = 0
                 ' Codes are read into an 8-character buffer and descriptions into a 25-character
                 ' buffer.
                 Dim code As String = New String(" "c, 8)
@@ -529,6 +530,7 @@ Partial Public Class VismaAdk
                         End Select
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
             End While
 
