@@ -80,7 +80,7 @@ Partial Public Class VismaAdk
                         priceList.Add(newPrice)
                     End If
 
-                    ' Any exception raised while advancing is swallowed here. [error] then keeps
+                    ' Any exception raised while advancing is logged here. [error] then keeps
                     ' its nonzero code, so the loop ends and the prices collected so far are
                     ' returned.
                     Try
@@ -93,6 +93,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Logg(ex.Message.ToString, EventLogEntryType.Error)
                     End Try
                 Loop
             End If
@@ -295,7 +296,7 @@ Partial Public Class VismaAdk
                 ' without ErrorHandler.
                 Do While [error].lRc = 0
                     Dim numString As String = New String(" "c, 16)
-                    AdkNetWrapper.Api.AdkGetStr(pCustomer, 0, numString, numString.Length)
+                    [error] = AdkNetWrapper.Api.AdkGetStr(pCustomer, 0, numString, numString.Length)
                     If [error].lRc Then ErrorHandler(numString)
 
                     If numString.Length > 0 Then
@@ -354,12 +355,12 @@ Partial Public Class VismaAdk
 
                         If numString.Length > 0 Then
                             ' Only records where field 112 reads False are added, so Active is
-                            ' always False for every customer in this list.
+                            ' always True for every customer in this list.
                             If Not discountedPriceList Then
                                 Try
                                     ' A customer that cannot be built is logged and skipped while
                                     ' the scan goes on.
-                                    customerList.Add(New Customer With {.Active = discountedPriceList, .Number = numString, .Name = sMunsN, .Address = sFAdress1, .ZipCode = sFPostNo, .City = sFPostOrt, .CorporateNumber = sOrgNo, .Reference = sContact, .Mobile = sMobil, .Email = sEmail, .Notes = sNotering, .Phone = sPhone})
+                                    customerList.Add(New Customer With {.Active = Not discountedPriceList, .Number = numString, .Name = sMunsN, .Address = sFAdress1, .ZipCode = sFPostNo, .City = sFPostOrt, .CorporateNumber = sOrgNo, .Reference = sContact, .Mobile = sMobil, .Email = sEmail, .Notes = sNotering, .Phone = sPhone})
                                 Catch ex As Exception
                                     Logg(ex.Message.ToString, EventLogEntryType.Error)
                                 End Try
@@ -377,6 +378,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Logg(ex.Message.ToString, EventLogEntryType.Error)
                     End Try
                 Loop
             End If
@@ -403,7 +405,7 @@ Partial Public Class VismaAdk
     Private Function GetCustomerData(ByVal dataPointer As Integer) As Customer
         Try
             Dim sTempString As String = New String(" "c, 16)
-            AdkNetWrapper.Api.AdkGetStr(dataPointer, 0, sTempString, sTempString.Length)
+            [error] = AdkNetWrapper.Api.AdkGetStr(dataPointer, 0, sTempString, sTempString.Length)
             If [error].lRc Then ErrorHandler("när nummer hämtades för kund")
 
             If sTempString.Length > 0 Then
@@ -552,9 +554,9 @@ Partial Public Class VismaAdk
                     [error] = AdkNetWrapper.Api.AdkGetStr(pOrder, 14, orderCustomerNumber, orderCustomerNumber.Length)
                     If [error].lRc Then ErrorHandler(String.Format("när kundnr {0} hämtades i GetOrdersAsList.", customerNumber))
                     ' The walk relies on the sort order keeping one customer's orders together. It
-                    ' stops at the first record with a different customer number, compared exactly
-                    ' against the 16-character buffer.
-                    If orderCustomerNumber <> customerNumber Then Exit Do
+                    ' stops at the first record with a different customer number, compared with
+                    ' surrounding spaces trimmed.
+                    If Trim(orderCustomerNumber) <> Trim(customerNumber) Then Exit Do
 
                     Dim orderNumber As Double = 0
                     [error] = AdkNetWrapper.Api.AdkGetDouble(pOrder, 0, orderNumber)
@@ -607,12 +609,14 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Throw ex
                     End Try
                 Loop
-                ' For other ADK versions the function ends without a Return, so VB returns
-                ' Nothing, not an empty list.
+                ' Other ADK versions skip the read and reach the Return below with an empty
+                ' list.
                 Return orderList
             End If
+            Return orderList
 
         Catch ex As Exception
             ' Errors are rethrown here, unlike the list readers above, which log them and return a
