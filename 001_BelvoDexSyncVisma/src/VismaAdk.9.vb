@@ -138,6 +138,7 @@ Partial Public Class VismaAdk
             ' and the invoice is added.
             [error] = AdkSetData(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_FAKTURARAD, rows)
             If [error].lRc <> 0 Then ErrorHandler("när faktura raderna lades till.")
+            rows = 0
 
             [error] = AdkSetDouble(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_ANTALRADER, invoice.Lines.Count)
             If [error].lRc <> 0 Then ErrorHandler("när antal rader sattes.")
@@ -227,9 +228,10 @@ Partial Public Class VismaAdk
         Catch ex As Exception
             Throw ex
         Finally
-            ' The handle is freed even when an exception leaves the method. A handle of 0 or less
+            ' The handles are freed even when an exception leaves the method. A handle of 0 or less
             ' is never passed to AdkDeleteStruct.
             If hInvoice > 0 Then AdkDeleteStruct(hInvoice)
+            If rows > 0 Then AdkDeleteStruct(rows)
         End Try
     End Function
     ''' <summary>
@@ -258,11 +260,10 @@ Partial Public Class VismaAdk
                 If receipt.Length > 0 Then
                     If receipt.StartsWith("Kvitto ") Then
                         ' Parsing takes the text after the 7-character "Kvitto " prefix, up to the
-                        ' next space. For example, "Kvitto 1234    " gives "1234". This needs a
-                        ' space after the number, because IndexOf returning -1 makes Substring
-                        ' throw. CType to Integer throws if the text is not numeric.
+                        ' next space or the end of the text. For example, "Kvitto 1234    " gives "1234".
+                        ' CType to Integer throws if the text is not numeric.
                         Dim receiptNumber As String = receipt.Substring(7)
-                        receiptNumber = receiptNumber.Substring(0, receiptNumber.IndexOf(" ")).Trim()
+                        receiptNumber = receiptNumber.Split(" "c)(0).Trim()
                         Dim invoiceNumber As Long = CType(receiptNumber, Integer)
                         Dim retInvoiceNumber As Double = 0.0
                         [error] = AdkGetDouble(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_FAKTNR, retInvoiceNumber)
@@ -280,14 +281,14 @@ Partial Public Class VismaAdk
                         Select Case [error].lRc
                         ' Code 79 from AdkNext raises nothing and simply ends the loop, because
                         ' lRc is no longer zero. Any other nonzero code goes to ErrorHandler. The
-                        ' empty Catch means no exception from this step leaves the method.
+                        ' Catch passes any exception from this step on to the caller.
                         Case 79
                         Case Else
                             ErrorHandler("när vi hämtade nästa faktura")
                         End Select
                     End If
                 Catch
-
+                    Throw
                 End Try
             Loop
 
@@ -326,7 +327,7 @@ Partial Public Class VismaAdk
                     If receipt.Length > 0 Then
                         If receipt.StartsWith("Kvitto ") Then
                             Dim receiptNumber As String = receipt.Substring(7)
-                            receiptNumber = receiptNumber.Substring(0, receiptNumber.IndexOf(" ")).Trim()
+                            receiptNumber = receiptNumber.Split(" "c)(0).Trim()
                             Dim invoiceNumber As Long = CType(receiptNumber, Integer)
                             Dim retInvoiceNumber As Double = 0.0
                             [error] = AdkGetDouble(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_FAKTNR, retInvoiceNumber)
@@ -375,7 +376,7 @@ Partial Public Class VismaAdk
                         End Select
                     End If
                 Catch
-
+                    Throw
                 End Try
             Loop
 
@@ -491,6 +492,7 @@ Partial Public Class VismaAdk
 
                 [error] = AdkSetData(hOrder, ADK_ORDER_FIELDS.ADK_ORDER_ORDERRAD, hOrderRows)
                 If [error].lRc <> 0 Then ErrorHandler("när raderna las till på ordern i Visma.")
+                hOrderRows = 0
 
                 [error] = AdkSetDouble(hOrder, ADK_ORDER_FIELDS.ADK_ORDER_ANTALRADER, Convert.ToDouble(order.Lines.Count))
                 If [error].lRc <> 0 Then ErrorHandler("när antal rader sattes på ordern i Visma.")
@@ -524,6 +526,7 @@ Partial Public Class VismaAdk
             Throw ex
         Finally
             If hOrder > 0 Then AdkDeleteStruct(hOrder)
+            If hOrderRows > 0 Then AdkDeleteStruct(hOrderRows)
 
         End Try
     End Function
