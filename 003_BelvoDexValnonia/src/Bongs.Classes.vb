@@ -200,11 +200,19 @@ Public Class Bongs
             Dim lastTyp As Integer = 0
             Dim lastPrinter As String = CStr(bidv(0)("BongPrinterName"))
             Dim quantity As Double = 0
+            Dim mySql As New SQLData(connectionstring)
+            ' The comma is swapped for a dot so a comma-decimal culture still gives a valid SQL
+            ' number, for example "3,5" becomes 3.5.
+            Dim saveQuantity = Sub() mySql.RunQuery($"UPDATE BongTable SET Quantity={quantity.ToString.Replace(",", ".")} WHERE ID={myBongs2.ID}", False, True, 0)
             For Each br As DataRowView In bidv
                 ' Typ is always 1 to 3 and lastTyp starts at 0, so the first row always opens a
                 ' bong. Because the view is sorted on these same keys, each
                 ' DeviceToken/Typ/printer combination gets one bong.
                 If lastDeviceToken <> br("DeviceToken") Or lastTyp <> br("Typ") Or lastPrinter <> br("BongPrinterName") Then
+                    If newBongList.Count > 0 Then
+                        saveQuantity()
+                        quantity = 0
+                    End If
                     'Vi behöver skapa en ny bong
                     Dim nb As DataRow = myBongs2.NewRow
                     nb("CashID") = cashID
@@ -245,15 +253,12 @@ Public Class Bongs
                 nbr("Hot") = br("Hot")
                 nbr("HotValue") = br("HotValue")
                 myBongRows2.Rows.Add(nbr)
-                ' Adds up the quantity of every row in this call. For example, 2 + 1.5 gives 3.5.
+                ' Adds up the quantity of every row in the current bong. For example, 2 + 1.5 gives 3.5.
                 quantity += br("Quantity")
             Next
             myBongRows2.Save(True)
             myCashRows.Save(True)
-            Dim mySql As New SQLData(connectionstring)
-            ' The comma is swapped for a dot so a comma-decimal culture still gives a valid SQL
-            ' number, for example "3,5" becomes 3.5.
-            mySql.RunQuery($"UPDATE BongTable SET Quantity={quantity.ToString.Replace(",", ".")} WHERE ID={myBongs2.ID}", False, True, 0)
+            saveQuantity()
 
             'Returnera nyskapade bonglistan
             Return newBongList
@@ -322,7 +327,7 @@ Public Class Bongs
                 .DrawText(myClientTable.Rows(0)("Name").ToString, -2, 0, "", FontStyle.Bold, "Clarendon", 21.7, False, True)
                 .LastEndPos += 5
                 .FontName = "Arial"
-                .DrawText($"Bord {DecimalToIntegerIfNoDecimal(myBongTable.Rows(0)("TableNumber"))}", 0, .LastEndPos, "", FontStyle.Bold, "", 20, False, True)
+                .DrawText($"Bord {If(myBongTable.Rows(0)("TableNumber") Is DBNull.Value, "", DecimalToIntegerIfNoDecimal(myBongTable.Rows(0)("TableNumber")))}", 0, .LastEndPos, "", FontStyle.Bold, "", 20, False, True)
                 .DrawText($"{myBongTable.Rows(0)("ID")} - {myBongTable.Rows(0)("CreatedDateTime"):HH:mm}", 0, .LastEndPos, "", FontStyle.Regular, "", 14, False, True)
                 If myBongTable.Rows(0)("CreatedBy").ToString.Length > 0 Then
                     .DrawText(CStr(myBongTable.Rows(0)("CreatedBy")), 0, .LastEndPos, "", FontStyle.Bold, "", 20, False, True)
@@ -360,7 +365,7 @@ Public Class Bongs
             Dim myClient As New SqlTable(connectionstring, "ClientTable", True, "*", "", "", False)
 
 
-            With New StarReceiptDocument(pictureBox, $"Bord {DecimalToIntegerIfNoDecimal(myBong.Rows(0)("TableNumber"))}")
+            With New StarReceiptDocument(pictureBox, $"Bord {If(myBong.Rows(0)("TableNumber") Is DBNull.Value, "", DecimalToIntegerIfNoDecimal(myBong.Rows(0)("TableNumber")))}")
                 ' PaperSize is in hundredths of an inch. 283 is about 72 mm wide, and 11822 is
                 ' about 3 m long.
                 .PrintDocument.PrintControlDialog.PrinterSettings.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("72 mm x kvittens", 283, 11822)
@@ -388,7 +393,7 @@ Public Class Bongs
         Try
             Dim v As String = CStr(value)
             If v.Contains(",") Then
-                If CDbl(v.Substring(v.IndexOf(",") + 1, 1)) > 0 Then
+                If CDbl(v.Substring(v.IndexOf(",") + 1)) > 0 Then
                     Return value.ToString
                 Else
                     Return v.Substring(0, v.IndexOf(","))
