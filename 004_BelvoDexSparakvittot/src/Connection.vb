@@ -23,7 +23,7 @@ Public Class Connection
             End If
             Return client
         Catch ex As Exception
-            Throw New Exception("Error while trying to get a web request to Sparakvittot!")
+            Throw New Exception("Error while trying to get a web request to Sparakvittot!", ex)
         End Try
     End Function
 
@@ -33,7 +33,7 @@ Public Class Connection
             Dim client As WebRequest = GetWebRequest(baseUrl & "/auth/apiSignIn?username=" & user & "&password=" & password)
             Return Login(client)
         Catch ex As Exception
-            Throw New Exception("Error while trying to connect to Sparakvittot!")
+            Throw New Exception("Error while trying to connect to Sparakvittot!", ex)
         End Try
     End Function
 
@@ -50,7 +50,7 @@ Public Class Connection
                 Return True
             End If
         Catch ex As Exception
-            Throw New Exception("Error occurd while we tried to login to Sparakvittot!")
+            Throw New Exception("Error occurd while we tried to login to Sparakvittot!", ex)
         Finally
             ' Runs on every exit, including the early Return True.
             If response IsNot Nothing Then
@@ -82,14 +82,18 @@ Public Class Connection
             Catch ex As WebException
                 Return (DirectCast(ex.Response, HttpWebResponse)).StatusCode
             End Try
-            Console.WriteLine("Response status code: " + response.StatusCode.ToString())
-            ' Any other success status, such as 200, returns 0.
-            If (response.StatusCode = HttpStatusCode.Created) Then
-                Return 201
-            End If
-            Return 0
+            Try
+                Console.WriteLine("Response status code: " + response.StatusCode.ToString())
+                ' Any other success status, such as 200, returns 0.
+                If (response.StatusCode = HttpStatusCode.Created) Then
+                    Return 201
+                End If
+                Return 0
+            Finally
+                response.Close()
+            End Try
         Catch ex As Exception
-            Throw New Exception("Error while trying to send xml file to Sparakvittot!")
+            Throw New Exception("Error while trying to send xml file to Sparakvittot!", ex)
         End Try
     End Function
 
@@ -113,13 +117,17 @@ Public Class Connection
             Catch ex As WebException
                 Return (DirectCast(ex.Response, HttpWebResponse)).StatusCode
             End Try
-            Console.WriteLine("Response status code: " + response.StatusCode.ToString())
-            If (response.StatusCode = HttpStatusCode.Created) Then
-                Return 201
-            End If
-            Return 0
+            Try
+                Console.WriteLine("Response status code: " + response.StatusCode.ToString())
+                If (response.StatusCode = HttpStatusCode.Created) Then
+                    Return 201
+                End If
+                Return 0
+            Finally
+                response.Close()
+            End Try
         Catch ex As Exception
-            Throw New Exception("Error while trying to send xml file to Sparakvittot!")
+            Throw New Exception("Error while trying to send xml file to Sparakvittot!", ex)
         End Try
     End Function
 
