@@ -136,7 +136,7 @@ Public Class Receipt
             End If
             Return done
         Catch ex As Exception
-            Throw New Exception("Error while instance BelvoDex.Sparakvittot.dll")
+            Throw New Exception("Error while instance BelvoDex.Sparakvittot.dll", ex)
         End Try
     End Function
 
@@ -196,9 +196,8 @@ Public Class Receipt
 
                     ' For example, StoreID 42, receipt 1001 and account X give "42-1001-X".
                     .WriteElementString("TransactionID", String.Format("{0}-{1}-{2}", Me.StoreID, Me.ReceiptNumber, Me.ReipientAccount))
-                    ' The offset is always written as +01:00, whatever the actual offset of
-                    ' ReceiptDateTime.
-                    .WriteElementString("DateTime", String.Format("{0:yyyy-MM-dd}T{0:HH:mm:ss}+01:00", Me.ReceiptDateTime))
+                    ' The offset is the local offset that applies at ReceiptDateTime.
+                    .WriteElementString("DateTime", String.Format("{0:yyyy-MM-dd}T{0:HH:mm:sszzz}", Me.ReceiptDateTime))
                     .WriteElementString("TotalAmount", Convert.ToString(Me.ReceiptTotal, CultureInfo.InvariantCulture))
 
 
@@ -311,7 +310,7 @@ Public Class Receipt
                 End With
 
             Catch ex As Exception
-                Throw New Exception("Error in formatting receipt xml to Sparakvittot!")
+                Throw New Exception("Error in formatting receipt xml to Sparakvittot!", ex)
             End Try
             ' The writer must be closed before reading so that its buffered output reaches
             ' memStream. Position is reset because writing leaves it at the end.
@@ -330,7 +329,7 @@ Public Class Receipt
             Return xmlReceipt
 
         Catch ex As Exception
-            Throw New Exception("Error in creating receipt xml to Sparakvittot!")
+            Throw New Exception("Error in creating receipt xml to Sparakvittot!", ex)
         End Try
     End Function
 
@@ -349,7 +348,7 @@ Public Class Receipt
             End If
             Dim Destination As Object = Tools.GetRegistryValue("Destination", 0, "Log", "BelvoDex")
             If Destination = 1 Then ' 1=File, 2=EventLog
-                Dim LogFolder As String = Tools.GetRegistryValue("Path", Environment.SpecialFolder.MyDocuments, "Log", "BelvoDex")
+                Dim LogFolder As String = Tools.GetRegistryValue("Path", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Log", "BelvoDex")
                 If IO.Directory.Exists(LogFolder) Then
                     My.Computer.FileSystem.WriteAllText(LogFolder & String.Format("\BelvoDex Debug {0:yyyy-MM-dd}.log", Now), String.Format("{1:HH:mm:ss}{2}{3}{0}", vbNewLine, DateTime.Now, vbTab, [message]), True)
                 Else
@@ -371,7 +370,7 @@ Public Class Receipt
         Try
             Dim Destination As Object = Tools.GetRegistryValue("Destination", 0, "Log", "BelvoDex")
             If Destination = 1 Then ' 1=File, 2=EventLog
-                Dim LogFolder As String = Tools.GetRegistryValue("Path", Environment.SpecialFolder.MyDocuments, "Log", "BelvoDex")
+                Dim LogFolder As String = Tools.GetRegistryValue("Path", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Log", "BelvoDex")
                 If IO.Directory.Exists(LogFolder) Then
                     My.Computer.FileSystem.WriteAllText(LogFolder & String.Format("\BelvoDex {0:yyyy-MM-dd}.log", Now), String.Format("{1:HH:mm:ss}{2}{3}{0}", vbNewLine, DateTime.Now, vbTab, [message]), True)
                 Else

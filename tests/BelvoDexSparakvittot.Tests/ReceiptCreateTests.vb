@@ -49,7 +49,7 @@ Public Class ReceiptCreateTests
         Assert.Equal(Arts + "Receipt", root.Name)
         Assert.Equal("198001011234", root.Element(Arts + "Recipient").Element(Arts + "PartyID").Value)
         Assert.Equal("42-1001-198001011234", root.Element(Arts + "TransactionID").Value)
-        Assert.Equal("2026-03-04T13:05:06+01:00", root.Element(Arts + "DateTime").Value)
+        Assert.Equal(New DateTimeOffset(New Date(2026, 3, 4, 13, 5, 6)).ToString("yyyy-MM-dd'T'HH:mm:sszzz"), root.Element(Arts + "DateTime").Value)
         Assert.Equal("67.5", root.Element(Arts + "TotalAmount").Value)
 
         Dim detail = root.Element(Arts + "TransactionDetail")
