@@ -47,7 +47,6 @@ Public Class WizardPageCollection
 			' The sender of Changed is the collection here, while ItemRemoved passes the page
 			' itself.
 			OnChanged(Me, New EventArgs)
-			OnAdded(value)
 		Catch e As Exception
 		End Try
 	End Function
@@ -206,18 +205,22 @@ Public Class WizardPageCollection
 		' Added comes from OnInsertComplete. Only Changed is raised here, after the list has
 		' already shifted.
 		List.Insert(index, value)
+		AddHandler value.ItemChanged, AddressOf OnChanged
+		AddHandler value.FinishButtonStateChange, AddressOf OnFinishButtonStateChange
+		AddHandler value.NextButtonStateChange, AddressOf OnNextButtonStateChange
+		AddHandler value.CancelButtonStateChange, AddressOf OnCancelButtonStateChange
+		AddHandler value.PreviousButtonStateChange, AddressOf OnPreviousButtonStateChange
 		OnChanged(Me, New EventArgs)
 	End Sub
 
 	Public Sub Remove(value As WizardPage)
 		Try
-			Dim dummy As Control = New Control
 			Try
 				If value IsNot Nothing Then
 					' The page is hidden before it leaves the collection, so it stops showing
 					' even if it stays parented.
 					value.Visible = False
-					dummy.Parent.Parent.Controls.Add(value)
+					If value.Parent IsNot Nothing Then value.Parent.Controls.Remove(value)
 				End If
 			Catch e As Exception
 			End Try
