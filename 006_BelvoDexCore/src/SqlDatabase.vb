@@ -199,7 +199,7 @@ Public Class SqlDatabase
             ' case-sensitive "GO" is replaced, so the whole file is sent as one batch.
             sql = sqlScript.Replace("{CompanyName}", GetDataFromConnectionString(connectionString, "Initial Catalog")).Replace("GO", " " & vbNewLine & vbNewLine)
             sqlComm = New SqlClient.SqlCommand(sql, sqlConn)
-            sqlComm.CommandTimeout = GetRegistryValue("TimeOut", 60, "Sql", "BelvoDex") * 1000
+            sqlComm.CommandTimeout = GetRegistryValue("TimeOut", 60, "Sql", "BelvoDex")
 
             sqlComm.ExecuteNonQuery()
             Return True
@@ -393,13 +393,12 @@ Public Class SqlDatabase
 
             ' When the .mdf file already exists, a counter suffix is added until a free file name
             ' is found. For example, with Acme.mdf and Acme(1).mdf present, the counter reaches 2
-            ' and the database is named "Acme(2)". The suffix is added to myDatabaseName, not to
-            ' the cleaned name.
+            ' and the database is named "Acme(2)". The suffix is added to the cleaned name.
             Dim checkName As String = path & "\" & databaseName & ".mdf"
 
             While IO.File.Exists(checkName)
                 myDatabaseNameCounter += 1
-                checkName = path & "\" & myDatabaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
+                checkName = path & "\" & databaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
             End While
             ' This turns the chosen file path back into a database name by removing ".mdf", the
             ' folder and backslashes.
@@ -425,7 +424,7 @@ Public Class SqlDatabase
             Dim oFile As New IO.FileInfo(My.Application.Info.DirectoryPath & "\Data\CreateDB.sql")
             Dim sqlPath As String = path
             Dim sqlString As String
-            sqlString = oFile.OpenText.ReadToEnd
+            sqlString = IO.File.ReadAllText(oFile.FullName)
             sqlString = sqlString.Replace("{CompanyName}", databaseName)
             sqlString = sqlString.Replace("{SQLDataPath}", sqlPath & "\")
             ' {SQLDataPath} gets the target folder with a trailing backslash. Each "GO" becomes a
@@ -443,7 +442,7 @@ Public Class SqlDatabase
             For Each sqlFile As String In oFiles
 
                 oFile = New IO.FileInfo(sqlFile)
-                sqlString = oFile.OpenText.ReadToEnd
+                sqlString = IO.File.ReadAllText(oFile.FullName)
                 sqlString = sqlString.Replace("{CompanyName}", databaseName)
                 sqlString = sqlString.Replace("GO", " ")
 
@@ -465,15 +464,16 @@ Public Class SqlDatabase
             If sqlTable.Rows.Count > 0 Then
                 Dim highestFolder As Integer
                 highestFolder = GetHighestFolderID(My.Application.Info.DirectoryPath & "\Data\Updates")
-                ' Unlike Update, this loop goes on to the next folder after a failed one. The
-                ' failed version is not saved, so the stored version can jump past a folder that
-                ' did not apply. The loop variable is Object, so the bounds and the call are
-                ' late-bound.
+                ' Like Update, this loop stops at the first failed folder. The failed version is
+                ' not saved, so a later Update tries that folder again. The loop variable is
+                ' Object, so the bounds and the call are late-bound.
                 For i As Object = sqlTable.Rows(0).Item("DatabaseVersion") + 1 To highestFolder
                     If UpdateScriptFiles(ConnectionString, i) Then
                         sqlTable = New SqlTable(ConnectionString, "SettingsTable", True, "*", "", "", False)
                         sqlTable.Rows(0).Item("DatabaseVersion") = i
                         sqlTable.Save(False)
+                    Else
+                        Exit For
                     End If
                 Next
             End If
@@ -543,7 +543,7 @@ Public Class SqlDatabase
 
             While IO.File.Exists(AttachDbFileName)
                 myDatabaseNameCounter += 1
-                AttachDbFileName = path & "\" & myDatabaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
+                AttachDbFileName = path & "\" & databaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
             End While
 
 
@@ -573,7 +573,7 @@ Public Class SqlDatabase
             For Each sqlFile As String In oFiles
 
                 oFile = New IO.FileInfo(sqlFile)
-                sqlString = oFile.OpenText.ReadToEnd
+                sqlString = IO.File.ReadAllText(oFile.FullName)
                 sqlString = sqlString.Replace("{CompanyName}", databaseName)
                 sqlString = sqlString.Replace("GO", " " & vbCr)
 
@@ -594,6 +594,8 @@ Public Class SqlDatabase
                         sqlTable = New SqlTable(ConnectionString, "SettingsTable", True, "*", "", "", False)
                         sqlTable.Rows(0).Item("DatabaseVersion") = i
                         sqlTable.Save(False)
+                    Else
+                        Exit For
                     End If
                 Next
             End If
@@ -820,10 +822,10 @@ Public Class SqlDatabase
 
     Public Function BackupToZipFile(ByVal connectionString As String, ByVal clientName As String, ByVal zipFile As String, ByVal licenseKey As String, ByVal email As String, ByVal serverName As String, Optional ByVal copyToLocalFileName As String = "") As Boolean
         Try
-            ' Only the name of the temporary file is reused; it is placed in the zip's folder.
+            ' A random file name is used; the file is placed in the zip's folder.
             ' BACKUP writes there as the SQL Server service, so that path has to be reachable from
             ' the server.
-            Dim temp As String = String.Format("{0}\{1}", Path.GetDirectoryName(zipFile), Path.GetFileName(My.Computer.FileSystem.GetTempFileName))
+            Dim temp As String = String.Format("{0}\{1}", Path.GetDirectoryName(zipFile), Path.GetRandomFileName())
             If System.IO.File.Exists(temp) Then System.IO.File.Delete(temp)
 
             'Backup
@@ -991,12 +993,12 @@ Public Class SqlDatabase
 
             Dim attachdbfile As String = String.Format("{0}\{1}.mdf", path, dbName)
             If IO.File.Exists(attachdbfile) Then
-                System.IO.File.Delete(dbName)
+                System.IO.File.Delete(attachdbfile)
             End If
 
-            System.IO.File.Copy(String.Format("{0}\{1}", path, tempbakfile), dbName)
+            System.IO.File.Copy(tempbakfile, attachdbfile)
 
-            ConnectionString = String.Format("Data Source={0};Integrated Security=True;Initial Catalog={1};AttachDbFileName={2};", dataSource, dbName, tempbakfile)
+            ConnectionString = String.Format("Data Source={0};Integrated Security=True;Initial Catalog={1};AttachDbFileName={2};", dataSource, dbName, attachdbfile)
 
             'DeleteTempFiles
             DebugLogg("RestoreZipFile.DeleteTempFiles")
@@ -1135,9 +1137,12 @@ Public Class SqlDatabase
 
                 If .State = ConnectionState.Open Then .Close()
 
-                ' The restore must run from master, not from the database being replaced. Every
-                ' occurrence of dbName in the connection string is replaced with Master.
-                .ConnectionString = String.Format("{0}Connection Timeout=1;", connectionString.Replace(dbName, "Master"))
+                ' The restore must run from master, not from the database being replaced. Only
+                ' the Initial Catalog of the connection string is set to Master.
+                Dim masterBuilder As New SqlClient.SqlConnectionStringBuilder(connectionString)
+                masterBuilder.InitialCatalog = "Master"
+                masterBuilder.ConnectTimeout = 1
+                .ConnectionString = masterBuilder.ConnectionString
                 .Open()
                 DebugLogg(String.Format("Restore.Open - ConnectionString: {0}", .ConnectionString))
             End With
