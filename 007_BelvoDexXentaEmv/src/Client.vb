@@ -201,8 +201,6 @@ Public Class Client
 
     Public Sub New(terminalIP As String, Optional ByVal terminalPort As Integer = 2000)
 
-        RaiseEvent infoEvent(String.Format("Initilizing terminal at IP {0}", terminalIP))
-
         Me.TerminalIP = terminalIP
         Me.TerminalPort = terminalPort
 
@@ -223,14 +221,15 @@ Public Class Client
     End Sub
 
     Public Sub initLan()
+        RaiseEvent infoEvent(String.Format("Initilizing terminal at IP {0}", TerminalIP))
         BPTI.initLan(TerminalIP, TerminalPort)
     End Sub
 
 
     Public Sub Dispose()
-        ' Closes unless the last reported status was Closed. Afterwards BPTI is Nothing and
-        ' every member that uses it throws.
-        If Not (Status = StatusValues.Closed) Then close()
+        ' Closes unless the last reported status was Closed or the terminal object is already
+        ' released. Afterwards BPTI is Nothing and every member that uses it throws.
+        If Not (Status = StatusValues.Closed) AndAlso BPTI IsNot Nothing Then close()
         BPTI = Nothing
     End Sub
 
@@ -302,7 +301,8 @@ Public Class Client
 
             Me.AmountSent = False
 
-            Me.ActiveTransaction = TransactionTypes.ttNone
+            BPTI.start(transactionType)
+            Me.ActiveTransaction = transactionType
             Me.Amount = 0
         End If
 
@@ -647,13 +647,13 @@ Public Class Client
                             Try
                                 ' Parse failures are swallowed and the previous value is kept.
                                 ' This is the same Amount that sendAmounts checks.
-                                Me.Amount = CDec(value.Replace(",", "."))
+                                Me.Amount = Decimal.Parse(value.Replace(",", "."), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture)
                             Catch ex As Exception
                             End Try
                         Case ReceiptItems.riVAT
                             text = Nothing
                             Try
-                                Me.Vat = CDec(value.Replace(",", "."))
+                                Me.Vat = Decimal.Parse(value.Replace(",", "."), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture)
                             Catch ex As Exception
                             End Try
                         Case ReceiptItems.riTotal
@@ -793,9 +793,10 @@ Public Class Client
                 Case ResultTypes.rtCloseBatchResult, ResultTypes.rtCurrentBatch
                     Dim line As String = String.Empty
                     If description IsNot Nothing Then
-                        ' The cash line adds an empty row here and does not reset the totals;
-                        ' only the Decliced branch resets them.
+                        ' The cash line adds an empty row here and restarts the totals.
                         If description.Contains("Varav kontant") Then
+                            Me.CloseBatchSum = 0
+                            Me.CloseBatchCount = 0
                         ElseIf description.Contains("Köp") Then
                             line = description & ";" & value & IIf(value.IndexOf(";") > -1, "", ";")
                             Me.CloseBatchSum += CDbl(value.Substring(value.IndexOf(";") + 1))
