@@ -73,7 +73,9 @@ Public Class Api
             ' connections have none and carry only the message.
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -95,7 +97,7 @@ Public Class Api
 
             ' 0 To 10 is inclusive, so the loop runs 11 times and gives 11 characters.
             For i As Integer = 0 To (10)
-                Dim s As Integer = random.Next(0, chars.Length - 1)
+                Dim s As Integer = random.Next(0, chars.Length)
                 output = output & chars.Substring(s, 1)
             Next
             Return output
@@ -142,7 +144,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -180,7 +184,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -225,7 +231,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -287,7 +295,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -324,7 +334,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -361,7 +373,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
@@ -398,7 +412,9 @@ Public Class Api
         Catch ex As WebException
             If ex.Response IsNot Nothing Then
                 Dim webResponse = DirectCast(ex.Response, HttpWebResponse)
-                Throw New Exception(webResponse.StatusCode & " - " & webResponse.StatusDescription)
+                Dim message As String = webResponse.StatusCode & " - " & webResponse.StatusDescription
+                webResponse.Close()
+                Throw New Exception(message)
             Else
                 Throw New Exception(ex.Message)
             End If
