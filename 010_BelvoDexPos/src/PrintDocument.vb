@@ -114,6 +114,7 @@ Public Class PrintDocument
         ' StandardPrintController prints without the progress dialog that the default controller
         ' shows.
         Document.PrintController = StandardPrintController
+        Document.PrinterSettings.Copies = CShort(Copies)
         Document.Print()
 
     End Sub
@@ -131,6 +132,7 @@ Public Class PrintDocument
         Dialog.ShowDialog()
         Document.Dispose()
         Dialog.Dispose()
+        Return True
 
     End Function
 
@@ -556,8 +558,8 @@ Public Class PrintDocument
 
         LastStartPos = posTop
         ' Converts pixel height to millimetres using the image's resolution. Example: 100 px at 96
-        ' dpi gives 100 * 96 * 0.002734375 = 26.25 mm.
-        LastEndPos = Img.posTop + (image.Height * (image.VerticalResolution * 0.002734375)) - TopMargin
+        ' dpi gives 100 / 96 * 25.4 = 26.46 mm.
+        LastEndPos = Img.posTop + (image.Height / image.VerticalResolution * 25.4) - TopMargin
 
         If Not InsideDoc(LastEndPos) Then Exit Sub
 
@@ -579,6 +581,7 @@ Public Class PrintDocument
             If pagecontent.Type = "Box" Then
                 Dim pen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromName(pagecontent.Color), pagecontent.PenWidth)
                 e.Graphics.DrawRectangle(pen, pagecontent.posLeft, pagecontent.posTop, pagecontent.Width, pagecontent.Height)
+                pen.Dispose()
             ElseIf pagecontent.Type = "RoundedBox" Then
                 Dim pen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromName(pagecontent.Color), pagecontent.PenWidth)
 
@@ -596,10 +599,12 @@ Public Class PrintDocument
                 e.Graphics.DrawArc(pen, pagecontent.Width + pagecontent.posLeft - (pagecontent.cornerRadius * 2), pagecontent.posTop, pagecontent.cornerRadius * 2, pagecontent.cornerRadius * 2, 270, 90)
                 e.Graphics.DrawArc(pen, pagecontent.posLeft, pagecontent.Height + pagecontent.posTop - (pagecontent.cornerRadius * 2), pagecontent.cornerRadius * 2, pagecontent.cornerRadius * 2, 90, 90)
                 e.Graphics.DrawArc(pen, pagecontent.Width + pagecontent.posLeft - (pagecontent.cornerRadius * 2), pagecontent.Height + pagecontent.posTop - (pagecontent.cornerRadius * 2), pagecontent.cornerRadius * 2, pagecontent.cornerRadius * 2, 0, 90)
+                pen.Dispose()
 
             ElseIf pagecontent.Type = "Line" Then
                 Dim pen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.FromName(pagecontent.Color), pagecontent.PenWidth)
                 e.Graphics.DrawLine(pen, pagecontent.posLeft, pagecontent.posTop, pagecontent.posLeft + pagecontent.Width, pagecontent.Height + Me.TopMargin)
+                pen.Dispose()
             ElseIf pagecontent.Type = "Image" Then
                 e.Graphics.DrawImage(pagecontent.Image, pagecontent.posLeft, pagecontent.posTop)
             ElseIf pagecontent.Type = "Text" Then
@@ -625,7 +630,11 @@ Public Class PrintDocument
                 ' offset. Example: 50 mm of text on a 210 mm page with posLeft 0 starts at x = 80.
                 If pagecontent.centerAlign = True Then pagecontent.posLeft = pagecontent.posLeft + ((PageWidth - e.Graphics.MeasureString(pagecontent.Text, font).Width) / 2)
 
-                e.Graphics.DrawString(pagecontent.Text, font, brush, pagecontent.posLeft, pagecontent.posTop, New StringFormat)
+                Using sf As New StringFormat
+                    e.Graphics.DrawString(pagecontent.Text, font, brush, pagecontent.posLeft, pagecontent.posTop, sf)
+                End Using
+                font.Dispose()
+                brush.Dispose()
             ElseIf pagecontent.Type = "VerticalText" Then
                 Dim font As Font
                 If pagecontent.fontAttributes <> Nothing Then
@@ -643,6 +652,9 @@ Public Class PrintDocument
                 format.FormatFlags = StringFormatFlags.DirectionVertical
 
                 e.Graphics.DrawString(pagecontent.Text, font, brush, pagecontent.posLeft, pagecontent.posTop, format)
+                format.Dispose()
+                font.Dispose()
+                brush.Dispose()
             ElseIf pagecontent.Type = "Margins" And showMarginDone = False Then
                 Dim pen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.LightGray, pagecontent.PenWidth)
 
@@ -650,6 +662,7 @@ Public Class PrintDocument
                 e.Graphics.DrawLine(pen, 0, Me.TopMargin, e.PageBounds.Width, Me.TopMargin)
                 e.Graphics.DrawLine(pen, 0, Me.PageHeight - Me.BottomMargin, e.PageBounds.Width, Me.PageHeight - Me.BottomMargin)
                 e.Graphics.DrawLine(pen, Me.PageWidth - Me.RightMargin, 0, Me.PageWidth - Me.RightMargin, Me.PageHeight)
+                pen.Dispose()
 
             End If
 
@@ -676,7 +689,11 @@ Public Class PrintDocument
         Dim bitmap As New Bitmap(1, 1, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         Dim graphics As Graphics = Graphics.FromImage(bitmap)
         graphics.PageUnit = GraphicsUnit.Millimeter
-        Return graphics.MeasureString(text, Font)
+        Dim size As SizeF = graphics.MeasureString(text, Font)
+        graphics.Dispose()
+        bitmap.Dispose()
+        Font.Dispose()
+        Return size
     End Function
 
     Private Function InsideDoc(ByVal CheckLastRowPos As Single) As Boolean
