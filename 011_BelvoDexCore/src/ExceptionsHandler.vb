@@ -32,6 +32,7 @@ Public Class ExceptionsHandler
             st = New StackTrace(1)
 
             errorText &= vbNewLine & vbTab & vbTab & st.GetFrame(0).GetMethod().Name.ToString
+            errorText &= vbNewLine & vbTab & e.Exception.ToString()
             My.Computer.FileSystem.WriteAllText(location & String.Format("\BelvoDex {0:yyyy-MM-dd}.log", Now), String.Format("{1:HH:mm:ss}{2}{3}{0}", vbNewLine, DateTime.Now, vbTab, errorText), True)
             If Debugger.IsAttached Then
                 Debugger.Break()
