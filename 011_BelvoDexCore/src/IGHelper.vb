@@ -197,7 +197,7 @@ Public Class IGHelper
           ' Printing each key shows which item was being rendered if the loop stops early.
           If Debugger.IsAttached Then Debug.Print(key)
 
-          ' A key counts as a parent when any key contains it followed by a dot, ignoring case.
+          ' A key counts as a parent when any key starts with it followed by a dot, ignoring case.
           ' For example, "File" is a parent once "File.Open" exists.
           isParent = HasChilds(key)
 
@@ -275,13 +275,14 @@ Public Class IGHelper
         If Debugger.IsAttached Then
           Debugger.Break()
         End If
+        Throw New IGHelperToolBarException("An error occured while rendering toolbar """ & MenuKey & """!", ex)
       End Try
 
     End Sub
 
     Private Function HasChilds(ByVal key As String) As Boolean
       For i = 1 To MenuKeys.Length - 1
-        If MenuKeys(i).ToLower.IndexOf(key.ToLower & ".") > -1 Then
+        If MenuKeys(i).ToLower.IndexOf(key.ToLower & ".") = 0 Then
           HasChilds = True
           Exit Function
         End If
@@ -374,6 +375,7 @@ Public Class IGHelper
         ' Doubling quotes keeps a quote in the search text from ending the LIKE literal. For
         ' example, O'Brien becomes O''Brien.
         If likeFilter IsNot Nothing Then likeFilter = likeFilter.Replace("'", "''")
+        If likeFilter IsNot Nothing Then likeFilter = System.Text.RegularExpressions.Regex.Replace(likeFilter, "[\[\]*%]", "[$0]")
 
         If TypeOf grid.DataSource Is DataSet Then
 
@@ -381,20 +383,20 @@ Public Class IGHelper
           Dim FUL As String = ""
 
           For Each col As DataColumn In source.Columns
-            ' Only visible columns are searched. The column's Caption is used both as the band
-            ' column key and as the name in the expression.
-            If Not grid.DisplayLayout.Bands(0).Columns(col.Caption).Hidden Then
+            ' Only visible columns are searched. The column's ColumnName is used as the band
+            ' column key and, in brackets, as the name in the expression.
+            If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & col.Caption & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & Chr(13)
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   ' Number columns are searched only when the text is numeric, so "abc" never
                   ' tests them. Date columns are always searched as text.
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT(" & col.Caption & ", 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT(" & col.Caption & ", 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
               End Select
             End If
           Next
@@ -420,16 +422,16 @@ Public Class IGHelper
           Dim FUL As String = ""
 
           For Each col As DataColumn In source.Columns
-            If Not grid.DisplayLayout.Bands(0).Columns(col.Caption).Hidden Then
+            If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & col.Caption & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & Chr(13)
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT(" & col.Caption & ", 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT(" & col.Caption & ", 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
               End Select
             End If
           Next
@@ -454,11 +456,10 @@ Public Class IGHelper
 
       If TypeOf grid.DataSource Is DataTable Then
         If Not onlySelected Then
-          ' The grid row's Index is used as a position in the DataTable's Rows. This only picks
-          ' the same row while the grid shows the table in its own order, unfiltered. Selected
-          ' rows go through ListObject instead.
+          ' Each grid row is mapped to its source row through ListObject, as for selected
+          ' rows, so the grid's order and filtering do not matter.
           For Each row As UltraGridRow In grid.Rows
-            table.ImportRow(grid.DataSource.Rows(row.Index))
+            table.ImportRow(CType(row.ListObject, DataRowView).Row)
           Next
         Else
           For Each row As UltraGridRow In grid.Selected.Rows
@@ -493,8 +494,8 @@ Public Class IGHelper
     End Sub
 
     Public Shared Sub ClearSelected(ByRef grid As UltraGrid)
-      For Each row As UltraGridRow In grid.Selected.Rows
-        row.Selected = False
+      For i As Integer = grid.Selected.Rows.Count - 1 To 0 Step -1
+        grid.Selected.Rows(i).Selected = False
       Next
     End Sub
 
