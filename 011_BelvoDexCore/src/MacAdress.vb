@@ -15,23 +15,27 @@ Public Class MacAdress
             ' that path is returned.
             Result = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\"
 
-            Dim objMC As New ManagementClass("Win32_NetworkAdapterConfiguration")
-            Dim objMOC As ManagementObjectCollection = objMC.GetInstances
-            Dim strAdd$ = ""
+            Using objMC As New ManagementClass("Win32_NetworkAdapterConfiguration")
+            Using objMOC As ManagementObjectCollection = objMC.GetInstances
+            Dim strAdd$ = Nothing
             Dim objMO As ManagementObject
             For Each objMO In objMOC
-                ' Adapters are checked in order, and either test ends the loop. An earlier
-                ' IP-enabled adapter therefore wins over a later adapter that matches
-                ' PreviousAddress.
+                Using objMO
+                ' Adapters are checked in order. The first IP-enabled adapter is remembered,
+                ' but a later adapter that matches PreviousAddress still wins over it.
                 If PreviousAddress.Length > 0 And objMO.Item("MacAddress") = PreviousAddress Then
-                    Result &= objMO.Item("MacAddress").ToString
+                    strAdd = objMO.Item("MacAddress").ToString
                     Exit For
                 End If
-                If objMO.Item("IPEnabled") = True Then
-                    Result &= objMO.Item("MacAddress").ToString
-                    Exit For
+                If objMO.Item("IPEnabled") = True And strAdd Is Nothing Then
+                    strAdd = objMO.Item("MacAddress").ToString
+                    If PreviousAddress.Length = 0 Then Exit For
                 End If
+                End Using
             Next
+            Result &= strAdd
+            End Using
+            End Using
             Return Result
         Catch ex As Exception
             ' Any WMI failure reaches callers wrapped in this exception.
