@@ -15,15 +15,17 @@ Public Class NetLib
         Try
             ' Any failure, including an HTTP error status, surfaces as a NetLibException.
             Dim oWebRequest As WebRequest = WebRequest.Create(url)
-            Dim oWebResponse As WebResponse = oWebRequest.GetResponse()
-            Dim oStream As IO.Stream = oWebResponse.GetResponseStream()
-            ' encodingType decides the decoding, but a byte order mark in the response can still
-            ' override it.
-            Dim oStreamReader As New IO.StreamReader(oStream, encodingType)
-            Dim sTemp As String = oStreamReader.ReadToEnd()
-            oStreamReader.Close()
-            oWebResponse.Close()
-            Return sTemp
+            Using oWebResponse As WebResponse = oWebRequest.GetResponse()
+                Dim oStream As IO.Stream = oWebResponse.GetResponseStream()
+                ' encodingType decides the decoding, but a byte order mark in the response can still
+                ' override it.
+                Using oStreamReader As New IO.StreamReader(oStream, encodingType)
+                    Dim sTemp As String = oStreamReader.ReadToEnd()
+                    oStreamReader.Close()
+                    oWebResponse.Close()
+                    Return sTemp
+                End Using
+            End Using
         Catch ex As Exception
             Throw New NetLibException("An error occured while trying to send an HTTP-request!", ex)
         End Try
