@@ -85,16 +85,17 @@ Public Class SQLData
         End Try
     End Function
     Public Function Create(dataBaseName As String, scriptFile As String) As Boolean
+        Dim cn As New SqlConnection(_Database)
         Try
             Dim script = My.Computer.FileSystem.ReadAllText(scriptFile).Replace("{DataBaseName}", dataBaseName)
-            Dim cn As New SqlConnection
             Dim cmd As New SqlCommand With {.Connection = cn, .CommandText = script, .CommandTimeout = TimeOut}
+            cn.Open()
             cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
             Throw New DataException("En error occured while creating SQL " & dataBaseName, Nothing, ex)
         Finally
-            Connection.Close()
+            cn.Close()
         End Try
     End Function
     Public Function GetTable(sql As String, tableName As String, Optional schemaOnly As Boolean = False) As SqlTable
