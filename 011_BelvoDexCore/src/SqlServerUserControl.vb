@@ -71,6 +71,7 @@ Public Class SqlServerUserControl
 
             ' Sök efter LocalDB separat
             Dim myRegKey As RegistryKey = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL11E.LOCALDB\MSSQLServer\CurrentVersion", False)
+            If myRegKey IsNot Nothing Then myRegKey.Close()
 
             If myLocalDbSql2012.Length > 0 Then
                 ServerNameComboBox.Items.Add(myLocalDbSql2012)
@@ -101,9 +102,9 @@ Public Class SqlServerUserControl
 
             UserNameTextBox.Text = CStr(GetRegistryValue("UserName", "", "Sql", "BelvoDex"))
             PasswordTextBox.Text = CStr(GetRegistryValue("Password", "", "Sql", "BelvoDex"))
-            IntegratedRadioButton.Checked = CBool(GetRegistryValue("IntegratedSecurity", True, "Sql", "BelvoDex"))
+            IntegratedRadioButton.Checked = CBool(If(GetRegistryValue("IntegratedSecurity", True, "Sql", "BelvoDex"), True))
             AuthenticateSQLRadioButton.Checked = Not IntegratedRadioButton.Checked
-            DatabasePathTextBox.Text = CStr(GetRegistryValue("Path", myDefaultDatabasePath, "Sql", "BelvoDex"))
+            DatabasePathTextBox.Text = CStr(If(GetRegistryValue("Path", myDefaultDatabasePath, "Sql", "BelvoDex"), myDefaultDatabasePath))
 
             ' Machine-wide values under Software\BelvoDex override the per-user choices above.
             ' Each non-empty value also locks its control. A missing value gives Nothing from
@@ -189,6 +190,7 @@ Public Class SqlServerUserControl
                     .Checked = Not IntegratedRadioButton.Checked
                     .Enabled = DatabasePathTextBox.Enabled And ServerNameComboBox.Enabled
                 End With
+                myRegKey.Close()
             End If
 
         Catch ex As Exception
