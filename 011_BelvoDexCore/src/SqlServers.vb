@@ -40,7 +40,7 @@ Public Class SqlServers
                 Using key As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry32)
                     Using instanceKey As RegistryKey = key.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server", False)
                         instances = DirectCast(instanceKey.GetValue("InstalledInstances"), String())
-                        If instances IsNot Nothing Then
+                        If instances IsNot Nothing AndAlso Environment.Is64BitOperatingSystem Then
                             serverList.AddRange(instances)
                         End If
                     End Using
@@ -74,10 +74,14 @@ Public Class SqlServers
             'Reads the Path to the MSSQL Database (SQLDataRoot)
             Dim path As String = ""
             ' An empty serverName maps to MSSQLSERVER. Only the MSSQL10 key prefix is searched,
-            ' and the key is opened writable. Any failure returns "".
-            Dim regSQLSettingsKey As RegistryKey = Tools.OpenRegistrySubKey(RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL10." & IIf(serverName.Length = 0, "MSSQLSERVER", serverName) & "\Setup", True)
+            ' and the key is opened read-only. Any failure returns "".
+            Dim regSQLSettingsKey As RegistryKey = Tools.OpenRegistrySubKey(RegistryHive.LocalMachine, "SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL10." & IIf(serverName.Length = 0, "MSSQLSERVER", serverName) & "\Setup", False)
             If Not regSQLSettingsKey Is Nothing Then
-                path = regSQLSettingsKey.GetValue("SQLDataRoot")
+                Try
+                    path = regSQLSettingsKey.GetValue("SQLDataRoot")
+                Finally
+                    regSQLSettingsKey.Close()
+                End Try
             Else
                 Return ""
             End If
