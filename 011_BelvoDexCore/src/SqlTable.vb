@@ -142,7 +142,7 @@ Public Class SqlTable
                 Adapter.Update(Me)
                 Transaction.Commit()
             Catch ex As Exception
-                Transaction.Rollback()
+                If Transaction IsNot Nothing Then Transaction.Rollback()
                 Throw New DataExceptionSQL("An error occured while saving table!", Nothing, ex)
             Finally
                 Connection.Close()
