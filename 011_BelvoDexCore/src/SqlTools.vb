@@ -148,8 +148,8 @@ Public Class SqlTools
     Public Shared Function SearchData(searchlist As List(Of String), data As DataTable) As DataTable
         Dim ergData As New DataTable
 
-        ' At the start of each term cnt is 0, so a match replaces ergData before any Merge runs,
-        ' and data itself is never merged into.
+        ' At the start of each term cnt is 0, so a match replaces ergData before any rows are added,
+        ' and data itself is never added to.
         ergData = data
 
         Dim filterData As New DataTable
@@ -157,7 +157,8 @@ Public Class SqlTools
         For Each searchText In searchlist
 
             Dim cnt As Integer = 0
-            ' Queries run on a copy so that merging into ergData does not change the rows being
+            Dim matched As New HashSet(Of DataRow)
+            ' Queries run on a copy so that adding to ergData does not change the rows being
             ' searched.
             filterData = ergData.Copy
             For Each c As DataColumn In data.Columns
@@ -165,22 +166,24 @@ Public Class SqlTools
                 Dim colType As Type = c.DataType
 
                 If colType.FullName = "System.Decimal" Then
-                    ' A non-numeric term or a null value makes Parse or Field throw. The empty
+                    ' A non-numeric term makes Parse throw. The empty
                     ' Catch then skips this column.
                     Try
 
                         Dim results = From myRow In filterData
-                                      Where myRow.Field(Of Decimal)(c.ColumnName) = Decimal.Parse(searchText)
+                                      Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of Decimal)(c.ColumnName) = Decimal.Parse(searchText)
                                       Select myRow
 
                         If results.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                Dim t2 As DataTable = results.CopyToDataTable
-                                ergData.Merge(t2)
+                                For Each r As DataRow In results
+                                    If matched.Add(r) Then ergData.ImportRow(r)
+                                Next
                             Else
                                 ergData = results.CopyToDataTable
 
                                 cnt = ergData.Rows.Count
+                                matched.UnionWith(results)
                             End If
                             End If
                     Catch ex As Exception
@@ -193,16 +196,18 @@ Public Class SqlTools
                     Try
 
                         Dim results5 = From myRow In filterData
-                                       Where myRow.Field(Of Double)(c.ColumnName).ToString.Contains(searchText)
+                                       Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of Double)(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
                         If results5.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                Dim t2 As DataTable = results5.CopyToDataTable
-                                ergData.Merge(t2)
+                                For Each r As DataRow In results5
+                                    If matched.Add(r) Then ergData.ImportRow(r)
+                                Next
                             Else
                                 ergData = results5.CopyToDataTable
                                 cnt = ergData.Rows.Count
+                                matched.UnionWith(results5)
                             End If
                         End If
                     Catch ex As Exception
@@ -211,21 +216,23 @@ Public Class SqlTools
 
 
                 End If
-                ' Every integer width is read as Int32 here.
+                ' Every integer width is read through its stored value here.
                 If colType.FullName = "System.Int16" Or colType.FullName = "System.Int32" Or colType.FullName = "System.Int64" Then
                     Try
 
                         Dim results5 = From myRow In filterData
-                                       Where myRow.Field(Of Int32)(c.ColumnName).ToString.Contains(searchText)
+                                       Where Not myRow.IsNull(c.ColumnName) AndAlso myRow(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
                         If results5.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                Dim t2 As DataTable = results5.CopyToDataTable
-                                ergData.Merge(t2)
+                                For Each r As DataRow In results5
+                                    If matched.Add(r) Then ergData.ImportRow(r)
+                                Next
                             Else
                                 ergData = results5.CopyToDataTable
                                 cnt = ergData.Rows.Count
+                                matched.UnionWith(results5)
                             End If
                         End If
                     Catch ex As Exception
@@ -239,16 +246,18 @@ Public Class SqlTools
                     Try
 
                         Dim results3 = From myRow In filterData
-                                       Where myRow.Field(Of DateTime)(c.ColumnName).ToString.Contains(searchText)
+                                       Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of DateTime)(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
                         If results3.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                Dim t2 As DataTable = results3.CopyToDataTable
-                                ergData.Merge(t2)
+                                For Each r As DataRow In results3
+                                    If matched.Add(r) Then ergData.ImportRow(r)
+                                Next
                             Else
                                 ergData = results3.CopyToDataTable
                                 cnt = ergData.Rows.Count
+                                matched.UnionWith(results3)
                             End If
                         End If
 
@@ -268,11 +277,13 @@ Public Class SqlTools
 
                         If results4.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                Dim t2 As DataTable = results4.CopyToDataTable
-                                ergData.Merge(t2)
+                                For Each r As DataRow In results4
+                                    If matched.Add(r) Then ergData.ImportRow(r)
+                                Next
                             Else
                                 ergData = results4.CopyToDataTable
                                 cnt = ergData.Rows.Count
+                                matched.UnionWith(results4)
                             End If
                         End If
                     Catch ex As Exception
@@ -281,6 +292,9 @@ Public Class SqlTools
                 End If
 
             Next
+            If cnt = 0 Then
+                ergData = ergData.Clone
+            End If
         Next
 
         Return ergData
