@@ -15,8 +15,9 @@ Public Class SystemInfo
         Dim sb = New StringBuilder()
         sb.AppendLine("CPUs{0}")
         Try
-            Dim classVM = New ManagementClass("Win32_Processor")
-            For Each o As ManagementObject In classVM.GetInstances()
+            Using classVM = New ManagementClass("Win32_Processor")
+            Using instances = classVM.GetInstances()
+            For Each o As ManagementObject In instances
                 ' Clock speeds come from WMI in MHz, so dividing by 1000 gives GHz, e.g. 3400 ->
                 ' 3.4.
                 sb.AppendLine(o.Properties("DeviceID").Value.ToString() & ": " &
@@ -26,54 +27,66 @@ Public Class SystemInfo
                               (o.Properties("MaxClockSpeed").Value / 1000).ToString() & "GHz, current: " &
                               (o.Properties("CurrentClockSpeed").Value / 1000).ToString() & "Ghz{0}")
             Next
+            End Using
+            End Using
         Catch ex As Exception
         End Try
 
         sb.AppendLine("{0}")
         sb.AppendLine("Logical drives{0}")
         Try
-            Dim classVM = New ManagementClass("Win32_LogicalDisk")
-            For Each o As ManagementObject In classVM.GetInstances()
+            Using classVM = New ManagementClass("Win32_LogicalDisk")
+            Using instances = classVM.GetInstances()
+            For Each o As ManagementObject In instances
                 ' FreeSpace is in bytes; dividing by 1048576 (1024 * 1024) gives megabytes, e.g.
                 ' 5368709120 -> 5120.
                 sb.AppendLine("HDD " & o.Properties("DeviceID").Value.ToString() & " " &
                               o.Properties("Caption").Value.ToString() & " " &
-                              o.Properties("FileSystem").Value.ToString() & ", Free: " &
+                              Convert.ToString(o.Properties("FileSystem").Value) & ", Free: " &
                               (o.Properties("FreeSpace").Value / 1048576).ToString() & "Mb{0}")
             Next
+            End Using
+            End Using
         Catch ex As Exception
         End Try
 
         sb.AppendLine("{0}")
         sb.AppendLine("Logical drive mappings{0}")
         Try
-            Dim classVM = New ManagementClass("Win32_LogicalDiskToPartition")
-            For Each o As ManagementObject In classVM.GetInstances()
+            Using classVM = New ManagementClass("Win32_LogicalDiskToPartition")
+            Using instances = classVM.GetInstances()
+            For Each o As ManagementObject In instances
                 ' Each instance links a logical disk (Dependent) to the partition it sits on
                 ' (Antecedent), printed as two WMI object paths.
                 sb.AppendLine(o.Properties("Dependent").Value.ToString() & vbCrLf &
                               o.Properties("Antecedent").Value.ToString() & "{0}")
             Next
+            End Using
+            End Using
         Catch ex As Exception
         End Try
 
         sb.AppendLine("{0}")
         sb.AppendLine("Physical drives{0}")
         Try
-            Dim classVM = New ManagementClass("Win32_DiskDrive")
-            For Each o As ManagementObject In classVM.GetInstances()
+            Using classVM = New ManagementClass("Win32_DiskDrive")
+            Using instances = classVM.GetInstances()
+            For Each o As ManagementObject In instances
                 sb.AppendLine("HDD " & o.Properties("Caption").Value.ToString() & " " &
                               o.Properties("Name").Value.ToString() & " " &
                               o.Properties("Description").Value.ToString() & "{0}")
             Next
+            End Using
+            End Using
         Catch ex As Exception
         End Try
 
         sb.AppendLine("{0}")
         sb.AppendLine("OS{0}")
         Try
-            Dim classVM = New ManagementClass("Win32_OperatingSystem")
-            For Each o As ManagementObject In classVM.GetInstances()
+            Using classVM = New ManagementClass("Win32_OperatingSystem")
+            Using instances = classVM.GetInstances()
+            For Each o As ManagementObject In instances
                 ' The memory sizes are written as WMI returns them, in kilobytes, with no
                 ' conversion.
                 sb.AppendLine("OS " & o.Properties("Caption").Value.ToString() &
@@ -90,6 +103,8 @@ Public Class SystemInfo
                               "{0}" & vbCrLf & "Total Visible: " & o.Properties("TotalVisibleMemorySize").Value.ToString() &
                               "{0}" & vbCrLf & "Free physical: " & o.Properties("FreePhysicalMemory").Value.ToString() & "{0}")
             Next
+            End Using
+            End Using
         Catch ex As Exception
         End Try
 
