@@ -102,23 +102,26 @@ Public Class Tools
 
     Public Shared Function OpenRegistrySubKey(ByVal registryHive As RegistryHive, ByVal subKeyName As String, Optional ByVal writeable As Boolean = True) As RegistryKey
         Try
-            Dim BaseKey As RegistryKey = RegistryKey.OpenBaseKey(registryHive, CInt(IIf(Is64(), RegistryView.Registry64, RegistryView.Registry32)))
-            Return BaseKey.OpenSubKey(subKeyName, writeable)
+            Using BaseKey As RegistryKey = RegistryKey.OpenBaseKey(registryHive, CInt(IIf(Is64(), RegistryView.Registry64, RegistryView.Registry32)))
+                Return BaseKey.OpenSubKey(subKeyName, writeable)
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
     End Function
 
     Public Shared Function SetRegistryValue(ByVal valueName As String, ByVal objectValue As Object, Optional ByVal subKeyName As String = "", Optional ByVal softwareRoot As String = "BelvoDex") As Boolean
+        Dim Key As RegistryKey = Nothing
         Try
-            Dim Key As RegistryKey
             Key = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, $"Software\{softwareRoot}" & IIf(subKeyName.Length > 0, "\" & subKeyName, ""), True)
             If Key Is Nothing Then
                 Key = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, "Software", True)
-                Key.CreateSubKey(softwareRoot & IIf(subKeyName.Length > 0, "\" & subKeyName, ""), Microsoft.Win32.RegistryKeyPermissionCheck.Default)
+                Key.CreateSubKey(softwareRoot & IIf(subKeyName.Length > 0, "\" & subKeyName, ""), Microsoft.Win32.RegistryKeyPermissionCheck.Default).Close()
+                Key.Close()
                 Key = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, $"Software\{softwareRoot}" & IIf(subKeyName.Length > 0, "\" & subKeyName, ""), True)
             End If
             If valueName Is Nothing And subKeyName.Length > 0 Then
+                If Key IsNot Nothing Then Key.Close()
                 Key = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, $"Software\{softwareRoot}", True)
                 If Not Key Is Nothing Then
                     Key.DeleteSubKey(subKeyName)
@@ -128,6 +131,10 @@ Public Class Tools
                     Key.DeleteValue(valueName)
                 ElseIf TypeOf objectValue Is String Then
                     Key.SetValue(valueName, objectValue, Microsoft.Win32.RegistryValueKind.String)
+                ElseIf TypeOf objectValue Is Long AndAlso Not FitsDWord(objectValue) Then
+                    Key.SetValue(valueName, objectValue, RegistryValueKind.QWord)
+                ElseIf (TypeOf objectValue Is Double Or TypeOf objectValue Is Decimal) AndAlso Not FitsDWord(objectValue) Then
+                    Key.SetValue(valueName, objectValue.ToString, Microsoft.Win32.RegistryValueKind.String)
                 ElseIf TypeOf objectValue Is Double Or TypeOf objectValue Is Short Or TypeOf objectValue Is Integer Or TypeOf objectValue Is Long Or TypeOf objectValue Is Boolean Or TypeOf objectValue Is Decimal Then
                     Key.SetValue(valueName, objectValue, RegistryValueKind.DWord)
                 Else
@@ -137,12 +144,19 @@ Public Class Tools
             Return True
         Catch ex As Exception
             Return False
+        Finally
+            If Key IsNot Nothing Then Key.Close()
         End Try
     End Function
 
+    Private Shared Function FitsDWord(value As Object) As Boolean
+        Dim d As Double = Convert.ToDouble(value)
+        Return d = Math.Truncate(d) AndAlso d >= Integer.MinValue AndAlso d <= Integer.MaxValue
+    End Function
+
     Public Shared Function GetRegistryValue(ByVal valueName As String, Optional ByVal defaultValue As Object = Nothing, Optional ByVal subKeyName As String = "", Optional ByVal softwareRoot As String = "BelvoDex") As Object
+        Dim Key As RegistryKey = Nothing
         Try
-            Dim Key As RegistryKey
             Key = OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, $"Software\{softwareRoot}" & IIf(subKeyName.Length > 0, "\" & subKeyName, ""), True)
             Dim currentValue As Object = Key.GetValue(valueName)
             If currentValue Is Nothing Then
@@ -152,6 +166,8 @@ Public Class Tools
             End If
         Catch ex As Exception
             Return Nothing
+        Finally
+            If Key IsNot Nothing Then Key.Close()
         End Try
     End Function
 
@@ -425,7 +441,12 @@ Public Class Tools
             Dim messageLength As Integer = BitConverter.ToInt32(messageLengthBytes, 0)
             nonGZipStream.Position = 0
             Dim outputBytes(messageLength - 1) As Byte
-            gZipStream.Read(outputBytes, 0, messageLength)
+            Dim totalRead As Integer = 0
+            Dim bytesRead As Integer
+            Do
+                bytesRead = gZipStream.Read(outputBytes, totalRead, messageLength - totalRead)
+                totalRead += bytesRead
+            Loop While bytesRead > 0 AndAlso totalRead < messageLength
             gZipStream.Dispose()
             nonGZipStream.Dispose()
             Return Encoding.GetString(outputBytes)
@@ -537,14 +558,16 @@ Public Class Tools
             Dim udt As String = ""
             For Each objMO In objMOC
                 If PreviousAddress.Length > 0 And objMO("MacAddress") = PreviousAddress Then 'First try same mac address
-                    MacAdress &= objMO("MacAddress").ToString
+                    MacAdress = objMO("MacAddress").ToString
                     Exit For
                 End If
-                If objMO("IPEnabled") = True Then
+                If objMO("IPEnabled") = True And MacAdress.Length = 0 Then
                     MacAdress &= objMO("MacAddress").ToString
-                    Exit For
+                    If PreviousAddress.Length = 0 Then Exit For
                 End If
             Next
+            objMOC.Dispose()
+            objWMI.Dispose()
 
             Return MacAdress
         Catch myException As Exception
