@@ -26,7 +26,9 @@ Public Class TranslateObject
 				' Each pair is added under both names, so one lookup translates either way. A
 				' repeated name makes Add throw.
 				resultColl.Add(dr("en-us"), dr("sv"))
-				resultColl.Add(dr("sv"), dr("en-us"))
+				If String.Compare(CStr(dr("sv")), CStr(dr("en-us")), True) <> 0 Then
+					resultColl.Add(dr("sv"), dr("en-us"))
+				End If
 			Next
 			Return resultColl
 		Catch ex As Exception
