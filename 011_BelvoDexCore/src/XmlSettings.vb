@@ -9,8 +9,8 @@ Public Class XmlSettings
 
 	Public Sub New(ByVal SettingsXmlFile As String)
 		mySettingsXmlFile = SettingsXmlFile
-		' Every lowercase "xml" becomes "xsd", so "settings.xml" pairs with "settings.xsd".
-		mySettingsXsdFile = SettingsXmlFile.Replace("xml", "xsd")
+		' Only the extension becomes "xsd", so "settings.xml" pairs with "settings.xsd".
+		mySettingsXsdFile = Path.ChangeExtension(SettingsXmlFile, ".xsd")
 		If Directory.Exists(Path.GetDirectoryName(mySettingsXmlFile)) = False Then
 			Directory.CreateDirectory(Path.GetDirectoryName(mySettingsXmlFile))
 		End If
@@ -89,9 +89,9 @@ Public Class XmlSettings
 						Return CDate(value)
 					Else
 						If IsNumeric(value) Then
-							' A comma is read as the decimal separator. If Single fails,
+							' A comma or period is read as the decimal separator. If Single fails,
 							' Double is used.
-							If value.IndexOf(",") > -1 Then
+							If value.IndexOf(",") > -1 Or value.IndexOf(".") > -1 Then
 								Try
 									Return CSng(value)
 								Catch ex As Exception
@@ -107,7 +107,7 @@ Public Class XmlSettings
 								End Try
 							End If
 						Else
-							If value.IndexOf("false") > -1 Or value.IndexOf("true") > -1 Then
+							If value.ToLower = "false" Or value.ToLower = "true" Then
 								Return CBool(value)
 							Else
 								Return value.ToString
