@@ -152,6 +152,7 @@ Partial Public Class ArticleUserControl
 
             myIsInProgress = True
 
+            ArticleGroupsTable = Nothing
             GetArticleGroupRow(1)
             With GroupUltraComboEditor
                 .DataSource = ArticleGroupsTable
@@ -160,6 +161,7 @@ Partial Public Class ArticleUserControl
                 .Appearance = ControlAppearance
             End With
 
+            UnitTable = Nothing
             If UnitTable Is Nothing Then
                 UnitTable = New SqlTable(ConnectionString, "ArticleUnitsTable", True, "*", "", "", False)
             End If
