@@ -102,6 +102,7 @@ Partial Public Class ArticleUserControl
             DebugLogg("SaveArticleToVisma")
             If UnitUltraComboEditor.Text.Length = 0 Then
                 MsgBox("Visma Integration kräver att du anger en enhet. Varan kommer inte att sparas i Visma Administration.", vbCritical, "Visma Integration")
+                Exit Sub
             End If
             Dim myPriceListCode As String = GetRegistryValue("VismaPriceListCode", "", "Sync", "BelvoDex")
             ' Without a configured price list code nothing is sent, and no Visma session is
