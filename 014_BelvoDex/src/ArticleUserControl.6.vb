@@ -105,7 +105,9 @@ Partial Public Class ArticleUserControl
 
                     With PhotoUltraPictureBox
                         ' Image.FromFile keeps the file locked for as long as this Image is held.
+                        Dim oldImage = TryCast(.Image, Image)
                         .Image = Image.FromFile(OpenFileDialog1.FileName)
+                        If oldImage IsNot Nothing Then oldImage.Dispose()
                         .Visible = True
                     End With
                     ImageUltraButton.Visible = False
@@ -138,7 +140,9 @@ Partial Public Class ArticleUserControl
     Private Sub ImageRemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImageRemoveToolStripMenuItem.Click
         Try
             With PhotoUltraPictureBox
+                Dim oldImage = TryCast(.Image, Image)
                 .Image = Nothing
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 .Visible = False
             End With
             ImageUltraButton.Visible = True
@@ -250,6 +254,9 @@ Partial Public Class ArticleUserControl
         Catch ex As Exception
             ErrorHandler(ex, "ArticleUserControl.AddByBarCodeButton.Click")
         Finally
+            If myCombiAddByBarCodeDialog IsNot Nothing Then
+                myCombiAddByBarCodeDialog.Dispose()
+            End If
             If wasOpen Then
                 ' This runs in Finally, so the reader is reopened even when the dialog throws.
                 myMainFormBarCodeReaderSerialPort.Open()
@@ -297,6 +304,8 @@ Partial Public Class ArticleUserControl
                     'Datamaterialet i CombiArticlesTable har ändrat och därmed kan den kopplade
                     'grid:en ladda om sig.
                     CombiFilterGrid.RunFilter($"ArticlesCombiID={ID}", True, False)
+                    CombiFilterGrid_SelectionChanged(Nothing)
+                    RaiseEvent CombiArticles_HasChanged()
                     With myCombiAddByBarCodeDialog.InfoLabel
                         'Presentera för operatören att artikeln lades till och visa även informationstext
                         'om att enheten kan anvädnas vidare för att lägga till nya artiklar (scanna nya
