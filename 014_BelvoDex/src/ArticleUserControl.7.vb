@@ -229,7 +229,7 @@ Partial Public Class ArticleUserControl
 
     ''' <summary>
     ''' Takes Object so it can serve as a thread start. The parameter must be a
-    ''' DynamicsItemThreadParameters, or the cast throws and is swallowed below.
+    ''' DynamicsItemThreadParameters, or the cast throws and is reported below.
     ''' </summary>
     Private Sub DynamicsGetStockQuantity(param As Object)
         Try
@@ -261,7 +261,8 @@ Partial Public Class ArticleUserControl
                        DebugLogg(String.Format("DynamicsUpdateStockQuantityUI.Count: {0}", StockQuantity))
                    End Sub)
             DebugLogg(String.Format("Item_Ledger_Entries.Count: {0}", StockQuantity))
-        Catch
+        Catch ex As Exception
+            ErrorHandler(ex, "DynamicsGetStockQuantity")
         End Try
     End Sub
 
