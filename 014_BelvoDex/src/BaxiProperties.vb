@@ -19,7 +19,7 @@ Public Class BaxiProperties
     Private _powerCycleCheck As Integer = Tools.GetRegistryValue("PowerCycleCheck", 0, "Baxi", "BelvoDex")
     Private _tidSuperVision As Integer = Tools.GetRegistryValue("TidSuperVision", 0, "Baxi", "BelvoDex")
     Private _hostPort As Integer = Tools.GetRegistryValue("HostPort", 9670, "Baxi", "BelvoDex")
-    Private _hostIpAddress As String = Tools.GetRegistryValue("HostIpAddress", "91.102.24.111", "Baxi", "BelvoDex")
+    Private _hostIpAddress As String = Tools.GetRegistryValue("HostIpAddress", "91.102.24.142", "Baxi", "BelvoDex")
     Private _vendorInfoExtended As String = Tools.GetRegistryValue("VendorInfoExtended", "BBS;Retail;02.13.01;57807343803;", "Baxi", "BelvoDex")
     Private _cutterSupport As Integer = Tools.GetRegistryValue("CutterSupport", 0, "Baxi", "BelvoDex")
     Private _printerWidth As Integer = Tools.GetRegistryValue("PrinterWidth", 24, "Baxi", "BelvoDex")
