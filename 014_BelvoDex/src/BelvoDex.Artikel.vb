@@ -27,7 +27,7 @@ Partial Public Class MainForm
 
             ' A card amount already registered no longer matches the new total. The card payment
             ' row is removed and card payment is offered again.
-            If Me.myPayedCardAmount > 0 Then
+            If Me.myPayedCardAmount > 0 AndAlso Not PriceModeStateButtonTool.Checked Then
                 Me.RemovePaymentRow(Globals.PayType.Card)
                 Me.myUseCardTerminal = False
                 Me.EnableButtonsForCreditcardPayment(True, False)
@@ -65,7 +65,7 @@ Partial Public Class MainForm
                                 DebugLogg(String.Format("Standard UnitCode: {0}", ArticleDataRow.Item("UnitCode")))
                                 ' Conversion is looked up only when the chosen unit differs from
                                 ' the article's standard unit.
-                                If ArticleDataRow.Item("UnitCode") <> unitCode Then
+                                If ArticleDataRow.Item("UnitCode").ToString() <> unitCode Then
                                     Dim aArticleUnit = Sync.Dynamics.NAV.Data.GetListOfItemUnitsOfMeasure(ArticleDataRow.Item("Number").ToString(), unitCode)
                                     If aArticleUnit IsNot Nothing Then
                                         If aArticleUnit.Count > 0 Then
@@ -290,9 +290,9 @@ Partial Public Class MainForm
                         If Not .Item("CampaignEndDate") Is DBNull.Value Then
                             ' Only the date part is compared, and both the start and end days are
                             ' included.
-                            If FormatDateTime(.Item("CampaignStartDate"), DateFormat.ShortDate) <= FormatDateTime(Date.Now, DateFormat.ShortDate) _
+                            If CDate(.Item("CampaignStartDate")).Date <= Date.Today _
                                 And _
-                                FormatDateTime(.Item("CampaignEndDate"), DateFormat.ShortDate) >= FormatDateTime(Date.Now, DateFormat.ShortDate) Then
+                                CDate(.Item("CampaignEndDate")).Date >= Date.Today Then
                                 If Not .Item("CampaignDiscount") Is DBNull.Value Then
                                     ' A percent takes precedence. The amount is read only when the
                                     ' percent column is null. A percent or amount of zero or less
