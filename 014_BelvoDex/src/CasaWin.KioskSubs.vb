@@ -20,7 +20,7 @@ Partial Public Class MainForm
                     ' open.
                     If varTable.Rows.Count > 0 Then
                         ' Only the first matching variant and article rows are used.
-                        Dim rows2() As System.Data.DataRow = ArticlesTable.Select(String.Format("Number='{0}'", varTable.Rows(0)("ArticleNumber")))
+                        Dim rows2() As System.Data.DataRow = ArticlesTable.Select(String.Format("Number='{0}'", varTable.Rows(0)("ArticleNumber").ToString.Replace("'", "''")))
 
                         If rows2.Length > 0 Then
                             Dim articleID As Integer = rows2(0)("ID")
@@ -100,6 +100,9 @@ Partial Public Class MainForm
                 Dim StateTimer As New Threading.TimerCallback(AddressOf KioskIdle)
 
                 Dim Seconds As Integer = Tools.GetRegistryValue("IdleSeconds", 60, "Kiosk", "BelvoDex")
+                If KioskIdleTimer IsNot Nothing Then
+                    KioskIdleTimer.Dispose()
+                End If
                 ' Due time and period are both IdleSeconds in milliseconds, e.g. the default 60
                 ' gives 60000.
                 KioskIdleTimer = New Threading.Timer(StateTimer, AutoEvent, Seconds * 1000, Seconds * 1000)
@@ -376,13 +379,18 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Runs on a thread pool thread every IdleSeconds. The checks go in order: leave everything
+    ''' Called on a thread pool thread every IdleSeconds and runs on the UI thread. The checks go in order: leave everything
     ''' while buttons are being edited, and leave a sale that already has a payment so a part-paid
     ''' receipt is never dropped. Otherwise clear an unpaid sale or an open gift card dialog, then
     ''' check the closing hour.
     ''' </summary>
     Private Sub KioskIdle()
         Try
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New MethodInvoker(AddressOf KioskIdle))
+                Return
+            End If
+
             If ReceiptControl.KioskChangeButtonsToolStripMenuItem.Checked Then
                 Return
             End If
