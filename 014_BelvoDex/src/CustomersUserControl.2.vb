@@ -100,7 +100,7 @@ Partial Public Class CustomersUserControl
 
         Try
           ' A missing created date shows today's date. A formatting error leaves the label blank.
-          CreatedDateLabel.Text = IIf(Not DataRow.Item("CreatedDateTime") Is DBNull.Value, FormatDateTime(DataRow.Item("CreatedDateTime"), DateFormat.ShortDate), FormatDateTime(Now(), DateFormat.ShortDate))
+          CreatedDateLabel.Text = If(Not DataRow.Item("CreatedDateTime") Is DBNull.Value, FormatDateTime(DataRow.Item("CreatedDateTime"), DateFormat.ShortDate), FormatDateTime(Now(), DateFormat.ShortDate))
         Catch ex As Exception
           CreatedDateLabel.Text = ""
         End Try
@@ -491,11 +491,11 @@ Partial Public Class CustomersUserControl
       Dim MobileList As New List(Of String)
 
       For Each Row As UltraGridRow In FilterGrid.Grid.Selected.Rows
-        If Row.Cells("Mobile").Value.ToString.Length > 0 And NotWantSmsCheckBox.Checked = False Then MobileList.Add(Row.Cells("Mobile").Value)
+        If Row.Cells("Mobile").Value.ToString.Length > 0 AndAlso Not (Row.Cells("NotWantSms").Value IsNot DBNull.Value AndAlso CBool(Row.Cells("NotWantSms").Value)) Then MobileList.Add(Row.Cells("Mobile").Value)
 
         ' With NAV, Phone is added as well, so one customer can add two entries.
         If Globals.LicenseInfo.IsAppPresent("NAV2015") Then
-          If Row.Cells("Phone").Value.ToString.Length > 0 Then MobileList.Add(Row.Cells("Phone").Value)
+          If Row.Cells("Phone").Value.ToString.Length > 0 AndAlso Not (Row.Cells("NotWantSms").Value IsNot DBNull.Value AndAlso CBool(Row.Cells("NotWantSms").Value)) Then MobileList.Add(Row.Cells("Phone").Value)
         End If
       Next
 
