@@ -656,7 +656,9 @@ Partial Public Class CustomersUserControl
                         ' Image.FromFile keeps the file open while the image lives. A file that
                         ' isn't a readable image, possible via "Alla filer", throws here and skips
                         ' every step below.
+                        Dim oldImage As IDisposable = TryCast(.Image, IDisposable)
                         .Image = Image.FromFile(openFileDialog.FileName)
+                        If oldImage IsNot Nothing Then oldImage.Dispose()
                         .Visible = True
                     End With
                     ImageUltraButton.Visible = False
