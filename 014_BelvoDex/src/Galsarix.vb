@@ -31,23 +31,20 @@ Public Class Galsarix
 
 
             ' The body must be written and the stream closed before GetResponse sends the request.
-            Dim os As IO.Stream = httpWebRequest.GetRequestStream()
-            os.Write(bytes, 0, bytes.Length)
-            os.Close()
+            Using os As IO.Stream = httpWebRequest.GetRequestStream()
+                os.Write(bytes, 0, bytes.Length)
+            End Using
 
-            Dim response As System.Net.WebResponse = httpWebRequest.GetResponse()
-            Console.WriteLine(CType(response, System.Net.HttpWebResponse).StatusDescription)
+            Dim result As String = ""
+            Using response As System.Net.WebResponse = httpWebRequest.GetResponse()
+                Console.WriteLine(CType(response, System.Net.HttpWebResponse).StatusDescription)
 
 
-            os = response.GetResponseStream()
-
-            Dim sr As New IO.StreamReader(os)
-            Dim result As String = sr.ReadToEnd()
-            Console.WriteLine(result)
-
-            sr.Close()
-            os.Close()
-            response.Close()
+                Using sr As New IO.StreamReader(response.GetResponseStream())
+                    result = sr.ReadToEnd()
+                    Console.WriteLine(result)
+                End Using
+            End Using
 
             JsonLogg("Response (should be nothing):" & result, requestUrl)
 
