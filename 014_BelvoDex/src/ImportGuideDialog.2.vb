@@ -42,11 +42,14 @@ Partial Public Class ImportGuideDialog
                         If DataSourceFileNameTextBox.Text.Length > 0 Then
                             If System.IO.File.Exists(DataSourceFileNameTextBox.Text) Then
                                 Dim myConnection As OleDbConnection = ExcelOpenConnection(DataSourceFileNameTextBox.Text)
-                                Dim sheetname As String = ExcelGetSheetName(myConnection)
-                                If sheetname.Length > 0 Then
-                                    mySourceTable = ExcelGetTable(myConnection, "SourceTable", "SELECT * FROM [" & sheetname & "]")
-                                End If
-                                myConnection.Close()
+                                Try
+                                    Dim sheetname As String = ExcelGetSheetName(myConnection)
+                                    If sheetname.Length > 0 Then
+                                        mySourceTable = ExcelGetTable(myConnection, "SourceTable", "SELECT * FROM [" & sheetname & "]")
+                                    End If
+                                Finally
+                                    myConnection.Close()
+                                End Try
                                 WizardTemplate1.GotoPage(4)
 
                                 With Me.myEventList
@@ -84,13 +87,16 @@ Partial Public Class ImportGuideDialog
                             If System.IO.File.Exists(DataSourceFileNameTextBox.Text) Then
 
                                 Dim myConnection As OleDbConnection = ExcelOpenConnection(DataSourceFileNameTextBox.Text)
-                                Dim sheetname As String = ExcelGetSheetName(myConnection)
-                                ' With no sheet name mySourceTable stays Nothing. The trimming
-                                ' loop then throws, and the catch below reports it.
-                                If sheetname.Length > 0 Then
-                                    mySourceTable = ExcelGetTable(myConnection, "SourceTable", "SELECT * FROM [" & sheetname & "]")
-                                End If
-                                myConnection.Close()
+                                Try
+                                    Dim sheetname As String = ExcelGetSheetName(myConnection)
+                                    ' With no sheet name mySourceTable stays Nothing. The trimming
+                                    ' loop then throws, and the catch below reports it.
+                                    If sheetname.Length > 0 Then
+                                        mySourceTable = ExcelGetTable(myConnection, "SourceTable", "SELECT * FROM [" & sheetname & "]")
+                                    End If
+                                Finally
+                                    myConnection.Close()
+                                End Try
 
                                 ' Columns past myNoOfImportColumnsToShowInGrid are removed from
                                 ' mySourceTable itself, not just hidden, so they can never be
@@ -99,6 +105,10 @@ Partial Public Class ImportGuideDialog
                                     mySourceTable.Columns.RemoveAt(myNoOfImportColumnsToShowInGrid)
                                 End While
 
+                                For Each oldComboBox As ComboBox In myComboBoxCollection
+                                    Me.TargetTableWizardPage.Controls.Remove(oldComboBox)
+                                    oldComboBox.Dispose()
+                                Next
                                 myComboBoxCollection.Clear()
                                 Dim myColumnCount As Integer
 
@@ -195,10 +205,10 @@ Partial Public Class ImportGuideDialog
                 End Try
 
             ElseIf NextWizPanel Is ConfirmWizardPage Then
-                Dim normalFont As System.Drawing.Font
-                Dim boldFont As System.Drawing.Font
-                normalFont = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Regular)
-                boldFont = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Bold)
+                ' The two fonts are made once per dialog and kept, as the text box may still draw
+                ' with them after this handler returns.
+                Static normalFont As System.Drawing.Font = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Regular)
+                Static boldFont As System.Drawing.Font = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Bold)
                 Dim T1 As String
                 Dim T2 As String
                 Dim T3 As String
@@ -629,7 +639,7 @@ Partial Public Class ImportGuideDialog
         Try
             Dim myCount As Integer
             For myCount = 0 To mySourceTable.Columns.Count - 1
-                If mySourceTable.Rows(0)(myCount) = columnName Then
+                If mySourceTable.Rows(0)(myCount).ToString = columnName Then
                     GetSourceTableColumnIndexFromTableRowZero = myCount
                     Exit Function
                 End If
