@@ -70,7 +70,7 @@ Partial Public Class ImportGuideDialog
         I = I + 1
       Next
       myCashButtonsTable.Save(True)
-      myNewCount = myNewCount - 1
+      If DataSourceFirstRowHasColumnNamesCheckBox.Checked Then myNewCount = myNewCount - 1
       myEventList.SetEventStatus("InsertButtons", Design.EventList.Status.Done, IIf(myNewCount > 0, myNewCount.ToString + " knappar importerade", " "))
       Application.DoEvents()
 
@@ -173,6 +173,7 @@ Partial Public Class ImportGuideDialog
   ''' mySourceErrorTable, which is shown on the next wizard page.
   ''' </summary>
   Private Sub ExcelImportArticles()
+    Dim ExcelConnection As System.Data.OleDb.OleDbConnection = Nothing
     Try
       Cursor = Cursors.WaitCursor
       'Columns 
@@ -210,7 +211,7 @@ Partial Public Class ImportGuideDialog
       myEventList.SetEventStatus("OpenDatabase", Design.EventList.Status.Active)
       Application.DoEvents()
 
-      Dim ExcelConnection As System.Data.OleDb.OleDbConnection = ExcelOpenConnection(DataSourceFileNameTextBox.Text)
+      ExcelConnection = ExcelOpenConnection(DataSourceFileNameTextBox.Text)
       Dim sheetName As String = ExcelGetSheetName(ExcelConnection)
 
       myEventList.SetEventStatus("OpenDatabase", Design.EventList.Status.Done)
@@ -236,6 +237,7 @@ Partial Public Class ImportGuideDialog
 
       Dim UpdateNumber As Integer = 0
       Dim InsertNumber As Integer = 0
+      Dim DefaultGroupIDInt As Integer = 1
 
       EnterNo = 0
       For Each mySourceRow As DataRow In mySourceTable.Rows
@@ -254,7 +256,7 @@ Partial Public Class ImportGuideDialog
           Dim ImportedProductGroupRows As DataRow() = Nothing
           If UnitIndex >= 0 Then
 
-            ImportedProductGroupRows = ArticleUnitsTable.Select("Description='" & mySourceRow(UnitIndex).ToString & "'")
+            ImportedProductGroupRows = ArticleUnitsTable.Select("Description='" & mySourceRow(UnitIndex).ToString.Replace("'", "''") & "'")
 
             ' A unit is created only for a non-empty cell that matches no existing description. It
             ' is saved at once so later rows with the same unit find it.
@@ -293,8 +295,8 @@ Partial Public Class ImportGuideDialog
               ArticleGroupIDInt = ArticleGroupsTable.ID
             End If
           Else
-            ' With no group column, a "Standard" group is created only when no groups exist.
-            ' Otherwise every row keeps group ID 1.
+            ' With no group column, a "Standard" group is created only when no groups exist, and
+            ' rows then use its ID. Otherwise every row keeps group ID 1.
             If ArticleGroupsTable.Rows.Count = 0 Then
               Dim myArticleGroupRow As DataRow = ArticleGroupsTable.NewRow
               myArticleGroupRow("Number") = ""
@@ -305,7 +307,7 @@ Partial Public Class ImportGuideDialog
               myArticleGroupRow("NotifyMessage") = ""
               ArticleGroupsTable.Rows.Add(myArticleGroupRow)
               ArticleGroupsTable.Save(True)
-              ArticleGroupIDInt = ArticleGroupsTable.ID
+              DefaultGroupIDInt = ArticleGroupsTable.ID
             End If
           End If
 
@@ -316,7 +318,7 @@ Partial Public Class ImportGuideDialog
             ' Existing articles are matched on the first 20 characters of the number. New ones
             ' store the same 20 characters with the spaces trimmed, so "A12" stays "A12" and a
             ' 25-character number keeps its first 20 characters.
-            ImportedProductGroupRows = ArticleTable.Select("Number='" & Strings.Left(mySourceRow(NumberIndex).ToString, 20) & "'")
+            ImportedProductGroupRows = ArticleTable.Select("Number='" & Strings.Left(mySourceRow(NumberIndex).ToString, 20).Replace("'", "''") & "'")
             If ImportedProductGroupRows.Length > 0 Then
               DataRow = ImportedProductGroupRows(0)
               Try
@@ -378,7 +380,7 @@ Partial Public Class ImportGuideDialog
             If GroupIndex >= 0 Then
               DataRow("ArticleGroupID") = ArticleGroupIDInt
             ElseIf DataRow("ArticleGroupID") Is System.DBNull.Value Or NewArticle Then
-              DataRow("ArticleGroupID") = 1
+              DataRow("ArticleGroupID") = DefaultGroupIDInt
             End If
 
             If UnitIndex >= 0 Then
@@ -544,6 +546,7 @@ Partial Public Class ImportGuideDialog
       ErrorHandler(ex, "ImportDialog_ExcelImportArticles")
       Throw ex
     Finally
+      If ExcelConnection IsNot Nothing Then ExcelConnection.Close()
       Cursor = Cursors.Default
     End Try
   End Sub
