@@ -128,6 +128,7 @@ Partial Public Class ImportGuideDialog
                 ' failed save, is ignored.
                 System.Diagnostics.Process.Start(fileName)
             Catch objException As System.IO.FileNotFoundException
+            Catch objException As System.ComponentModel.Win32Exception
             End Try
         Catch ex As Exception
             Globals.ErrorHandler(ex, "ImportDialog.Export")
@@ -238,10 +239,10 @@ Partial Public Class ImportGuideDialog
             Dim SieTrans As String
 
             Dim sie As BelvoDex.Common.Sie = New BelvoDex.Common.Sie
-            ' A business day runs from 06:00 to 05:59 the next morning, so toDate gets one extra
+            ' A business day runs from 06:00 up to 06:00 the next morning, so toDate gets one extra
             ' day to take in that last night. With fromDate D and toDate T, the window is D 06:00
-            ' to T+1 05:59. Only journaled receipts (State <= 0 with a JournalNumber) are counted.
-            Dim ExportTable As DataView = sie.GetSalesAccounts2(ConnectionString, String.Format("CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<='{1:yyyy-MM-dd 05:59}' AND State<=0 AND JournalNumber IS NOT NULL", fromDate, toDate.AddDays(1)))
+            ' up to T+1 06:00. Only journaled receipts (State <= 0 with a JournalNumber) are counted.
+            Dim ExportTable As DataView = sie.GetSalesAccounts2(ConnectionString, String.Format("CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 06:00}' AND State<=0 AND JournalNumber IS NOT NULL", fromDate, toDate.AddDays(1)))
 
             ' Returns before the file is opened, so an empty period creates and overwrites no
             ' file.
@@ -261,11 +262,12 @@ Partial Public Class ImportGuideDialog
                 End Try
 
                 ' When the setting is empty it is filled with 1399 and saved, and
-                ' ObservationAccountNumber is not set in this call.
+                ' ObservationAccountNumber is set to 1399 as well.
                 If SettingsTable.Rows(0).Item("DiffAccountNumber") IsNot DBNull.Value Then
                     ObservationAccountNumber = SettingsTable.Rows(0).Item("DiffAccountNumber")
                 Else
                     SettingsTable.Rows(0).Item("DiffAccountNumber") = 1399
+                    ObservationAccountNumber = 1399
                     SettingsTable.Save(False)
                 End If
             End If
@@ -287,7 +289,7 @@ Partial Public Class ImportGuideDialog
 
             ' WriteAccounts writes ObservationAccountNumber into rows of this view that have no
             ' account. Period grouping reuses this view, so its #TRANS rows get the substitute
-            ' account. Day grouping queries again per day and does not get the substitute.
+            ' account. Day grouping queries again per day and sets the substitute per row.
             WriteAccounts(ExportTable)
 
 
@@ -299,10 +301,10 @@ Partial Public Class ImportGuideDialog
                 Case Grouping.Day
                     Dim d As Date = fromDate
                     ' Steps through each business day from fromDate to toDate inclusive. Each day
-                    ' gets its own 06:00-05:59 window and its own #VER, and days without rows
+                    ' gets its own 06:00-06:00 window and its own #VER, and days without rows
                     ' write nothing.
                     While d < toDate.AddDays(1)
-                        ExportTable = sie.GetSalesAccounts2(ConnectionString, String.Format("CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<='{1:yyyy-MM-dd 05:59}' AND State<=0 AND JournalNumber IS NOT NULL", d, d.AddDays(1)))
+                        ExportTable = sie.GetSalesAccounts2(ConnectionString, String.Format("CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 06:00}' AND State<=0 AND JournalNumber IS NOT NULL", d, d.AddDays(1)))
                         If ExportTable.Count > 0 Then
 
                             Verifikat = String.Empty
@@ -319,6 +321,7 @@ Partial Public Class ImportGuideDialog
                                 ' comma culture, 1234.5 becomes "1234,50", then "1234.50", then is
                                 ' padded left to "  1234.50". The braces hold the object list:
                                 ' "1<tab>unit" when a ProfitUnit is set, otherwise empty.
+                                If Row.Item("AccountNumber") Is DBNull.Value Then Row.Item("AccountNumber") = ObservationAccountNumber
                                 SieTrans = Chr(9) & "#TRANS" & Chr(9) & Row.Item("AccountNumber") & Chr(9) & _
                                 "{" & ProfitUnit & "}" & Chr(9) & String.Format("{0:0.00}", Row.Item("Amount")).Replace(",", ".").PadLeft(9) & Chr(13) & Chr(10)
 
@@ -382,6 +385,7 @@ Partial Public Class ImportGuideDialog
             End If
 
         Catch ex As Exception
+            If FileWriter IsNot Nothing Then FileWriter.Close()
             Globals.ErrorHandler(ex, "ImportDialog_Sie_CreateFileByDate")
             Return "Fel uppstod, kontakta supporten för assistans!"
         End Try
@@ -470,6 +474,15 @@ Partial Public Class ImportGuideDialog
                 verifikat = verifikat & vbTab & "#TRANS" & vbTab & row.Item("AccountNumber") & vbTab & ("{}" & vbTab) & String.Format("{0:0.00}", row.Item("Amount")).Replace(",", ".").PadLeft(9) & vbCrLf
                 balance += row("Amount")
             Next
+
+            If Not balance = Decimal.Zero Then
+                verifikat = verifikat & vbTab & "#TRANS" & vbTab & _
+                ObservationAccountNumber & vbTab & "{}" & vbTab & _
+                String.Format("{0:0.00}", (balance * -1)).Replace(",", ".").PadLeft(9) & vbCrLf
+
+                UnbalancedVerificationsID.Add(lastID)
+                UnbalancedVerificationBlocks += verifikat & "}"
+            End If
 
             FileWriter.Write(verifikat)
             FileWriter.Write("}" & vbCrLf)
