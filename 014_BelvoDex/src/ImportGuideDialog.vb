@@ -116,6 +116,8 @@ Partial Public Class ImportGuideDialog
             Dim myRegistryKey As Microsoft.Win32.RegistryKey = Core.Tools.OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, "Software\BelvoDex\Common", True)
             If myRegistryKey Is Nothing Then
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\BelvoDex\Common", "ImportNotShowStartPage", WelcomeDontShowThisPageUltraCheckEditor.Checked)
+            Else
+                myRegistryKey.Close()
             End If
 
             WelcomePictureBox.Image = Framework.UI.Images.Image.GetImageByName("sqlsplash_136x399px")
@@ -225,7 +227,7 @@ Partial Public Class ImportGuideDialog
                 .DefaultExt = "xml"
                 .Title = "Spara som"
                 .FileName = myFile
-                .InitialDirectory = openString
+                .InitialDirectory = myPath
             End With
 
             myEventList = New Design.EventList
