@@ -161,7 +161,7 @@ Partial Public Class MainForm
                         ReceiptRowsSummary.Discount += item("PriceInclVat") * item("Quantity") - item("TotalInclVat")
                         myTableHasChanged = True
                         item("State") = 0
-                    ElseIf item("State") = 3 Or item("State") = 2 Then
+                    ElseIf item("State") = 3 Or (item("State") = 2 And item("SessionID") Is DBNull.Value) Then
                         Dim SqlTable As New SqlTable(ConnectionString, "CashRowsTable", True, "*", "", "", True)
                         Dim row As DataRow = SqlTable.NewRow
                         For Each column As DataColumn In SqlTable.Columns
@@ -198,7 +198,7 @@ Partial Public Class MainForm
                         End Try
 
                         ' The stored copy of a voided line keeps zero amounts and stays out of
-                        ' statistics, while the in-memory row keeps its values for the summary.
+                        ' statistics, and the line is left out of the summary below.
                         If item("State") = 2 Then
                             row("PriceInclVat") = 0
                             row("TotalInclVat") = 0
@@ -218,12 +218,15 @@ Partial Public Class MainForm
                         SqlTable.Save(True)
                         item("SessionID") = thisId
                         item("CashID") = CashID
-                        ReceiptRowsSummary.Quantity += item("Quantity")
-                        ReceiptRowsSummary.Discount += item("PriceInclVat") * item("Quantity") - item("TotalInclVat")
+                        If item("State") <> 2 Then
+                            ReceiptRowsSummary.Quantity += item("Quantity")
+                            ReceiptRowsSummary.Discount += item("PriceInclVat") * item("Quantity") - item("TotalInclVat")
+                        End If
                         myTableHasChanged = True
                         ' Setting State to 0 makes a second save of the same receipt only count
-                        ' this line instead of inserting it again.
-                        item("State") = 0
+                        ' this line instead of inserting it again. A voided line keeps State 2
+                        ' and, having a SessionID, is not inserted again.
+                        If item("State") <> 2 Then item("State") = 0
                     End If
                 End If
             Next
