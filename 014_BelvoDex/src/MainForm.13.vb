@@ -85,14 +85,15 @@ Partial Public Class MainForm
 
                             If LicenseInfo.IsAppPresent("PINCHOS") Then
                                 Dim myDbName As String = GetDataFromConnectionString(ConnectionString, "Initial Catalog")
-                                ' Failures of the PINCHOS call are dropped, so the loop goes on
+                                ' Failures of the PINCHOS call are reported, and the loop goes on
                                 ' with the next card.
                                 Try
                                     StatusbarInternetPanel(True)
                                     wsPinchos.InsertGiftcardData("00000000-0000-0000-0000-000000000000", myDbName, Date.Now, MRow("Amount"), CashID, ClientTable.Rows(0)("OrgNumber"), MRow("CardData"))
-                                    StatusbarInternetPanel(False)
                                 Catch ex As Exception
-
+                                    ErrorHandler(ex, "SaveAfterPayment.InsertGiftcardData")
+                                Finally
+                                    StatusbarInternetPanel(False)
                                 End Try
                             End If
 
