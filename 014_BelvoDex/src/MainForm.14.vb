@@ -195,7 +195,8 @@ Partial Public Class MainForm
                 .FontData.Name = Globals.StandardButtonFontName
                 .FontData.SizeInPoints = Globals.StandardButtonFontSize
 
-                .CreateFont(New Font("MS Sans Serif", 14, FontStyle.Regular))
+                Using baseFont As New Font("MS Sans Serif", 14, FontStyle.Regular), createdFont As Font = .CreateFont(baseFont)
+                End Using
             End With
 
             With Globals.StatusBarAppearance
@@ -299,7 +300,7 @@ Partial Public Class MainForm
                 ' The border takes the text colour, 42,42,42. The panel, control, group box and
                 ' active tab borders below copy it.
                 .BorderColor = .ForeColor
-                .BorderColor2 = .BorderColor2
+                .BorderColor2 = .BorderColor
             End With
 
 
