@@ -361,6 +361,7 @@ Partial Public Class MainForm
                 InitilizeBarCodeSerialPort(Me.myBarCodeScannerSerialPort, Me.BarCodeReaderCOMPortComboBox.Text)
                 Me.BarCodeActivateCheckBox.Checked = CBool(Tools.GetRegistryValue("Activate", False, "BarCodeReader", "BelvoDex"))
             Catch ex As System.Exception
+                ErrorHandler(ex, "Initialize.BarCodeReader")
             End Try
             'Övrigt
             Try
