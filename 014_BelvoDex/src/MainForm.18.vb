@@ -124,13 +124,13 @@ Partial Public Class MainForm
             Dim myInputCols = InputBox("Ange hur många knappar i bredd du vill ha (max 10).", "Antal knappar", myInputColDefault)
             Dim myInputRows As String
             If IsNumeric(myInputCols) Then
-                ' Only the upper limit of 10 is checked.
-                If CDbl(myInputCols) > 10 Then
+                ' The width must be between 1 and 10.
+                If CDbl(myInputCols) > 10 Or CDbl(myInputCols) < 1 Then
                     MsgBox("Max antal är 10 stycken!", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Nya knappar")
                 Else
                     myInputRows = InputBox("Ange hur många knappar i höjd du vill ha (max 10).", "Antal knappar", myInputRowDefault)
                     If IsNumeric(myInputRows) Then
-                        If CDbl(myInputRows) > 10 Then
+                        If CDbl(myInputRows) > 10 Or CDbl(myInputRows) < 1 Then
                             MsgBox("Max antal är 10 stycken!", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Nya knappar")
                         Else
                             If MsgBox("Är du helt säker på att du vill radera alla knappar och börja om?", vbYesNo Or MsgBoxStyle.DefaultButton2, "Nya knappar") <> vbYes Then Exit Sub
@@ -235,7 +235,7 @@ Partial Public Class MainForm
                 If myButton.Command.Function = CashButtonPanel.Functions.ShowTabLayer.ToString Then
                     ' A position already present in the SQL text is skipped, so each position is
                     ' written once.
-                    If myButton.Position <> button.Position And Not mySQL.Contains(myButton.Position) Then
+                    If myButton.Position <> button.Position And Not mySQL.Contains(" WHERE Position='" & myButton.Position.ToString & "' ") Then
                         mySQL += "UPDATE CashButtonsTable SET Text='" & myButton.Text.Replace("'", "''") & "'," & "Font='" & myButton.Font.Name & "," & myButton.Font.Size & "," & myButton.Font.Bold & "'," & "ForeColor='" & myButton.Appearance.ForeColor.R & "," & myButton.Appearance.ForeColor.G & "," & myButton.Appearance.ForeColor.B & "'," & "BackColor='" & myButton.Appearance.BackColor.R & "," & myButton.Appearance.BackColor.G & "," & myButton.Appearance.BackColor.B & "'," & "BackColor2='" & myButton.Appearance.BackColor2.R & "," & myButton.Appearance.BackColor2.G & "," & myButton.Appearance.BackColor2.B & "'," & "Command='ShowTabLayer(" & myButton.Command.Argument1 & ")'" & " WHERE Position='" & myButton.Position.ToString & "' "
 
                     End If
