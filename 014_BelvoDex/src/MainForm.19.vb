@@ -90,7 +90,9 @@ Partial Public Class MainForm
                     ImagePath = System.IO.Path.GetDirectoryName(.FileName)
 
                     ' Image.FromFile keeps the file open for as long as the image is in use.
+                    Dim oldImage As Image = homeUserControl.HomeButtonsUltraPanel.Appearance.ImageBackground
                     homeUserControl.HomeButtonsUltraPanel.Appearance.ImageBackground = Image.FromFile(.FileName)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                     homeUserControl.HomeButtonsUltraPanel.Appearance.ImageBackgroundStyle = Infragistics.Win.ImageBackgroundStyle.Stretched
                 End If
             End With
@@ -103,7 +105,9 @@ Partial Public Class MainForm
         Try
             If MsgBox("Vill du ta bort bakgrundsbilden?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Bakgrundsbild") = MsgBoxResult.Yes Then
                 SetRegistryValue("BackgroundImage", "", "Settings\Mainform", "BelvoDex")
+                Dim oldImage As Image = homeUserControl.HomeButtonsUltraPanel.Appearance.ImageBackground
                 homeUserControl.HomeButtonsUltraPanel.Appearance.ImageBackground = Nothing
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             End If
         Catch ex As Exception
             ErrorHandler(ex, "")
@@ -248,9 +252,9 @@ Partial Public Class MainForm
             End If
             GetButton("TableNoteSetTakeAwayVat").Enabled = IIf(myRowID >= 0, EnableButtonsEnabled, EnableButtonDisabled)
             If LicenseInfo.IsAppPresent("PINCHOS") Then
-                ' And evaluates both sides, so CashTable.Rows(0) is read even when RowsTable is
-                ' empty. This line can only disable the button, never re-enable it.
-                If RowsTable.Rows.Count > 0 And CashTable.Rows(0).Item("TableNumber") = 0 Then GetButton("TableNoteShowTableButtonLayer").Enabled = False
+                ' AndAlso skips CashTable.Rows(0) when RowsTable is empty. This line can only
+                ' disable the button, never re-enable it.
+                If RowsTable.Rows.Count > 0 AndAlso CashTable.Rows(0).Item("TableNumber") = 0 Then GetButton("TableNoteShowTableButtonLayer").Enabled = False
             End If
             If RowsTable IsNot Nothing Then
                 ' Row 1 cannot move up.
