@@ -70,6 +70,8 @@ Partial Public Class MainForm
                 ' ta bort bild 
                 With myButton
                     .Appearance.Image = Nothing
+                    If .Appearance.ImageBackground IsNot Nothing Then .Appearance.ImageBackground.Dispose()
+                    If .Photo IsNot Nothing Then .Photo.Dispose()
                     .Appearance.ImageBackground = Nothing
                     ' Adding a picture clears Text, so the label is restored from Caption.
                     .Text = .Caption
@@ -90,12 +92,14 @@ Partial Public Class MainForm
                     If .ShowDialog = Windows.Forms.DialogResult.OK Then
                         With myButton
                             ' The file is loaded twice, giving Photo and ImageBackground separate
-                            ' Bitmap instances. Bitmap.FromFile keeps the file open while each
-                            ' image lives.
-                            .Photo = Bitmap.FromFile(F.FileName)
+                            ' Bitmap instances. Each is an in-memory copy, so the file is not
+                            ' kept open.
+                            If .Photo IsNot Nothing Then .Photo.Dispose()
+                            .Photo = KioskLoadImage(F.FileName)
                             .ImageFileName = F.FileName
                             With .Appearance
-                                .ImageBackground = Bitmap.FromFile(F.FileName)
+                                If .ImageBackground IsNot Nothing Then .ImageBackground.Dispose()
+                                .ImageBackground = KioskLoadImage(F.FileName)
                                 ' kolla om bilden är stor - isåfall sträck ut den lite 
                                 If .ImageBackground.Width > myButton.Width * 4 Then
                                     .ImageBackgroundStyle = Infragistics.Win.ImageBackgroundStyle.Stretched
@@ -274,7 +278,7 @@ Partial Public Class MainForm
         Try
             Dim B As CashTouchUltraButton = DirectCast(sender.Owner, ContextMenuStrip).SourceControl
             ButtonCopy(B)
-            myCashButtonsPanel.ResetButton(B)
+            myKioskButtonsPanel.ResetButton(B)
             myButtonIsCutted = True
             Logg(String.Format("Klippt ut knapp {0}", B.Caption), "BelvoDex")
         Catch ex As Exception
@@ -393,11 +397,19 @@ Partial Public Class MainForm
 
     Private Sub KioskSetLogotype_Event(ByVal fileName As String) Handles kioskSettingsDialog.SetLogotype
         Try
-            ReceiptControl.Panel3.BackgroundImage = Bitmap.FromFile(fileName)
+            Dim oldImage As Image = ReceiptControl.Panel3.BackgroundImage
+            ReceiptControl.Panel3.BackgroundImage = KioskLoadImage(fileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         Catch ex As Exception
             ErrorHandler(ex, "")
         End Try
     End Sub
+
+    Private Function KioskLoadImage(ByVal fileName As String) As Image
+        Using img As Image = Image.FromFile(fileName)
+            Return New Bitmap(img)
+        End Using
+    End Function
 
     Private Sub KioskUseGiftcard_Event(ByVal active As Boolean) Handles kioskSettingsDialog.UseGiftcard
         Try
