@@ -177,23 +177,26 @@ Partial Public Class MainForm
     ''' and then the whole frame is handled at once.
     ''' </summary>
     Private Sub StathmosShowInfoInUI(info As String)
+        Dim remainder As String = ""
         Try
             StathmosWeightBuffer &= info
             ' Line breaks are stripped so that each log entry stays on one line.
             Globals.DebugLogg(String.Format("Stathmos Buffer: {0}", StathmosWeightBuffer.Replace(Chr(13), "").Replace(Chr(13) & Chr(10), "").Replace(Chr(10), "")))
-            ' Everything in the buffer is cleared after a CR, including any text that arrived
-            ' after it in the same chunk.
+            ' After a CR the handled frame is cleared, and any text that arrived after it in the
+            ' same chunk is kept for the next frame.
             If StathmosWeightBuffer.Contains(Chr(13)) Then
+                remainder = StathmosWeightBuffer.Substring(StathmosWeightBuffer.IndexOf(Chr(13)) + 1).TrimStart(Chr(10))
+                StathmosWeightBuffer = StathmosWeightBuffer.Substring(0, StathmosWeightBuffer.IndexOf(Chr(13)) + 1)
                 If StathmosWeightBuffer.Substring(0, 1) = "w" Then
                     myStathmosUserControl.StathmosWeightLabel.Text = StathmosWeightBuffer
                     ' A frame starting with "w" holds the weight from index 2 up to "kg" and a
                     ' status code after it. For example, "w  1.250kg 0" gives weight text "1.250"
-                    ' and status 0. A frame without "kg" throws here, and the catch below clears
-                    ' the buffer.
+                    ' and status 0. A frame without "kg" throws here, and the catch below drops
+                    ' the frame.
                     Dim weightString As String = StathmosWeightBuffer.Substring(2, StathmosWeightBuffer.IndexOf("kg") - 2).Trim
-                    ' The dot is swapped for a comma, so "1.250" parses as 1.25 only when the
-                    ' current culture uses a comma as the decimal separator.
-                    Dim weight As Decimal = CDec(weightString.Replace(".", ","))
+                    ' The weight text uses a dot as decimal separator, so "1.250" parses as 1.25
+                    ' whatever the current culture is.
+                    Dim weight As Decimal = Decimal.Parse(weightString, Globalization.CultureInfo.InvariantCulture)
                     Dim statusString As String = StathmosWeightBuffer.Substring(StathmosWeightBuffer.IndexOf("kg") + 2).Trim
                     Dim statusCode As Integer = CInt(statusString)
                     Globals.DebugLogg(String.Format("Stathmos Status: {0} Weight: {1}", statusCode, weight))
@@ -237,12 +240,12 @@ Partial Public Class MainForm
 
                 End If
 
-                StathmosWeightBuffer = ""
+                StathmosWeightBuffer = remainder
             End If
         Catch ex As Exception
             ' A frame that cannot be parsed is only logged and dropped. The receipt row keeps its
             ' previous value.
-            StathmosWeightBuffer = ""
+            StathmosWeightBuffer = remainder
             Globals.DebugLogg(String.Format("Stathmos Exception {0}", ex.Message))
         End Try
     End Sub
@@ -499,9 +502,8 @@ Partial Public Class MainForm
                 If row IsNot Nothing Then
                     Dim FreeTextDialog As New FreeTextDialog
                     ' The description holds the article title before the first CR and the free
-                    ' text after it. Only the part directly after the first CR is loaded into the
-                    ' editor.
-                    Dim split() As String = row("Description").ToString.Split(Chr(13))
+                    ' text after it. Everything after the first CR is loaded into the editor.
+                    Dim split() As String = row("Description").ToString.Split(New Char() {Chr(13)}, 2)
                     With FreeTextDialog
                         .Text = split(0)
                         If split.Length > 1 Then .FreeTextUltraTextEditor.Text = split(1).Trim
