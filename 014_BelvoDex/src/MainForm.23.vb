@@ -388,6 +388,9 @@ Partial Public Class MainForm
                 If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf FlashFileTabInRed))
                 Return
             End If
+            ' A tick queued before the timer was stopped does nothing.
+            If myFlashFileTabInRedTimer Is Nothing Then Exit Sub
+
             ' Each tick swaps red and normal, so one full flash takes one second.
             If UltraToolbarsManager1.Ribbon.Tabs("fileTab").Settings.TabItemAppearance.BackColor = Color.Red Then
                 UltraToolbarsManager1.Ribbon.Tabs("fileTab").Settings.TabItemAppearance = Globals.RibbonTabSettingsTabItemAppearance
@@ -425,6 +428,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Function ControlUnit_CleanCash_GetInfo(ByVal portName As String) As Boolean
+        Dim cu As BelvoDex.Pos.CleanCash = Nothing
         Try
             ' The flag is cleared before every test so that a previous C1 F result does not carry
             ' over to a different or failing unit.
@@ -434,7 +438,7 @@ Partial Public Class MainForm
             'CleanCash kommunikationstest
             '#######################################################################################################
             DebugLogg("CleanCash.OpenConnection at Port: " & portName)
-            Dim cu As New BelvoDex.Pos.CleanCash(portName, 9600)
+            cu = New BelvoDex.Pos.CleanCash(portName, 9600)
             Dim openConnection As CleanCash.CommunicationResult = cu.OpenConnection
 
             If openConnection = CleanCash.CommunicationResult.OK Then 'Ansluta till kommunikationsporten
@@ -473,6 +477,8 @@ Partial Public Class MainForm
                                 myControlUnitUserControl.ControlUnitIDLinkLabel.Text = ""
                                 ' An unknown unit type counts as a failed test, so the caller
                                 ' shows the standard error.
+                                cu.CloseConnection()
+                                DebugLogg("CleanCash.CloseConnection")
                                 Return False
                         End Select
 
@@ -509,6 +515,13 @@ Partial Public Class MainForm
             ' After an exception the function ends without a Return, so it yields the Boolean
             ' default False and the caller shows the error.
             DebugLogg("CleanCash.Error " & ex.ToString)
+            If cu IsNot Nothing Then
+                Try
+                    cu.CloseConnection()
+                    DebugLogg("CleanCash.CloseConnection")
+                Catch
+                End Try
+            End If
         End Try
     End Function
 
