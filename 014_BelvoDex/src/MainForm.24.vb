@@ -22,6 +22,7 @@ Partial Public Class MainForm
     ''' True the receipt is sent as a copy.
     ''' </summary>
     Private Function ControlUnit_CleanCash_GetReceiptData(Optional ByVal Copy As Boolean = False, Optional ByVal proforma As Boolean = False) As String
+        Dim myCleanCash As CleanCash = Nothing
         Try
             If IsDemo Then
                 DebugLogg("CleanCash.IsDemo")
@@ -62,7 +63,7 @@ Partial Public Class MainForm
             DebugLogg("CleanCash.OpenConnection.Start")
             Dim Tries As Integer = 2
             Dim Result As CleanCash.CommunicationResult
-            Dim myCleanCash As New CleanCash(myControlUnitPort, 9600)
+            myCleanCash = New CleanCash(myControlUnitPort, 9600)
             DebugLogg("CleanCash.OpenConnection")
             Result = myCleanCash.OpenConnection
             If Result = CleanCash.CommunicationResult.Success Then
@@ -226,6 +227,13 @@ Partial Public Class MainForm
             Return myCleanCashLastControlCode
         Catch ex As Exception
             ErrorHandler(ex, "GetCleanCashInfo")
+            If myCleanCash IsNot Nothing Then
+                Try
+                    myCleanCash.CloseConnection()
+                Catch closeEx As Exception
+                    DebugLogg("CleanCash.CloseConnection.Error")
+                End Try
+            End If
             Return ""
         End Try
     End Function
@@ -252,9 +260,8 @@ Partial Public Class MainForm
                     myPayedCashAmount = amount
                     SetPayedAmount(PayType.Cash, "Kontant", amount, myCurrency)
                 Else
-                    ' Int floors after subtracting 0.5. For example 10 × 10.55 = 105.5, minus 0.5
-                    ' gives 105.0, which becomes 105.
-                    myPayedCashAmount = Int(amount * GetCurrencyRow(currency).Item("Exchange") - 0.5)
+                    ' Converted the same way as the amount stored on the payment row.
+                    myPayedCashAmount = RoundDownAmount(amount * GetCurrencyRow(currency).Item("Exchange"))
                     ' The payment row keeps the foreign amount and currency; SetPayedAmount
                     ' converts it.
                     SetPayedAmount(PayType.Cash, String.Format("Kontant ({0:0.00} kr)", RoundDownAmount(amount * GetCurrencyRow(currency).Item("Exchange"))), amount, currency)
@@ -291,12 +298,14 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub SetPayedAmount(ByVal payType As PayType, ByVal payWay As String, ByVal Amount As Decimal, ByVal currency As String, Optional ByVal cardData As String = "")
         WriteConsole("")
+        Dim UpdateBegun As Boolean = False
         Try
             DebugLogg(String.Format("SetPayedAmount payType={0}, payWay={1}, amount={2}, currency={3}", payType.ToString, payWay, Amount, currency))
 
             If myPayedCardAmount <> 0 And ReceiptTotal(False) > 0 Then
             End If
             ReceiptControl.UltraGrid2.BeginUpdate()
+            UpdateBegun = True
             ' Exit For right after Delete and AcceptChanges, because AcceptChanges removes the row
             ' from the collection being enumerated.
             For Each row As DataRow In PayTable.Rows
@@ -419,9 +428,11 @@ Partial Public Class MainForm
             ReceiptControl.ReceiptSplitContainer.Panel2Collapsed = False
             If myExternalDisplayReceiptControl IsNot Nothing Then myExternalDisplayReceiptControl.ReceiptSplitContainer.Panel2Collapsed = False
             ReceiptControl.UltraGrid2.DisplayLayout.Scrollbars = Infragistics.Win.UltraWinGrid.Scrollbars.Default
+            UpdateBegun = False
             ReceiptControl.UltraGrid2.EndUpdate()
 
         Catch ex As Exception
+            If UpdateBegun Then ReceiptControl.UltraGrid2.EndUpdate()
             ErrorHandler(ex, "SetPayedAmount")
         End Try
     End Sub
