@@ -416,7 +416,7 @@ Partial Public Class MainForm
             If row("PriceInclVat") Is DBNull.Value Then row("PriceInclVat") = 0
             If row("Discount") Is DBNull.Value Then row("Discount") = 0
             If row("VatAddProcent") Is DBNull.Value Then row("VatAddProcent") = 25
-            If row("VatSubtractProcent") Is DBNull.Value Then row("VatSubtractProcent") = 20
+            If row("VatSubtractProcent") Is DBNull.Value Then row("VatSubtractProcent") = 0.2
             If row("VatID") Is DBNull.Value Then row("VatID") = 1
 
             ' A null or zero exchange rate is written back as 1 on the receipt header row. This
