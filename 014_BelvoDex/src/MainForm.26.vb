@@ -62,7 +62,7 @@ Partial Public Class MainForm
                                         ' inside its SQL string literal.
                                         Dim sArticleNumber As String = r("Number").ToString.Replace("'", "''")
                                         ' Each article number goes into the IN list once.
-                                        If Not sArticleNumberList.Contains(sArticleNumber) Then
+                                        If Not ("," & sArticleNumberList & ",").Contains(",'" & sArticleNumber & "',") Then
                                             sArticleNumberList = sArticleNumberList & IIf(sArticleNumberList.Length > 0, ",", "") & "'" & sArticleNumber & "'"
                                         End If
 
@@ -168,7 +168,7 @@ Partial Public Class MainForm
                                                     End If
 
                                                     'article(s) exists in current sales. Update quantity.
-                                                    Dim cusalRow As DataRow = GetCashRow(combiArticleCandidates(0).Item("ID"), "ArticleID")
+                                                    Dim cusalRow As DataRow = GetCashRow(rCombiArticles.Item("CombiID"), "ArticleID")
                                                     ' An existing discount row has its quantity
                                                     ' overwritten rather than increased, so calling this
                                                     ' method repeatedly does not stack discounts.
@@ -190,6 +190,12 @@ Partial Public Class MainForm
                                                         ' when the view has none.
                                                         AddRow(rCombiArticles.Item("CombiID"), sArticles, rCombiArticles.Item("Description"), rCombiArticles.Item("CombiDiscountAmount"), 0, rowsquantityCalculated, 0, selectedArticleGroupID, "", False, 0, 0, 8, 0, False, Nothing, True, False, VatID, "")
                                                     End If
+                                                ElseIf myCombiArticlesView.Select(String.Format("CombiID={0}", rCombiArticles.Item("CombiID")))(0) Is rCombiArticles Then
+                                                    Dim staleRow As DataRow = GetCashRow(rCombiArticles.Item("CombiID"), "ArticleID")
+                                                    If Not staleRow Is Nothing Then
+                                                        staleRow.Item("Quantity") = 0
+                                                        CalcRow(staleRow, staleRow.Item("Quantity"), Nothing, Nothing)
+                                                    End If
                                                 End If
                                             End If
                                         End If
@@ -200,7 +206,7 @@ Partial Public Class MainForm
 
                                         Exit Try
                                     Catch ex As Exception
-
+                                        ErrorHandler(ex, "SumTotalsAndRecalcPayedAmount.CombiDiscount")
                                         Exit Try
                                     End Try
                                 Next
