@@ -429,9 +429,10 @@ L0:
             If printerName.Length = 0 Then Return ""
 
             Dim result As String = ""
-            Dim searcher As New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_Printer")
+            Using searcher As New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_Printer")
+            Using results As System.Management.ManagementObjectCollection = searcher.Get()
 
-            For Each queryObj As System.Management.ManagementObject In searcher.Get()
+            For Each queryObj As System.Management.ManagementObject In results
                 ' The WMI fields are written out only while a debugger is attached.
                 If System.Diagnostics.Debugger.IsAttached Then
                     Console.WriteLine("-----------------------------------")
@@ -467,7 +468,10 @@ L0:
                 If queryObj("Caption") = printerName Then
                     result = queryObj("DriverName")
                 End If
+                queryObj.Dispose()
             Next
+            End Using
+            End Using
 
             Return result
         Catch err As System.Management.ManagementException
