@@ -509,6 +509,7 @@ Partial Public Class MainForm
             .Height = 180
             .ShowDialog(Me)
         End With
+        ID.Dispose()
 
     End Sub
 
