@@ -72,11 +72,11 @@ Partial Public Class MainForm
             Dim Translations As New SqlTable(ConnString, "Translations", True, "*", "", "", False)
             Dim Returnvalue As New Dictionary(Of String, String)
             For Each row As DataRow In Translations.Rows
-                Returnvalue.Add(row("Owner"), row("en"))
+                If Not IsDBNull(row("en")) Then Returnvalue.Add(row("Owner"), row("en"))
             Next
             Return Returnvalue
         Catch ex As Exception
-            System.Diagnostics.Debugger.Break()
+            ErrorHandler(ex, "")
         End Try
         Return Nothing
     End Function
