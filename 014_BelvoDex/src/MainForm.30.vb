@@ -220,7 +220,7 @@ Partial Public Class MainForm
 									' A positive Amount is labelled as paid by the customer. Zero
 									' or negative is labelled as returned to the customer. A
 									' non-empty CardPurchaseType replaces either label.
-									Dim payText As String = IIf(paymentRow("Amount") > 0, Globals.Translate("ReceiptPaidCustomerLabel"), Globals.Translate("ReceiptBackToCustomerLabel"))
+									Dim payText As String = IIf(Not paymentRow("Amount") Is DBNull.Value AndAlso paymentRow("Amount") > 0, Globals.Translate("ReceiptPaidCustomerLabel"), Globals.Translate("ReceiptBackToCustomerLabel"))
 									If Not (paymentRow("CardPurchaseType") Is DBNull.Value) AndAlso paymentRow("CardPurchaseType").ToString.Length > 0 Then
 										payText = paymentRow("CardPurchaseType")
 									End If
@@ -388,7 +388,7 @@ Partial Public Class MainForm
 									Dim summa As Decimal = 0
 									
 									' Only VAT rates that occur on this receipt get a summary
-									' line. Net is Price × Quantity, VAT sums Vat, and gross sums
+									' line. Net is gross minus VAT, VAT sums Vat, and gross sums
 									' TotalInclVat.
 									Dim CashRowVatArray() As DataRow = PrintCashRowsTable.Select("VatID=" & vatRow("ID").ToString)
 									If CashRowVatArray.Length > 0 Then
@@ -396,7 +396,7 @@ Partial Public Class MainForm
 										
 										For x As Integer = 0 To CashRowVatArray.Length - 1 Step 1
 											If Not CashRowVatArray(x)("Quantity") Is DBNull.Value Then
-												netto += (CashRowVatArray(x)("Price") * CashRowVatArray(x)("Quantity"))
+												netto += (CashRowVatArray(x)("TotalInclVat") - CashRowVatArray(x)("Vat"))
 												moms += (CashRowVatArray(x)("Vat"))
 												summa += CashRowVatArray(x)("TotalInclVat")
 											End If
