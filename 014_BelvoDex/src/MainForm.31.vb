@@ -75,7 +75,7 @@ Partial Public Class MainForm
                         Dim controlSlipContainer As New ControlSlipExcel
                         With controlSlipContainer
                             .ReceiptNo = CStr(cashRow("ID"))
-                            .CreatedDate = CStr(cashRow("ModifiedDateTime"))
+                            .CreatedDate = CStr(cashRow("CreatedDateTime"))
                             ' Any nonzero State counts as cancelled. Cancelled receipts are
                             ' exported as a header line only, with no payments and no item rows.
                             .Cancelled = CInt(IIf(cashRow("State") <> 0, 1, 0))
@@ -395,7 +395,7 @@ Partial Public Class MainForm
 
                     ' The loop starts one day before minDate so that early-morning receipts fall
                     ' in the previous business day. A receipt at 03:00 on day D is caught by the
-                    ' window from D-1 06:00 to D 05:59.
+                    ' window from D-1 06:00 up to D 06:00.
                     Dim currentDate As Date = minDate.AddDays(-1)
 
                     Dim currentSlipRow As Integer = 0
@@ -410,7 +410,7 @@ Partial Public Class MainForm
                     ' The last window handled is the one starting on the date of the newest
                     ' receipt. Days with no open receipts are stepped over and produce no report.
                     While currentDate.Date < maxDate.Date
-                        dateFilter = String.Format("JournalNumber IS NULL AND CashierID={0} AND CreatedDateTime>='{1:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{2:yyyy-MM-dd 05:59}'", CashierIDUltraNumericEditor.Value, currentDate, currentDate.AddDays(1))
+                        dateFilter = String.Format("JournalNumber IS NULL AND CashierID={0} AND CreatedDateTime>='{1:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{2:yyyy-MM-dd 06:00}'", CashierIDUltraNumericEditor.Value, currentDate, currentDate.AddDays(1))
                         DebugLogg(String.Format("Filter={0}", dateFilter))
 
                         Dim journalTable As New Core.SqlTable(ConnectionString, "CashTable", True, "*", dateFilter, "ID DESC", False)
