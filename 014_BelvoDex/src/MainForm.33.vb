@@ -137,7 +137,7 @@ Partial Public Class MainForm
             End If
 
             If SettingsTable.Rows(0)("PrintStockCostAtDayslip") Is DBNull.Value Then
-                PrintCostAccountsUltraCheckEditor.Checked = False
+                SettingsTable.Rows(0)("PrintStockCostAtDayslip") = 0
                 ShouldSaveSettings = True
             End If
 
