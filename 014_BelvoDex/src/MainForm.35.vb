@@ -98,7 +98,7 @@ Partial Public Class MainForm
             SetRegistryValue("ReceiptPrinterHasDrawerConnected", ReceiptPrinterCashBoxIsConnectedCheckBox.Checked, "Cash", "BelvoDex")
             If Not IsInitialized Then Return
             Logg("Inställningar ändrade för kassalåda", "BelvoDex")
-            OpenCashDrawerAlwaysCheckBox.Enabled = ReceiptPrinterCheckBox.Checked + ReceiptPrinterCashBoxIsConnectedCheckBox.Enabled
+            OpenCashDrawerAlwaysCheckBox.Enabled = ReceiptPrinterCheckBox.Checked AndAlso ReceiptPrinterCashBoxIsConnectedCheckBox.Checked
         Catch ex As Exception
             ErrorHandler(ex, "")
         End Try
