@@ -176,19 +176,22 @@ Partial Public Class MainForm
                     Do Until myColumnEnumurator.MoveNext = False
 
                         Dim oColumn As UltraGridColumn = myColumnEnumurator.Current
+                        ' The exporter writes only the shown columns, in the order shown.
+                        If oColumn.Hidden Then Continue Do
+                        Dim myCellIndex As Integer = myGrid.DisplayLayout.Bands(0).Columns.Cast(Of UltraGridColumn).Count(Function(c) Not c.Hidden AndAlso c.Header.VisiblePosition < oColumn.Header.VisiblePosition)
                         If oColumn.Style = Infragistics.Win.UltraWinGrid.ColumnStyle.Date Then
                             ' Format date column
                             Dim myRowEnumerator As RowEnumerator = GetVisibleGrid.Rows.GetEnumerator
                             Do Until myRowEnumerator.MoveNext = False
                                 Dim myRow As UltraGridRow = myRowEnumerator.Current
-                                myWorksheet.Rows(myRow.Index + 3).Cells(oColumn.Index - 1).CellFormat.FormatString = "yyyy-MM-dd"
+                                myWorksheet.Rows(myRow.Index + 1).Cells(myCellIndex).CellFormat.FormatString = "yyyy-MM-dd"
                             Loop
                         ElseIf oColumn.Style = Infragistics.Win.UltraWinGrid.ColumnStyle.Time Then
                             ' Format Time column
                             Dim myRowEnumerator As RowEnumerator = GetVisibleGrid.Rows.GetEnumerator
                             Do Until myRowEnumerator.MoveNext = False
                                 Dim myRow As UltraGridRow = myRowEnumerator.Current
-                                myWorksheet.Rows(myRow.Index + 3).Cells(oColumn.Index - 1).CellFormat.FormatString = "HH:mm"
+                                myWorksheet.Rows(myRow.Index + 1).Cells(myCellIndex).CellFormat.FormatString = "HH:mm"
                             Loop
                         End If
                     Loop
@@ -238,6 +241,8 @@ Partial Public Class MainForm
                     Return "Kvitton.xls"
                 Case "Stat"
                     Return "Statistik.xls"
+                Case "Customers"
+                    Return "Kunder.xls"
             End Select
         Catch ex As Exception
             ErrorHandler(ex, "GetGridExportFileName")
