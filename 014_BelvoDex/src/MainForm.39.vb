@@ -125,9 +125,10 @@ Partial Public Class MainForm
                     ' Mot samma period föregående månad
                     showSecondColumn = True
                     ' A span that crosses a month boundary resets the To combo to the last day of
-                    ' the from-month. tmpToDate keeps the value read above for this run.
+                    ' the from-month. tmpToDate follows the reset value for this run.
                     If tmpToDate.Month <> tmpFromDate.Month Then
                         StatToDateUltraCalendarCombo.Value = Globals.GetLastDateOfMonth(tmpFromDate)
+                        tmpToDate = StatToDateUltraCalendarCombo.Value
                         ' DoEvents lets the combo repaint with the new end date before the modal
                         ' box blocks the UI.
                         Application.DoEvents()
@@ -202,14 +203,18 @@ Partial Public Class MainForm
                 For Each statTableRow As DataRow In compareTable.Rows
                     Dim chartRow As DataRow = chartTable.NewRow
                     Dim tmpPeriod As String = ""
-                    Dim FromDate As Date = statTableRow("Period")
-                    ' Visa dag eller vecka
-                    If StatCompareUltraComboEditor.SelectedIndex = 2 Then
-                        ' Dag
-                        tmpPeriod = FromDate.Day.ToString
+                    If myChartShowUltraComboEditor.SelectedIndex = 5 Then
+                        tmpPeriod = statTableRow("Period").ToString
                     Else
-                        ' Vecka
-                        tmpPeriod = FromDate.Day.ToString & " " & Format(FromDate, "MMM")
+                        Dim FromDate As Date = statTableRow("Period")
+                        ' Visa dag eller vecka
+                        If StatCompareUltraComboEditor.SelectedIndex = 2 Then
+                            ' Dag
+                            tmpPeriod = FromDate.Day.ToString
+                        Else
+                            ' Vecka
+                            tmpPeriod = FromDate.Day.ToString & " " & Format(FromDate, "MMM")
+                        End If
                     End If
                     ' Finns det period skrivs de andra värdena in där
                     Dim existsRows() As DataRow = chartTable.Select("Period='" & tmpPeriod & "'")
@@ -439,8 +444,8 @@ Partial Public Class MainForm
             Dim commandText As String = ""
             Select Case myChartShowUltraComboEditor.SelectedIndex
                 Case 0, 1, 2, 3
-                    ' 0 = Visa Försäljning inkl moms
-                    ' 1 = Visa Försäljning exkl moms
+                    ' 0 = Visa Försäljning exkl moms
+                    ' 1 = Visa Försäljning inkl moms
                     ' 2 = Visa Kostnad
                     ' 3 = Visa Täckningsbidrag
                     commandText &= "SELECT TOP (100) PERCENT CreatedDate AS Period, " & _
@@ -565,10 +570,10 @@ Partial Public Class MainForm
                 ' Case 0 returns at once, while the other cases fall through to the shared Return
                 ' below.
                 Case 0
-                    ' Visa Försäljning inkl moms
+                    ' Visa Försäljning exkl moms
                     Return "SUM(Total)"
                 Case 1
-                    ' Visa Försäljning exkl moms
+                    ' Visa Försäljning inkl moms
                     selectedField = "SUM(TotalInclVat)"
 
                 Case 2
