@@ -847,11 +847,13 @@ Partial Public Class MainForm
                 Globals.ErrorHandler(ex, "Changing Culture & Currency")
             End Try
 
-            Globals.DebugLogg(String.Format("DPI: {0}x{1}", CreateGraphics.DpiX, CreateGraphics.DpiY))
+            Using dpiGraphics As System.Drawing.Graphics = CreateGraphics()
+                Globals.DebugLogg(String.Format("DPI: {0}x{1}", dpiGraphics.DpiX, dpiGraphics.DpiY))
 
             ' DpiX and DpiY are Single and are narrowed to Integer for Size, e.g. 96 x 96 at 100 %
             ' scaling or 144 x 144 at 150 %.
-            myDpi = New Size(CreateGraphics.DpiX, CreateGraphics.DpiY)
+                myDpi = New Size(dpiGraphics.DpiX, dpiGraphics.DpiY)
+            End Using
 
             ' This is set after InitializeComponent, so it overrides any minimum from the
             ' designer. The window cannot be made smaller than 1024 x 760 pixels.
