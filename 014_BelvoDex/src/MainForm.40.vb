@@ -116,7 +116,7 @@ Partial Public Class MainForm
             GetStatistics()
 
         Catch ex As Exception
-
+            ErrorHandler(ex, "StatToDateUltraCalendarCombo_ValueChanged")
         End Try
     End Sub
 
@@ -149,7 +149,7 @@ Partial Public Class MainForm
                 Case Else
             End Select
         Catch ex As Exception
-
+            ErrorHandler(ex, "StatFromDateUltraCalendarCombo_ValueChanged")
         End Try
     End Sub
 
