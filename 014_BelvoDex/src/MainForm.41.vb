@@ -372,10 +372,11 @@ Partial Public Class MainForm
                             End If
                         End If
                     End If
-                    myIsInHistoryMode = False
 
                 Catch exInRow As RowNotInTableException
 
+                Finally
+                    myIsInHistoryMode = False
                 End Try
             End If
 
