@@ -157,13 +157,13 @@ Partial Public Class MainForm
 
 
 
-                            ' Written before the ID is checked, so the entry is logged even when
-                            ' no order was created.
-                            BelvoDex.Core.Tools.WriteEventLog("Skapat ny order i Visma Administration" + vbCrLf + vbCrLf + _
-                                                               "Kundnummer: " + Globals.CustomerNumber + vbCrLf + vbCrLf + _
-                                                               "Användare: " + Globals.UserName, EventLogEntryType.Information, 0, 0, "Kassa")
-
                             If myID > 0 Then
+
+                                ' Written after the ID is checked, so the entry is logged only when
+                                ' an order was created.
+                                BelvoDex.Core.Tools.WriteEventLog("Skapat ny order i Visma Administration" + vbCrLf + vbCrLf + _
+                                                                   "Kundnummer: " + Globals.CustomerNumber + vbCrLf + vbCrLf + _
+                                                                   "Användare: " + Globals.UserName, EventLogEntryType.Information, 0, 0, "Kassa")
 
 
                                 VismaDelveryNote(myID, .ReferenceTextBox.Text, .IdentificationTextBox.Text, True, False)
@@ -281,7 +281,7 @@ Partial Public Class MainForm
                     ' the reused dialog last held.
                     myCustomersTable.GetRows("*", String.Format("ID={0}", myCustomerID), "", False)
                     If myCustomersTable.Rows.Count > 0 Then
-                        .ReferenceTextBox.Text = myCustomersTable.Rows(0).Item("Reference")
+                        .ReferenceTextBox.Text = myCustomersTable.Rows(0).Item("Reference").ToString
                     End If
 
                     If .ShowDialog(Me) = DialogResult.OK Then
@@ -430,11 +430,11 @@ Partial Public Class MainForm
 
                             myID = myVismaAdk.CreateInvoice(Date.Now, Globals.CustomerNumber, 0, 0, RowsTable, 0, 0, 0, Globals.UserName, .ReferenceTextBox.Text, .IdentificationTextBox.Text, 0, 0, 0, 0, "", False, VismaAdk.InvoiceCustomerNames.None)
 
-                            BelvoDex.Core.Tools.WriteEventLog("Skapat ny faktura i Visma Administration" + vbCrLf + vbCrLf + _
-                                                               "Kundnummer: " + Globals.CustomerNumber + vbCrLf + vbCrLf + _
-                                                               "Användare: " + Globals.UserName, EventLogEntryType.Information, 0, 0, "Kassa")
-
                             If myID > 0 Then
+
+                                BelvoDex.Core.Tools.WriteEventLog("Skapat ny faktura i Visma Administration" + vbCrLf + vbCrLf + _
+                                                                   "Kundnummer: " + Globals.CustomerNumber + vbCrLf + vbCrLf + _
+                                                                   "Användare: " + Globals.UserName, EventLogEntryType.Information, 0, 0, "Kassa")
 
                                 ' Same two-pass delivery note as for orders, but with the last
                                 ' argument True.
