@@ -32,7 +32,7 @@ Partial Public Class MainForm
                         VismaDataTable = New BelvoDex.Core.SqlTable(ConnStr, "ViewTable", Sql, False)
                         Dim ChangedPrice As Decimal
                         For Each AdkRow As DataRow In VismaDataTable.Rows
-                            Dim AFou As DataRow() = Globals.ArticlesTable.Select(String.Format("Number='{0}'", AdkRow("Number")))
+                            Dim AFou As DataRow() = Globals.ArticlesTable.Select(String.Format("Number='{0}'", AdkRow("Number").ToString().Replace("'", "''")))
                             If AFou.Length > 0 Then
                                 Dim VatRow1 As DataRow = Globals.GetVatRow(AFou(0).Item("VatID"))
                                 ' Database prices exclude VAT and are made VAT-inclusive using
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                         If VRow("Discount") Is DBNull.Value Then
                             VRow("Discount") = 0
                         End If
-                        Dim Fou As DataRow() = Globals.ArticlesTable.Select(String.Format("Number='{0}'", VRow("Number")))
+                        Dim Fou As DataRow() = Globals.ArticlesTable.Select(String.Format("Number='{0}'", VRow("Number").ToString().Replace("'", "''")))
                         ' A known article takes its ID, number, group and purchase price from
                         ' the local table. An unknown one is added as a free-text line with ID
                         ' -1, group -1, cost 0 and the order's name.
@@ -149,7 +149,9 @@ Partial Public Class MainForm
             Finally
                 ' This runs after both success and failure, so the connection or API session
                 ' opened above is released.
-                Worker.Close()
+                If Worker IsNot Nothing Then
+                    Worker.Close()
+                End If
                 Worker = Nothing
             End Try
         Catch ex As Exception
@@ -175,6 +177,9 @@ Partial Public Class MainForm
                 VismaAdk = New BelvoDex.Sync.Visma.VismaAdk(VismaTools.CompanyPath, VismaTools.CommonPath, (BelvoDex.Core.Tools.GetRegistryValue("VismaApiLogg", False, "Sync", "BelvoDex")))
             End If
             Dim Ok As Boolean = VismaAdk.CancelOrder(Globals.OrderNumber)
+            If Not Ok Then
+                MsgBox("Det gick inte att makulera ordern!", MsgBoxStyle.Exclamation, "Visma Administration")
+            End If
         Catch ex As Exception
             Globals.ErrorHandler(ex, "VismaGetOrder")
             MsgBox($"Felmeddelande från Visma Administration{vbCrLf}{vbCrLf}{ex.Message}", MsgBoxStyle.Critical, "Visma Administration")
