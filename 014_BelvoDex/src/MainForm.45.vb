@@ -188,7 +188,7 @@ Partial Public Class MainForm
           If selectedRows.Length > 0 Then
             For I As Integer = 0 To selectedRows.Length - 1
               If Not selectedRows(I)("Quantity") Is DBNull.Value Then
-                Net += selectedRows(I)("PriceInclVat") - selectedRows(I)("Vat")
+                Net += selectedRows(I)("TotalInclVat") - selectedRows(I)("Vat")
                 Vat += selectedRows(I)("Vat")
                 Gross += selectedRows(I)("TotalInclVat")
               End If
@@ -264,6 +264,7 @@ Partial Public Class MainForm
       End With
 
     Catch ex As Pos.Printing.OutOfPageException
+      ErrorHandler(ex, "PrintReceiptEnd.OutOfPageException")
     Catch ex As Exception
       ErrorHandler(ex, "PrintReceiptEnd")
     End Try
