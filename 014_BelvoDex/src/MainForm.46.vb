@@ -323,7 +323,7 @@ Partial Public Class MainForm
 
 
         Catch ex As OutOfPageException
-
+            ErrorHandler(ex, "PrintReceiptEnd.OutOfPageException")
         Catch ex As Exception
             ErrorHandler(ex, "PrintReceiptEnd")
         Finally
