@@ -44,7 +44,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 ' Only status 0 is accepted; the message calls this status Open. The receipt was
                 ' already cleared above, so a refused order leaves an empty receipt.
                 If saleorder.Status <> 0 Then
-                    MsgBox($"Ordern måste ha status Öppen för att du skall kunna hämta den till kvittot.{vbCrLf}{vbCrLf}Nuvaranade status är: {myCustomersUserControl.NavSalesOrderFilterGrid.Grid.Selected.Rows(0).Cells("Status").Value}", MsgBoxStyle.Exclamation, "Öppna order")
+                    MsgBox($"Ordern måste ha status Öppen för att du skall kunna hämta den till kvittot.{vbCrLf}{vbCrLf}Nuvaranade status är: {saleorder.Status}", MsgBoxStyle.Exclamation, "Öppna order")
                     Return
                 End If
 
@@ -158,7 +158,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                                                              "", False)
                                 If avT.Rows.Count > 0 Then
 
-                                    Dim SelArt() As DataRow = Globals.ArticlesTable.Select($"Number='{SL.No}'")
+                                    Dim SelArt() As DataRow = Globals.ArticlesTable.Select($"Number='{Replace(SL.No, "'", "''")}'")
                                     If SelArt.Length > 0 Then
                                         Dim ArticleID As Integer = SelArt(0)("ID")
                                         Dim ArticleNumber As String = SelArt(0)("Number")
@@ -168,8 +168,8 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                                         Dim ArticleName As String = avT.Rows(0)("Description")
                                         Dim SellPriceInclVat As Decimal = SelArt(0)("SellPriceInclVat")
                                         Dim PurchasePrice As Decimal = SelArt(0)("PurchasePrice")
-                                        Dim CountPerPrice As Decimal = 1
-                                        Dim Disc As Decimal = 0
+                                        Dim CountPerPrice As Decimal = SL.Quantity
+                                        Dim Disc As Decimal = SL.Line_Discount_Percent
                                         Dim ArticleGroupID As Integer = SelArt(0)("ArticleGroupID")
                                         Dim ArticleGroup As String = ""
                                         Dim TimeRegArticle As Boolean = False
@@ -195,7 +195,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                         ' AddProcent 25 becomes 100.
                         If Not AddedMatchingRow Then
                             Dim ArticleNumber As String = SL.No
-                            Dim SelArt() As DataRow = Globals.ArticlesTable.Select($"Number='{ArticleNumber}'")
+                            Dim SelArt() As DataRow = Globals.ArticlesTable.Select($"Number='{Replace(ArticleNumber, "'", "''")}'")
                             If SelArt.Length > 0 Then
 
                                 Dim SellPrice As Decimal = SL.Unit_Price
