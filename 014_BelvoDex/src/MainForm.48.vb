@@ -247,7 +247,7 @@ Partial Public Class MainForm
                                     ' remaining text becomes extra text lines after the item line,
                                     ' and only when the description is longer than 50.
                                     Dim Description As String = LongText.Substring(0, 50).Trim
-                                    LongText = LongText.Substring(51).PadRight(200)
+                                    LongText = LongText.Substring(50).PadRight(200)
 
                                     With NavSalesOrderLine
                                         .No = dr("Number")
@@ -402,7 +402,7 @@ Partial Public Class MainForm
             Globals.ErrorHandler(ex, Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & "." & Reflection.MethodInfo.GetCurrentMethod.Name)
             MsgBox(String.Format("Ett fel har uppstått när vi försökte skapa ordern i Dynamics NAV.{0}{0}{1}", vbCrLf, ex.Message), MsgBoxStyle.Critical, "Försäljningsorder")
         Finally
-            If SerialPortIsOpen Then myBarCodeScannerSerialPort.Open()
+            If SerialPortIsOpen AndAlso Not myBarCodeScannerSerialPort.IsOpen Then myBarCodeScannerSerialPort.Open()
             Me.Cursor = Cursors.Default
             StatusbarDataPanel(False)
             StatusbarInternetPanel(False)
