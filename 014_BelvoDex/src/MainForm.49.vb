@@ -47,7 +47,7 @@ Partial Public Class MainForm
             For Each item In o.Lines
                 If Not String.IsNullOrEmpty(item.Inventory.number) Then
 
-                    Dim rowArticle = ArticlesTable.Select($"Number='{item.Inventory.number}'")
+                    Dim rowArticle = ArticlesTable.Select($"Number='{item.Inventory.number.Replace("'", "''")}'")
                     If rowArticle.Length > 0 Then
                         AddDataRowToGrid(rowArticle(0), item.Quantity, item.UnitPrice, True, item.DiscountPercent, "")
                     End If
@@ -216,7 +216,7 @@ Partial Public Class MainForm
     End Function
 
     Public Function AddToolbarButton(addToGroupKey As String, buttonKey As String, buttonCaption As String, buttonImage As Image, buttonTooltip As String) As Boolean Implements Plugins.IPluginHost.AddToolbarButton
-        AddToolbarButton2("PluginsTab", addToGroupKey, buttonKey, buttonCaption, buttonImage, buttonTooltip)
+        If Not AddToolbarButton2("PluginsTab", addToGroupKey, buttonKey, buttonCaption, buttonImage, buttonTooltip) Then Return False
         Return True
     End Function
     Public Function AddToolbarButton2(addToTabKey As String, addToGroupKey As String, buttonKey As String, buttonCaption As String, buttonImage As Image, buttonTooltip As String) As Boolean Implements Plugins.IPluginHost.AddToolbarButton2
@@ -363,11 +363,11 @@ Partial Public Class MainForm
                 If .SendInBackground Then
                     DebugLogg("Send to Sparakvittot in background")
                     mySparakvittotReceiptNumber = number
-                    ' Invoke runs the delegate on the form's thread and waits for the send to
+                    ' The send runs on a background task, so the form does not wait for it to
                     ' finish before continuing.
-                    Invoke(Sub()
-                               SendSparakvittotThread()
-                           End Sub)
+                    Threading.Tasks.Task.Run(Sub()
+                                                 SendSparakvittotThread()
+                                             End Sub)
                 ElseIf .Sent Then
                     DebugLogg("Sent to Sparakvittot")
                     ' The Sparakvittot icon is set only when the History tab is active and a grid
@@ -432,7 +432,7 @@ Partial Public Class MainForm
                                 ' The second argument is True when the current note holds more
                                 ' than one row, or its first row has a quantity above 1, and the
                                 ' table has not changed since it was opened.
-                                .SetTableNumber(CashTable.Rows(0)("TableNumber"), IIf(((RowsTable.Rows.Count > 1) And Not (myTableHasChanged)) Or ((RowsTable.Rows(0)("Quantity") > 1) And Not (myTableHasChanged)), True, False))
+                                .SetTableNumber(CashTable.Rows(0)("TableNumber"), IIf(((RowsTable.Rows.Count > 1) AndAlso Not (myTableHasChanged)) OrElse ((RowsTable.Rows.Count > 0) AndAlso (RowsTable.Rows(0)("Quantity") > 1) AndAlso Not (myTableHasChanged)), True, False))
                             End If
                         End If
                     End If
