@@ -142,8 +142,9 @@ Partial Public Class MainForm
                     ' Opened writable under Software\BelvoDex in the current user hive.
                     ' DeleteSubKey throws when ControlBox is missing or still has subkeys, and the
                     ' empty catch absorbs that, so repeat runs do not stop the method.
-                    Dim regKey As Microsoft.Win32.RegistryKey = Tools.OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, "Software\BelvoDex", True)
-                    regKey.DeleteSubKey("ControlBox")
+                    Using regKey As Microsoft.Win32.RegistryKey = Tools.OpenRegistrySubKey(Microsoft.Win32.RegistryHive.CurrentUser, "Software\BelvoDex", True)
+                        regKey.DeleteSubKey("ControlBox")
+                    End Using
                 Catch ex As Exception
                 End Try
 
