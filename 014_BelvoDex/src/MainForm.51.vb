@@ -184,15 +184,15 @@ Partial Public Class MainForm
                             Catch ex As Exception
                                 ErrorHandler(ex, "ValnoniaProforma_Rows")
                             End Try
+
+                            If row.Cells("Discount").Value <> 0 Then totalDiscount += ((row.Cells("Quantity").Value * row.Cells("PriceInclVat").Value) - row.Cells("TotalInclVat").Value)
+
+                            totalSum += (row.Cells("Quantity").Value * row.Cells("PriceInclVat").Value)
+
+                            totalVat += row.Cells("Vat").Value
+
+                            totalInclVat = totalSum - totalDiscount
                         End If
-
-                        If row.Cells("Discount").Value <> 0 Then totalDiscount += ((row.Cells("Quantity").Value * row.Cells("PriceInclVat").Value) - row.Cells("TotalInclVat").Value)
-
-                        totalSum += (row.Cells("Quantity").Value * row.Cells("PriceInclVat").Value)
-
-                        totalVat += row.Cells("Vat").Value
-
-                        totalInclVat = totalSum - totalDiscount
                     End If
                 Next
 
