@@ -47,7 +47,12 @@ Partial Public Class MainForm
 			requestStream.Close()
 
 			' Get the response.
-			Dim WResp As Net.WebResponse = WR.GetResponse()
+			Dim WResp As Net.WebResponse
+			Try
+				WResp = WR.GetResponse()
+			Catch wex As WebException When wex.Response IsNot Nothing
+				WResp = wex.Response
+			End Try
 
 			' Get the status of the response.
 			Dim statusCode As Net.HttpStatusCode = DirectCast(WResp, HttpWebResponse).StatusCode
@@ -454,6 +459,7 @@ Partial Public Class MainForm
 
 	Private Sub BamboraTerminalConnectionSuccess(sender As Object, e As Bambora.Core.ConnectionSuccessEventArgs) Handles BamboraTerminal.ConnectionSuccess
 		Try
+			BamoraConnectAttempts = 0
 			XentaUserControl.StatusLabel.Text = "Ansluten till terminal"
 		Catch ex As Exception
 			ErrorHandler(ex, "")
