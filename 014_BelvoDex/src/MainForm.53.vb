@@ -610,9 +610,8 @@ Partial Public Class MainForm
 
             myTransferAmountArgs = New BBS.BAXI.TransferAmountArgs()
             With myTransferAmountArgs
-                ' The amount is rounded to whole units and "00" is appended, so 149.60 is sent as
-                ' 15000. Any fraction is lost in the rounding.
-                .Amount1 = CInt(String.Format("{0:0.}00", CashTable.Rows(0)("CardAmount")))
+                ' The amount is sent in hundredths, so 149.60 is sent as 14960.
+                .Amount1 = CInt(Math.Round(CDec(CashTable.Rows(0)("CardAmount")) * 100))
                 .Amount2 = 0
                 .Amount3 = 0
                 .ArticleDetails = ""
