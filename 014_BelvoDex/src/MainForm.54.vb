@@ -328,26 +328,26 @@ Partial Public Class MainForm
             ' Line breaks become spaces and the text is split on single spaces. The token after
             ' each label is taken as its value. Repeated spaces give empty tokens, which shift the
             ' positions counted from a label.
-            s = args.PrintText.Replace(vbCr, " ").Replace(vbCrLf, " ").Replace(vbLf, " ").Split(CType(" ", Char))
+            s = args.PrintText.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Split(CType(" ", Char))
             For idx = 0 To s.Length - 1
                 ' Labels are matched case-insensitively and anywhere inside a token. The first
                 ' branch that matches wins, so the order of these tests matters.
                 If s(idx).ToLower.Contains("butiksnr") Then
-                    BaxiPaymentCardInfo.StoreNumber = s(idx + 1).ToString
+                    If idx + 1 < s.Length Then BaxiPaymentCardInfo.StoreNumber = s(idx + 1).ToString
                 ElseIf s(idx).ToLower.Contains("term:") Then
-                    BaxiPaymentCardInfo.TermId = s(idx + 1).ToString
+                    If idx + 1 < s.Length Then BaxiPaymentCardInfo.TermId = s(idx + 1).ToString
                 ElseIf s(idx).ToLower.Contains("aid:") Then
-                    BaxiPaymentCardInfo.AID = s(idx + 1).ToString
+                    If idx + 1 < s.Length Then BaxiPaymentCardInfo.AID = s(idx + 1).ToString
                 ElseIf s(idx).ToLower.Contains("tvr:") Then
-                    BaxiPaymentCardInfo.TVR = s(idx + 1).ToString
+                    If idx + 1 < s.Length Then BaxiPaymentCardInfo.TVR = s(idx + 1).ToString
                 ElseIf s(idx).ToLower.Contains("tsi:") Then
-                    BaxiPaymentCardInfo.TSI = s(idx + 1).ToString
+                    If idx + 1 < s.Length Then BaxiPaymentCardInfo.TSI = s(idx + 1).ToString
                 ElseIf s(idx).ToLower.Contains("******") Then
                     ' The card type is read two tokens before the masked card number.
-                    BaxiPaymentCardInfo.Type = s(idx - 2).ToString
+                    If idx >= 2 Then BaxiPaymentCardInfo.Type = s(idx - 2).ToString
                 ElseIf s(idx).ToLower.Contains("ref:") Then
                     ' The reference is the three tokens after the label, joined with spaces.
-                    BaxiPaymentCardInfo.PaymentInfo = s(idx + 1).ToString & " " & s(idx + 2).ToString & " " & s(idx + 3).ToString
+                    If idx + 3 < s.Length Then BaxiPaymentCardInfo.PaymentInfo = s(idx + 1).ToString & " " & s(idx + 2).ToString & " " & s(idx + 3).ToString
                 End If
             Next
 
