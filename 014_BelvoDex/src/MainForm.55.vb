@@ -183,9 +183,9 @@ Partial Public Class MainForm
                     End If
                 End If
 
-            Catch ex As Exception
-                ' Any exception in this block, not only a bad date, ends here and shows the
-                ' wrong-date message.
+            Catch ex As Exception When validDate = DateTime.MinValue
+                ' Only an exception raised before the expiry date is parsed ends here and shows
+                ' the wrong-date message.
                 DebugLogg(String.Format("AddMembercard Number: {0} - Exception: {1}", number, ex.Message))
 
                 With cardInfoForm
@@ -255,7 +255,7 @@ Partial Public Class MainForm
                     Dim articles As wsZalneRia.Article() = wwWebService.GetArticles("YOUR-ARTICLES-API-KEY")
                     For Each article As wsZalneRia.Article In articles
                         'Unit data
-                        Dim unitRows As DataRow() = articleUnitTable.Select(String.Format("Description='{0}'", article.unit))
+                        Dim unitRows As DataRow() = articleUnitTable.Select(String.Format("Description='{0}'", Replace(article.unit, "'", "''")))
                         If unitRows.Length > 0 Then
                             If Not unitRows(0) Is DBNull.Value Then
                             End If
@@ -275,10 +275,10 @@ Partial Public Class MainForm
                         ' A group is matched by Number when the article has one, otherwise by
                         ' Description.
                         If article.groupNumber.Trim.Length > 0 Then
-                            Dim articleGroupRows As DataRow() = articleGroupTable.Select(String.Format("Number='{0}'", article.groupNumber.Trim))
+                            Dim articleGroupRows As DataRow() = articleGroupTable.Select(String.Format("Number='{0}'", Replace(article.groupNumber.Trim, "'", "''")))
                             If articleGroupRows.Length > 0 Then groupRow = articleGroupRows(0)
                         Else
-                            Dim articleGroupRows As DataRow() = articleGroupTable.Select(String.Format("Description='{0}'", article.groupName.Trim))
+                            Dim articleGroupRows As DataRow() = articleGroupTable.Select(String.Format("Description='{0}'", Replace(article.groupName.Trim, "'", "''")))
                             If articleGroupRows.Length > 0 Then groupRow = articleGroupRows(0)
                         End If
                         If groupRow IsNot Nothing Then
@@ -331,10 +331,10 @@ Partial Public Class MainForm
 
                                     .Item("BarCode") = article.barCode
                                     .Item("Description") = article.description
-                                    ' SellPrice is the service price minus 0.8, and
+                                    ' SellPrice is 80 percent of the service price, and
                                     ' SellPriceInclVat is the price itself. For example, a price
-                                    ' of 10 gives a SellPrice of 9.2.
-                                    .Item("SellPrice") = (article.price - 0.8)
+                                    ' of 10 gives a SellPrice of 8.
+                                    .Item("SellPrice") = (article.price * 0.8)
 
                                     .Item("SellPriceInclVat") = article.price
                                     .Item("ArticleGroupID") = ArticleGroupID
@@ -378,7 +378,7 @@ Partial Public Class MainForm
                             ArticleRow("BarCode") = article.barCode
                             ArticleRow("Description") = article.description
                             ArticleRow("PurchasePrice") = 0
-                            ArticleRow("SellPrice") = (article.price - 0.8)
+                            ArticleRow("SellPrice") = (article.price * 0.8)
                             ArticleRow("SellPriceInclVat") = article.price
                             ArticleRow("ArticleGroupID") = ArticleGroupID
                             ArticleRow("UnitCode") = article.unit
@@ -411,9 +411,9 @@ Partial Public Class MainForm
                             ArticlesTable.Save(False)
                         End If
                     Next
-                    ' The stored time is the server's time plus five minutes. The next sync runs
+                    ' The stored time is the server's time. The next sync runs
                     ' only when the server reports a later time, or when forced.
-                    SetRegistryValue("LastUtcTimeForArticles", UtcDateTime.AddMinutes(5).ToString, String.Format("WW{0}", ClientTable.Rows(0)("OrgNumber")), "BelvoDex")
+                    SetRegistryValue("LastUtcTimeForArticles", UtcDateTime.ToString, String.Format("WW{0}", ClientTable.Rows(0)("OrgNumber")), "BelvoDex")
 
                     RefreshArticles()
 
@@ -431,7 +431,7 @@ Partial Public Class MainForm
                     For Each Artiklar As wsZalneRia.CombiArticles In CombiArticles
                         ' The combi article is found in the in-memory ArticlesTable, and its
                         ' component in the database. A pair is stored only when both exist.
-                        Dim Foundrow As DataRow() = ArticlesTable.Select(String.Format("Number='{0}'", Artiklar.ArticleCombiNumber))
+                        Dim Foundrow As DataRow() = ArticlesTable.Select(String.Format("Number='{0}'", Replace(Artiklar.ArticleCombiNumber, "'", "''")))
                         If Foundrow.Length > 0 Then
                             Dim dbTable As New SqlTable(ConnectionString, "ArticlesTable", True, "*", String.Format("Number='{0}'", Replace(Artiklar.articlenumber, "'", "''")), "", False)
                             If dbTable.Rows.Count > 0 Then
@@ -458,7 +458,6 @@ Partial Public Class MainForm
                         ' The rows added below make up the whole new button set.
                         Dim CashButtons As New SqlTable(ConnectionString, "CashButtonsTable", True, "*", "LayerID=0", "", False)
                         Dim SQLData As New SQLData(ConnectionString)
-                        SQLData.RunQuery("delete from cashbuttonstable", False, True, 0)
                         For Each b As wsZalneRia.Buttons In buts
                             Dim newButtons As DataRow = CashButtons.NewRow
                             newButtons("LayerID") = b.layerId
@@ -484,8 +483,9 @@ Partial Public Class MainForm
                             If Not b.base64image Is Nothing Then newButtons("Photo") = Convert.FromBase64String(b.base64image)
                             CashButtons.Rows.Add(newButtons)
                         Next
+                        SQLData.RunQuery("delete from cashbuttonstable", False, True, 0)
                         CashButtons.Save(False)
-                        SetRegistryValue("LastUtcTimeForButtons", UtcDateTime.AddMinutes(5).ToString, String.Format("WW{0}", ClientTable.Rows(0)("OrgNumber")), "BelvoDex")
+                        SetRegistryValue("LastUtcTimeForButtons", UtcDateTime.ToString, String.Format("WW{0}", ClientTable.Rows(0)("OrgNumber")), "BelvoDex")
 
                         ' The table is reloaded in full and handed to the panel.
                         ' RemovePreviousButtonsAndLayers makes the panel drop the old buttons
