@@ -19,7 +19,10 @@ Partial Public Class MainForm
     Implements BBS.BAXI.IBaxiEvents
     Implements IPluginHost
 
+    Private ReadOnly wwSendReceiptsLock As New Object()
+
     Private Sub ZalneRiaSendReceipts2(ByVal inThread As Boolean)
+        SyncLock wwSendReceiptsLock
         Try
             ' Status panel changes happen only when called with inThread False. Calls through
             ' Task.Run pass True.
@@ -265,6 +268,7 @@ Partial Public Class MainForm
             Me.wwSendReciptsTimer?.Change(60000, 60000)
             If Not inThread Then StatusbarDataPanel(False)
         End Try
+        End SyncLock
     End Sub
 
     Private Sub ZalneRiaSendReceipts3()
