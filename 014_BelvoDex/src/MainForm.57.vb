@@ -63,6 +63,7 @@ Partial Public Class MainForm
                     intArticleGroupID = rowsVat(0)("ID")
                 Else
                     intArticleGroupID = 1
+                    rowsVat = VatTable.Select("ID=1")
                 End If
 
                 ' Groups are matched by description with two decimals in the current culture, so 6
@@ -70,7 +71,7 @@ Partial Public Class MainForm
                 rowsArticleGroup = ArticleGroupsTable.Select(String.Format("Description='Moms {0:n2}%'", rowsVat(0)("AddProcent")))
                 ' Existing articles are matched on Number. They keep ID, stock and barcode and
                 ' only get description, prices and modification stamp updated.
-                rowArticle = ArticlesTable.Select(String.Format("Number='{0}'", f.productNo))
+                rowArticle = ArticlesTable.Select(String.Format("Number='{0}'", If(f.productNo, "").Replace("'", "''")))
                 If rowArticle.Length > 0 Then
                     rowArticle(0)("Description") = f.description
                     ' köppris
@@ -107,6 +108,12 @@ Partial Public Class MainForm
             ret = galsarixService.GalsarixRequestData(Galsarix.GalsarixRequestType.Issues, "")
 
             Dim tidningar As List(Of GalsarixIssue) = JsonSerializer.Deserialize(Of List(Of GalsarixIssue))(ret)
+            If tidningar Is Nothing OrElse tidningar.Count = 0 Then
+                ArticlesTable.Save(True)
+                GetArticlesTable()
+                GalsarixSendReceipts()
+                Exit Sub
+            End If
             Logg(String.Format("Hämtat {0} tidningar där senaste {1} används", tidningar.Count, tidningar(0).displayName), "BelvoDex")
 
             ' antar tidning
@@ -127,6 +134,7 @@ Partial Public Class MainForm
                 End If
             End If
 
+            rowsVat = VatTable.Select(String.Format("ID={0}", intArticleGroupID))
             rowsArticleGroup = ArticleGroupsTable.Select(String.Format("Description='Moms {0:n2}%'", rowsVat(0)("AddProcent")))
 
             ' A single ISSUE article stands for the issue the service lists first, and its
@@ -519,12 +527,16 @@ ErrorHandler:
                             ' Cashier ID 1 is never stored. Any other returned ID updates the
                             ' editor and is saved in the registry.
                             If pp5.CashierID <> 1 Then
-                                CashierIDUltraNumericEditor.Value = pp5.CashierID
-                                Tools.SetRegistryValue("CashierID", CashierIDUltraNumericEditor.Value, "Cash")
+                                Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+                                                                                      CashierIDUltraNumericEditor.Value = pp5.CashierID
+                                                                                      Tools.SetRegistryValue("CashierID", CashierIDUltraNumericEditor.Value, "Cash")
+                                                                                  End Sub))
                             End If
                         End If
                     Catch www As Net.WebException
+                        Logg(String.Format("FEL vid hämtning av kontrollkod för kvitto {0}. {1}", r.Item("ID"), www.Message), "BelvoDex")
                     Catch ex As Exception
+                        Logg(String.Format("FEL vid hämtning av kontrollkod för kvitto {0}. {1}", r.Item("ID"), ex.Message), "BelvoDex")
                     End Try
 
                 Else
