@@ -54,7 +54,7 @@ Partial Public Class MainForm
 								Dim myCopyRowAfterQuestion As Boolean = False
 								' The article is looked up by Number here, not by ID as in the
 								' branch above.
-								Dim myArticleRows() As DataRow = Globals.ArticlesTable.Select($"Number='{myRow("Number")}'")
+								Dim myArticleRows() As DataRow = Globals.ArticlesTable.Select($"Number='{myRow("Number").ToString.Replace("'", "''")}'")
 								If myArticleRows.Length > 0 Then
 									Dim myGroups() As DataRow = Globals.ArticleGroupsTable.Select($"ID={myArticleRows(0)("ArticleGroupID")}")
 									If Not myGroups Is Nothing AndAlso myGroups.Length > 0 Then
@@ -69,7 +69,7 @@ Partial Public Class MainForm
 								' For articles outside group "M", the count becomes extra rows of
 								' quantity 1. A count of 3 leaves the original row and adds two
 								' more.
-								If myCopyRowAfterQuestion = False Then
+								If myCopyRowAfterQuestion = False AndAlso myArticleRows.Length > 0 Then
 									Dim myQuentity As Integer = myAmountAndQuantityUserControl.CountUltraNumericEditor.Value - 1
 									For i As Integer = 1 To myQuentity
 										AddDataRowToGrid(myArticleRows(0), 1, Nothing, True, 0, "")
@@ -87,7 +87,7 @@ Partial Public Class MainForm
 					End If
 
 				Case AmountAndQuantityUserControl2.States.CashWidthrawl
-					Dim ftd As New FreeTextDialog()
+					Using ftd As New FreeTextDialog()
 					With ftd
 						.Text = "Ange notering till ditt utlägg"
 						With .FreeTextUltraTextEditor
@@ -147,6 +147,7 @@ Partial Public Class MainForm
 							If Receipt() Then NewReceipt(True)
 						End If
 					End With
+					End Using
 
 				Case AmountAndQuantityUserControl2.States.ArticleZeroPrice
 					If Globals.ArticlesTable Is Nothing Then GetArticlesTable()
