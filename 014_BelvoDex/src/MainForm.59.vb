@@ -43,8 +43,9 @@ Partial Public Class MainForm
             ' One-time correction per machine. Once the registry flag is set, later starts skip
             ' these deletes.
             If Tools.GetRegistryValue("20160211_11_30_14", False, "Correction", "BelvoDex") = False Then
-                RunSqlQuery("DELETE FROM CashRowsTable WHERE Description='Automatisk korrigering'")
-                RunSqlQuery("DELETE FROM CashPayTable WHERE PayWay='Kontant (korr)'")
+                Dim CorrectionSQLData = New SQLData(Globals.ConnectionString)
+                CorrectionSQLData.RunQuery("DELETE FROM CashRowsTable WHERE Description='Automatisk korrigering'", False, True, 0)
+                CorrectionSQLData.RunQuery("DELETE FROM CashPayTable WHERE PayWay='Kontant (korr)'", False, True, 0)
                 Tools.SetRegistryValue("20160211_11_30_14", True, "Correction", "BelvoDex")
             End If
 
@@ -62,7 +63,10 @@ Partial Public Class MainForm
                         Dim CashPayTable = New SqlTable(Globals.ConnectionString, "CashPayTable", True, "*", $"CashID={row("ID")} AND PayType=2", "", False)
                         ' The amount is written as a SQL literal, so a decimal comma from the
                         ' current culture is turned into a point, e.g. "125,50" becomes "125.50".
-                        If CashPayTable.Rows.Count > 0 Then RunSqlQuery($"UPDATE CashTable SET CardAmount={CashPayTable.Rows(0)("Amount").ToString().Replace(",", ".")} WHERE ID={row("ID")}")
+                        If CashPayTable.Rows.Count > 0 Then
+                            Dim CardSQLData = New SQLData(Globals.ConnectionString)
+                            CardSQLData.RunQuery($"UPDATE CashTable SET CardAmount={CashPayTable.Rows(0)("Amount").ToString().Replace(",", ".")} WHERE ID={row("ID")}", False, True, 0)
+                        End If
                     Next
 
                     ' For refunds whose card amount has the same size but the opposite sign, the
@@ -108,8 +112,9 @@ Partial Public Class MainForm
 
 
         Catch ex As Exception
-            ' Any failure skips all later steps in this method and is otherwise silent. It breaks
+            ' Any failure skips all later steps in this method and is logged. It breaks
             ' only when a debugger is attached.
+            ErrorHandler(ex, "UpdateClientInDatabase")
             If Debugger.IsAttached Then
                 Debugger.Break()
             End If
@@ -126,8 +131,9 @@ Partial Public Class MainForm
                 Try
                     ' If the registry key is missing, ndpKey is Nothing and the exception is
                     ' caught, leaving the version empty.
-                    Dim ndpKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Client", False)
-                    FrameworkVersion = DirectCast(ndpKey.GetValue("Version"), String)
+                    Using ndpKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Client", False)
+                        FrameworkVersion = DirectCast(ndpKey.GetValue("Version"), String)
+                    End Using
                 Catch ex As Exception
                 End Try
                 ' Loaded once and reused. Rows(0) needs at least one client row, otherwise nothing
@@ -369,8 +375,22 @@ Partial Public Class MainForm
             End If
 
         Catch ex As Exception
-            ' An exception here is only logged; no ConnectError message is shown.
+            ' An exception here is logged and reported as ConnectError.
             ErrorHandler(ex, "")
+            If Not TypeOf ex Is ThreadAbortException Then
+                Try
+                    Me.Invoke(
+                        Sub()
+                            Bpti_UI(
+                                New Bpti_EventParameters() With {
+                                    .Command = Bpti_EventParameters.Commands.ConnectError
+                                }
+                            )
+                        End Sub
+                    )
+                Catch
+                End Try
+            End If
         Finally
         End Try
     End Sub
