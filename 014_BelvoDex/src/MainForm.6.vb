@@ -271,10 +271,12 @@ Partial Public Class MainForm
             ControlUnit_Remind()
 
 
-            Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full", False)
-            ' If the registry key is missing, key is Nothing and this line throws. The outer
-            ' catch then skips the remaining steps.
-            Dim releaseKey As Long = CLng(key.GetValue("Release"))
+            Dim releaseKey As Long
+            Using key As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full", False)
+                ' If the registry key is missing, key is Nothing and this line throws. The outer
+                ' catch then skips the remaining steps.
+                releaseKey = CLng(key.GetValue("Release"))
+            End Using
             If releaseKey < 394254 Then
                 Dim myInstallerPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().CodeBase)
                 ' CodeBase is a file URI, so LocalPath turns it into a plain directory path.
@@ -341,8 +343,8 @@ Partial Public Class MainForm
 
             Globals.Logg("Avslutar och stänger programmet.", "BelvoDex")
             ' An open receipt is one with no JournalNumber for the current cashier. Setting
-            ' e.Cancel does not stop this method: everything below still runs, and only the
-            ' Bambora step checks the flag.
+            ' e.Cancel does not stop this method: everything below still runs, but the steps
+            ' that release devices and the file watcher check the flag.
             Dim myCashTable As SqlTable = New SqlTable(Globals.ConnectionString, "CashTable", True, "ID", $"JournalNumber IS NULL AND CashierID={CashierIDUltraNumericEditor.Value}", "", False)
             If myCashTable.Rows.Count > 0 Then
                 If MsgBox("Du har öppna kvitton. Vill du göra en Z dagrapport och stänga dessa kvitton nu?", vbQuestion + vbYesNo, "Z dagrapport") = MsgBoxResult.Yes Then
@@ -386,18 +388,18 @@ Partial Public Class MainForm
                 Tools.SetRegistryValue("Left", Left, "Settings\Mainform", "BelvoDex")
             End If
 
-            If SqlFileWatcher IsNot Nothing Then
+            If SqlFileWatcher IsNot Nothing And Not e.Cancel Then
                 SqlFileWatcher.EnableRaisingEvents = False
                 SqlFileWatcher = Nothing
             End If
 
-            If myBaxiTerminal IsNot Nothing Then
+            If myBaxiTerminal IsNot Nothing And Not e.Cancel Then
                 myBaxiTerminal.Close()
             End If
 
-            ' On Windows shutdown the serial ports are left as they are; every other close
-            ' reason closes them.
-            If e.CloseReason = CloseReason.WindowsShutDown Then
+            ' On Windows shutdown or a cancelled close the serial ports are left as they are;
+            ' every other close closes them.
+            If e.CloseReason = CloseReason.WindowsShutDown Or e.Cancel Then
             Else
                 If myCustomerDisplaySerialPort.IsOpen Then
                     myCustomerDisplaySerialPort.Close()
@@ -425,11 +427,11 @@ Partial Public Class MainForm
                 End If
             End If
 
-            If myStathmosUserControl.StathmosActivateCheckBox.Checked Then
+            If myStathmosUserControl.StathmosActivateCheckBox.Checked And Not e.Cancel Then
                 StathmosWeighthReader.Close()
             End If
 
-            If Me.CashGuard IsNot Nothing Then
+            If Me.CashGuard IsNot Nothing And Not e.Cancel Then
                 CashGuardConnectStateButton.Checked = False
             End If
 
