@@ -147,14 +147,12 @@ Partial Public Class MainForm
                     End If
                     Dim foundCard As DataRow = Nothing
 
-                    ' isNotcard turns False only when a non-card row comes before the first card
-                    ' row, because the loop stops at the first card row. Rows after it are never
-                    ' checked.
+                    ' isNotcard turns False when any non-card row exists. foundCard keeps the
+                    ' first card row.
                     Dim isNotcard As Boolean = True
                     For Each dr As DataRow In PayTable.Rows
                         If dr("PayType") = Globals.PayType.Card Then
-                            foundCard = dr
-                            Exit For
+                            If foundCard Is Nothing Then foundCard = dr
                         Else
                             isNotcard = False
                         End If
@@ -214,8 +212,8 @@ Partial Public Class MainForm
                     GetReceiptData(False, False)
                     UpdateStock(Globals.CashID)
                     SaveAfterPayment(True)
-                    ' The cash drawer logic runs only when a non-card payment row came before the
-                    ' card row, or when store slips are enabled. OpenCashDrawerAlways then skips
+                    ' The cash drawer logic runs only when a non-card payment row exists, or when
+                    ' store slips are enabled. OpenCashDrawerAlways then skips
                     ' the search for a cash row.
                     If Not isNotcard Or XentaPrintSlip2CheckBox.Checked Then
                         If ReceiptPrinterCashBoxIsConnectedCheckBox.Checked Then
