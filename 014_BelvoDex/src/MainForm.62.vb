@@ -50,12 +50,13 @@ Partial Public Class MainForm
                 Tjansten = Tjansten & Ver
                 If ServiceProcess.IsInstalled(Tjansten) Then
                     'programvaran finns, men är den igång?
-                    Dim sc = New ServiceController(Tjansten)
+                    Using sc = New ServiceController(Tjansten)
                     ' Any status other than Running triggers the mail, including StartPending,
                     ' Paused and Stopped.
                     If sc.Status <> ServiceControllerStatus.Running Then
                         EmailAboutWindowsService("Din programvara BelvoDex Update Service körs inte!", "Vi har upptäckt att BelvoDex Update Service inte är igång vilket medför att du inte får de senaste uppdateringarna av BelvoDex Kassa per automatik.")
                     End If
+                    End Using
                 Else
                     'programvaran saknas helt, maila service+kund
 
@@ -167,11 +168,13 @@ Partial Public Class MainForm
                     ' still running when the dialog closes.
                     swishSendThread.Abort()
                     swishSendThread = Nothing
+                    mySeqrSendInvoiceDialog.Dispose()
                     mySeqrSendInvoiceDialog = Nothing
                 End If
                 ' The number is remembered as the default for the next payment, even if the
                 ' dialog was cancelled.
                 customerMobileNumber = d.Number
+                d.Dispose()
             End If
         Catch ex As Exception
             Globals.ErrorHandler(ex, "")
@@ -198,8 +201,9 @@ Partial Public Class MainForm
                 ' Only letters and digits are sent. The server rejects other characters with
                 ' RP02.
                 .message = Globals.OnlyAllowTextAndNumbers(Me.RowsTable.Rows(0)("Description"))
-                ' The amount is formatted with no decimals, e.g. 149.60 becomes "150".
-                .amount = String.Format("{0:0.}", myPayedSwishAmount)
+                ' A whole amount is sent without decimals, e.g. "150"; one with öre with two
+                ' decimals and a point, e.g. "149.60".
+                .amount = String.Format(System.Globalization.CultureInfo.InvariantCulture, If(myPayedSwishAmount = Math.Truncate(myPayedSwishAmount), "{0:0}", "{0:0.00}"), myPayedSwishAmount)
             End With
 
             Dim js As New JavaScriptSerializer()
@@ -336,8 +340,9 @@ Partial Public Class MainForm
                 Case Net.HttpStatusCode.Unauthorized
                     msg = "Licens saknar swishnummer." & vbCrLf &
                           "Kontakta supporten för assistans."
-                ' VB Select does not fall through, so a 403 leaves msg empty.
+                ' VB Select does not fall through, so a 403 sets its own text.
                 Case Net.HttpStatusCode.Forbidden
+                    msg = myHttpWebrResponse.StatusDescription
                 Case Net.HttpStatusCode.NotAcceptable
                     msg = "Certifikat saknas!" & vbCrLf &
                           "Kontakta supporten för assistans."
@@ -458,6 +463,7 @@ Partial Public Class MainForm
 
             If mySeqrSendInvoiceDialog.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then
             End If
+            mySeqrSendInvoiceDialog.Dispose()
 
             myIsInRefundState = False
         Catch ex As Exception
