@@ -48,8 +48,9 @@ Partial Public Class MainForm
                 .payerAlias = SettingsTable.Rows(0)("SwishNumber")
                 ' Only the first receipt row's description goes into the message.
                 .message = String.Format("Retur av {0}", tmpRowsTable.Rows(0)("Description"))
-                ' The format "0." drops decimals with rounding, so 149.60 is sent as "150".
-                .amount = String.Format("{0:0.}", tmpTable.Rows(0)("SwishAmount"))
+                ' A whole amount is sent without decimals, e.g. "150"; one with öre with two
+                ' decimals and a point, e.g. "149.60".
+                .amount = String.Format(System.Globalization.CultureInfo.InvariantCulture, If(CDec(tmpTable.Rows(0)("SwishAmount")) = Math.Truncate(CDec(tmpTable.Rows(0)("SwishAmount"))), "{0:0}", "{0:0.00}"), tmpTable.Rows(0)("SwishAmount"))
             End With
 
             Dim postData As String = json.Serialize(paymentRequest)
@@ -192,9 +193,9 @@ Partial Public Class MainForm
                                             Application.DoEvents()
                                         End With
 
-                                        ' requestTimeOutTime now holds when DEBITED was seen. The
-                                        ' test above compares against it.
-                                        requestTimeOutTime = Date.Now
+                                        ' requestTimeOutTime now holds when DEBITED was first seen.
+                                        ' The test above compares against it.
+                                        If requestTimeOutTime > Date.Now Then requestTimeOutTime = Date.Now
 
                                     Else
                                         With mySeqrSendInvoiceDialog
@@ -210,6 +211,7 @@ Partial Public Class MainForm
                                             System.Threading.Thread.Sleep(2000)
                                             .Close()
                                         End With
+                                        Exit Do
                                     End If
 
 
@@ -235,7 +237,7 @@ Partial Public Class MainForm
         Catch ex As WebException
             ' This is the same response object the 422 branch reads its body from.
             Dim response As System.Net.HttpWebResponse = ex.Response
-            Select Case response.StatusCode
+            Select Case If(response Is Nothing, CType(0, HttpStatusCode), response.StatusCode)
                 'StatusCode: typ av fel (se https://developer.openbank.se/resources#responsecodes)
                 'StatusDescription: Valfri textsträng för felet
 
@@ -352,7 +354,7 @@ Partial Public Class MainForm
 
             ' This is logged for every status. For the unlisted ones the label still holds its
             ' earlier text.
-            Logg("StatusCode: " & response.StatusCode & " - " & mySeqrSendInvoiceDialog.StatusLabel.Text, "Swish")
+            Logg("StatusCode: " & If(response Is Nothing, ex.Status.ToString(), CInt(response.StatusCode).ToString()) & " - " & mySeqrSendInvoiceDialog.StatusLabel.Text, "Swish")
 
 
             ' Every WebException ends the same way: a red label, then the dialog closes after 2
