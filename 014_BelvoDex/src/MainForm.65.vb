@@ -239,7 +239,7 @@ Partial Public Class MainForm
 						Dim personalKollenSale As New PersonalKollenSales
 						With personalKollenSale
 							.uid = CStr(CashTable.Rows(0).Item("ID"))
-							.sale_time = $"{CDate(CashTable.Rows(0).Item("CreatedDateTime")).AddHours(-1):yyyy-MM-ddTHH:mm:ssZ}"
+							.sale_time = $"{CDate(CashTable.Rows(0).Item("CreatedDateTime")).ToUniversalTime():yyyy-MM-ddTHH:mm:ssZ}"
 							.counter = New PersonalKollenCounter With {.name = CStr(ClientTable.Rows(0)("PostalAddress1"))}
 							.sale_center = New PersonalKollenSaleCenter With {.name = CStr(ClientTable.Rows(0)("PostalCity"))}
 							Try
@@ -264,7 +264,7 @@ Partial Public Class MainForm
 							'Vanliga artiklar
 							personalKollenSale.items.Add(New PersonalKollenItem With {
 								.amount = Math.Round(row.Item("Quantity"), 2),
-								.order_time = $"{CDate(row.Item("CreatedDateTime")).AddHours(-1):yyyy-MM-ddTHH:mm:ssZ}",
+								.order_time = $"{CDate(row.Item("CreatedDateTime")).ToUniversalTime():yyyy-MM-ddTHH:mm:ssZ}",
 								.price_per_unit = Math.Round(row.Item("Price"), 2),
 								.vat = CDec(row.Item("VatAddProcent")),
 								.product = New PersonalKollenProduct With {
@@ -307,6 +307,9 @@ Partial Public Class MainForm
 						Dim data As String = jsonSerializer.Serialize(personalKollenSale)
 						Dim uri As String = CStr(If(Tools.GetRegistryValue("BaseUrl", Nothing, "Integration\Personalkollen", "BelvoDex"), "https://personalkollen.se/api/v1/")) & "sales/"
 						Dim apiResponse As String = ""
+						Dim dataStream As System.IO.Stream = Nothing
+						Dim response As Net.WebResponse = Nothing
+						Dim reader As System.IO.StreamReader = Nothing
 						Try
 							'Skicka till Personalkollen API
 							Dim token As String = SettingsTable.Rows(0).Item("PersonalkollenToken")
@@ -323,12 +326,12 @@ Partial Public Class MainForm
 							request.Method = "POST"
 							Dim byteArray As Byte() = System.Text.Encoding.UTF8.GetBytes(data)
 							request.ContentLength = byteArray.Length
-							Dim dataStream As System.IO.Stream = request.GetRequestStream
+							dataStream = request.GetRequestStream
 							dataStream.Write(byteArray, 0, byteArray.Length)
 							dataStream.Close()
-							Dim response As Net.WebResponse = request.GetResponse
+							response = request.GetResponse
 							dataStream = response.GetResponseStream
-							Dim reader As System.IO.StreamReader = New System.IO.StreamReader(dataStream)
+							reader = New System.IO.StreamReader(dataStream)
 							apiResponse = reader.ReadToEnd
 							reader.Close()
 							dataStream.Close()
@@ -345,6 +348,10 @@ Partial Public Class MainForm
 							ErrorHandler(ex, "WebException when sending receipt to Personalkollen!")
 						Catch ex As Exception
 							ErrorHandler(ex, "Error when sending receipt to Personalkollen!")
+						Finally
+							If reader IsNot Nothing Then reader.Close()
+							If dataStream IsNot Nothing Then dataStream.Close()
+							If response IsNot Nothing Then response.Close()
 						End Try
 					End If
 				End If
