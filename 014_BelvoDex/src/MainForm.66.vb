@@ -175,6 +175,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, "")
+            Return -1
         End Try
     End Function
 
@@ -199,6 +200,7 @@ Partial Public Class MainForm
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, "")
+            Return -1
         End Try
     End Function
 
