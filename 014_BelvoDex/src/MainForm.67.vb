@@ -182,15 +182,22 @@ Partial Public Class MainForm
             'Avslutar process automatiskt
             Try
                 Dim query1 As New System.Management.SelectQuery("Win32_Process")
-                Dim search1 As New System.Management.ManagementObjectSearcher(query1)
+                Using search1 As New System.Management.ManagementObjectSearcher(query1)
 
                 Dim info1 As System.Management.ManagementObject
-                For Each info1 In search1.Get()
+                Using results1 As System.Management.ManagementObjectCollection = search1.Get()
+                For Each info1 In results1
+                    Try
                     If info1("Name").ToString.ToLower = "belvodex sync center.exe" Then
                         info1.InvokeMethod("Terminate", Nothing)
                         SetRegistryValue("StartupAfterUpgrade", True, "Sync", "BelvoDex")
                     End If
+                    Finally
+                        info1.Dispose()
+                    End Try
                 Next
+                End Using
+                End Using
                 Threading.Thread.Sleep(1000)
             Catch ex As Exception
                 ErrorHandler(ex, "SplashDialog.CheckRunningProcesses")
@@ -259,8 +266,8 @@ Partial Public Class MainForm
                 NotifyIconReference.ShowBalloonTip(TimeoutReference)
 
                 While CyclesCounter < TimeoutReference
-                    System.Threading.Thread.Sleep(1)
-                    CyclesCounter += 1
+                    System.Threading.Thread.Sleep(TimeoutReference)
+                    CyclesCounter += TimeoutReference
                 End While
 
                 'After timeout is expired allow user to interact with Notification and show correct icon
@@ -423,7 +430,7 @@ Partial Public Class MainForm
                     CustomerIdentification = ""
                 End If
             Catch ex As Exception
-
+                ErrorHandler(ex, "seqrEventPaymentSuccess")
             End Try
             .StatusLabel.Text = "Skriver ut kvitto..."
             Application.DoEvents()
