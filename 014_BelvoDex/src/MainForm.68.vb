@@ -144,7 +144,10 @@ Partial Public Class MainForm
                 Return oResponse.id
             Catch exWeb As WebException
                 Dim resp As Net.HttpWebResponse = CType(exWeb.Response, Net.HttpWebResponse)
-                Throw New Exception(String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription))
+                If resp Is Nothing Then Throw
+                Dim message As String = String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription)
+                resp.Close()
+                Throw New Exception(message)
             Catch ex As Exception
                 Throw ex
             End Try
@@ -174,7 +177,10 @@ Partial Public Class MainForm
                 Return CInt(CType(response, HttpWebResponse).StatusCode)
             Catch exWeb As WebException
                 Dim resp As Net.HttpWebResponse = CType(exWeb.Response, Net.HttpWebResponse)
-                Throw New Exception(String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription))
+                If resp Is Nothing Then Throw
+                Dim message As String = String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription)
+                resp.Close()
+                Throw New Exception(message)
             Catch ex As Exception
                 Throw ex
             End Try
@@ -228,8 +234,11 @@ Partial Public Class MainForm
             Catch exWeb As WebException
                 Dim resp As Net.HttpWebResponse = CType(exWeb.Response, Net.HttpWebResponse)
                 ' Failures are logged with an empty URL, unlike the request and response entries.
-                Globals.JsonLogg(String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription), "")
-                Throw New Exception(String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription))
+                If resp Is Nothing Then Throw
+                Dim message As String = String.Concat(CStr(resp.StatusCode), " - ", resp.StatusDescription)
+                resp.Close()
+                Globals.JsonLogg(message, "")
+                Throw New Exception(message)
             Catch ex As Exception
                 Throw ex
             End Try
