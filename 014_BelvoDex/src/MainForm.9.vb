@@ -326,7 +326,7 @@ Partial Public Class MainForm
             DebugLogg("NewReceipt Done")
             ' Checked after every new receipt, including failed ones. End stops the process at
             ' once, and form closing events do not run.
-            If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\IOmmersiveShell", "TabletMode", 0) = 1 Then
+            If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\ImmersiveShell", "TabletMode", 0) = 1 Then
                 logg("Windows körs under Tablet Mode och programmet avslutas.", "BelvoDex")
                 DebugLogg("TabletMode found, quitting.")
                 MsgBox("Det här programmet kan inte användas i Surfplatteläge!", MsgBoxStyle.Information, "Tablet Mode")
