@@ -307,25 +307,25 @@ Partial Public Class VismaAdk
                 ' characters, before that to 30. A 45-character name is kept whole on 2014 and cut
                 ' to 30 on 2013.
                 If ver.Major >= 2014 Then
-                    AdkNetWrapper.Api.AdkSetStr(myAdk, 1, name.PadRight(60).Substring(0, 60).Trim)
+                    [error] = AdkNetWrapper.Api.AdkSetStr(myAdk, 1, name.PadRight(60).Substring(0, 60).Trim)
                 Else
-                    AdkNetWrapper.Api.AdkSetStr(myAdk, 1, name.PadRight(30).Substring(0, 30).Trim)
+                    [error] = AdkNetWrapper.Api.AdkSetStr(myAdk, 1, name.PadRight(30).Substring(0, 30).Trim)
                 End If
 
                 If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
 
-                AdkNetWrapper.Api.AdkSetStr(myAdk, 67, barcode.PadRight(32).Substring(0, 32).Trim)
+                [error] = AdkNetWrapper.Api.AdkSetStr(myAdk, 67, barcode.PadRight(32).Substring(0, 32).Trim)
                 If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
 
-                AdkNetWrapper.Api.AdkSetStr(myAdk, 4, groupNumber)
+                [error] = AdkNetWrapper.Api.AdkSetStr(myAdk, 4, groupNumber)
                 If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
 
-                AdkNetWrapper.Api.AdkSetStr(myAdk, 7, unitCode)
+                [error] = AdkNetWrapper.Api.AdkSetStr(myAdk, 7, unitCode)
                 If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
 
                 ' The stock quantity is written only for the 500 edition.
                 If Me.AdkVersion = Version.Admin500 Then
-                    AdkNetWrapper.Api.AdkSetDouble(myAdk, 9, CDbl(stockquantity))
+                    [error] = AdkNetWrapper.Api.AdkSetDouble(myAdk, 9, CDbl(stockquantity))
                     If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
                 End If
 
@@ -337,7 +337,7 @@ Partial Public Class VismaAdk
                     If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
                 End If
                 If activeSupplier = False Then
-                    AdkNetWrapper.Api.AdkSetDouble(myAdk, 39, purchasePrice)
+                    [error] = AdkNetWrapper.Api.AdkSetDouble(myAdk, 39, purchasePrice)
                     If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
                 End If
 
@@ -393,14 +393,13 @@ Partial Public Class VismaAdk
             ' with True.
             Do While [error].lRc = 0
                 Dim sCode As New String(" "c, 6)
-                AdkNetWrapper.Api.AdkGetStr(myAdk, 0, sCode, sCode.Length)
+                [error] = AdkNetWrapper.Api.AdkGetStr(myAdk, 0, sCode, sCode.Length)
                 If ([error].lRc <> 0) Then Me.ErrorHandler()
 
                 If sCode = code Then Return True
 
-                ' Every failure from AdkNext ends the loop, whether ErrorHandler throws (caught
-                ' here) or returns, because lRc stays non-zero; the method then returns False
-                ' instead of throwing.
+                ' A failure from AdkNext that ErrorHandler throws is passed on; one it returns
+                ' from ends the loop, because lRc stays non-zero.
                 Try
                     [error] = AdkNetWrapper.Api.AdkNext(myAdk)
                     If ([error].lRc <> 0) Then
@@ -411,6 +410,7 @@ Partial Public Class VismaAdk
                         End Select
                     End If
                 Catch ex As Exception
+                    Throw
                 End Try
             Loop
             Return False
@@ -551,7 +551,7 @@ Partial Public Class VismaAdk
                     ' logged total can be larger than the number of rows returned.
                     counter += 1
                     Dim sNo As New String(" "c, 8)
-                    AdkNetWrapper.Api.AdkGetStr(myAdk1, 0, sNo, sNo.Length)
+                    [error] = AdkNetWrapper.Api.AdkGetStr(myAdk1, 0, sNo, sNo.Length)
                     If [error].lRc <> 0 Then Me.ErrorHandler(sNo)
 
 
@@ -559,7 +559,7 @@ Partial Public Class VismaAdk
                     If sNo = priceListCode Then
                         Dim number As String = New String(" "c, 16)
 
-                        AdkNetWrapper.Api.AdkGetStr(myAdk1, 1, number, number.Length)
+                        [error] = AdkNetWrapper.Api.AdkGetStr(myAdk1, 1, number, number.Length)
                         If [error].lRc <> 0 Then Me.ErrorHandler(number)
 
                         Dim sPrice As Double = 0.0
@@ -571,8 +571,7 @@ Partial Public Class VismaAdk
                         table.Rows.Add(newRow)
                     End If
 
-                    ' Same loop exit as in CheckIfPaywayExists: any AdkNext failure ends the scan
-                    ' without throwing.
+                    ' Same loop exit as in CheckIfPaywayExists.
                     Try
                         [error] = AdkNetWrapper.Api.AdkNext(myAdk1)
                         If ([error].lRc <> 0) Then
@@ -583,6 +582,7 @@ Partial Public Class VismaAdk
                             End Select
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                 Loop
             End If
