@@ -212,7 +212,7 @@ Partial Public Class VismaAdk
                         End Select
                     End If
                 Catch ex As Exception
-
+                    Throw
                 End Try
             Loop
 
