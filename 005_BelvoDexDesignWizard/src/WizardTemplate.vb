@@ -183,7 +183,7 @@ Public Class WizardTemplate
 
 	Private Sub myPages_Added(sender As Object) Handles myPages.Added
 		Dim page As WizardPage = TryCast(sender, WizardPage)
-		' The collection raises Added twice for one Add; the second time the page is already here.
+		' A page that is already here is not added again.
 		If page Is Nothing OrElse PagePanel.Controls.Contains(page) Then Exit Sub
 		page.Dock = System.Windows.Forms.DockStyle.Fill
 		page.Visible = False
