@@ -137,13 +137,13 @@ Public Class SqlDatabase
                     dbFilename = path & "\" & dbFilename & ".mdf"
                     While System.IO.File.Exists(dbFilename)
                         myDatabaseNameCounter += 1
-                        dbFilename = path & "\" & myDatabaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
+                        dbFilename = path & "\" & databaseName & "(" & myDatabaseNameCounter.ToString & ").mdf"
                     End While
                     databaseName = dbFilename.Replace(".mdf", "").Replace(path, "").Replace("\", "")
                     Exit Do
                 Else
                     myDatabaseNameCounter += 1
-                    dbFilename = myDatabaseName & "(" & myDatabaseNameCounter.ToString & ")"
+                    dbFilename = databaseName & "(" & myDatabaseNameCounter.ToString & ")"
                 End If
             Loop
 
@@ -320,7 +320,7 @@ Public Class SqlDatabase
     End Function
     Public Function BackupToZipFile(ByVal connectionString As String, ByVal clientName As String, ByVal zipFile As String, ByVal licenseKey As String, ByVal email As String, ByVal serverName As String, Optional ByVal copyToLocalFileName As String = "") As Boolean
         Try
-            Dim temp As String = String.Format("{0}\{1}", Path.GetDirectoryName(zipFile), Path.GetFileName(My.Computer.FileSystem.GetTempFileName))
+            Dim temp As String = String.Format("{0}\{1}", Path.GetDirectoryName(zipFile), Path.GetRandomFileName())
             If File.Exists(temp) Then File.Delete(temp)
 
             Globals.DebugLogg(System.Text.RegularExpressions.Regex.Replace(connectionString, "(?i)(Password|Pwd)\s*=[^;]*", "$1=*****"))
@@ -561,7 +561,10 @@ Public Class SqlDatabase
                     Globals.DebugLogg("Restore.NoPreviousDatabase")
                 End Try
                 If .State = ConnectionState.Open Then .Close()
-                .ConnectionString = String.Format("{0}Connection Timeout=1;", connectionString.Replace(dbName, "Master"))
+                Dim masterBuilder As New SqlClient.SqlConnectionStringBuilder(connectionString)
+                masterBuilder.InitialCatalog = "Master"
+                masterBuilder.ConnectTimeout = 1
+                .ConnectionString = masterBuilder.ConnectionString
                 .Open()
                 Globals.DebugLogg(String.Format("Restore.Open - ConnectionString: {0}", .ConnectionString))
             End With
