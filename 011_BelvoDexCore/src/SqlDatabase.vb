@@ -464,10 +464,10 @@ Public Class SqlDatabase
             Dim database As String = reader.ReadString("Database", "Initial Catalog", "Master")
             Me.ClientName = reader.ReadString("Database", "ClientName", "Företag")
             Dim newDbFileName As String = String.Format("{0}\{1}.mdf", path, FileNamePart(database))
-            If File.Exists(newDbFileName) Then File.Delete(FileNamePart(database))
+            If File.Exists(newDbFileName) Then File.Delete(newDbFileName)
 
-            File.Copy(String.Format("{0}\{1}", path, bakFile), FileNamePart(database))
-            Me.ConnectionString = String.Format("Data Source={0};Integrated Security=True;Initial Catalog={1};AttachDbFileName={2};", dataSource, database, bakFile)
+            File.Copy(bakFile, newDbFileName)
+            Me.ConnectionString = String.Format("Data Source={0};Integrated Security=True;Initial Catalog={1};AttachDbFileName={2};", dataSource, database, newDbFileName)
 
             Globals.DebugLogg("RestoreZipFile.DeleteTempFiles")
             File.Delete(bakFile)
