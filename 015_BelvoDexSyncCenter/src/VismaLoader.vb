@@ -16,6 +16,7 @@ Friend Class VismaLoader
                 Dim RegAdm As RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\SpcsAdm.exe", False)
                 If RegAdm IsNot Nothing Then
                     Dim AdkDll As String = DirectCast(RegAdm.GetValue("AdkDll"), String)
+                    RegAdm.Close()
                     ' The native adk.dll is loaded from the same registry folder as the wrapper.
                     ' Its handle is kept for the life of the process.
                     _adk = LoadLibrary(IO.Path.Combine(AdkDll, "adk.dll"))
