@@ -141,10 +141,11 @@ Public Class CashRowsTable
             VatAccountNumber = 0
             ' 25 % added to a net price and 20 % taken from the gross price are the same VAT
             ' amount. For example, 100 net plus 25 % gives 125, and 20 % of 125 is 25, so both
-            ' defaults must be changed together.
+            ' defaults must be changed together. The 20 % is kept as the fraction 0.2, as the till
+            ' stores it.
             VatAddProcent = 25
             VatID = 1
-            VatSubtractProcent = 20
+            VatSubtractProcent = 0.2
         End Sub
 
         Public Property State As States?
