@@ -1622,7 +1622,7 @@ Public Class Globals
         Try
             Dim info As String = value
             If info.Contains(",") Then
-                If info.Substring(info.IndexOf(",") + 1, 1) > 0 Then
+                If info.Substring(info.IndexOf(",") + 1) > 0 Then
                     Return value.ToString
                 Else
                     Return info.Substring(0, info.IndexOf(","))
