@@ -363,9 +363,7 @@ Partial Public Class MainForm
             If Not IsInitialized Then Exit Sub
             Logg("Inställningar ändrade för kvittoskrivare", "BelvoDex")
 
-            ' The second operand was set to ReceiptPrinterCheckBox.Checked just above, so this
-            ' always follows the receipt printer checkbox.
-            OpenCashDrawerAlwaysCheckBox.Enabled = ReceiptPrinterCheckBox.Checked Or ReceiptPrinterCashBoxIsConnectedCheckBox.Enabled
+            OpenCashDrawerAlwaysCheckBox.Enabled = ReceiptPrinterCheckBox.Checked AndAlso ReceiptPrinterCashBoxIsConnectedCheckBox.Checked
         Catch ex As Exception
             ErrorHandler(ex, "")
         End Try
