@@ -175,19 +175,19 @@ Partial Public Class MainForm
             CustomerUserControlShowsHistory = False
             If HistoryTodayStateButtonTool.Checked Then
 
-                ' The business day runs from 06:00 to 05:59 the next morning, and the upper bound
-                ' is exclusive. Replace turns culture time separators back into ':' for SQL, but
+                ' The business day runs from 06:00 up to 06:00 the next morning, and the upper
+                ' bound is exclusive. Replace turns culture time separators back into ':' for SQL, but
                 ' it touches every '.' in the whole statement, including the cashier value.
-                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 05:59}' AND CashierID={2}", System.DateTime.Now, System.DateTime.Now.AddDays(1), CashierIDUltraNumericEditor.Value).Replace(".", ":"), False)
+                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 06:00}' AND CashierID={2}", System.DateTime.Now, System.DateTime.Now.AddDays(1), CashierIDUltraNumericEditor.Value).Replace(".", ":"), False)
 
             ElseIf HistoryTodayAllStateButtonTool.Checked Then
 
-                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 05:59}'", System.DateTime.Now, System.DateTime.Now.AddDays(1)).Replace(".", ":"), False)
+                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 06:00}'", System.DateTime.Now, System.DateTime.Now.AddDays(1)).Replace(".", ":"), False)
 
             ElseIf HistoryYesterdayStateButtonTool.Checked Then
 
-                ' Yesterday is the window from yesterday 06:00 up to today 05:59.
-                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 05:59}'", Now.AddDays(-1), Now).Replace(".", ":"), False)
+                ' Yesterday is the window from yesterday 06:00 up to today 06:00.
+                myHistoryTabUserControl.HistoryFilterGrid.Table.GetRows(String.Format("SELECT * FROM CashTable WHERE CreatedDateTime>='{0:yyyy-MM-dd 06:00}' AND CreatedDateTime<'{1:yyyy-MM-dd 06:00}'", Now.AddDays(-1), Now).Replace(".", ":"), False)
 
             End If
 
