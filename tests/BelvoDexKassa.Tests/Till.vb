@@ -182,15 +182,15 @@ Friend Module Till
     End Function
 
     ''' <summary>
-    ''' The history's business day turns at 06:00 and its lists leave the minute 05:59 out, so a test that sells and then
-    ''' reads the day's receipts does not start in the three minutes before the turn.
+    ''' The history's business day turns at 06:00, so a test that sells and then reads the day's receipts does not start
+    ''' in the three minutes before the turn.
     ''' </summary>
     Private Sub WaitOutTheDayTurn()
         Dim wait As TimeSpan = Date.Today.AddHours(6).AddSeconds(2) - Date.Now
         If wait > TimeSpan.Zero AndAlso wait < TimeSpan.FromMinutes(3) Then Threading.Thread.Sleep(wait)
     End Sub
 
-    ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 to 05:59.</summary>
+    ''' <summary>The history tab with the receipts of this business day, which runs from 06:00 up to 06:00.</summary>
     Public Sub ShowTodaysHistory(form As MainForm)
         Dim ribbon = CType(Member(form, "UltraToolbarsManager1"), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager).Ribbon
         ribbon.SelectedTab = ribbon.Tabs("HistoryTab")
