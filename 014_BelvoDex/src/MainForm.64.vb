@@ -206,7 +206,7 @@ Partial Public Class MainForm
             ' the URL.
             logService.Add("LIMELOG-INTEGRATION-ID", Globals.LicenseInfo.LicenseKey, sendUrl)
 
-        Catch ex As System.Net.WebException
+        Catch ex As System.Net.WebException When ex.Response IsNot Nothing
             Dim response As HttpWebResponse = DirectCast(ex.Response, HttpWebResponse)
             Dim errorStream As Stream = ex.Response.GetResponseStream
             Dim reader As StreamReader = New StreamReader(errorStream)
@@ -299,7 +299,7 @@ Partial Public Class MainForm
                 Globals.Logg("SveaEkonomi - Order has to be handled manually in Payment Admin.", "Svea Ekonomi")
             End If
 
-        Catch ex As System.Net.WebException
+        Catch ex As System.Net.WebException When ex.Response IsNot Nothing
             Dim response As HttpWebResponse = DirectCast(ex.Response, HttpWebResponse)
             Dim errorStream As Stream = ex.Response.GetResponseStream
             Dim reader As StreamReader = New StreamReader(errorStream)
@@ -377,7 +377,7 @@ Partial Public Class MainForm
                 Dim logService As New wsLimeLog.LimeLog
                 logService.Add("LIMELOG-INTEGRATION-ID", Globals.LicenseInfo.LicenseKey, sendUrl)
 
-            Catch ex As System.Net.WebException
+            Catch ex As System.Net.WebException When ex.Response IsNot Nothing
                 Dim response As HttpWebResponse = DirectCast(ex.Response, HttpWebResponse)
                 Dim errorStream As Stream = ex.Response.GetResponseStream
                 Dim reader As StreamReader = New StreamReader(errorStream)
@@ -550,7 +550,7 @@ Partial Public Class MainForm
 
                     End Select
 
-                Catch ex As System.Net.WebException
+                Catch ex As System.Net.WebException When ex.Response IsNot Nothing
                     Dim response As HttpWebResponse = DirectCast(ex.Response, HttpWebResponse)
                     Dim errorStream As Stream = ex.Response.GetResponseStream
                     Dim reader As StreamReader = New StreamReader(errorStream)
