@@ -102,7 +102,7 @@ Partial Public Class MainForm
                                 Dim myAdditionalArticleNumber As String = myNumbers(i).Trim
 
                                 Dim myFoundArticleRows() As DataRow
-                                myFoundArticleRows = Globals.ArticlesTable.Select(String.Format("Number='{0}'", myAdditionalArticleNumber))
+                                myFoundArticleRows = Globals.ArticlesTable.Select(String.Format("Number='{0}'", myAdditionalArticleNumber.Replace("'", "''")))
 
                                 If myFoundArticleRows.Length > 0 Then
                                     myTotalPrice += myFoundArticleRows(0)("SellPriceInclVat")
@@ -117,7 +117,7 @@ Partial Public Class MainForm
                                 Dim myAdditionalArticleNumber As String = myNumbers(i).Trim
 
                                 Dim myFoundArticleRows() As DataRow
-                                myFoundArticleRows = Globals.ArticlesTable.Select(String.Format("Number='{0}'", myAdditionalArticleNumber))
+                                myFoundArticleRows = Globals.ArticlesTable.Select(String.Format("Number='{0}'", myAdditionalArticleNumber.Replace("'", "''")))
 
                                 If myFoundArticleRows.Length > 0 Then
                                     ' Every component gets the same percent, myDiff / myTotalPrice
