@@ -94,7 +94,7 @@ Partial Public Class MainForm
 
                     ' Prefix codes look up Number before BarCode, while plain codes below try
                     ' BarCode first.
-                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", ArticleNumber))
+                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", ArticleNumber.Replace("'", "''")))
 
                     If Rows.Length > 0 Then
                         If CheckArticle(Rows(0), "") = True Then
@@ -105,7 +105,7 @@ Partial Public Class MainForm
                             End If
                         End If
                     Else
-                        Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", ArticleNumber))
+                        Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", ArticleNumber.Replace("'", "''")))
                         If Rows.Length > 0 Then
                             If CheckArticle(Rows(0), "") = True Then
                                 If Quantity > 0 Then
@@ -303,7 +303,7 @@ Partial Public Class MainForm
                             If ArticleIdentifierTable Is Nothing Then GetArticleIdentifierTable()
 
 
-                            Dim FilterRows() As DataRow = ArticleIdentifierTable.Select(String.Format("Code='{0}'", barCode))
+                            Dim FilterRows() As DataRow = ArticleIdentifierTable.Select(String.Format("Code='{0}'", barCode.Replace("'", "''")))
                             If FilterRows.Length > 0 Then
                                 ' With NAV2015VARIANT, a code tied to a variant adds the row
                                 ' directly through AddRow instead of CheckArticle. The description
@@ -312,7 +312,7 @@ Partial Public Class MainForm
                                 If LicenseInfo.IsAppPresent("NAV2015VARIANT") Then
                                     Dim ArticleVariantTable As New SqlTable(ConnectionString, "ArticleVariantTable", True, "*", String.Format("ArticleNumber='{0}' AND Code='{1}'", FilterRows(0).Item("ArticleNumber").ToString.Replace("'", "''"), FilterRows(0).Item("VariantCode").ToString.Replace("'", "''")), "", False)
                                     If ArticleVariantTable.Rows.Count > 0 Then
-                                        Rows = ArticlesTable.Select(String.Format("Number='{0}'", ArticleVariantTable.Rows(0).Item("ArticleNumber")))
+                                        Rows = ArticlesTable.Select(String.Format("Number='{0}'", ArticleVariantTable.Rows(0).Item("ArticleNumber").ToString.Replace("'", "''")))
                                         If Rows.Length > 0 Then
 
 
@@ -341,7 +341,7 @@ Partial Public Class MainForm
                                 ' With no variant match, the identifier's ArticleNumber is used
                                 ' and its Unit is passed to CheckArticle.
                                 If FoundArticle = False Then
-                                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", FilterRows(0).Item("ArticleNumber")))
+                                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", FilterRows(0).Item("ArticleNumber").ToString.Replace("'", "''")))
                                     If Rows.Length > 0 Then
                                         DebugLogg("Found in ArticleIdeintifierTable")
                                         CheckArticle(Rows(0), FilterRows(0).Item("Unit"))
@@ -351,13 +351,13 @@ Partial Public Class MainForm
                             End If
 
                             If FoundArticle = False Then
-                                Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode))
+                                Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode.Replace("'", "''")))
 
                                 If Rows.Length > 0 Then
                                     DebugLogg("Found as barcode in NAV or VBS")
                                     CheckArticle(Rows(0), "")
                                 Else
-                                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode))
+                                    Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode.Replace("'", "''")))
                                     If Rows.Length > 0 Then
                                         DebugLogg("Found as number in NAV or VBS")
                                         CheckArticle(Rows(0), "")
@@ -374,7 +374,7 @@ Partial Public Class MainForm
                                 End If
                             End If
                         Else
-                            Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode))
+                            Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode.Replace("'", "''")))
                             If Rows.Length > 0 Then
                                 DebugLogg("Found as barcode")
                                 ' A negative ID makes the code reload ArticlesTable and search
@@ -385,7 +385,7 @@ Partial Public Class MainForm
                                         Debugger.Break()
                                     End If
                                     GetArticlesTable()
-                                    Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode))
+                                    Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode.Replace("'", "''")))
                                     If Rows.Length > 0 Then
                                         If Rows(0).Item("ID") < 0 Then
                                             If Debugger.IsAttached = True Then
@@ -408,7 +408,7 @@ Partial Public Class MainForm
                                     CheckArticle(Rows(0), "")
                                 End If
                             Else
-                                Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode))
+                                Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode.Replace("'", "''")))
                                 If Rows.Length > 0 Then
                                     DebugLogg("Found as number")
                                     If Rows(0).Item("ID") < 0 Then
@@ -416,7 +416,7 @@ Partial Public Class MainForm
                                             Debugger.Break()
                                         End If
                                         GetArticlesTable()
-                                        Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode))
+                                        Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode.Replace("'", "''")))
                                         If Rows.Length > 0 Then
                                             If Rows(0).Item("ID") < 0 Then
                                                 If Debugger.IsAttached = True Then
