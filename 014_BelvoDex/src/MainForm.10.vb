@@ -229,7 +229,7 @@ Partial Public Class MainForm
                     If ArticleDataRow("CampaignStartDate") IsNot DBNull.Value Then
                         If ArticleDataRow("CampaignEndDate") IsNot DBNull.Value Then
                             'Check dates
-                            If FormatDateTime(ArticleDataRow("CampaignStartDate"), DateFormat.ShortDate) <= FormatDateTime(DateTime.Now, DateFormat.ShortDate) And FormatDateTime(ArticleDataRow("CampaignEndDate"), DateFormat.ShortDate) >= FormatDateTime(DateTime.Now, DateFormat.ShortDate) Then
+                            If CDate(ArticleDataRow("CampaignStartDate")).Date <= Date.Today And CDate(ArticleDataRow("CampaignEndDate")).Date >= Date.Today Then
                                 If ArticleDataRow("CampaignPrice") IsNot DBNull.Value Then
                                     'Change price!
                                     price = ArticleDataRow("CampaignPrice")
