@@ -17,7 +17,9 @@ Partial Public Class CustomersUserControl
     Private Sub ImageRemoveToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImageRemoveToolStripMenuItem.Click
         Try
             With PhotoUltraPictureBox
+                Dim oldImage As IDisposable = TryCast(.Image, IDisposable)
                 .Image = Nothing
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 .Visible = False
             End With
             ImageUltraButton.Visible = True
