@@ -118,6 +118,11 @@ Public Class VismaAdkTests
     End Sub
 
     <Fact>
+    Public Sub ListedCustomersAreActive()
+        Assert.True(adk.GetCustomersAsList(#1/1/1900#).Single().Active)
+    End Sub
+
+    <Fact>
     Public Sub CreatesListsAndCancelsAnOrder()
         AddArticle("A1", 125)
         Dim order As New Invoice With {.CustomerNumber = "K1", .YourOrderNumber = "PO-7"}
