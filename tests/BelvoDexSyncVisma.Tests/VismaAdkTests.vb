@@ -185,6 +185,16 @@ Public Class VismaAdkTests
     End Sub
 
     <Fact>
+    Public Sub ReadsAReceiptNumberAtTheEndOfTheText()
+        AddArticle("A1", 125)
+        Dim open As New Invoice With {.CustomerNumber = "K1", .LocalRemark = "Kvitto 14"}
+        open.Lines.Add(New InvoiceLine With {.ArticleNumber = "A1", .Description = "Kaffe", .Quantity = 1, .Price = 125})
+        adk.CreateInvoice(open, False)
+        Assert.Equal(14L, adk.GetListOfInvoicesWithReceiptNumber().Single().ReceiptNumber)
+        Assert.Equal(14L, adk.GetUnpaidInvoices("K1").Single().ReceiptNumber)
+    End Sub
+
+    <Fact>
     Public Sub CashReportInvoiceBalancesWithItsRoundingRow()
         AddArticle("A1", 125)
         Dim rows As New DataTable
