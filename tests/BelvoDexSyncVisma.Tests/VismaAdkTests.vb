@@ -84,6 +84,11 @@ Public Class VismaAdkTests
     End Sub
 
     <Fact>
+    Public Sub ANewCompanyHasNoPriceList()
+        Assert.Empty(adk.GetPricelists().Rows)
+    End Sub
+
+    <Fact>
     Public Sub ListsPricesAndPriceLists()
         AddArticle("A1", 125)
         AddArticle("A2", 50)
