@@ -19,6 +19,26 @@ Public Class WizardPageCollectionTests
     End Sub
 
     <Fact>
+    Public Sub InsertedPageButtonStateChangeReachesTheOwner()
+        Dim pages As New WizardPageCollection
+        Dim page As New WizardPage
+        pages.Insert(0, page)
+        Dim nextState As Boolean? = Nothing
+        AddHandler pages.NextButtonStateChange, Sub(s, enabled) nextState = enabled
+        page.HasNextButton = False
+        Assert.Equal(False, nextState)
+    End Sub
+
+    <Fact>
+    Public Sub AddRaisesAddedOnce()
+        Dim pages As New WizardPageCollection
+        Dim added As Integer = 0
+        AddHandler pages.Added, Sub(s) added += 1
+        pages.Add(New WizardPage)
+        Assert.Equal(1, added)
+    End Sub
+
+    <Fact>
     Public Sub AddAndInsertKeepOrderAndReportChanges()
         Dim pages As New WizardPageCollection
         Dim first As New WizardPage, second As New WizardPage
