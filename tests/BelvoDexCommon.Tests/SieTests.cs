@@ -104,6 +104,24 @@ namespace BelvoDex.Common.Tests
         }
 
         [Fact]
+        public void VatRowIsLinkedToItsReceipt()
+        {
+            // Every receipt has at least one row, so after a three-row receipt the next row's ID
+            // is at least two above its receipt's ID.
+            company.StoreReceipt(new DateTime(2026, 1, 8), 375m,
+                new object[] { "Quantity", 1m, "Price", 100m, "PriceInclVat", 125m, "Discount", 0m, "VatSubtractProcent", 0.2m },
+                new object[] { "Quantity", 1m, "Price", 100m, "PriceInclVat", 125m, "Discount", 0m, "VatSubtractProcent", 0.2m },
+                new object[] { "Quantity", 1m, "Price", 100m, "PriceInclVat", 125m, "Discount", 0m, "VatSubtractProcent", 0.2m });
+            var day = new DateTime(2026, 1, 9);
+            company.StoreReceipt(day, 125m, new object[] { "Quantity", 1m, "Price", 100m, "PriceInclVat", 125m, "Discount", 0m, "VatSubtractProcent", 0.2m });
+
+            var rows = company.SalesAccounts(day).Cast<DataRowView>().ToArray();
+            var vat = rows.Single(r => Convert.ToInt64(r["AccountNumber"]) == 2610);
+            var sales = rows.Single(r => Convert.ToInt64(r["AccountNumber"]) == 3051);
+            Assert.Equal(sales["CashID"], vat["CashID"]);
+        }
+
+        [Fact]
         public void DifferenceBetweenPaymentsAndSalesGoesToTheRoundOffAccount()
         {
             var day = new DateTime(2026, 1, 7);
