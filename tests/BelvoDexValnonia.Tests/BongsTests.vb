@@ -45,6 +45,14 @@ Public Class BongsTests
     End Sub
 
     <Fact>
+    Public Sub EachTicketStoresTheQuantityOfItsOwnRows()
+        Dim cashID = db.NewCash(6, Row(db.Coffee, "Kaffe", 2D, "F"), Row(db.Coffee, "Kaffe", 1D, "F"), Row(db.Burger, "Burgare", 1D, "F"))
+        BelvoDex.Valnonia.Bongs.Create(db.ConnectionString, cashID, "")
+        Dim bongs = db.Query("SELECT Quantity FROM BongTable WHERE CashID=@p0 ORDER BY ID", cashID)
+        Assert.Equal(New Decimal() {3D, 1D}, bongs.Rows.Cast(Of DataRow).Select(Function(b) CDec(b("Quantity"))).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub AnotherPrinterGivenTakesTheTicketsOfEveryCategory()
         Dim cashID = db.NewCash(7, Row(db.Coffee, "Kaffe", 1D, ""), Row(db.Burger, "Burgare", 1D, ""))
         Dim created = BelvoDex.Valnonia.Bongs.Create(db.ConnectionString, cashID, "Disken")
