@@ -46,6 +46,18 @@ Public Class PrintDocumentTests
     End Sub
 
     <Fact>
+    Public Sub AnImageEndsAtItsHeightInMillimetres()
+        Dim doc As New BelvoDex.Pos.PrintDocument()
+        doc.SetMargins(10, 10, 10, 10)
+        ' 600 pixels at 300 dpi are two inches, 50.8 mm.
+        Dim logo As New Bitmap(100, 600)
+        logo.SetResolution(300, 300)
+        doc.DrawImage(0, 20, logo)
+        Assert.Equal(70.8, doc.LastEndPos, 3)
+        Assert.Equal(1, doc.Pages(0).Count)
+    End Sub
+
+    <Fact>
     Public Sub AnItemPastTheBottomMarginThrowsAndIsNotStored()
         Dim doc As New BelvoDex.Pos.PrintDocument()
         doc.SetMargins(0, 10, 10)
