@@ -139,6 +139,21 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub TranslateObjectKeepsANameSpelledAlikeInBothLanguages()
+        Dim cs As String = company.ConnectionString
+        Dim translations As New SqlTable(cs, "DatabaseTranslationTable", True, "*", "", "", False)
+        AddRow(translations, "Type", "table", "en-us", "Status", "sv", "Status")
+        AddRow(translations, "Type", "table", "en-us", "CustomersTable", "sv", "Kunder")
+        translations.Save()
+
+        Dim combo As New ComboBox
+        combo.Items.AddRange(New Object() {"Status", "CustomersTable"})
+        TranslateObject.Translate(TranslateObject.GetTranslationCollection(cs, TranslateObject.TranslationType.Table), combo)
+
+        Assert.Equal(New Object() {"Status", "Kunder"}, combo.Items.Cast(Of Object).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub MissingTableAndFailedConnectionAreReported()
         Dim missing = Assert.Throws(Of DataExceptionSQL)(Function() New SqlTable(company.ConnectionString, "SaknasTable", True, "*", "", "", False))
         Assert.Equal(208, DirectCast(missing.InnerException, SqlClient.SqlException).Number)
