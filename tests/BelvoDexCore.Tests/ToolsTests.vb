@@ -23,6 +23,14 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub RegistryKeepsFractionsAndLargeNumbers()
+        Assert.True(Tools.SetRegistryValue("Rate", 2.5, "Tests", "BelvoDexTests"))
+        Assert.True(Tools.SetRegistryValue("Total", 5000000000L, "Tests", "BelvoDexTests"))
+        Assert.Equal(2.5, CDbl(Tools.GetRegistryValue("Rate", 0, "Tests", "BelvoDexTests")))
+        Assert.Equal(5000000000L, CLng(Tools.GetRegistryValue("Total", 0, "Tests", "BelvoDexTests")))
+    End Sub
+
+    <Fact>
     Public Sub CompressAndDeCompressFolder()
         Dim source As String = NewFolder()
         File.WriteAllText(Path.Combine(source, "kvitto.txt"), "Välkommen åter!")
