@@ -89,6 +89,18 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub FilterStringSkipsEmptyNumbersAndListsEachRowOnce()
+        Dim table As New DataTable
+        table.Columns.Add("Number", GetType(Integer))
+        table.Columns.Add("Description", GetType(String))
+        table.Rows.Add(101, "Kaffe 101")
+        table.Rows.Add(DBNull.Value, "Te grönt")
+
+        Dim result As DataTable = SqlTools.FilterString("101", table)
+        Assert.Equal(101, Assert.Single(result.Rows)("Number"))
+    End Sub
+
+    <Fact>
     Public Sub CompanyFileIsFoundByItsConnectionString()
         Dim folder As String = NewFolder()
         Dim db As New SqlDatabase
