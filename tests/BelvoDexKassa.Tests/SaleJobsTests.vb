@@ -194,4 +194,17 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ClearedRow_StaysVoidedWhenTheReceiptIsSavedTwice()
+        Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "GetArticleByNumber(1002)")
+            Press(form, "ClearRow()")
+            Assert.True(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Parked)))
+            Assert.True(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Parked)))
+            Assert.Equal(2, CInt(Rows(form).Rows(1)("State")))
+            Assert.Equal(1, Query("SELECT * FROM CashRowsTable WHERE State=2 AND CashID=@id", Globals.CashID).Rows.Count)
+        End Using
+    End Sub
+
 End Class
