@@ -139,4 +139,17 @@ Public Class DeviceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ScaleFrames_TheStartOfTheNextFrameInAChunk_GivesTheNextWeight()
+        Using form As MainForm = OpenTill("Vagbolaget", Till.Articles & "; UPDATE ArticlesTable SET WeightThisArticle=1 WHERE Number='1002'"), answerer As New DialogAnswerer
+            AddApps("STATHMOS")
+            Press(form, "GetArticleByNumber(1002)")
+            Run(form, "StathmosShowInfoInUI", "w  1.250kg 0" & vbCr & "w  0.")
+            Run(form, "StathmosShowInfoInUI", "500kg 0" & vbCr)
+            Dim row As DataRow = CType(Member(form, "RowsTable"), DataTable).Rows(0)
+            Assert.Equal(0.5D, CDec(row("Quantity")))
+            Assert.Empty(answerer.Titles)
+        End Using
+    End Sub
+
 End Class
