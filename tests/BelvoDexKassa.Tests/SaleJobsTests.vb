@@ -207,4 +207,20 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CombiQuantityLoweredBelowTheSet_TakesTheDiscountRowOffTheReceipt()
+        Const Combi As String = Till.Articles & "; INSERT INTO ArticlesTable (Active, Number, Description, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, CombiQuantity, CombiDiscountAmount, CombiStartDate, CombiEndDate) " &
+            "VALUES (1, '5001', 'Två kaffe', 0, 0, 1, 1, 2, -9, DATEADD(day, -1, GETDATE()), DATEADD(day, 30, GETDATE())); " &
+            "INSERT INTO CombiArticlesTable (ArticlesCombiID, ArticleID, ArticleNumber) SELECT c.ID, a.ID, a.Number FROM ArticlesTable c, ArticlesTable a WHERE c.Number='5001' AND a.Number='1001'"
+        Using form As MainForm = OpenTill("Kombi44", Combi, apps:="COMBIDISCOUNT"), answerer As New DialogAnswerer
+            Press(form, "GetArticleByNumber(1001)")
+            Dim coffee As DataRow = Rows(form).Rows(0)
+            Press(form, "PriceAndQuantity(2)")
+            Assert.Equal(-9D, CDec(Rows(form).Select("Number='5001'").Single()("TotalInclVat")))
+            GetType(MainForm).GetField("myRowID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, CLng(coffee("RowID")))
+            Run(form, "SetQuantity", 1D)
+            Assert.Equal(49.5D, Rows(form).Rows.Cast(Of DataRow).Where(Function(r) CInt(r("State")) <> 2).Sum(Function(r) CDec(r("TotalInclVat"))))
+        End Using
+    End Sub
+
 End Class
