@@ -531,4 +531,12 @@ Public Class BackOfficeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SettingsWithoutTheStockCostChoice_ShowItOff_AndTheLaterSettingsStill()
+        Using form = OpenTill("Kontoret", "UPDATE SettingsTable SET PrintStockCostAtDayslip=NULL, PersonalkollenToken='tok44'", load:=True)
+            Assert.False(CType(Member(form, "PrintCostAccountsUltraCheckEditor"), Infragistics.Win.UltraWinEditors.UltraCheckEditor).Checked)
+            Assert.Equal("tok44", CType(Member(Member(form, "myPersonalkollenSettingsUserControl"), "Token"), TextBox).Text)
+        End Using
+    End Sub
+
 End Class
