@@ -150,4 +150,14 @@ Public Class ReportJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ZReport_JournalsAReceiptMadeInTheLastMinuteBeforeTheDayTurns()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
+            Dim late As DataRow = Sell(form, "Cash", "1001")
+            Query(String.Format("UPDATE CashTable SET CreatedDateTime='{0:yyyy-MM-dd} 05:59:30' WHERE ID=@id; SELECT 1", Today.AddDays(-2)), CLng(late("ID")))
+            Tool(form, "tabFile.PrintZSlip")
+            Assert.Equal(1, Query("SELECT * FROM CashTable WHERE JournalNumber IS NOT NULL AND ID=@id", CLng(late("ID"))).Rows.Count)
+        End Using
+    End Sub
+
 End Class
