@@ -286,4 +286,20 @@ Public Class ServiceJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub VismaDeliveryNote_TheVatRowsNetIsTheRowsTotalLessTheirVat()
+        Using form As MainForm = OpenTill()
+            Press(form, "GetArticleByNumber(1002)")
+            Press(form, "GetArticleByNumber(1002)")
+            Dim since As Date = Date.Now
+            Run(form, "VismaDelveryNote", 8, "", "Order 8")
+            Dim note = PrintedTexts(since, CStr(Query("SELECT Name FROM ClientTable").Rows(0)(0)) & vbLf, 1).Single
+            ' The VAT section's row: rate, net, VAT and gross. Two Bulle at 25,00 make 50,00 gross, which net and VAT share.
+            Dim lines = note.Split(ControlChars.Lf)
+            Dim amounts = lines.Skip(Array.IndexOf(lines, "Brutto") + 2).Take(3).Select(Function(l) Decimal.Parse(l.Replace("kr", ""), Globalization.CultureInfo.GetCultureInfo("sv-SE"))).ToArray
+            Assert.Equal(50D, amounts(2))
+            Assert.Equal(amounts(2), amounts(0) + amounts(1))
+        End Using
+    End Sub
+
 End Class
