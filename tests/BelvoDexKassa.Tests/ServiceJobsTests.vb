@@ -302,4 +302,16 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub VismaBusinessOrder_ForACustomerWithNoReference_IsSavedAsAnInvoicedReceipt()
+        Using form As MainForm = Till.OpenTill("Referensbolaget", Articles & "; INSERT INTO CustomersTable (Number, Name) VALUES ('K1', 'Kund Ett')", apps:="VBS")
+            GetType(MainForm).GetField("myCustomerID", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, CInt(Query("SELECT ID FROM CustomersTable").Rows(0)(0)))
+            Press(form, "GetArticleByNumber(1001)")
+            Using New DialogAnswerer(Sub(dialog) dialog.DialogResult = If(TypeOf dialog Is VismaCreateOrderGuideDialog, DialogResult.OK, DialogResult.Cancel))
+                Assert.True(CBool(Run(form, "VismaCreateOrder2")))
+            End Using
+            Assert.Equal(CInt(Globals.ReceiptStatus.Invoiced), CInt(Query("SELECT State FROM CashTable").Rows.Cast(Of DataRow).Single()(0)))
+        End Using
+    End Sub
+
 End Class
