@@ -314,4 +314,14 @@ Public Class ServiceJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Table_AnEmptyTableOpened_ThePanelShowsItsNumber()
+        Using form As MainForm = OpenTill()
+            Run(form, "TableButtonUserControl_AddTable", 6D)
+            Run(form, "TableButtonUserControl_OpenTable", 6D)
+            Press(form, "TableNoteShowTableButtonLayer()")
+            Assert.Equal("6", CType(Member(Member(form, "TableButtonUserControl"), "TableNumberTextBox"), Control).Text)
+        End Using
+    End Sub
+
 End Class
