@@ -56,4 +56,25 @@ Public Class GalsarixTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GalsarixSync_WithNoIssueListed_StillSavesTheProducts()
+        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "galsarix-" & Guid.NewGuid.ToString("N"))).FullName
+        IO.File.WriteAllText(IO.Path.Combine(folder, "products.json"), "[{""id"":""p-1"",""productNo"":""G100"",""internalPrice"":30,""vat"":25,""description"":""Korsord""}]")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "issues.json"), "[]")
+        IO.File.WriteAllText(IO.Path.Combine(folder, "sellers.json"), "[]")
+        Dim port As Integer = FreePort()
+        Dim service As New Global.Galsarix.Server(port, folder, "kiosk24", "hemligt")
+        service.Start()
+        Tools.SetRegistryValue("BaseUrl", $"http://127.0.0.1:{port}/", "Integration\Galsarix", "BelvoDex")
+        Try
+            Using form As MainForm = OpenTill("Galsarix25", "UPDATE ClientTable SET OrgNumber='556000-0016'"), answerer As New DialogAnswerer(AddressOf Answer)
+                AddApps("GALSARIX")
+                Tool(form, "Galsarix.Settings")
+                Assert.Equal({"Korsord"}, Query("SELECT Description FROM ArticlesTable WHERE Number IN ('G100', 'ISSUE') ORDER BY Number").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+            End Using
+        Finally
+            service.Stop()
+        End Try
+    End Sub
+
 End Class
