@@ -539,4 +539,15 @@ Public Class BackOfficeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ArticleRegister_AfterAChangeOfCompany_OffersTheUnitsOfTheNewCompany()
+        Using form = OpenTill("Enheten", Articles & "; INSERT INTO ArticleUnitsTable (Description) VALUES ('Kartong')")
+            Dim articles = CType(Member(form, "myArticlesUserControl"), ArticleUserControl)
+            Dim units = Function() CType(CType(Member(articles, "UnitUltraComboEditor"), Infragistics.Win.UltraWinEditors.UltraComboEditor).DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Description"))).ToArray
+            Assert.Contains("Kartong", units())
+            Assert.True(CBool(Run(form, "ChangeClientDatabase", NewClientGuide.CreateClient("Enheten2 " & DateTime.Now.ToString("HHmmssfff")))))
+            Assert.DoesNotContain("Kartong", units())
+        End Using
+    End Sub
+
 End Class
