@@ -223,4 +223,23 @@ Public Class SaleJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CampaignDiscount_RunningToday_IsGivenWhereTheShortDateStartsWithTheDay()
+        ' A till set to a culture whose short date starts with the day (17.12.2026).
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Tools.SetRegistryValue("Culture", "de-DE", "Settings", "BelvoDex")
+        Try
+            Using form As MainForm = OpenTill("Kampanjen", Articles & "; INSERT INTO ArticlesTable (Active, Number, Description, SellPrice, SellPriceInclVat, ArticleGroupID, VatID, CampaignStartDate, CampaignEndDate, CampaignDiscount, CampaignDiscountProcent) " &
+                                              "VALUES (1, '1004', 'Kampanj', 0, 0, 1, 1, '1999-12-31', '2099-01-01', 1, 10)", apps:="CAMP,CAMPAIGNDISCOUNT"), answerer As New DialogAnswerer
+                Press(form, "GetArticleByNumber(1001)")
+                Press(form, "GetArticleByNumber(1004)")
+                ' 10 % off Kaffe at 49,50 gives 44,55.
+                Assert.Equal(44.55D, CDec(Run(form, "ReceiptTotal", False)))
+            End Using
+        Finally
+            Tools.SetRegistryValue("Culture", "sv-SE", "Settings", "BelvoDex")
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
 End Class
