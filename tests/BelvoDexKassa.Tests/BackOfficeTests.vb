@@ -550,4 +550,27 @@ Public Class BackOfficeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CustomerSms_GoesToTheChosenCustomersWhoWantSms_WhateverTheShownCustomerChose()
+        Using form = OpenTill("Smsen", "INSERT INTO CustomersTable (Name, Mobile, NotWantSms) VALUES ('Eva Ek', '070-1', 0), ('Olle Ek', '070-2', 1)", load:=True)
+            Dim customers = CType(Member(form, "myCustomersUserControl"), CustomersUserControl)
+            Dim grid = CType(Member(Member(customers, "FilterGrid"), "Grid"), Infragistics.Win.UltraWinGrid.UltraGrid)
+            Tool(form, "tabCustomers.Refresh")
+            Dim all = grid.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).ToList
+            grid.Selected.Rows.Clear()
+            grid.ActiveRow = all.Single(Function(r) CStr(r.Cells("Name").Value) = "Eva Ek")
+            For Each row In all
+                grid.Selected.Rows.Add(row)
+            Next
+            Dim numbers As New List(Of String)
+            Using New DialogAnswerer(Sub(dialog)
+                                         If TypeOf dialog Is SmsGuideDialog Then numbers.AddRange(CType(Member(dialog, "myNumbers"), List(Of String)))
+                                         dialog.Close()
+                                     End Sub)
+                Tool(form, "tabCustomers.Sms")
+            End Using
+            Assert.Equal({"070-1"}, numbers.ToArray)
+        End Using
+    End Sub
+
 End Class
