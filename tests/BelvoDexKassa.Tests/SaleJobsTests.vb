@@ -26,6 +26,14 @@ Public Class SaleJobsTests
     End Sub
 
     <Fact>
+    Public Sub Barcode_ATypedNumberWithAnApostrophe_RingsUpItsArticle()
+        Using form As MainForm = OpenTill("Kassabolaget", Articles & "; INSERT INTO ArticlesTable (Active, Number, Description, SellPrice, SellPriceInclVat, ArticleGroupID, VatID) VALUES (1, 'T''1', 'Te', 20, 25, 1, 1)"), answerer As New DialogAnswerer
+            Run(form, "MainForm_BarCodeScanned", "T'1")
+            Assert.Equal({"T'1"}, Rows(form).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Number"))).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RowEdits_QuantityPriceAndDiscount_GiveVatAndRoundedTotal()
         Using form As MainForm = OpenTill("Kassabolaget"), answerer As New DialogAnswerer
             Press(form, "GetArticleByNumber(1001)")
