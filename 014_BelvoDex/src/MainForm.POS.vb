@@ -643,7 +643,7 @@ Partial Public Class MainForm
                 Dim appHasTips As Boolean = Globals.LicenseInfo.IsAppPresent("VALNONIA")
                 Dim bonusSum As Decimal = 0
                 Dim freeQuantity As Integer = 0
-                Dim freeValue As Integer = 0
+                Dim freeValue As Decimal = 0
 
                 'Section 1
                 For Each signableRow As DataRow In slipLine.Rows
@@ -883,14 +883,14 @@ Partial Public Class MainForm
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = colText, .Right = colAmount, .Size = 7})
 
-                colText = IIf(reportType = ZX_ReportType.Z, "q. Antal returer och belopp", "p. Antal returer och belopp") _
+                colText = IIf(reportType = ZX_ReportType.Z, "p. Antal returer och belopp", "o. Antal returer och belopp") _
                 & $" ({refundCount:0.}):"
                 colAmount = String.Format("{0:0.00}", refundSum)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = colText, .Right = colAmount, .Size = 7})
 
-                colText = IIf(reportType = ZX_ReportType.Z, "r. Rabatter:", "q. Rabatter:")
+                colText = IIf(reportType = ZX_ReportType.Z, "q. Rabatter:", "p. Rabatter:")
                 colAmount = String.Format("{0:0.00}", discountValue)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
@@ -898,14 +898,14 @@ Partial Public Class MainForm
 
                 ' The bonus line appears only with VALNONIA and a nonzero bonus total.
                 If appHasTips And bonusSum <> 0 Then
-                    colText = IIf(reportType = ZX_ReportType.Z, "r. varav bonus tapas:", "q. varav bonus tapas:")
+                    colText = IIf(reportType = ZX_ReportType.Z, "q. varav bonus tapas:", "p. varav bonus tapas:")
                     colAmount = String.Format("{0:0.00}", bonusSum)
                     .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
                     .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                     fd.Lines.Add(New TransferDayReportLine() With {.Left = colText, .Right = colAmount, .Size = 7})
                 End If
 
-                colText = IIf(reportType = ZX_ReportType.Z, "s. Prisändringar", "r. Prisändringar") _
+                colText = IIf(reportType = ZX_ReportType.Z, "r. Prisändringar", "q. Prisändringar") _
                 & $" ({changeCount:0.}):"
                 colAmount = String.Format("{0:0.00}", changeSum)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
@@ -926,7 +926,7 @@ Partial Public Class MainForm
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = colText, .Right = colAmount, .Size = 7})
 
-                colText = IIf(reportType = ZX_ReportType.Z, "t. Raderade kvittorader", "s. Raderade kvittorader") _
+                colText = IIf(reportType = ZX_ReportType.Z, "u. Raderade kvittorader", "t. Raderade kvittorader") _
                 & $" ({freeQuantity:0.}):"
                 colAmount = String.Format("{0:0.00}", freeValue)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
@@ -940,7 +940,7 @@ Partial Public Class MainForm
                 ' including earlier periods. Sales take the positive totals and returns the
                 ' negative ones.
                 grandTotal = sqll.RunQuery("SELECT ISNULL(Sum(Total),0) AS ReturnValue FROM CashTable WHERE State<=0 AND Total>0", True) 'Skicka endast >= 20.4.5
-                colText = IIf(reportType = ZX_ReportType.Z, "u. Grand total försäljning:", "t. Grand total försäljning:")
+                colText = IIf(reportType = ZX_ReportType.Z, "v. Grand total försäljning:", "u. Grand total försäljning:")
                 colAmount = String.Format("{0:0.00}", grandTotal)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
@@ -948,13 +948,13 @@ Partial Public Class MainForm
 
                 Dim returnSum As Decimal
                 returnSum = sqll.RunQuery("SELECT ISNULL(Sum(Total),0) AS ReturnValue FROM CashTable WHERE State<=0 AND Total<0", True) 'Skicka endast >= 20.4.5
-                colText = IIf(reportType = ZX_ReportType.Z, "v. Grand total retur:", "u. Grand total retur:")
+                colText = IIf(reportType = ZX_ReportType.Z, "w. Grand total retur:", "v. Grand total retur:")
                 colAmount = String.Format("{0:0.00}", returnSum)
                 .DrawText(colText, 0, .LastEndPos, , FontStyle.Regular, , 7)
                 .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = colText, .Right = colAmount, .Size = 7})
 
-                colText = IIf(reportType = ZX_ReportType.Z, "w. Grand total netto:", "v. Grand total netto:")
+                colText = IIf(reportType = ZX_ReportType.Z, "x. Grand total netto:", "w. Grand total netto:")
                 ' Net is sales plus the negative return total. Example: 10 000,00 and -500,00 give
                 ' 9 500,00.
                 colAmount = String.Format("{0:0.00}", grandTotal + returnSum)

@@ -125,15 +125,15 @@ Public Class ReportJobsTests
             ' Sales of 70 and 20, and a refund of the 70 as two returned rows.
             Dim z As String = CStr(Query("SELECT Data FROM TransferTable WHERE Type=1").Rows(0)(0))
             Dim line = Function(left As String) Text.RegularExpressions.Regex.Match(z, """Left"":""" & left & "[^""]*"",""Right"":""([^""]*)""").Groups(1).Value
-            Assert.Equal({"20,00", "20,00", "3", "70,00", "90,00", "-70,00", "20,00"}, {line("Summa alla betalsätt"), line("f. Total försäljning"), line("l. Antal kassakvitton"), line("q. Antal returer och belopp \(2\)"), line("u. Grand total försäljning"), line("v. Grand total retur"), line("w. Grand total netto")})
+            Assert.Equal({"20,00", "20,00", "3", "70,00", "90,00", "-70,00", "20,00"}, {line("Summa alla betalsätt"), line("f. Total försäljning"), line("l. Antal kassakvitton"), line("p. Antal returer och belopp \(2\)"), line("v. Grand total försäljning"), line("w. Grand total retur"), line("x. Grand total netto")})
             ' On the printer: the X report, then the Z report, each with the day's totals.
             Dim reports = PrintedTexts(since, "a. 556000-0016 - " & CompanyName(), 2)
             Assert.Equal(2, reports.Count)
             Assert.StartsWith("Preliminär X rapport" & vbLf, reports(0))
             Assert.StartsWith("Z dagsavslut" & vbLf, reports(1))
             Assert.All(reports, Sub(report) Assert.Contains("Summa alla betalsätt:" & vbLf & "20,00" & vbLf, report))
-            Assert.Contains("u. Grand total försäljning:" & vbLf & "90,00" & vbLf, reports(1))
-            Assert.Contains("w. Grand total netto:" & vbLf & "20,00" & vbLf, reports(1))
+            Assert.Contains("v. Grand total försäljning:" & vbLf & "90,00" & vbLf, reports(1))
+            Assert.Contains("x. Grand total netto:" & vbLf & "20,00" & vbLf, reports(1))
         End Using
     End Sub
 
