@@ -400,13 +400,13 @@ Partial Public Class MainForm
                     Keysresponse = sr.ReadToEnd()
                 End Using
             End Using
-            ' Any WebException or other failure ends the call without notice. The response text is
-            ' read and not used.
+            ' Any WebException or other failure is reported through the error handler. The
+            ' response text is read and not used.
             Dim elapsedTime = Date.Now - timeStarted
         Catch wex As WebException
-
+            Globals.ErrorHandler(wex, "Mainform.ValnoniaPushMessage2")
         Catch ex As Exception
-
+            Globals.ErrorHandler(ex, "Mainform.ValnoniaPushMessage2")
         End Try
 
     End Sub
@@ -418,9 +418,9 @@ Partial Public Class MainForm
             Dim timeStarted = Date.Now
             Dim commandList = CType(param, ValnoniaListOfPush)
             For Each command As ValnoniaPushParameters In commandList.List
-                ' Each push runs on the UI thread one after another. Invoke blocks until each one
-                ' finishes, which can take up to the 10 s request timeout.
-                Me.Invoke(Sub() ValnoniaPushMessage2(command))
+                ' Each push runs on this worker thread one after another. Each one can take up to
+                ' the 10 s request timeout.
+                ValnoniaPushMessage2(command)
 
             Next
 
