@@ -20,11 +20,12 @@ Public Class ReceiptSummaryLineDrawFilter
                 ' Runs along the top edge and 40 px past the right edge; a rect at X=10, width
                 ' 300 ends at X=350.
                 Dim EndPoint As Point = New Point(point.X + size.Width + 40, point.Y)
-                Dim pen As New Pen(Color.FromArgb(77, 77, 77), 2)
-                ' Dash values scale with the 2 px width: 6 px dashes, 6 px gaps.
-                pen.DashPattern = {3, 3, 3, 3}
+                Using pen As New Pen(Color.FromArgb(77, 77, 77), 2)
+                    ' Dash values scale with the 2 px width: 6 px dashes, 6 px gaps.
+                    pen.DashPattern = {3, 3, 3, 3}
 
-                drawParams.Graphics.DrawLine(pen, StartPoint, EndPoint)
+                    drawParams.Graphics.DrawLine(pen, StartPoint, EndPoint)
+                End Using
                 drawParams.AppearanceData.AlphaLevel = 3S
 
             End If
