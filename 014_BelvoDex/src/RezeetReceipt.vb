@@ -111,7 +111,7 @@ Public Class RezeetReceipt
 
 
         receiptImage.Add(New XElement("ReceiptLine", "Datum: " & cashTable.Rows(0)("CreatedDateTime")))
-        receiptImage.Add(New XElement("ReceiptLine", "Datum: " & cashTable.Rows(0)("ControlBoxID")))
+        receiptImage.Add(New XElement("ReceiptLine", "Kontrollenhet: " & cashTable.Rows(0)("ControlBoxID")))
         receiptImage.Add(New XElement("ReceiptLine", "Kassa: " & cashTable.Rows(0)("CashierID")))
         receiptImage.Add(New XElement("ReceiptLine", "Kassör: " & cashTable.Rows(0)("UserName")))
         receiptImage.Add(New XElement("ReceiptLine", ""))
@@ -156,6 +156,7 @@ Public Class RezeetReceipt
 
             ' ExtendedDiscountAmount treats Discount as a fraction: 50 × 2 × 0.1 gives 10. Percent
             ' scales VatAddProcent by 100, so 0.25 gives 25.
+            Dim quantity As Object = If(dr("Quantity") Is DBNull.Value, 0D, dr("Quantity"))
             retailTransaction.Add(New XElement("LineItem", _
                                     New XElement("Sale", _
                                         New XAttribute("TaxableFlag", True), _
@@ -168,9 +169,9 @@ Public Class RezeetReceipt
                                         New XElement("ActualSalesUnitPrice", _
                                             New XAttribute("Currency", "SEK"), dr("PriceInclVat")), _
                                         New XElement("ExtendedAmount", _
-                                            New XAttribute("Currency", "SEK"), dr("PriceInclVat") * dr("Quantity")), _
+                                            New XAttribute("Currency", "SEK"), dr("PriceInclVat") * quantity), _
                                         New XElement("ExtendedDiscountAmount", _
-                                            New XAttribute("Currency", "SEK"), dr("PriceInclVat") * dr("Quantity") * dr("Discount")), _
+                                            New XAttribute("Currency", "SEK"), dr("PriceInclVat") * quantity * dr("Discount")), _
                                         New XElement("Quantity", _
                                             New XAttribute("UnitOfMeasureCode", dr("Unit")), dr("Quantity")), _
                                         New XElement("Tax", _
@@ -192,6 +193,7 @@ Public Class RezeetReceipt
                                         New XElement("Text", hl), _
                                         New XElement("SequenceNumber", sequenceNumber) _
                             )))
+        sequenceNumber += 1
 
         For Each dr As DataRow In cashPayTable.Rows
             ' Only card payments become Tender line items; other pay types appear only in the
@@ -215,7 +217,7 @@ Public Class RezeetReceipt
                                             New XElement("AccountIdentificationToken", dr("CardNumberAlias")) _
                             ) _
                         ), _
-                    New XElement("SequenceNumber", 2) _
+                    New XElement("SequenceNumber", sequenceNumber) _
                 ))
                 sequenceNumber += 1
             End If
