@@ -128,6 +128,7 @@ Public Class SearchTextBox
             Me.ReturnColumn = ReturnColumn
             Me.Filter = Filter
             Me.Sort = Sort
+            If Me.PopUpForm IsNot Nothing Then Me.PopUpForm.Dispose()
             Me.PopUpForm = New SearchTextBoxPopUpForm
             Me.InitialText = InitialText
             Me.FieldsToShow = FieldsToShow
@@ -187,6 +188,8 @@ Public Class SearchTextBox
         If Me.Text.Length = 0 And Not AllowEmptyText Then
             ResultRow = Nothing
             Me.ID = -1
+            ValidatedValue = ""
+            InitialText = ""
             ClearChildBoxes()
             RaiseEvent MatchNotFound()
         End If
@@ -271,10 +274,15 @@ Public Class SearchTextBox
 
                     Me.Parent.Cursor = Cursors.Default
                 Catch ex As Exception
-                    ' Errors only show a message box. ID, ResultRow and the children keep their
-                    ' earlier state, and no event is raised.
+                    ' Errors show a message box, clear the match and the children, and raise
+                    ' MatchNotFound.
                     Me.Parent.Cursor = Cursors.Default
                     MsgBox("Fel har uppstått i sökningen.", MsgBoxStyle.Critical, "Felhantering")
+                    ResultRow = Nothing
+                    Me.ID = -1
+                    ValidatedValue = ""
+                    ClearChildBoxes()
+                    RaiseEvent MatchNotFound()
 
                 End Try
             End If
