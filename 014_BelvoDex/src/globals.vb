@@ -152,6 +152,7 @@ Public Class PosPlus
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, "PosPlus.GetVersion")
+            If mySerialPort IsNot Nothing Then CloseSerialport()
             Return False
         End Try
     End Function
@@ -201,7 +202,7 @@ Public Class PosPlus
                         ' positive amounts into the second; the other field is 0.00. For example,
                         ' -25.5 gives "25.50 0.00" and 100 gives "0.00 100.00". VAT fields are
                         ' sent in the order vat4, vat1, vat2, vat3.
-                        request = $"kd {Date.Now:yyyyMMddHHmm} {corporateNumber:0000000000} {cashierId} {id} {RecType} {IIf(amount < 0, amount * -1, 0):0.00} {IIf(amount > 0, amount, 0):0.00} {vat4} {vat1} {vat2} {vat3} 0000"
+                        request = $"kd {Date.Now:yyyyMMddHHmm} {If(corporateNumber, "").PadLeft(10, "0"c)} {cashierId} {id} {RecType} {IIf(amount < 0, amount * -1, 0):0.00} {IIf(amount > 0, amount, 0):0.00} {vat4} {vat1} {vat2} {vat3} 0000"
 
                         Globals.DebugLogg($"PosPlus {.PortName}{vbTab}{request}")
                         .Write(request & vbCrLf)
