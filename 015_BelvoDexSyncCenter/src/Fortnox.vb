@@ -180,6 +180,7 @@ Public Class Fortnox
             ' Status 404 becomes Nothing, so callers must treat Nothing as "no such customer".
             ' Status 400 and all other codes become exceptions.
             Dim response As HttpWebResponse = CType(wex.Response, HttpWebResponse)
+            If response Is Nothing Then Throw
             Select Case response.StatusCode
                 Case 404
                     '
@@ -241,6 +242,7 @@ Public Class Fortnox
             End If
         Catch wex As WebException
             Dim response As HttpWebResponse = CType(wex.Response, HttpWebResponse)
+            If response Is Nothing Then Throw
             Select Case response.StatusCode
                 Case 404
                     '
@@ -305,6 +307,7 @@ Public Class Fortnox
             End If
         Catch wex As WebException
             Dim response As HttpWebResponse = CType(wex.Response, HttpWebResponse)
+            If response Is Nothing Then Throw
             Select Case response.StatusCode
                 Case 404
                     '
@@ -752,8 +755,8 @@ Public Class Fortnox
         Dim data As String = ""
         Try
             Globals.DebugLogg("", EventLogEntryType.Information)
-            ' HttpUtility.UrlEncode turns "/" into "%2f" and a space into "+". For example, "A/1
-            ' 2" becomes "A%2f1+2" in the path.
+            ' HttpUtility.UrlEncode turns "/" into "%2f" and a space into "+", and the "+" is then
+            ' replaced by "%20" in the request path. For example, "A/1 2" becomes "A%2f1%202".
             Globals.DebugLogg(String.Format("GET {0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number)), EventLogEntryType.Information)
             '
             ' Get article
@@ -765,7 +768,7 @@ Public Class Fortnox
             ' of WebClient. The number is URL-encoded on both paths.
             If number.Contains("/") Then
                 Dim proxy As New wsWebProxy.WebProxy
-                data = proxy.WebRequestToFortnox(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number)), AccessToken)
+                data = proxy.WebRequestToFortnox(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number).Replace("+", "%20")), AccessToken)
                 item = serializer.Deserialize(Of ArticleInfoBase)(data)
                 Return item
             Else
@@ -775,7 +778,7 @@ Public Class Fortnox
                 client.Headers.Add("Content-Type", "application/json")
                 client.Headers.Add("Accept", "application/json")
 
-                Dim utfArr() As Byte = client.DownloadData(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number)))
+                Dim utfArr() As Byte = client.DownloadData(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number).Replace("+", "%20")))
                 data = Encoding.UTF8.GetString(utfArr)
                 Globals.JsonLogg(data, "GetArticle " & number)
                 item = serializer.Deserialize(Of ArticleInfoBase)(data)
@@ -811,7 +814,7 @@ Public Class Fortnox
             client.Headers.Add("Content-Type", "application/json")
             client.Headers.Add("Accept", "application/json")
 
-            Dim utfArr() As Byte = client.DownloadData(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number)))
+            Dim utfArr() As Byte = client.DownloadData(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(number).Replace("+", "%20")))
             data = Encoding.UTF8.GetString(utfArr)
             '
             ' Serialize article
@@ -851,7 +854,7 @@ Public Class Fortnox
             '
             ' Setup the connection
             '
-            Dim objRequest As WebRequest = WebRequest.Create(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(article.Article.ArticleNumber)))
+            Dim objRequest As WebRequest = WebRequest.Create(String.Format("{0}articles/{1}", BaseUrl, HttpUtility.UrlEncode(article.Article.ArticleNumber).Replace("+", "%20")))
             objRequest.Headers.Add("Access-Token", AccessToken)
             objRequest.Headers.Add("Client-Secret", ClientSecret)
             objRequest.ContentType = "application/json"
@@ -1069,14 +1072,21 @@ Public Class Fortnox
     ''' </summary>
     Private Function GetErrorMessage(wex As WebException)
         Dim response As HttpWebResponse = CType(wex.Response, HttpWebResponse)
+        If response Is Nothing Then Throw wex
         ' The body is expected to be JSON shaped like ErrorResponse. When it is not, the
         ' serializer's own exception is thrown instead of the formatted message.
         Dim responseStream As Stream = wex.Response.GetResponseStream()
         Dim reader As System.IO.StreamReader = New System.IO.StreamReader(responseStream)
-        Dim text As String = reader.ReadToEnd()
+        Dim text As String = ""
+        Try
+            text = reader.ReadToEnd()
+        Finally
+            reader.Close()
+        End Try
         Dim serializer As New JavaScriptSerializer()
         Dim item As ErrorResponse = serializer.Deserialize(Of ErrorResponse)(text)
         Dim errText As String = $"{CInt(response.StatusCode)} {response.StatusCode.ToString} - Code: {item.ErrorInformation.Code} Message: {item.ErrorInformation.Message} Error: {item.ErrorInformation.Error}"
+        response.Close()
         Globals.Logg(errText, EventLogEntryType.Error)
         Throw New Exception(errText)
     End Function
