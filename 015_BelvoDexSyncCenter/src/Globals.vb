@@ -63,7 +63,7 @@ Public Class Globals
 
     Public Shared Function GetPathWithOutBackSlash(ByVal path As String) As String
         ' Only one trailing backslash is removed, so "C:\Logs\\" becomes "C:\Logs\".
-        Return IIf(path.EndsWith("\"), path.Substring(0, path.Length - 1), path)
+        Return If(path.EndsWith("\"), path.Substring(0, path.Length - 1), path)
     End Function
 
     Public Shared Function GetVatRow(procent As Decimal) As DataRow
