@@ -118,7 +118,7 @@ Partial Public Class Nav2015Settings
         Try
             ' The all-customers option is usable only while the sales price check is on.
             CheckSalesPriceForAllCustomersUltraCheckEditor.Enabled = CheckSalesPriceUltraCheckEditor.Checked
-            If UseSalesPricesUltraCheckEditor.Checked = False Then
+            If CheckSalesPriceUltraCheckEditor.Checked = False Then
                 CheckSalesPriceForAllCustomersUltraCheckEditor.Checked = False
             End If
         Catch ex As Exception
@@ -139,7 +139,8 @@ Partial Public Class Nav2015Settings
                 If (.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
                     Dim db As New SqlDatabase
                     ' Stored in the field as well, so later code uses the connection of the last
-                    ' file chosen, even if this method stops part way.
+                    ' file chosen. Cancel below sets the previous one back.
+                    Dim previousConnectionString As String = myConnectionString
                     myConnectionString = db.GetConnectionStringFromClientFile(.FileName)
 
                     ' AND binds tighter than OR, so this reads as (no SyncDateTime and State 0) or
@@ -157,9 +158,9 @@ Partial Public Class Nav2015Settings
                                 Dim response As DialogResult = MsgBox(String.Format("{0} kvitton kommer nu att flaggas som synkade och klara.{1}{1}Är du säker? Åtgärden kan inte ångras.", cashTable.Rows.Count, vbNewLine), MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Kontroll")
                                 If response = Windows.Forms.DialogResult.Yes Then
                                     ' Stamps today's date, with no time part, into every CashTable
-                                    ' row whose SyncDateTime is null. A filled SyncDateTime is
-                                    ' what marks a receipt as sent.
-                                    Dim updateQuery As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL", Now)
+                                    ' row with State 0 or 5 whose SyncDateTime is null. A filled
+                                    ' SyncDateTime is what marks a receipt as sent.
+                                    Dim updateQuery As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL AND (State=0 OR State=5)", Now)
                                     Dim mySqlData As New SQLData(myConnectionString)
                                     mySqlData.RunQuery(updateQuery, False, True, 0)
 
@@ -168,6 +169,7 @@ Partial Public Class Nav2015Settings
                                     If response = Windows.Forms.DialogResult.Cancel Then
                                         ' Leaves before the company name is read, so the name
                                         ' field keeps its previous value.
+                                        myConnectionString = previousConnectionString
                                         Exit Sub
                                     End If
                                 End If
