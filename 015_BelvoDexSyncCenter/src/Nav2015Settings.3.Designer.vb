@@ -139,7 +139,7 @@ Partial Class Nav2015Settings
         Me.TableLayoutPanel2.Controls.Add(Me.Label22, 1, 3)
         Me.TableLayoutPanel2.Controls.Add(Me.Label20, 1, 2)
         Me.TableLayoutPanel2.Controls.Add(Me.Label19, 1, 1)
-        Me.TableLayoutPanel2.Controls.Add(Me.Label17, 5, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.Label17, 4, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Label16, 3, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.VAT_Posting_SetupUltraCheckEditor, 0, 7)
         Me.TableLayoutPanel2.Controls.Add(Me.Label13, 3, 7)
