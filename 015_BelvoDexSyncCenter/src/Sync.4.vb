@@ -348,7 +348,7 @@ Partial Public Class Sync
                                         If Debugger.IsAttached Then Console.WriteLine(CStr(Now) & " EQUAL " & myExRow.Item("Number").ToString & " " & myExRow.Item("Name").ToString)
                                     End If
                                 Catch ex As Exception
-                                    Exit Try
+                                    Throw
                                 End Try
 
                             End If
@@ -490,6 +490,7 @@ Partial Public Class Sync
                 Return myDataTable
             Catch ex As Exception
                 Globals.ErrorHandler(ex, Nothing)
+                Throw
             End Try
 
             Return myDataTable
@@ -556,6 +557,7 @@ Partial Public Class Sync
                 Return myDataTable
             Catch ex As Exception
                 Globals.ErrorHandler(ex, Nothing)
+                Throw
             End Try
 
             Return myDataTable
@@ -625,6 +627,7 @@ Partial Public Class Sync
                 Return myDataTable
             Catch ex As Exception
                 Globals.ErrorHandler(ex, Nothing)
+                Throw
             End Try
 
             Return myDataTable
@@ -691,6 +694,7 @@ Partial Public Class Sync
                 Return myDataTable
             Catch ex As Exception
                 Globals.ErrorHandler(ex, Nothing)
+                Throw
             End Try
 
             Return myDataTable
