@@ -159,7 +159,7 @@ Partial Public Class Sync
                         vatProcent = vatData(0)("SubtractProcent") / 100
                         ' Example: a price of "100.00" becomes 100, and SubtractProcent 20 gives
                         ' 0.2, so the cost price is 100 - 20 = 80.
-                        costPrice = (CDec(product.price.Replace(".00", ""))) - (CDec(product.price.Replace(".00", "")) * vatProcent)
+                        costPrice = (Decimal.Parse(product.price.Replace(".00", ""), System.Globalization.CultureInfo.InvariantCulture)) - (Decimal.Parse(product.price.Replace(".00", ""), System.Globalization.CultureInfo.InvariantCulture) * vatProcent)
                     End If
 
 
@@ -172,7 +172,7 @@ Partial Public Class Sync
                         product.name_sw,
                         0,
                         costPrice,
-                        CDec(product.price.Replace(".00", "")),
+                        Decimal.Parse(product.price.Replace(".00", ""), System.Globalization.CultureInfo.InvariantCulture),
                         articleGroupID,
                         0,
                         "ST",
@@ -225,15 +225,16 @@ Partial Public Class Sync
                     Dim dataRows() As DataRow = articlesTable.Select(String.Format("Number='{0}'", product.id))
 
                     If dataRows.Length > 0 Then
-                        Dim wc As New System.Net.WebClient
-                        Try
-                            Dim bytes As Byte() = wc.DownloadData(Clock.BaseUrl & "product_img/" & product.image)
-                            dataRows(0)("Photo") = bytes
-                            ' Saved once per photo, so a later failure does not lose the photos
-                            ' already stored. A failed download leaves the photo unchanged.
-                            articlesTable.Save(True)
-                        Catch eximg As Exception
-                        End Try
+                        Using wc As New System.Net.WebClient
+                            Try
+                                Dim bytes As Byte() = wc.DownloadData(Clock.BaseUrl & "product_img/" & product.image)
+                                dataRows(0)("Photo") = bytes
+                                ' Saved once per photo, so a later failure does not lose the photos
+                                ' already stored. A failed download leaves the photo unchanged.
+                                articlesTable.Save(True)
+                            Catch eximg As Exception
+                            End Try
+                        End Using
                     End If
                 End If
             Next
