@@ -298,8 +298,9 @@ Partial Class VbsSettings
                 If .ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                     Dim db As New Core.SqlDatabase
-                    ' The connection string changes as soon as a file is chosen. It keeps the new
-                    ' value even if the user cancels the receipt question below.
+                    ' The connection string changes as soon as a file is chosen. Cancelling the
+                    ' receipt question below sets the previous one back.
+                    Dim previousConnectionString As String = myConnectionString
                     myConnectionString = db.GetConnectionStringFromClientFile(.FileName)
 
                     ' In SQL, AND binds tighter than OR, so this counts unsynced rows whose State
@@ -316,17 +317,16 @@ Partial Class VbsSettings
                             ' update but still loads the company name below.
                             Dim dr As DialogResult = CType(MsgBox(String.Format("{0} kvitton kommer nu att flaggas som synkade och klara.{1}{1}Är du säker? Åtgärden kan inte ångras.", ct.Rows.Count, vbNewLine), MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Kontroll"), DialogResult)
                             If dr = Windows.Forms.DialogResult.Yes Then
-                                ' This update marks every row with a null SyncDateTime, not only
-                                ' the State 0 and 5 rows counted above, so more rows can change
-                                ' than the number shown. Only the date part is written, with no
-                                ' time of day.
-                                Dim sql As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL", Date.Now)
+                                ' This update marks only the unsynced State 0 and 5 rows counted
+                                ' above. Only the date part is written, with no time of day.
+                                Dim sql As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL AND (State=0 OR State=5)", Date.Now)
                                 Dim sqlData As New Core.SQLData(myConnectionString)
                                 sqlData.RunQuery(sql, False, True, 0)
 
                             ElseIf dr = Windows.Forms.DialogResult.Cancel Then
-                                ' Cancel returns before the company name is filled in, but after
-                                ' myConnectionString has already changed.
+                                ' Cancel returns before the company name is filled in, with the
+                                ' previous connection string.
+                                myConnectionString = previousConnectionString
                                 Return
                             End If
 
