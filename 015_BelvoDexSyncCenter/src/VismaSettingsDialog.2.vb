@@ -87,8 +87,8 @@ Partial Public Class VismaSettingsDialog
                     Dim s As String = aSerializer.Serialize(Globals.Integration)
 
                     Dim cashSetting As New SqlTable(myConnectionString, "SettingsTable", True, "*", "", "", False)
-                    ' A non-numeric account number makes CInt throw. The catch below then skips
-                    ' the whole database save, while the registry writes after it still run.
+                    ' A non-numeric account number makes CInt throw. The catch below then reports it
+                    ' and ends the save with the dialog still open, before the registry writes after it.
                     cashSetting.Rows(0).Item("GiftCertificateAccountNumber") = CInt(GiftcardAccountRequiredTextEditor.Text)
                     cashSetting.Rows(0).Item("AbstractionAccountNumber") = CInt(AbstractionAccountRequiredTextEditor.Text)
 
@@ -101,7 +101,9 @@ Partial Public Class VismaSettingsDialog
 
 
                     cashSetting.Save(False)
-                Catch
+                Catch ex As Exception
+                    ErrorHandler(ex, Nothing)
+                    Return
                 End Try
             End If
             SetRegistryValue("GiftcardAccount", GiftcardAccountRequiredTextEditor.Text, "Integration\Visma Administration\Other", "BelvoDex")
@@ -234,6 +236,7 @@ Partial Public Class VismaSettingsDialog
                 .FileName = ""
                 If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     Dim sqlDB As New SqlDatabase
+                    Dim previousConnectionString As String = myConnectionString
                     myConnectionString = sqlDB.GetConnectionStringFromClientFile(.FileName)
                     ' Counts receipts with State 0 that have never been synced; each would become
                     ' its own sales invoice.
@@ -244,17 +247,16 @@ Partial Public Class VismaSettingsDialog
                         If MsgBox(String.Format("Det här företaget innehåller {0} kvitton som kommer att skapa en försäljningsfaktura per kvitto i Visma Administration.{1}{1}Vill du att dessa kvitton skall skickas över när du manuellt synkroniserar eller slår på schemaläggningen?", cashfile.Rows.Count, vbCrLf), MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Kontroll") = MsgBoxResult.No Then
                             ' Yes flags the receipts, No leaves them unsynced, and Cancel returns
                             ' before the client name and accounts are loaded. The connection
-                            ' string was already replaced above, so a later OK still saves against
-                            ' the newly chosen file.
+                            ' string is then set back to the previously chosen file.
                             Dim dr As DialogResult = MsgBox(String.Format("{0} kvitton kommer nu att flaggas som synkade och klara.{1}{1}Är du säker? Åtgärden kan inte ångras.", cashfile.Rows.Count, vbCrLf), MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Kontroll")
                             If dr = Windows.Forms.DialogResult.Yes Then
-                                ' Every row with no SyncDateTime is updated, whatever its State,
-                                ' so the number flagged can be higher than the count shown. Only
-                                ' the date is stored; the time of day is dropped.
-                                Dim sqlQuery As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL", Date.Now)
+                                ' Only the rows counted above, with no SyncDateTime and State 0,
+                                ' are updated. Only the date is stored; the time of day is dropped.
+                                Dim sqlQuery As String = String.Format("UPDATE CashTable SET SyncDateTime='{0:yyyy-MM-dd}' WHERE SyncDateTime IS NULL AND State=0", Date.Now)
                                 Dim SQLData As New SQLData(myConnectionString)
                                 SQLData.RunQuery(sqlQuery, False, True, 0)
                             ElseIf dr = Windows.Forms.DialogResult.Cancel Then
+                                myConnectionString = previousConnectionString
                                 Return
                             End If
                         End If

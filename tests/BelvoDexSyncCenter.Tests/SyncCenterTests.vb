@@ -37,6 +37,8 @@ Public Class SyncCenterTests
         For Each numeric In {"CashReceiptCustomerNo", "Warehouse", "R1"}
             Tools.SetRegistryValue(numeric, 1, "Integration\Visma Business\Other", "BelvoDex")
         Next
+        ' No company file chosen for Visma Administration: OK stays open when its save into the company fails (one that other tests stored is gone).
+        Tools.SetRegistryValue("ConnectionString", "", "Integration\Visma Administration\Client", "BelvoDex")
         Tools.SetRegistryValue(key, "stored-" & target, location, "BelvoDex")
         Dim messages As New List(Of String)
         Dim shown As String = Nothing
