@@ -45,11 +45,11 @@ Partial Public Class VismaSettingsDialog
                             ' throws and the error goes to ErrorHandler.
                             Dim server As String = admPath.Substring(2, admPath.Substring(2).IndexOf("\"))
                             dbinstance = server & "\VISMA"
-                            ServerUltraTextEditor.Text = dbinstance
+                            If ServerUltraTextEditor.TextLength = 0 Then ServerUltraTextEditor.Text = dbinstance
                             ' Host names whose first three characters are not numeric are taken as
                             ' computer names rather than IPs, so the user is told in red to enter
                             ' the IP.
-                            If Not IsNumeric(server.Substring(0, 3)) Then
+                            If Not IsNumeric(server.Substring(0, Math.Min(3, server.Length))) Then
                                 InfoUltraLabel.Text = "Du har en SQL version av Visma och en klientinstallation från " & server & vbNewLine & vbNewLine & _
                                                       "Du behöver ändra server här i inställningarna till det IP nummer som servern/datorn har där SQL databasen finns."
                                 InfoUltraLabel.Appearance.ForeColor = Color.Red
@@ -61,7 +61,7 @@ Partial Public Class VismaSettingsDialog
                         End If
                     End If
 
-                    ' A server derived from a UNC path was already written above; this fills in
+                    ' A server derived from a UNC path is written above only into an empty field; this fills in
                     ' the instance only when nothing else has.
                     If ServerUltraTextEditor.TextLength = 0 Then ServerUltraTextEditor.Text = dbinstance
 
