@@ -141,7 +141,7 @@ Public Class VismaTools
         Dim Data() As String = connectionString.Split(";"c)
         For Index As Integer = 0 To Data.Length - 1
             If Data(Index).StartsWith(find) Then
-                Value = Data(Index).Replace(find & "=", "")
+                Value = Data(Index).Replace(If(find.EndsWith("="), find, find & "="), "")
                 Exit For
             End If
         Next
