@@ -163,13 +163,19 @@ Public Class Visma_eAccounting
   End Function
 
   Private Function GetErrorMessage(ex As Net.WebException)
+    If ex.Response Is Nothing Then
+      Logg(ex.Message, EventLogEntryType.Error)
+      Throw New System.Exception(ex.Message, ex)
+    End If
     Dim HttpWebResponse As Net.HttpWebResponse = CType(ex.Response, Net.HttpWebResponse)
     Dim responseStream = ex.Response.GetResponseStream()
     Dim streamReader = New StreamReader(responseStream)
     Dim responseBody = streamReader.ReadToEnd()
+    streamReader.Close()
     Dim jsSerializer = New Web.Script.Serialization.JavaScriptSerializer()
     Dim errorMessage = jsSerializer.Deserialize(Of ErrorMessage)(responseBody)
     Dim msg = String.Format("{0} {1} - Code: {2} Message: {3} Id: {4}", CInt(HttpWebResponse.StatusCode), HttpWebResponse.StatusCode.ToString(), errorMessage.ErrorCode, errorMessage.DeveloperErrorMessage, errorMessage.ErrorId)
+    ex.Response.Close()
     Logg(msg, EventLogEntryType.Error)
     Throw New System.Exception(msg)
   End Function
@@ -288,6 +294,7 @@ Public Class Visma_eAccounting
           fiscalYearsWithMetaData = SerRef.Deserialize(Of FiscalYearsWithMetaData)(json)
           FiscalYears.AddRange(fiscalYearsWithMetaData.Data)
           CheckRefreshToken()
+          client.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -333,6 +340,7 @@ Public Class Visma_eAccounting
           accountsWithMetaData = SerRef.Deserialize(Of AccountsWithMetaData)(json)
           Commodity.AddRange(accountsWithMetaData.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -381,6 +389,7 @@ Public Class Visma_eAccounting
           articlesWithMetaData = SerRef.Deserialize(Of ArticlesWithMetaData)(json)
           articleList.AddRange(articlesWithMetaData.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -468,6 +477,7 @@ Public Class Visma_eAccounting
           articleAccountCodingsWithMetaData = SerRef.Deserialize(Of ArticleAccountCodingsWithMetaData)(json)
           articleAccontCodings.AddRange(articleAccountCodingsWithMetaData.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -577,6 +587,7 @@ Public Class Visma_eAccounting
           customerLedgerItemWithMetadata = SerRef.Deserialize(Of CustomerLedgerItemWithMetaData)(json)
           customerLedgerItems.AddRange(customerLedgerItemWithMetadata.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -613,14 +624,9 @@ Public Class Visma_eAccounting
           vouchersWithMetadata = SerRef.Deserialize(Of VouchersWithMetaData)(json)
           vouchers.AddRange(vouchersWithMetadata.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
-
-      For Each v In vouchers
-        If v.NumberAndNumberSeries = "A46" Or v.NumberAndNumberSeries = "A47" Then
-          Stop
-        End If
-      Next
 
       Return vouchers
     Catch ex As WebException
@@ -667,11 +673,12 @@ Public Class Visma_eAccounting
         For i = 2 To customersWithMetaData.Meta.TotalNumberOfPages
           Responce = webClient.DownloadData(String.Format("{0}customers?$page={1}", BaseUrl, i))
           json = Text.Encoding.UTF8.GetString(Responce)
-          json = json.Replace("null", """""")
+          json = json.Replace(":null", ":""""")
           json = json.Replace("WebshopCustomerNumber"":"""",", "WebshopCustomerNumber"":0,")
           customersWithMetaData = SerRef.Deserialize(Of CustomersWithMetaData)(json)
           customerList.AddRange(customersWithMetaData.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
 
@@ -724,7 +731,7 @@ Public Class Visma_eAccounting
 
       Dim json As String = Text.Encoding.UTF8.GetString(Responce)
       Dim SerRef = New Web.Script.Serialization.JavaScriptSerializer() With {.MaxJsonLength = Int32.MaxValue - 3}
-      json = json.Replace("null", """""")
+      json = json.Replace(":null", ":""""")
       Dim costCenterList As New List(Of CostCenters)
       Dim costcenterswithmeta = SerRef.Deserialize(Of CostCentersWithMetaData)(json)
       costCenterList = costcenterswithmeta.Data
@@ -732,10 +739,11 @@ Public Class Visma_eAccounting
         For i = 2 To costcenterswithmeta.Meta.TotalNumberOfPages
           Responce = webClient.DownloadData(String.Format("{0}costcenters?$page={1}", BaseUrl, i))
           json = Text.Encoding.UTF8.GetString(Responce)
-          json = json.Replace("null", """""")
+          json = json.Replace(":null", ":""""")
           costcenterswithmeta = SerRef.Deserialize(Of CostCentersWithMetaData)(json)
           costCenterList.AddRange(costcenterswithmeta.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
       Return costCenterList
@@ -761,7 +769,7 @@ Public Class Visma_eAccounting
 
       Dim json As String = Text.Encoding.UTF8.GetString(Responce)
       Dim SerRef = New Web.Script.Serialization.JavaScriptSerializer() With {.MaxJsonLength = Int32.MaxValue - 3}
-      json = json.Replace("null", """""")
+      json = json.Replace(":null", ":""""")
 
       JsonLogg(json, "GetCostCenter")
       Return SerRef.Deserialize(Of CostCenterItem)(json)
@@ -789,7 +797,7 @@ Public Class Visma_eAccounting
 
       Dim json As String = Text.Encoding.UTF8.GetString(Responce)
       Dim SerRef = New Web.Script.Serialization.JavaScriptSerializer() With {.MaxJsonLength = Int32.MaxValue - 3}
-      json = json.Replace("null", """""")
+      json = json.Replace(":null", ":""""")
       Dim bankAccounts As New List(Of BankAccount)
       Dim bankaccountswithmeta = SerRef.Deserialize(Of BankAccountsWithMetaData)(json)
       bankAccounts = bankaccountswithmeta.Data
@@ -797,10 +805,11 @@ Public Class Visma_eAccounting
         For i = 2 To bankaccountswithmeta.Meta.TotalNumberOfPages
           Responce = webClient.DownloadData(String.Format("{0}bankaccounts?$page={1}", BaseUrl, i))
           json = Text.Encoding.UTF8.GetString(Responce)
-          json = json.Replace("null", """""")
+          json = json.Replace(":null", ":""""")
           bankaccountswithmeta = SerRef.Deserialize(Of BankAccountsWithMetaData)(json)
           bankAccounts.AddRange(bankaccountswithmeta.Data)
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
       Return bankAccounts
@@ -825,7 +834,7 @@ Public Class Visma_eAccounting
 
       Dim json As String = Text.Encoding.UTF8.GetString(Responce)
       Dim SerRef = New Web.Script.Serialization.JavaScriptSerializer() With {.MaxJsonLength = Int32.MaxValue - 3}
-      json = json.Replace("null", """""")
+      json = json.Replace(":null", ":""""")
       Dim customerInvoices As New List(Of CustomerInvoiceWithIdAndTotals)
       Dim customerInvoicesWithMeta = SerRef.Deserialize(Of CustomerInvoiceWithIdAndMetaData)(json)
       customerInvoices = customerInvoicesWithMeta.Data
@@ -836,13 +845,14 @@ Public Class Visma_eAccounting
         For i = 2 To customerInvoicesWithMeta.Meta.TotalNumberOfPages
           Responce = webClient.DownloadData(String.Format("{0}customerinvoices?$page={1}{2}", BaseUrl, i, IIf(filter.Length > 0, "&" & filter, "")))
           json = Text.Encoding.UTF8.GetString(Responce)
-          json = json.Replace("null", """""")
+          json = json.Replace(":null", ":""""")
           customerInvoicesWithMeta = SerRef.Deserialize(Of CustomerInvoiceWithIdAndMetaData)(json)
           customerInvoices.AddRange(customerInvoicesWithMeta.Data)
           If noOfInvoiceToFetch > 0 And customerInvoices.Count >= noOfInvoiceToFetch Then
             Return customerInvoices
           End If
           CheckRefreshToken()
+          webClient.Headers(HttpRequestHeader.Authorization) = String.Format("Bearer {0}", AccessToken)
         Next
       End If
       Return customerInvoices
