@@ -87,7 +87,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             '***** COMPANY/CLIENT *****
             Tools.SetRegistryValue("ClientName", BelvoDexCompay.Text.Replace("&&", "&"), "Integration\Visma eEkonomi\Client", "BelvoDex")
             ' Within this class the connection string is assigned only when a company file is
-            ' picked with the browse button, so this writes whatever that last pick produced.
+            ' picked with the browse button, so this writes the last pick that was not cancelled.
             Tools.SetRegistryValue("ConnectionString", myConnectionString, "Integration\Visma eEkonomi\Client", "BelvoDex")
 
 
@@ -180,8 +180,8 @@ Partial Public Class Visma_eAccounting_SettingsDialog
                     ' *** GET CLIENT INFO FROM DATABASE
                     Dim SqlDatabase As New SqlDatabase
                     ' The connection string is replaced here, before the prompts below. Cancelling
-                    ' later still leaves it pointing at the newly chosen file, and OK would save
-                    ' it.
+                    ' later restores the previous one.
+                    Dim previousConnectionString As String = myConnectionString
                     myConnectionString = SqlDatabase.GetConnectionStringFromClientFile(.FileName)
 
                     ' GET UNSYNCED CASHTABLE
@@ -198,16 +198,16 @@ Partial Public Class Visma_eAccounting_SettingsDialog
                             ' Only this answer stamps the receipts. Any other result besides
                             ' Cancel continues without changing them.
                             If answer = DialogResult.Yes Then
-                                ' Only the date part is stored. This statement filters on
-                                ' SyncDateTime alone, so rows of every State are stamped, not just
-                                ' the State=0 rows counted above.
-                                Dim sqlCommand As String = $"UPDATE CashTable SET SyncDateTime='{Date.Now:yyyy-MM-dd}' WHERE SyncDateTime IS NULL"
+                                ' Only the date part is stored. Only the State=0 rows counted
+                                ' above are stamped.
+                                Dim sqlCommand As String = $"UPDATE CashTable SET SyncDateTime='{Date.Now:yyyy-MM-dd}' WHERE SyncDateTime IS NULL AND State=0"
                                 Dim sqlData As New SQLData(myConnectionString)
                                 sqlData.RunQuery(sqlCommand, False, True, 0)
 
                             ElseIf answer = DialogResult.Cancel Then
                                 ' Leaving here skips the client lookup, so the company name field
                                 ' keeps its previous text.
+                                myConnectionString = previousConnectionString
                                 Exit Sub
                             End If
                         End If
@@ -247,14 +247,15 @@ Partial Public Class Visma_eAccounting_SettingsDialog
     ''' </summary>
     Private Sub GetToken_Click(sender As Object, e As EventArgs) Handles GetToken.Click
         Try
-            Dim TokenRequestForm As New Visma_eAccouning_GetAccessTokenInWebBrowserForm
-            If TokenRequestForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
-                MsgBox("Du är nu redo att synkronisera och hämta dina artiklar. Spara och stäng inställningarna med knappen OK och högerklicka på Sync Center där du väljer Synkronisera.", MsgBoxStyle.Information, "BelvoDex är godkänd")
-                ' The combo is enabled before loading so the restored selection can be shown once
-                ' the list is bound.
-                CostCentersUltraCombo.Enabled = True
-                GetCostCenters()
-            End If
+            Using TokenRequestForm As New Visma_eAccouning_GetAccessTokenInWebBrowserForm
+                If TokenRequestForm.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+                    MsgBox("Du är nu redo att synkronisera och hämta dina artiklar. Spara och stäng inställningarna med knappen OK och högerklicka på Sync Center där du väljer Synkronisera.", MsgBoxStyle.Information, "BelvoDex är godkänd")
+                    ' The combo is enabled before loading so the restored selection can be shown once
+                    ' the list is bound.
+                    CostCentersUltraCombo.Enabled = True
+                    GetCostCenters()
+                End If
+            End Using
         Catch ex As Exception
             ErrorHandler(ex, Nothing)
         End Try
