@@ -290,6 +290,10 @@ Partial Public Class Visma_eAccounting_SettingsDialog
                                   OptionsUltraExpandableGroupBox.Expanded, _
                                   "Integration\Visma eEkonomi\SettingsDialog", _
                                   "BelvoDex")
+            Tools.SetRegistryValue("ExpandGroupBank", _
+                                  BankUltraExpandableGroupBox.Expanded, _
+                                  "Integration\Visma eEkonomi\SettingsDialog", _
+                                  "BelvoDex")
             Tools.SetRegistryValue("ExpandGroupLog", _
                                   LogGroup.Expanded, _
                                   "Integration\Visma eEkonomi\SettingsDialog", _
