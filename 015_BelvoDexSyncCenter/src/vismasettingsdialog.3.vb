@@ -21,6 +21,10 @@ Partial Public Class VismaSettingsDialog
                 Try
                     ' The ApiLogg registry flag defaults to False when absent and is passed to
                     ' every ADK instance this dialog opens.
+                    If vismaAdk IsNot Nothing Then
+                        vismaAdk.Close()
+                        vismaAdk = Nothing
+                    End If
                     vismaAdk = New VismaAdk(companyFolder, VismaTools.CommonPath, CBool(Tools.GetRegistryValue("ApiLogg", False, "Integration\Visma Administration\Connection", "BelvoDex")))
                     ' Folders whose ADK reports a blank client name are treated as non-company
                     ' folders and skipped.
@@ -266,7 +270,8 @@ Partial Public Class VismaSettingsDialog
             If Not System.IO.Directory.Exists(CType(Me.CompaniesUltraCombo.Value, String)) Then Return New List(Of PayWay)
             vismaInstance = VismaOpen(vismaConnectionString)
             Return vismaInstance.GetPaywayAsList()
-        Catch
+        Catch ex As System.Exception
+            ErrorHandler(ex, Nothing)
             Return New List(Of PayWay)
         Finally
             If vismaInstance IsNot Nothing Then
@@ -283,7 +288,8 @@ Partial Public Class VismaSettingsDialog
             If Not System.IO.Directory.Exists(CType(Me.CompaniesUltraCombo.Value, String)) Then Return New List(Of VismaAdministration.PayWay)
             vismaInstance = VismaOpen(vismaConnectionString)
             Return vismaInstance.GetPaywayAsList()
-        Catch
+        Catch ex As System.Exception
+            ErrorHandler(ex, Nothing)
             Return New List(Of VismaAdministration.PayWay)
         Finally
             If vismaInstance IsNot Nothing Then
