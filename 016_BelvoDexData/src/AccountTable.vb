@@ -20,7 +20,7 @@ Public Class AccountTable
 
     Public Function [Get](id As Short) As Model
         Using cn = OpenConnection()
-            Return cn.Query(Of Model)("SELECT * FROM AccountTable WHERE ID = " & id).FirstOrDefault()
+            Return cn.Query(Of Model)("SELECT * FROM AccountTable WHERE Number = " & id).FirstOrDefault()
         End Using
     End Function
 #End Region
@@ -57,7 +57,7 @@ Public Class AccountTable
 #Region " Delete() "
     Public Sub Delete(id As Long)
         Using cn = OpenConnection()
-            cn.Execute("DELETE FROM AccountTable WHERE ID = " & id)
+            cn.Execute("DELETE FROM AccountTable WHERE Number = " & id)
         End Using
     End Sub
 
