@@ -438,6 +438,7 @@ Public Class Core
     Private Sub SendSettlementRequest()
         Try
             Me.Status = TerminalStatusEnum.Settling
+            If (_currentAuthorizeTransaction Is Nothing) Then _currentAuthorizeTransaction = New PurchaseTransaction
 
             Dim request As New Connect2T.SettleRequest With {.SendReceipt = True}
 
@@ -692,6 +693,12 @@ Public Class Core
             Me.Status = TerminalStatusEnum.Connecting
 
             Dim ConnectionInfo As ConnectParameters = currentCommand.Item2
+
+            If (_terminalConnection IsNot Nothing AndAlso (ConnectionInfo.ComPort > 0 OrElse Not String.IsNullOrEmpty(ConnectionInfo.IPAddress))) Then
+                _terminalConnection.Dispose()
+                ShutdownSamportThreads()
+                _terminalConnection = Nothing
+            End If
 
             If (ConnectionInfo.ComPort > 0) Then
 
@@ -954,8 +961,8 @@ Public Class Core
 
                     ' ReceiptType 1 is stored as the customer receipt and every other value as the
                     ' merchant receipt. _currentAuthorizeTransaction is Nothing until an
-                    ' authorize, refund or reversal has been sent. A receipt arriving before that
-                    ' ends in the Catch as an Error.
+                    ' authorize, refund, reversal or settlement has been sent. A receipt arriving
+                    ' before that ends in the Catch as an Error.
                     If (terminalResponse.ReceiptType = 1) Then
                         _currentAuthorizeTransaction.ReceiptCustomer = terminalResponse.ReceiptData
                     Else
@@ -975,8 +982,12 @@ Public Class Core
                     ' Purchase success.
 
                     _currentAuthorizeTransaction.TransactionResult = terminalResponse.TransactionResult
-                    ' Vid godkänd transaction = Purchashed
-                    _currentAuthorizeTransaction.TransactionType = TransactionType.Purcashed
+                    ' Vid godkänd transaction = Purchashed, vid återköp = Refounded
+                    If (terminalResponse.TransactionType = 2) Then
+                        _currentAuthorizeTransaction.TransactionType = TransactionType.Refounded
+                    Else
+                        _currentAuthorizeTransaction.TransactionType = TransactionType.Purcashed
+                    End If
                     _currentAuthorizeTransaction.AuthorizeCompleted = Date.Now
                     If Not terminalResponse.ApprovalCode Is Nothing Then
                         _currentAuthorizeTransaction.ApprovalCode = terminalResponse.ApprovalCode
@@ -1212,8 +1223,9 @@ Public Class Core
                     ' Settled.
                     _currentAuthorizeTransaction.TransactionType = TransactionType.Settled
                     ' The TransactionType change above lands on the last sent sale, refund or
-                    ' reversal object. PrintString is that object's ReceiptMerchant, the last
-                    ' merchant receipt stored from a ReceiptRequest.
+                    ' reversal object, or on a blank one if the settlement came first. PrintString
+                    ' is that object's ReceiptMerchant, the last merchant receipt stored from a
+                    ' ReceiptRequest.
                     If (SettledEvent IsNot Nothing) Then
                         _uiContext.Post(Sub(state)
                                             RaiseEvent Settled(state,
