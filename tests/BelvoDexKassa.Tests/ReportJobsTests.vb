@@ -138,6 +138,20 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
+    Public Sub ZReport_DeletedRowsKeepTheirÖre()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
+            ' The Kaffe row (39,60 + 25 % VAT = 49,50), the last one rung up, taken off the receipt before it is paid.
+            Press(form, "GetArticleByNumber(1002)")
+            Press(form, "GetArticleByNumber(1001)")
+            Press(form, "ClearRow()")
+            Sell(form, "Cash")
+            Tool(form, "tabFile.PrintZSlip")
+            Dim z As String = CStr(Query("SELECT Data FROM TransferTable WHERE Type=1").Rows(0)(0))
+            Assert.Matches("Raderade kvittorader \(1\):"",""Right"":""49,50""", z)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ControlSlip_ReadsEachReceiptOfItsQueryWithItsControlCode()
         Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
             Dim cash As DataRow = Sell(form, "Cash", "1001")
