@@ -40,6 +40,29 @@ Public Class ClockSyncTests
     End Sub
 
     <Fact>
+    Public Sub ClockPriceWithOreIsTakenAsItsAmount()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim port As Integer = FreePort()
+        Dim clock As New ClockStandIn.Server(port, DataFolder(New Dictionary(Of String, Byte()) From {
+            {"categories.json", Utf8("[{""id"":""10"",""vat"":12,""name_sw"":""Mat""}]")},
+            {"products.json", Utf8("[{""id"":""P2"",""status"":""active"",""name_sw"":""Bulle"",""price"":""12.50"",""cat_id"":""10"",""image"":""""}]")}}))
+        clock.Start()
+        Try
+            Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Clock\Client", "BelvoDex")
+            Tools.SetRegistryValue("BaseUrl", "http://127.0.0.1:" & port & "/", "Integration\Clock", "BelvoDex")
+
+            Assert.True(New Sync().Run("Clock"))
+
+            Dim article = New SqlTable(db.ConnectionString, "ArticlesTable", True, "*", "Number='P2'").Rows.Cast(Of DataRow).Single()
+            Assert.Equal(12.5D, CDec(article("SellPriceInclVat")))
+        Finally
+            clock.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnreachableClockFailsTheRunAndLeavesTheArticleGroups()
         Dim db As SqlDatabase = Nothing
         Dim name As String = NewCompany(db)
