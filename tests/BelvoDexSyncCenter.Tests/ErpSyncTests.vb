@@ -263,6 +263,48 @@ Public Class ErpSyncTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The NAV dialog's company file with an unsent and a parked receipt: answering No (do not send them) and Yes (flag
+    ''' them as synced) flags the unsent one it counted, and the parked one is still to be sent once it is paid.
+    ''' </summary>
+    <Fact>
+    Public Sub NavDialogFlagsOnlyTheCountedReceiptsAsSynced()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim cs As String = db.ConnectionString
+        Try
+            VismaEekonomiSyncTests.Receipt(cs, 1, 0, False, {"Cykel", "1000", 1, 5000D, 1000D, 25})
+            VismaEekonomiSyncTests.Receipt(cs, 2, 3, False, {"Cykel", "1000", 1, 5000D, 1000D, 25})
+            Dim file As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte()) From {{"Sync23.belvodex", Utf8("[Database]" & vbLf & "ConnectionString=" & cs & vbLf)}}), "Sync23.belvodex")
+            Dim answers As New Queue(Of DialogResult)({DialogResult.No, DialogResult.Yes})
+            Dim answered As New HashSet(Of Form)
+            Using dialog As New Nav2015Settings, answerer As New Timer With {.Interval = 150}
+                AddHandler answerer.Tick, Sub()
+                                              For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f)).ToList
+                                                  answered.Add(open)
+                                                  If open.GetType.Name = "MessageBoxForm" Then
+                                                      open.DialogResult = answers.Dequeue
+                                                      open.Close()
+                                                  Else
+                                                      open.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                                      CType(open.AcceptButton, Button).PerformClick()
+                                                  End If
+                                              Next
+                                          End Sub
+                dialog.Show()
+                Application.DoEvents()
+                answerer.Start()
+                Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
+                dialog.Close()
+            End Using
+
+            Assert.Empty(answers)
+            Assert.Equal({"2"}, Rows(cs, "CashTable", "SyncDateTime IS NULL").Select(Function(r) r("Number").ToString))
+        Finally
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub NavWithAWrongPasswordFailsAndLeavesTheCompanyAsItWas()
         Dim db As SqlDatabase = Nothing
