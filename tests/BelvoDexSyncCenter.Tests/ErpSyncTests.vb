@@ -377,4 +377,26 @@ Public Class ErpSyncTests
             RemoveCompany(db, name)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub UnreachableFortnoxFailsWithTheNetworkErrorInTheLog()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim folder As String = DataFolder(New Dictionary(Of String, Byte()))
+        Try
+            Dim url As String = "http://127.0.0.1:" & FreePort() & "/3/"
+            Tools.SetRegistryValue("ConnectionString", db.ConnectionString, "Integration\Fortnox\Client", "BelvoDex")
+            Tools.SetRegistryValue("AccessToken", "token23", "Integration\Fortnox\Connection", "BelvoDex")
+            Tools.SetRegistryValue("BaseUrl", url, "Integration\Fortnox\Connection", "BelvoDex")
+            Tools.SetRegistryValue("Path", folder, "Log", "BelvoDex")
+            Dim refused As String = Assert.Throws(Of WebException)(Function() New WebClient().DownloadData(url)).Message
+
+            Assert.False(New Sync().Run("Fortnox"))
+
+            Assert.Contains(refused, String.Join("", Directory.GetFiles(folder, "*.log").Select(Function(f) File.ReadAllText(f))))
+        Finally
+            SetLogFolder()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
 End Class
