@@ -23,7 +23,7 @@ Friend Class VismaLoader
                     _adkWrapper = System.Reflection.Assembly.LoadFrom(IO.Path.Combine(AdkDll, "AdkNetWrapper.dll"))
                     Result = _adkWrapper
                 Else
-                    Result = Reflection.Assembly.Load(args.Name)
+                    Result = Nothing
                 End If
             End If
             Return Result
