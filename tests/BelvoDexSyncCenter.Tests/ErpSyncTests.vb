@@ -134,6 +134,55 @@ Public Class ErpSyncTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens the Visma Administration dialog on the company file stored (none: ""), chooses the company file of cs with its
+    ''' Bläddra, answers the two questions about unsynced receipts in turn, and then presses OK (ok) or closes the dialog.
+    ''' </summary>
+    Private Shared Sub ChooseCompanyFile(stored As String, cs As String, first As DialogResult, second As DialogResult, ok As Boolean)
+        Dim file As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte())), "Företag.belvodex")
+        System.IO.File.WriteAllText(file, "[Database]" & vbCrLf & "ConnectionString=" & cs & vbCrLf)
+        Tools.SetRegistryValue("ConnectionString", stored, "Integration\Visma Administration\Client", "BelvoDex")
+        Tools.SetRegistryValue("CompanyRootPath", "", "Integration\Visma Administration\Connection", "BelvoDex")
+        Dim answers As New Queue(Of Action(Of Form))({
+            Sub(open)
+                open.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                CType(open.AcceptButton, Button).PerformClick()
+            End Sub,
+            Sub(open) open.DialogResult = first,
+            Sub(open) open.DialogResult = second})
+        Dim answered As New HashSet(Of Form)
+        Using dialog As Form = HiddenForm.SettingsDialogs("Visma Administration")(), answerer As New Timer With {.Interval = 200}
+            AddHandler answerer.Tick, Sub()
+                                          For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f)).ToList
+                                              answered.Add(open)
+                                              answers.Dequeue()(open)
+                                          Next
+                                      End Sub
+            dialog.Show()
+            answerer.Start()
+            Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
+            answerer.Stop()
+            If ok Then Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+        End Using
+    End Sub
+
+    ''' <summary>Flagging the receipts of a newly chosen company file flags only the unsynced ones it counted (State 0), not a parked one.</summary>
+    <Fact>
+    Public Sub VismaAdministrationDialogFlagsOnlyTheCountedReceiptsOfTheChosenCompany()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Try
+            VismaEekonomiSyncTests.Receipt(db.ConnectionString, 1, 0, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
+            VismaEekonomiSyncTests.Receipt(db.ConnectionString, 2, 3, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
+
+            ChooseCompanyFile("", db.ConnectionString, DialogResult.No, DialogResult.Yes, False)
+
+            Assert.Equal({1L}, SyncedReceipts(db.ConnectionString).Select(Function(r) CLng(r("Number"))))
+        Finally
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VismaAdministrationWithoutItsCompanyFailsAndLeavesTheCompanyAsItWas()
         Dim db As SqlDatabase = Nothing
