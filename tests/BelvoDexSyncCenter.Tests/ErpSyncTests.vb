@@ -183,6 +183,23 @@ Public Class ErpSyncTests
         End Try
     End Sub
 
+    ''' <summary>Cancelled at the question whether to flag its receipts, a newly chosen company file is not the one OK then saves.</summary>
+    <Fact>
+    Public Sub VismaAdministrationDialogCancelledOnANewCompanyFileSavesThePreviousOne()
+        Dim db As SqlDatabase = Nothing, other As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db), otherName As String = NewCompany(other)
+        Try
+            VismaEekonomiSyncTests.Receipt(other.ConnectionString, 1, 0, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
+
+            ChooseCompanyFile(db.ConnectionString, other.ConnectionString, DialogResult.No, DialogResult.Cancel, True)
+
+            Assert.Equal(db.ConnectionString, Setting("ConnectionString", "Integration\Visma Administration\Client"))
+        Finally
+            RemoveCompany(db, name)
+            RemoveCompany(other, otherName)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub VismaAdministrationWithoutItsCompanyFailsAndLeavesTheCompanyAsItWas()
         Dim db As SqlDatabase = Nothing
