@@ -68,6 +68,36 @@ Public Class VismaEekonomiSyncTests
         Return New SqlTable(cs, "CashTable", True, "*", "SyncDateTime IS NOT NULL", "Number", False).Rows.Cast(Of DataRow).Select(Function(r) CLng(r("Number")))
     End Function
 
+    ''' <summary>
+    ''' In the dialog, picks the company file that holds the connection string given with the browse button, answers the first
+    ''' question about its unsynced receipts No and the second as given, then presses OK.
+    ''' </summary>
+    Private Sub PickCompany(connectionString As String, secondAnswer As DialogResult)
+        Dim file As String = Path.Combine(folder, "Företag.belvodex")
+        System.IO.File.WriteAllText(file, "[Database]" & vbNewLine & "ConnectionString=" & connectionString)
+        Dim answers As New Queue(Of Action(Of Form))({
+            Sub(f)
+                Dim picker = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                Dim control = Function(field As String) CType(GetType(FileDialog).GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(picker), Control)
+                control("fileNameComboBox").Text = file
+                CType(control("openSaveButton"), Button).PerformClick()
+            End Sub,
+            Sub(f) f.DialogResult = DialogResult.No,
+            Sub(f) f.DialogResult = secondAnswer})
+        Dim answered As New HashSet(Of Form)
+        Using dialog As New Visma_eAccounting_SettingsDialog, answerer As New Timer With {.Interval = 100}
+            AddHandler answerer.Tick, Sub()
+                                          For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso answered.Add(f)).ToList
+                                              If answers.Count > 0 Then answers.Dequeue()(open) Else open.Close()
+                                          Next
+                                      End Sub
+            dialog.Show()
+            answerer.Start()
+            Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
+            Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MenuSyncPostsOnlyUnsyncedReceiptsAsVouchersAndLowersStock()
         Dim db As SqlDatabase = Nothing
@@ -252,4 +282,26 @@ Public Class VismaEekonomiSyncTests
             RemoveCompany(db, name)
         End Try
     End Sub
+
+    ''' <summary>Told not to send a picked company's unsynced receipts, the dialog marks the finished ones it counted and leaves a table's open order.</summary>
+    <Fact>
+    Public Sub DialogMarksOnlyTheFinishedReceiptsOfAPickedCompanySynced()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim cs As String = db.ConnectionString
+        Dim eEkonomi = StartEekonomi(cs)
+        Try
+            SetLogFolder()
+            Receipt(cs, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+            Receipt(cs, 2, 3, False, {"Utlägg", "", 1, 50D, 0D, 0})
+
+            PickCompany(cs, DialogResult.Yes)
+
+            Assert.Equal({1L}, SyncedReceipts(cs))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
 End Class
