@@ -304,4 +304,24 @@ Public Class VismaEekonomiSyncTests
         End Try
     End Sub
 
+    ''' <summary>Cancelled at the question about a picked company's receipts, the dialog keeps the company it had.</summary>
+    <Fact>
+    Public Sub CancellingAPickedCompanyKeepsTheCompanyTheSettingsHad()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString)
+        Try
+            SetLogFolder()
+            Dim previous As String = "Data Source=(local);Initial Catalog=Tidigare;"
+            Tools.SetRegistryValue("ConnectionString", previous, "Integration\Visma eEkonomi\Client", "BelvoDex")
+            Receipt(db.ConnectionString, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+
+            PickCompany(db.ConnectionString, DialogResult.Cancel)
+
+            Assert.Equal(previous, Setting("ConnectionString", "Integration\Visma eEkonomi\Client"))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
 End Class
