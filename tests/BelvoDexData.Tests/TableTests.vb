@@ -27,6 +27,15 @@ Public Class TableTests
         Assert.Single(table.Get("ID = " & second.ID))
     End Sub
 
+    <Fact>
+    Public Sub AccountTableGetsAndDeletesAnAccountByItsNumber()
+        Dim accounts As New AccountTable
+        accounts.Insert(New AccountTable.Model With {.Number = 3051, .Name = "Försäljning 25 %"})
+        Assert.Equal("Försäljning 25 %", accounts.Get(3051S).Name)
+        accounts.Delete(3051L)
+        Assert.Null(accounts.Get(3051S))
+    End Sub
+
     ''' <summary>Each table class, through its own Insert, Get(id), Update and Delete(id), on the schema's table.</summary>
     <Fact>
     Public Sub EveryTableClassInsertsReadsUpdatesAndDeletesARow()
