@@ -137,6 +137,16 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub ARefundIsRecordedAsARefund()
+        Connect()
+        Dim refunded As Core.PurchaseTransaction = Nothing
+        AddHandler myCore.Authorized, Sub(s, e) refunded = e.PurchaseTransaction
+        myCore.RefundTransaction(New Core.PurchaseTransaction With {.Amount = 40D, .CurrencyCode = "SEK"})
+        WaitFor(Function() refunded IsNot Nothing)
+        Assert.Equal(Core.TransactionType.Refounded, refunded.TransactionType)
+    End Sub
+
+    <Fact>
     Public Sub ReversalOfAnApprovedPurchaseGivesTheMoneyBack()
         Connect()
         Dim approved As Core.PurchaseTransaction = Nothing
