@@ -147,6 +147,16 @@ Public Class CoreTests
     End Sub
 
     <Fact>
+    Public Sub SettlementWithNoTransactionBeforePrintsTheBatchReport()
+        Connect()
+        Dim settled As Core.SettlementSuccessEventArgs = Nothing
+        AddHandler myCore.Settled, Sub(s, e) settled = e
+        myCore.SettleTransactions()
+        WaitFor(Function() settled IsNot Nothing)
+        Assert.Contains("DAGSAVSLUT", settled.PrintString)
+    End Sub
+
+    <Fact>
     Public Sub ReversalOfAnApprovedPurchaseGivesTheMoneyBack()
         Connect()
         Dim approved As Core.PurchaseTransaction = Nothing
