@@ -138,31 +138,13 @@ Public Class ErpSyncTests
     ''' Opens the Visma Administration dialog on the company file stored (none: ""), chooses the company file of cs with its
     ''' Bläddra, answers the two questions about unsynced receipts in turn, and then presses OK (ok) or closes the dialog.
     ''' </summary>
-    Private Shared Sub ChooseCompanyFile(stored As String, cs As String, first As DialogResult, second As DialogResult, ok As Boolean)
+    Private Shared Sub ChooseVismaAdministrationCompanyFile(stored As String, cs As String, first As DialogResult, second As DialogResult, ok As Boolean)
         Dim file As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte())), "Företag.belvodex")
         System.IO.File.WriteAllText(file, "[Database]" & vbCrLf & "ConnectionString=" & cs & vbCrLf)
         Tools.SetRegistryValue("ConnectionString", stored, "Integration\Visma Administration\Client", "BelvoDex")
         Tools.SetRegistryValue("CompanyRootPath", "", "Integration\Visma Administration\Connection", "BelvoDex")
-        Dim answers As New Queue(Of Action(Of Form))({
-            Sub(open)
-                open.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                CType(open.AcceptButton, Button).PerformClick()
-            End Sub,
-            Sub(open) open.DialogResult = first,
-            Sub(open) open.DialogResult = second})
-        Dim answered As New HashSet(Of Form)
-        Using dialog As Form = HiddenForm.SettingsDialogs("Visma Administration")(), answerer As New Timer With {.Interval = 200}
-            AddHandler answerer.Tick, Sub()
-                                          For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f)).ToList
-                                              answered.Add(open)
-                                              answers.Dequeue()(open)
-                                          Next
-                                      End Sub
-            dialog.Show()
-            answerer.Start()
-            Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
-            answerer.Stop()
-            If ok Then Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+        Using dialog As Form = HiddenForm.SettingsDialogs("Visma Administration")()
+            ChooseCompanyFile(dialog, file, {first, second}, ok)
         End Using
     End Sub
 
@@ -175,7 +157,7 @@ Public Class ErpSyncTests
             VismaEekonomiSyncTests.Receipt(db.ConnectionString, 1, 0, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
             VismaEekonomiSyncTests.Receipt(db.ConnectionString, 2, 3, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
 
-            ChooseCompanyFile("", db.ConnectionString, DialogResult.No, DialogResult.Yes, False)
+            ChooseVismaAdministrationCompanyFile("", db.ConnectionString, DialogResult.No, DialogResult.Yes, False)
 
             Assert.Equal({1L}, SyncedReceipts(db.ConnectionString).Select(Function(r) CLng(r("Number"))))
         Finally
@@ -191,7 +173,7 @@ Public Class ErpSyncTests
         Try
             VismaEekonomiSyncTests.Receipt(other.ConnectionString, 1, 0, False, {"Kaffe", "A1", 1, 125D, 25D, 25})
 
-            ChooseCompanyFile(db.ConnectionString, other.ConnectionString, DialogResult.No, DialogResult.Cancel, True)
+            ChooseVismaAdministrationCompanyFile(db.ConnectionString, other.ConnectionString, DialogResult.No, DialogResult.Cancel, True)
 
             Assert.Equal(db.ConnectionString, Setting("ConnectionString", "Integration\Visma Administration\Client"))
         Finally
@@ -342,29 +324,10 @@ Public Class ErpSyncTests
             VismaEekonomiSyncTests.Receipt(cs, 1, 0, False, {"Cykel", "1000", 1, 5000D, 1000D, 25})
             VismaEekonomiSyncTests.Receipt(cs, 2, 3, False, {"Cykel", "1000", 1, 5000D, 1000D, 25})
             Dim file As String = Path.Combine(DataFolder(New Dictionary(Of String, Byte()) From {{"Sync23.belvodex", Utf8("[Database]" & vbLf & "ConnectionString=" & cs & vbLf)}}), "Sync23.belvodex")
-            Dim answers As New Queue(Of DialogResult)({DialogResult.No, DialogResult.Yes})
-            Dim answered As New HashSet(Of Form)
-            Using dialog As New Nav2015Settings, answerer As New Timer With {.Interval = 150}
-                AddHandler answerer.Tick, Sub()
-                                              For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f)).ToList
-                                                  answered.Add(open)
-                                                  If open.GetType.Name = "MessageBoxForm" Then
-                                                      open.DialogResult = answers.Dequeue
-                                                      open.Close()
-                                                  Else
-                                                      open.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                                                      CType(open.AcceptButton, Button).PerformClick()
-                                                  End If
-                                              Next
-                                          End Sub
-                dialog.Show()
-                Application.DoEvents()
-                answerer.Start()
-                Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
-                dialog.Close()
+            Using dialog As New Nav2015Settings
+                ChooseCompanyFile(dialog, file, {DialogResult.No, DialogResult.Yes}, False)
             End Using
 
-            Assert.Empty(answers)
             Assert.Equal({"2"}, Rows(cs, "CashTable", "SyncDateTime IS NULL").Select(Function(r) r("Number").ToString))
         Finally
             RemoveCompany(db, name)

@@ -62,6 +62,35 @@ Friend Module UI
         End Try
     End Function
 
+    ''' <summary>
+    ''' Shows a settings dialog and presses its browse button for the company file; in the file dialog that opens, opens file,
+    ''' gives the questions that follow the answers in turn (closing any further one), and then presses OK where ok.
+    ''' </summary>
+    Friend Sub ChooseCompanyFile(dialog As Form, file As String, answers As DialogResult(), ok As Boolean)
+        Dim steps As New Queue(Of Action(Of Form))
+        steps.Enqueue(Sub(open)
+                          open.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control).Concat({c})).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                          CType(open.AcceptButton, Button).PerformClick()
+                      End Sub)
+        For Each answer As DialogResult In answers
+            steps.Enqueue(Sub(open) open.DialogResult = answer)
+        Next
+        Dim answered As New HashSet(Of Form)
+        Using answerer As New Timer With {.Interval = 150}
+            AddHandler answerer.Tick, Sub()
+                                          For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso answered.Add(f)).ToList
+                                              If steps.Count > 0 Then steps.Dequeue()(open) Else open.Close()
+                                          Next
+                                      End Sub
+            dialog.Show()
+            Application.DoEvents()
+            answerer.Start()
+            Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
+            answerer.Stop()
+        End Using
+        If ok Then Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+    End Sub
+
     Friend Function Setting(name As String, location As String) As Object
         Return Tools.GetRegistryValue(name, Nothing, location, "BelvoDex")
     End Function

@@ -75,26 +75,8 @@ Public Class VismaEekonomiSyncTests
     Private Sub PickCompany(connectionString As String, secondAnswer As DialogResult)
         Dim file As String = Path.Combine(folder, "Företag.belvodex")
         System.IO.File.WriteAllText(file, "[Database]" & vbNewLine & "ConnectionString=" & connectionString)
-        Dim answers As New Queue(Of Action(Of Form))({
-            Sub(f)
-                Dim picker = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                Dim control = Function(field As String) CType(GetType(FileDialog).GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(picker), Control)
-                control("fileNameComboBox").Text = file
-                CType(control("openSaveButton"), Button).PerformClick()
-            End Sub,
-            Sub(f) f.DialogResult = DialogResult.No,
-            Sub(f) f.DialogResult = secondAnswer})
-        Dim answered As New HashSet(Of Form)
-        Using dialog As New Visma_eAccounting_SettingsDialog, answerer As New Timer With {.Interval = 100}
-            AddHandler answerer.Tick, Sub()
-                                          For Each open In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible AndAlso answered.Add(f)).ToList
-                                              If answers.Count > 0 Then answers.Dequeue()(open) Else open.Close()
-                                          Next
-                                      End Sub
-            dialog.Show()
-            answerer.Start()
-            Find(Of Button)(dialog, "BelvoDexCompanyUltraButton").PerformClick()
-            Find(Of Button)(dialog, "OkUltraButton").PerformClick()
+        Using dialog As New Visma_eAccounting_SettingsDialog
+            ChooseCompanyFile(dialog, file, {DialogResult.No, secondAnswer}, True)
         End Using
     End Sub
 
