@@ -1,5 +1,5 @@
 ' Stand-in for the Infragistics Windows Forms controls: the enumerations and the one type that only the
-' till's main window (014 MainForm) names, in Infragistics.Win, .UltraWinGrid and .UltraWinMaskedEdit.
+' till's main window (BelvoDex's MainForm) names, in Infragistics.Win, .UltraWinGrid and .UltraWinMaskedEdit.
 
 Namespace Infragistics.Win
 

@@ -1,5 +1,5 @@
 ' Stands for a Microsoft Dynamics NAV / Business Central server's SOAP web services (the host program
-' that 019 and 008 talk to). It answers on 127.0.0.1 the page operations ReadMultiple, Create, Update
+' that BelvoDex.Sync.Dynamics.NAV and BelvoDex.Sync.Dynamics.NAV.ShopItem talk to). It answers on 127.0.0.1 the page operations ReadMultiple, Create, Update
 ' and Delete, and the Post_Sales_Doc codeunit's PostSalesInvoice and PostSalesOrder, over
 '   http://127.0.0.1:<port>/<instance>/WS/<company>/Page/<name>  and  .../Codeunit/<name>
 ' and the SystemService's Companies (http://127.0.0.1:<port>/<instance>/WS/SystemService): its company.

@@ -122,7 +122,7 @@ Public Class IntegrationJobsTests
                                      End Sub)
                 Tool(form, "Sparakvittot")
             End Using
-            ' The receipt gets the account; 004 takes only its own auth key, and both keys are redacted
+            ' The receipt gets the account; BelvoDex.Sparakvittot takes only its own auth key, and both keys are redacted
             ' placeholders that differ, so it posts nothing (no reply code is stored).
             Dim receipt As DataRow = Query("SELECT SparakvittotRecipientAccount, SparakvittotResponseStatusCode FROM CashTable WHERE Number=1").Rows(0)
             Assert.Equal("4670123456", receipt(0))
