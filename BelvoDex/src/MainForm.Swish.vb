@@ -1,4 +1,4 @@
-' Swish: the polling thread (MainForm.62.vb) calls SwishPaid on the UI thread when the payment request is
+' Swish: the polling thread (MainForm.SwishPayments.vb) calls SwishPaid on the UI thread when the payment request is
 ' paid; the waiting dialog then closes with OK, which keeps the Swish amount on the receipt.
 Partial Public Class MainForm
 
