@@ -650,7 +650,7 @@ Partial Public Class TdsSession
         Dim isNull = v Is Nothing OrElse IsDBNull(v)
         Select Case Kind(c)
             Case "bit", "tinyint", "smallint", "int", "bigint", "float", "real", "guid"
-                Dim len As Integer = Select1(Kind(c))
+                Dim len As Integer = FixedLength(Kind(c))
                 If isNull Then Out.WriteByte(0) : Return
                 Out.WriteByte(CByte(len))
                 Select Case Kind(c)
@@ -692,7 +692,7 @@ Partial Public Class TdsSession
         End Select
     End Sub
 
-    Private Shared Function Select1(k As String) As Integer
+    Private Shared Function FixedLength(k As String) As Integer
         Select Case k
             Case "bit", "tinyint" : Return 1
             Case "smallint" : Return 2

@@ -20,7 +20,7 @@ Public Module Translator
         End If
         s = ForXmlPath(s)
         s = ConcatPass(s)
-        s = Fx(s)
+        s = RewriteFunctionCalls(s)
         s = RewriteTop(s)
         s = RemoveHints(s)
         If f = "DELETE" AndAlso UpAt(s, 1) <> "FROM" AndAlso TopIndex(s, "FROM") < 0 Then s.Insert(1, L("FROM"))
@@ -135,14 +135,14 @@ Public Module Translator
 
     ' ---- functions ----
 
-    Public Function Fx(s As List(Of Token)) As List(Of Token)
+    Public Function RewriteFunctionCalls(s As List(Of Token)) As List(Of Token)
         Dim r As New List(Of Token)
         Dim i = 0
         While i < s.Count
             Dim t = s(i)
             If t.Kind = TK.Word AndAlso i + 1 < s.Count AndAlso s(i + 1).IsOp("(") AndAlso Not IsDot(s, i - 1) Then
                 Dim close = FindClose(s, i + 1)
-                Dim args = SplitTop(s, i + 2, close - 1).Select(Function(a) Fx(a)).ToList()
+                Dim args = SplitTop(s, i + 2, close - 1).Select(Function(a) RewriteFunctionCalls(a)).ToList()
                 Dim repl = RewriteFunction(t.Up, args)
                 If repl IsNot Nothing Then
                     r.AddRange(repl)
@@ -159,7 +159,7 @@ Public Module Translator
         Return r
     End Function
 
-    Private Function Call1(name As String, args As List(Of List(Of Token))) As List(Of Token)
+    Private Function FunctionCall(name As String, args As List(Of List(Of Token))) As List(Of Token)
         Dim r As New List(Of Token) From {L(name), New Token(TK.Op, "(")}
         For k = 0 To args.Count - 1
             If k > 0 Then r.Add(New Token(TK.Op, ","))
@@ -197,13 +197,13 @@ Public Module Translator
         Select Case name
             Case "GETDATE", "SYSDATETIME" : Return Seq("NOW(3)")
             Case "GETUTCDATE", "SYSUTCDATETIME" : Return Seq("UTC_TIMESTAMP(3)")
-            Case "ISNULL" : Return Call1("IFNULL", a)
-            Case "LEN" : Return Call1("CHAR_LENGTH", a)
-            Case "DATALENGTH" : Return Call1("OCTET_LENGTH", a)
+            Case "ISNULL" : Return FunctionCall("IFNULL", a)
+            Case "LEN" : Return FunctionCall("CHAR_LENGTH", a)
+            Case "DATALENGTH" : Return FunctionCall("OCTET_LENGTH", a)
             Case "NEWID" : Return Seq("UUID()")
-            Case "CHARINDEX" : Return Call1("LOCATE", a)
-            Case "REPLICATE" : Return Call1("REPEAT", a)
-            Case "IIF" : Return Call1("IF", a)
+            Case "CHARINDEX" : Return FunctionCall("LOCATE", a)
+            Case "REPLICATE" : Return FunctionCall("REPEAT", a)
+            Case "IIF" : Return FunctionCall("IF", a)
             Case "ISNUMERIC"
                 If a.Count <> 1 Then Return Nothing
                 Return Seq("(CAST(", a(0), " AS CHAR) REGEXP '^ *[-+]?[0-9]*[.]?[0-9]+([eE][-+]?[0-9]+)? *$')")
