@@ -508,8 +508,8 @@ Namespace Infragistics.Win.UltraWinToolbars
         For Each entry In DirectCast(tool, PopupMenuTool).Tools
           If entry.InstanceProps.IsFirstInGroup AndAlso Not firstEntry Then menu.DropDownItems.Add(New ToolStripSeparator)
           firstEntry = False
-          Dim sub1 = CreateItem(entry.Key, False)
-          If sub1 IsNot Nothing Then menu.DropDownItems.Add(sub1)
+          Dim entryItem = CreateItem(entry.Key, False)
+          If entryItem IsNot Nothing Then menu.DropDownItems.Add(entryItem)
         Next
         item = menu
       ElseIf TypeOf tool Is ControlContainerTool Then

@@ -36,8 +36,8 @@ Public Class ExcelExportTests
             Dim wb As New Workbook()
             Dim ws As Worksheet = wb.Worksheets.Add("Blad1")
             ws.Rows(0).Cells(0).Value = "Period:"
-            Dim ree As New UltraGridExcelExporter()
-            ree.Export(grid, ws, 4, 0)
+            Dim exporter As New UltraGridExcelExporter()
+            exporter.Export(grid, ws, 4, 0)
             wb.Save(fileName)
         End Using
         Try
