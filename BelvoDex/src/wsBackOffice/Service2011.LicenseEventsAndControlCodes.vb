@@ -1,6 +1,6 @@
 ' The rest of the back-office SOAP client (Service2011): the Completed events, handlers and event arguments of
-' GetVersionInfo, ActivateLicense and ChangeLicenseType (Service2011.4.vb raises them), and the two control-code
-' operations the till calls that Service2011.3.vb only names by their events.
+' GetVersionInfo, ActivateLicense and ChangeLicenseType (Service2011.LicenseOperations.vb raises them), and the two control-code
+' operations the till calls that Service2011.UserAndPosPlusEvents.vb only names by their events.
 Option Strict Off
 Option Explicit On
 
