@@ -1,4 +1,4 @@
-' The newer Visma Administration interface (ADK 2017 and later) that Sync.3.vb and vismasettingsdialog.3.vb open when a
+' The newer Visma Administration interface (ADK 2017 and later) that Sync.VismaOpen.vb and VismaSettingsDialog.CompaniesAndPayways.vb open when a
 ' Visma SQL connection string is set: the same company API as BelvoDex.Sync.Visma.VismaAdk, opened with the user ID and
 ' password stored under Integration\Visma Administration\Connection.
 Namespace Global.BelvoDex.Sync.VismaAdministration

@@ -1,4 +1,4 @@
-' The strongly typed My.Resources module for My Project\Resources.resx: the images and the sp_sync_* T-SQL scripts Sync.4.vb runs.
+' The strongly typed My.Resources module for My Project\Resources.resx: the images and the sp_sync_* T-SQL scripts Sync.TablesAndStoredProcedures.vb runs.
 Option Strict On
 Option Explicit On
 
