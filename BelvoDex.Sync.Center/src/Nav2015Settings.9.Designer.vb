@@ -1,4 +1,0 @@
-Partial Class Nav2015Settings
-    Inherits System.Windows.Forms.Form
-
-End Class
