@@ -368,8 +368,7 @@ Public Class Fortnox
 
             Dim serializer As New JavaScriptSerializer()
             serializer.MaxJsonLength = Int32.MaxValue - 3
-            Dim item As VoucherSeriesBase = serializer.Deserialize(Of VoucherSeriesBase)(data)
-            Return item
+            Return serializer.Deserialize(Of VoucherSeriesBase)(data)
 
         Catch wex As WebException
             ' GetErrorMessage always throws, so this path never reaches the end of the function.
@@ -491,8 +490,7 @@ Public Class Fortnox
             Dim serializer As New JavaScriptSerializer()
             serializer.MaxJsonLength = Int32.MaxValue - 3
             If Not data.ToLower.Contains("errorinfo") Then
-                Dim Account As AccountsBase = serializer.Deserialize(Of AccountsBase)(data)
-                Return Account
+                Return serializer.Deserialize(Of AccountsBase)(data)
             Else
                 Dim ErrorResponseItem As ErrorInformationBase = serializer.Deserialize(Of ErrorInformationBase)(data)
                 Throw New Exception(ErrorResponseItem.ErrorInformation.Message)
@@ -608,8 +606,7 @@ Public Class Fortnox
 
             Dim serializer As New JavaScriptSerializer()
             serializer.MaxJsonLength = Int32.MaxValue - 3
-            Dim preDefinedAccount As PredefinedAccountBase = serializer.Deserialize(Of PredefinedAccountBase)(data)
-            Return preDefinedAccount
+            Return serializer.Deserialize(Of PredefinedAccountBase)(data)
 
         Catch wex As WebException
             GetErrorMessage(wex)
@@ -821,8 +818,7 @@ Public Class Fortnox
             '
             Dim serializer As New JavaScriptSerializer()
             serializer.MaxJsonLength = Int32.MaxValue - 3
-            Dim item As ArticleToUpdateBase = serializer.Deserialize(Of ArticleToUpdateBase)(data)
-            Return item
+            Return serializer.Deserialize(Of ArticleToUpdateBase)(data)
 
         Catch wex As WebException
             GetErrorMessage(wex)

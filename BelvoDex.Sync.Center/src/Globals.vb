@@ -357,8 +357,7 @@ Public Class Globals
             ' Provide a custom path to a file which will be used instead of the default
             Dim ini As New Core.INIReader(File)
             ' Read the connectionstring needed to connect to BelvoDex
-            Dim BelvoDexConnectionString = ini.ReadString("Database", "ConnectionString")
-            Return BelvoDexConnectionString
+            Return ini.ReadString("Database", "ConnectionString")
         Catch
             Return ""
         End Try

@@ -99,8 +99,7 @@ Public Class VismaTools
             If Tools.GetRegistryValue("CompanyPath", Nothing, "Integration\Visma Administration\Connection", "BelvoDex") Is Nothing Then
                 Tools.SetRegistryValue("CompanyPath", "", "Integration\Visma Administration\Connection", "BelvoDex")
             End If
-            Dim Value As String = CType(Tools.GetRegistryValue("CompanyPath", "C:\ProgramData\SPCS\SPCS Administration\Företag\FTG1", "Integration\Visma Administration\Connection", "BelvoDex"), String)
-            Return Value
+            Return CType(Tools.GetRegistryValue("CompanyPath", "C:\ProgramData\SPCS\SPCS Administration\Företag\FTG1", "Integration\Visma Administration\Connection", "BelvoDex"), String)
         End Get
         Set(value As String)
             Tools.SetRegistryValue("CompanyPath", value, "Integration\Visma Administration\Connection", "BelvoDex")
