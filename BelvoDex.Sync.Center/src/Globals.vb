@@ -303,15 +303,15 @@ Public Class Globals
                 Return
             End If
 
-            Dim nowrec As Date = Date.MinValue
+            Dim lastSent As Date = Date.MinValue
 
             ' Check that the logfile is not sent already (within 3 hours) that is to avoid sending error log twice to us.
             Try
                 ' The default of yesterday lets a first send through. For example, sent at 10:00:
                 ' a call at 12:30 is skipped, while one at 13:01 sends. An unparseable stored
                 ' value throws and also lets the send through.
-                nowrec = Core.Tools.GetRegistryValue("LogfileSent", DateTime.Now.AddDays(-1).ToString, "Integration", "BelvoDex")
-                If DateTime.Now.AddHours(-3) < nowrec Then
+                lastSent = Core.Tools.GetRegistryValue("LogfileSent", DateTime.Now.AddDays(-1).ToString, "Integration", "BelvoDex")
+                If DateTime.Now.AddHours(-3) < lastSent Then
                     ' Do not send more logfile, already sent recently
                     Return
                 End If

@@ -70,15 +70,15 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_AccountTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "Accounts"
                 With .Columns
                     .Add("Number", GetType(System.Int32))
                     .Add("Name", GetType(System.String))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)
@@ -91,8 +91,8 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_ArticlesTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "Articles"
                 With .Columns
                     .Add("Number", GetType(System.String))
@@ -113,7 +113,7 @@ Partial Public Class Sync
                     .Add("SearchDescription", GetType(System.String))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)
@@ -125,8 +125,8 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_ArticleIdentifierTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "ArticleIdentifier"
                 With .Columns
                     .Add("Code", GetType(System.String))
@@ -135,7 +135,7 @@ Partial Public Class Sync
                     .Add("Unit", GetType(System.String))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)
@@ -149,15 +149,15 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_StockToArticleTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "Articles"
                 With .Columns
                     .Add("Number", GetType(System.String))
                     .Add("InStock", GetType(System.Decimal))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)
@@ -170,8 +170,8 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_ArticleVariantTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "ArticleVariant"
                 With .Columns
                     .Add("Code", GetType(System.String))
@@ -179,7 +179,7 @@ Partial Public Class Sync
                     .Add("Description", GetType(System.String))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)
@@ -192,8 +192,8 @@ Partial Public Class Sync
     ''' </summary>
     Private Function CreateTableForSp_sync_CustomerTableScript() As DataTable
         Try
-            Dim TestUploadDatatable As New Data.DataTable
-            With TestUploadDatatable
+            Dim uploadTable As New Data.DataTable
+            With uploadTable
                 .TableName = "Customers"
                 With .Columns
                     .Add("Number", GetType(System.String))
@@ -210,7 +210,7 @@ Partial Public Class Sync
                     .Add("Phone", GetType(System.String))
                 End With
             End With
-            Return TestUploadDatatable
+            Return uploadTable
 
         Catch ex As Exception
             Globals.ErrorHandler(ex, Nothing)

@@ -75,15 +75,15 @@ Partial Public Class Sync
             If aktCashRowsTable.Rows.Count > 0 Then
                 Dim newverificate As New Visma_eAccounting.Voucher() With {.VoucherText = String.Format("Kassakvitto {0}", myCashRow("Number")), .VoucherDate = String.Format("{0:yyyy-MM-dd}", myCashRow("CreatedDate"))}
                 For Each cr As DataRow In aktCashRowsTable.Rows
-                    Dim akt As Integer = 3051
+                    Dim rowAccount As Integer = 3051
                     Dim aktVatRate As Decimal = 0
                     If cr("Description").ToString.Contains("Presentkort") Then
                         ' Settings are always read from row 0, so the settings table must contain
                         ' at least one row.
-                        akt = mySettingsTable.Rows.Item(0)("GiftCertificateAccountNumber")
+                        rowAccount = mySettingsTable.Rows.Item(0)("GiftCertificateAccountNumber")
 
                     ElseIf cr("ArticleID") = -1 And cr("Description").ToString.Contains("Utlägg") Then
-                        akt = mySettingsTable.Rows.Item(0)("AbstractionAccountNumber")
+                        rowAccount = mySettingsTable.Rows.Item(0)("AbstractionAccountNumber")
                     Else
                         Dim aktArticle As Visma_eAccounting.Articles = Nothing
                         ' With API version 1 the local article's ExtraInfo is the lookup key where it
@@ -112,9 +112,9 @@ Partial Public Class Sync
                             Dim codings = myVisma_eAccounting.GetOneArticleAccountCodings(aktArticle.CodingId)
                             If Not codings Is Nothing Then
                                 If codings.VatRatePercent = 0 Then
-                                    akt = codings.DomesticSalesVatExemptAccountNumber
+                                    rowAccount = codings.DomesticSalesVatExemptAccountNumber
                                 Else
-                                    akt = codings.DomesticSalesSubjectToVatAccountNumber
+                                    rowAccount = codings.DomesticSalesSubjectToVatAccountNumber
                                 End If
                                 aktVatRate = codings.VatRatePercent
                             End If
@@ -126,37 +126,37 @@ Partial Public Class Sync
                             Exit For
                         End If
                     End If
-                    Dim akt2 As Integer = 2611 '25%
+                    Dim vatAccount As Integer = 2611 '25%
                     ' The rate is a fraction (0.25, not 25). A rate matching no case keeps account
                     ' 2611.
                     Select Case aktVatRate
                         Case 0.25
                         Case 0.12
-                            akt2 = 2621
+                            vatAccount = 2621
                         Case 0.06
-                            akt2 = 2631
+                            vatAccount = 2631
                         Case 0
                             ' A zero rate with no account from the codings falls back to 3054.
-                            If akt = 0 Then
-                                akt = 3054
+                            If rowAccount = 0 Then
+                                rowAccount = 3054
                             End If
                     End Select
 
                     If (cr("TotalInclVat")) > 0 Then
                         ' A sale of 125 including 25 VAT credits 100 to the sales account and 25
                         ' to the VAT account.
-                        newverificate = Visma_eAccounting_AddVouncherRow(newverificate, akt, 0, cr("TotalInclVat") - cr("Vat"))
+                        newverificate = Visma_eAccounting_AddVouncherRow(newverificate, rowAccount, 0, cr("TotalInclVat") - cr("Vat"))
                         ' Whether a VAT row is written depends on the receipt's VatAddProcent, not
                         ' on the rate used above to pick the account.
                         If cr("VatAddProcent") > 0 Then
-                            newverificate = Visma_eAccounting_AddVouncherRow(newverificate, akt2, 0, cr("Vat"))
+                            newverificate = Visma_eAccounting_AddVouncherRow(newverificate, vatAccount, 0, cr("Vat"))
                         End If
                     ElseIf (cr("TotalInclVat")) < 0 Then
                         ' For a refund of -125 with VAT -25, this debits -100, which becomes 100
                         ' after the Abs step further down.
-                        newverificate = Visma_eAccounting_AddVouncherRow(newverificate, akt, cr("TotalInclVat") - cr("Vat"), 0)
+                        newverificate = Visma_eAccounting_AddVouncherRow(newverificate, rowAccount, cr("TotalInclVat") - cr("Vat"), 0)
                         If cr("VatAddProcent") > 0 Then
-                            newverificate = Visma_eAccounting_AddVouncherRow(newverificate, akt2, cr("Vat"), 0)
+                            newverificate = Visma_eAccounting_AddVouncherRow(newverificate, vatAccount, cr("Vat"), 0)
                         End If
                     End If
 

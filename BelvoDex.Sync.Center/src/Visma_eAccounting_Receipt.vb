@@ -129,24 +129,24 @@ Public Class Visma_eAccounting_Receipt
                                 .DrawText(String.Format("{0:0.00}", Row("PriceInclVat") * Row("Quantity")), .PageWidth, .LastStartPos, , , , , True)
                                 .LastEndPos += 0.5
                                 If Row("Quantity") <> 1 Then
-                                    Dim TryString As String = Row("Quantity").ToString
+                                    Dim quantityText As String = Row("Quantity").ToString
                                     ' Counts the significant decimals of the quantity. The text
                                     ' after the first comma, with trailing zeros dropped, picks
                                     ' the format below. Example: 1,250 gives "25", so two decimals
                                     ' are printed as "1,25"; 3,000 gives nothing, so it prints
                                     ' "3". This depends on the current culture writing a comma as
                                     ' the decimal separator.
-                                    If TryString.IndexOf(",") > 0 Then TryString = TryString.Substring(TryString.IndexOf(",") + 1)
-                                    Dim ZeroString As String = ""
-                                    For ZeroIndex As Integer = TryString.Length - 1 To 0 Step -1
-                                        If TryString.Substring(ZeroIndex, 1) <> "0" Then
-                                            ZeroString = TryString.Substring(0, ZeroIndex + 1)
+                                    If quantityText.IndexOf(",") > 0 Then quantityText = quantityText.Substring(quantityText.IndexOf(",") + 1)
+                                    Dim significantDecimals As String = ""
+                                    For charIndex As Integer = quantityText.Length - 1 To 0 Step -1
+                                        If quantityText.Substring(charIndex, 1) <> "0" Then
+                                            significantDecimals = quantityText.Substring(0, charIndex + 1)
                                             Exit For
                                         End If
                                     Next
                                     ' Zero to four significant decimals each get a matching
                                     ' format. Five or more fall back to two decimals.
-                                    Select Case ZeroString.Length
+                                    Select Case significantDecimals.Length
                                         Case 0
                                             .DrawText(String.Format("{0:0.} {1} * {2:0.00}", Row("Quantity"), Row("Unit"), Row("PriceInclVat")))
                                         Case 1
@@ -288,13 +288,13 @@ Public Class Visma_eAccounting_Receipt
                         ' Price × Quantity; Moms and Brutto are the stored Vat and TotalInclVat
                         ' summed. Example: two rows with Price 80, Quantity 1, Vat 20 and
                         ' TotalInclVat 100 give 160,00 / 40,00 / 200,00.
-                        Dim TestRows As DataRow() = PrintCashRowsTable.Select("VatID=" & VatRow("ID").ToString)
-                        If TestRows.Length > 0 Then
-                            For RowsIndex As Integer = 0 To TestRows.Length - 1
-                                If Not TestRows(RowsIndex)("Quantity") Is DBNull.Value Then
-                                    NettoTotal += TestRows(RowsIndex)("Price") * TestRows(RowsIndex)("Quantity")
-                                    VatTotal += TestRows(RowsIndex)("Vat")
-                                    TotalInclVat += TestRows(RowsIndex)("TotalInclVat")
+                        Dim vatRateRows As DataRow() = PrintCashRowsTable.Select("VatID=" & VatRow("ID").ToString)
+                        If vatRateRows.Length > 0 Then
+                            For RowsIndex As Integer = 0 To vatRateRows.Length - 1
+                                If Not vatRateRows(RowsIndex)("Quantity") Is DBNull.Value Then
+                                    NettoTotal += vatRateRows(RowsIndex)("Price") * vatRateRows(RowsIndex)("Quantity")
+                                    VatTotal += vatRateRows(RowsIndex)("Vat")
+                                    TotalInclVat += vatRateRows(RowsIndex)("TotalInclVat")
                                 End If
                             Next
                             .DrawText(VatRow("AddProcent"))
@@ -485,13 +485,13 @@ Public Class Visma_eAccounting_Receipt
                         Dim NettoTotal As Decimal = 0
                         Dim VatTotal As Decimal = 0
                         Dim TotalInclVat As Decimal = 0
-                        Dim TestRows As DataRow() = PrintCashRowsTable.Select("VatID=" & VatRow("ID").ToString)
-                        If TestRows.Length > 0 Then
-                            For RowsIndex As Integer = 0 To TestRows.Length - 1
-                                If Not TestRows(RowsIndex)("Quantity") Is DBNull.Value Then
-                                    NettoTotal += TestRows(RowsIndex)("Price") * TestRows(RowsIndex)("Quantity")
-                                    VatTotal += TestRows(RowsIndex)("Vat")
-                                    TotalInclVat += TestRows(RowsIndex)("TotalInclVat")
+                        Dim vatRateRows As DataRow() = PrintCashRowsTable.Select("VatID=" & VatRow("ID").ToString)
+                        If vatRateRows.Length > 0 Then
+                            For RowsIndex As Integer = 0 To vatRateRows.Length - 1
+                                If Not vatRateRows(RowsIndex)("Quantity") Is DBNull.Value Then
+                                    NettoTotal += vatRateRows(RowsIndex)("Price") * vatRateRows(RowsIndex)("Quantity")
+                                    VatTotal += vatRateRows(RowsIndex)("Vat")
+                                    TotalInclVat += vatRateRows(RowsIndex)("TotalInclVat")
                                 End If
                             Next
                             .DrawText(VatRow("AddProcent"), 0, .PosTop)
