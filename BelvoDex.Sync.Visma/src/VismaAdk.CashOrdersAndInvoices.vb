@@ -6,8 +6,8 @@ Partial Public Class VismaAdk
         Try
             ' For any other AdkVersion nothing is created, and the function returns 0.
             If AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                hDataOrder = AdkNetWrapper.Api.AdkCreateData(2)
-                hDataOrderRow = AdkNetWrapper.Api.AdkCreateDataRow(3, cashRowsTable.Rows.Count)
+                hDataOrder = AdkNetWrapper.Api.AdkCreateData(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_ORDER)
+                hDataOrderRow = AdkNetWrapper.Api.AdkCreateDataRow(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_ORDERRAD, cashRowsTable.Rows.Count)
                 ' Padding before Substring lets short strings through, while longer ones are cut
                 ' to 16 characters. For example, "ABC" stays "ABC". The argument must not be
                 ' Nothing.
@@ -128,7 +128,7 @@ Partial Public Class VismaAdk
                                   Optional type As InvoiceCustomerNames = InvoiceCustomerNames.Invoice) As Integer
 
         ' Created before Try so that Finally always frees it, including when an early step throws.
-        Dim hDataInvoice As Integer = AdkNetWrapper.Api.AdkCreateData(6)
+        Dim hDataInvoice As Integer = AdkNetWrapper.Api.AdkCreateData(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_FAKTURA)
         Dim hDataInvoiceRows As Integer = 0
         Try
             Dim profitCentreName As String = profitCentre
@@ -154,7 +154,7 @@ Partial Public Class VismaAdk
             Dim reportTexts As String = ""
             If type = InvoiceCustomerNames.Invoice Then
                 ' Invoices reserve one extra row for rounding.
-                hDataInvoiceRows = AdkNetWrapper.Api.AdkCreateDataRow(7, cashRowsTable.Rows.Count + 1) 'Fakturarader
+                hDataInvoiceRows = AdkNetWrapper.Api.AdkCreateDataRow(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_FAKTURARAD, cashRowsTable.Rows.Count + 1) 'Fakturarader
             ElseIf type = InvoiceCustomerNames.CashreportDefault Then
                 If profitCentreName.Length > 0 Then
                     reportTexts = $"Kassarapport {journalNumber} för kassa {cashierNumber} ({profitCentreName})"
@@ -176,7 +176,7 @@ Partial Public Class VismaAdk
 
                 ' Cash reports reserve two rows beyond the item rows, though at most one of them
                 ' is filled.
-                hDataInvoiceRows = AdkNetWrapper.Api.AdkCreateDataRow(7, cashRowsTable.Rows.Count + 2) 'Fakturarader
+                hDataInvoiceRows = AdkNetWrapper.Api.AdkCreateDataRow(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_FAKTURARAD, cashRowsTable.Rows.Count + 2) 'Fakturarader
 
                 [error] = AdkNetWrapper.Api.AdkSetDate(hDataInvoice, 9, iDate)
                 If [error].lRc <> 0 Then ErrorHandler("")

@@ -537,7 +537,7 @@ Partial Public Class VismaAdk
 
         Try
             If Me.AdkVersion = Version.Admin500 Or Me.AdkVersion = Version.Admin1000 Or Me.AdkVersion = Version.Admin2000 Then
-                pOrder = AdkNetWrapper.Api.AdkCreateData(2)
+                pOrder = AdkNetWrapper.Api.AdkCreateData(AdkNetWrapper.Api.ADK_TABLES.ADK_TABLE_ORDER)
                 ' The sort order is set before the customer number is placed in field 14, so
                 ' AdkFindEx searches by customer.
                 [error] = AdkNetWrapper.Api.AdkSetSortOrder(pOrder, CType(49, AdkNetWrapper.Api.ADK_SORT_ORDER))

@@ -5,10 +5,10 @@ Imports BelvoDex.Core
 Partial Public Class VismaAdk
 
     Public Function JobTransportCreateCustomerInvoice() As Boolean
-        Dim iDataInvoiceStruct As Integer = Api.AdkCreateData(6) ' CUSTINVOICE.DST
+        Dim iDataInvoiceStruct As Integer = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURA) ' CUSTINVOICE.DST
         ' One more row is allocated than the invoice has. Only Rows.Count rows are filled, and
         ' field 104 gets the filled count: with 3 rows, 4 are allocated and 3 are reported.
-        Dim iDataInvoiceRowStruct As Integer = Api.AdkCreateDataRow(7, JobTransportCustomerInvoice.Rows.Count + 1)  ' CUSTINVOICEROW.DST
+        Dim iDataInvoiceRowStruct As Integer = Api.AdkCreateDataRow(Api.ADK_TABLES.ADK_TABLE_FAKTURARAD, JobTransportCustomerInvoice.Rows.Count + 1)  ' CUSTINVOICEROW.DST
         Try
             ' Customer
             [error] = Api.AdkSetStr(iDataInvoiceStruct, 14, JobTransportCustomer.number)
@@ -178,7 +178,7 @@ Partial Public Class VismaAdk
     End Function
 
     Public Function GetUnpaidVismaInvoices() As List(Of CustomerInvoice)
-        Dim iDataOCRStruct As Integer = Api.AdkCreateData(6)
+        Dim iDataOCRStruct As Integer = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURA)
         Try
             Dim items As New List(Of CustomerInvoice)
             ' Records are walked in the unpaid sort order. Invoice number 0 and invoices with a
@@ -221,7 +221,7 @@ Partial Public Class VismaAdk
     End Function
 
     Public Function GetCustomerInvoiceByContractNumber(contractNumber As String) As List(Of CustomerInvoice)
-        Dim iDataOCRStruct As Integer = Api.AdkCreateData(6)
+        Dim iDataOCRStruct As Integer = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURA)
         Try
             Dim items As New List(Of CustomerInvoice)
             [error] = Api.AdkSetSortOrder(iDataOCRStruct, Api.ADK_SORT_ORDER.OOI_HEAD_SORTORDER_UNPAID)

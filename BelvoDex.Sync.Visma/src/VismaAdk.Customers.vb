@@ -407,10 +407,10 @@ Partial Public Class VismaAdk
     Public Function CreateCustomerInvoice(invoice As CustomerInvoice) As CustomerInvoice
         ' The head struct and the row struct are separate handles, and both are freed in the
         ' Finally.
-        Dim Handle As Integer = Api.AdkCreateData(6)
+        Dim Handle As Integer = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURA)
         ' One more row slot is allocated than there are invoice rows. Only the first
         ' Rows.Count slots are filled, and the count written to field 104 is rowCounter.
-        Dim InvoiceRowHandle As Integer = Api.AdkCreateDataRow(7, invoice.Rows.Count + 1)
+        Dim InvoiceRowHandle As Integer = Api.AdkCreateDataRow(Api.ADK_TABLES.ADK_TABLE_FAKTURARAD, invoice.Rows.Count + 1)
 
         Try
             [error] = Api.AdkSetStr(Handle, 14, invoice.Customer.Number)

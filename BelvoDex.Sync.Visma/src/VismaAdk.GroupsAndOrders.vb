@@ -164,7 +164,7 @@ Partial Public Class VismaAdk
         Dim invoiceStruct As Int32 = 0
 
         Try
-            invoiceStruct = AdkCreateData(6)
+            invoiceStruct = AdkCreateData(ADK_TABLES.ADK_TABLE_FAKTURA)
 
             [error] = AdkSetSortOrder(invoiceStruct, ADK_SORT_ORDER.adkConfSortInvoiceNo)
             If [error].lRc <> adkOk Then ErrorHandler("")
@@ -301,7 +301,7 @@ Partial Public Class VismaAdk
             ' For other versions nothing is changed and the function returns the Boolean default,
             ' False.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(2)
+                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
                 [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
@@ -344,7 +344,7 @@ Partial Public Class VismaAdk
         Try
             ' For other versions the function returns Nothing instead of a table.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(2)
+                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
                 [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortMarket)
                 If [error].lRc <> adkOk Then ErrorHandler("")
@@ -456,7 +456,7 @@ Partial Public Class VismaAdk
         Try
             ' For other versions the function returns Nothing.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(2)
+                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
                 [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
@@ -477,7 +477,7 @@ Partial Public Class VismaAdk
                 [error] = AdkGetDouble(InvoiceHead, 104, rows)
                 If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
-                orderRowStructKey = AdkCreateData(3)
+                orderRowStructKey = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDERRAD)
                 ' The row count is a Double from the header. With zero rows the loop body never
                 ' runs.
                 For rowIndex As Int32 = 0 To rows - 1

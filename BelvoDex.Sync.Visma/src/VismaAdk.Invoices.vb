@@ -254,7 +254,7 @@ Partial Public Class VismaAdk
 
                 ' The 15-character buffer sets the length passed to AdkGetStr.
                 Dim receipt As String = New String(" "c, 15)
-                [error] = AdkGetStr(hInvoice, 105, receipt, receipt.Length)
+                [error] = AdkGetStr(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_KOMMENTAR, receipt, receipt.Length)
                 If [error].lRc <> 0 Then ErrorHandler(String.Format("när kvittonummer hämtades på fakturan.", ""))
 
                 If receipt.Length > 0 Then
@@ -322,7 +322,7 @@ Partial Public Class VismaAdk
                 If [error].lRc <> 0 Then ErrorHandler("")
                 If checkBalance > 0 Then
                     Dim receipt As String = New String(" "c, 15)
-                    [error] = AdkGetStr(hInvoice, 105, receipt, receipt.Length)
+                    [error] = AdkGetStr(hInvoice, ADK_FAKTURA_FIELDS.ADK_FAKTURA_KOMMENTAR, receipt, receipt.Length)
                     If [error].lRc <> 0 Then ErrorHandler(String.Format("när kvittonummer hämtades på fakturan.", ""))
                     If receipt.Length > 0 Then
                         If receipt.StartsWith("Kvitto ") Then

@@ -34,7 +34,7 @@ Partial Public Class VismaAdk
     Public Function GetInvoicesNotPrinted() As List(Of Invoice)
         ' One handle serves the whole scan. The Finally block deletes it, whether the method
         ' returns or throws.
-        Dim struct As Integer = Api.AdkCreateData(6)
+        Dim struct As Integer = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURA)
         Dim paramStruct As Integer = 0
         Dim o As New List(Of Invoice)
 
@@ -164,7 +164,7 @@ Partial Public Class VismaAdk
 
                         ' One row handle is created per invoice and reused for all its rows, then
                         ' deleted once the rows are read.
-                        paramStruct = Api.AdkCreateData(7)
+                        paramStruct = Api.AdkCreateData(Api.ADK_TABLES.ADK_TABLE_FAKTURARAD)
                         Dim rowCount As Integer = 0
 
                         For i As Integer = 0 To invoiceRowCount - 1
