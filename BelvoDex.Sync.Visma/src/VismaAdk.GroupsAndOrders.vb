@@ -295,34 +295,34 @@ Partial Public Class VismaAdk
     End Function
 
     Public Function CancelOrder(orderNumber As Double) As Boolean
-        Dim InvoiceHead As Int32 = 0
+        Dim OrderHead As Int32 = 0
 
         Try
             ' For other versions nothing is changed and the function returns the Boolean default,
             ' False.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
+                OrderHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
-                [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
+                [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetDouble(InvoiceHead, 0, orderNumber)
+                [error] = AdkSetDouble(OrderHead, 0, orderNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
                 ' The record has to be loaded before the flags are set, so that AdkUpdate writes
                 ' the changes to that order.
-                [error] = AdkFindEx(InvoiceHead, 1)
+                [error] = AdkFindEx(OrderHead, 1)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
                 ' Both flags are staged on the struct and then written together by the single
                 ' AdkUpdate below.
-                [error] = AdkSetBool(InvoiceHead, 10, 0) 'Skriv ut orderbekräftelse avklickad
+                [error] = AdkSetBool(OrderHead, 10, 0) 'Skriv ut orderbekräftelse avklickad
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetBool(InvoiceHead, 7, 1) 'Makulerad
+                [error] = AdkSetBool(OrderHead, 7, 1) 'Makulerad
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkUpdate(InvoiceHead)
+                [error] = AdkUpdate(OrderHead)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
                 Return True
@@ -331,12 +331,12 @@ Partial Public Class VismaAdk
         Catch ex As Exception
             Throw ex
         Finally
-            If (InvoiceHead > 0) Then AdkDeleteStruct(InvoiceHead)
+            If (OrderHead > 0) Then AdkDeleteStruct(OrderHead)
         End Try
     End Function
 
     Public Function GetOrdersList(customerNumber As String) As DataTable
-        Dim InvoiceHead As Int32 = 0
+        Dim OrderHead As Int32 = 0
         Dim CustomerKey As Int32 = 0
         Dim t As DataTable = CreateOrderTable()
         Dim rowsTotal As Int64 = 0
@@ -344,38 +344,38 @@ Partial Public Class VismaAdk
         Try
             ' For other versions the function returns Nothing instead of a table.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
+                OrderHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
-                [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortMarket)
+                [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortMarket)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetStr(InvoiceHead, 14, customerNumber)
+                [error] = AdkSetStr(OrderHead, 14, customerNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & customerNumber)
 
-                [error] = AdkFindEx(InvoiceHead, 1)
+                [error] = AdkFindEx(OrderHead, 1)
 
                 While [error].lRc = adkOk
                     Dim cNumber As String = New String(" "c, 16)
-                    [error] = AdkGetStr(InvoiceHead, 14, cNumber, cNumber.Length)
+                    [error] = AdkGetStr(OrderHead, 14, cNumber, cNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
                     ' The scan stops at the first record whose field 14 differs from
                     ' customerNumber, compared with surrounding spaces trimmed.
                     If Not Trim(cNumber) = Trim(customerNumber) Then Exit While
 
                     Dim orderNumber As Double = 0
-                    [error] = AdkGetDouble(InvoiceHead, 0, orderNumber)
+                    [error] = AdkGetDouble(OrderHead, 0, orderNumber)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim amount As Double = 0
-                    [error] = AdkGetDouble(InvoiceHead, 98, amount)
+                    [error] = AdkGetDouble(OrderHead, 98, amount)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim amountInclVat As Double = 0
-                    [error] = AdkGetDouble(InvoiceHead, 61, amountInclVat)
+                    [error] = AdkGetDouble(OrderHead, 61, amountInclVat)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim dateKey As Int64 = 0
-                    [error] = AdkGetDate(InvoiceHead, 8, dateKey)
+                    [error] = AdkGetDate(OrderHead, 8, dateKey)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
 
@@ -387,19 +387,19 @@ Partial Public Class VismaAdk
 
                     'Momsavgift inbegripen (0 = no, 1 = yes)
                     Dim includeVat As Boolean = Nothing
-                    [error] = AdkGetBool(InvoiceHead, 41, includeVat)
+                    [error] = AdkGetBool(OrderHead, 41, includeVat)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim rowsCountLocal As Double = 0
-                    [error] = AdkGetDouble(InvoiceHead, 104, rowsCountLocal)
+                    [error] = AdkGetDouble(OrderHead, 104, rowsCountLocal)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim cReference As String = New String(" "c, 50)
-                    [error] = AdkGetStr(InvoiceHead, 27, cReference, cReference.Length)
+                    [error] = AdkGetStr(OrderHead, 27, cReference, cReference.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
 
                     Dim cYourOrderNumber As String = New String(" "c, 25)
-                    [error] = AdkGetStr(InvoiceHead, 28, cYourOrderNumber, cYourOrderNumber.Length)
+                    [error] = AdkGetStr(OrderHead, 28, cYourOrderNumber, cYourOrderNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
 
                     If Debugger.IsAttached Then Console.WriteLine(String.Format("JulianDate: {3} OrderDatum: {2} OrderNr: {0} KundNr: {1}", orderNumber, cNumber, dateValue, dateKey))
@@ -419,7 +419,7 @@ Partial Public Class VismaAdk
                     ' Anything thrown while advancing, including by ErrorHandler, is passed
                     ' on to the caller.
                     Try
-                        [error] = AdkNext(InvoiceHead)
+                        [error] = AdkNext(OrderHead)
                         If [error].lRc <> adkOk Then
                             Select Case [error].lRc
                                 Case 79 'end of file
@@ -440,7 +440,7 @@ Partial Public Class VismaAdk
         Catch ex As Exception
             Throw ex
         Finally
-            If (InvoiceHead > 0) Then AdkDeleteStruct(InvoiceHead)
+            If (OrderHead > 0) Then AdkDeleteStruct(OrderHead)
             If (CustomerKey > 0) Then AdkDeleteStruct(CustomerKey)
             Tools.WriteEventLog(String.Format("Hämtat {0} order från Visma Administration", rowsTotal), EventLogEntryType.Information, 0, 0S, "Sync Center")
         End Try
@@ -448,7 +448,7 @@ Partial Public Class VismaAdk
     End Function
 
     Public Function GetOrder(orderNumber As Double) As DataTable
-        Dim InvoiceHead As Int32 = 0
+        Dim OrderHead As Int32 = 0
         Dim orderRowStructKey As Int32 = 0
         Dim t As DataTable = CreateOrderRowsTable()
         Dim rowsTotal As Int64 = 0
@@ -456,25 +456,25 @@ Partial Public Class VismaAdk
         Try
             ' For other versions the function returns Nothing.
             If AdkVersion = Version.Admin500 Or AdkVersion = Version.Admin1000 Or AdkVersion = Version.Admin2000 Then
-                InvoiceHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
+                OrderHead = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDER)
 
-                [error] = AdkSetSortOrder(InvoiceHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
+                [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetDouble(InvoiceHead, 0, orderNumber)
+                [error] = AdkSetDouble(OrderHead, 0, orderNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
-                [error] = AdkFind2(InvoiceHead, 1)
+                [error] = AdkFind2(OrderHead, 1)
                 If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                 'Momsavgift inbegripen (0 = no, 1 = yes)
                 Dim includeVat As Boolean = Nothing
-                [error] = AdkGetBool(InvoiceHead, 41, includeVat)
+                [error] = AdkGetBool(OrderHead, 41, includeVat)
                 If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                 'Antal rader på ordern
                 Dim rows As Double = 0
-                [error] = AdkGetDouble(InvoiceHead, 104, rows)
+                [error] = AdkGetDouble(OrderHead, 104, rows)
                 If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                 orderRowStructKey = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDERRAD)
@@ -484,7 +484,7 @@ Partial Public Class VismaAdk
                     rowsTotal += 1
                     ' Each call loads order row rowIndex into the same row struct, so every field
                     ' must be read before the next row is loaded.
-                    [error] = AdkGetData(InvoiceHead, 103, rowIndex, orderRowStructKey)
+                    [error] = AdkGetData(OrderHead, 103, rowIndex, orderRowStructKey)
                     If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                     Dim cArticleNumber As String = New String(" "c, 16)
@@ -535,7 +535,7 @@ Partial Public Class VismaAdk
                         If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                         Dim cAmountVat As Double = 0
-                        [error] = AdkGetDouble(InvoiceHead, 70, cAmountVat)
+                        [error] = AdkGetDouble(OrderHead, 70, cAmountVat)
                         If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                         vatPercent = 25
@@ -614,7 +614,7 @@ Partial Public Class VismaAdk
         Catch ex As Exception
             Throw ex
         Finally
-            If (InvoiceHead > 0) Then AdkDeleteStruct(InvoiceHead)
+            If (OrderHead > 0) Then AdkDeleteStruct(OrderHead)
             If (orderRowStructKey > 0) Then AdkDeleteStruct(orderRowStructKey)
             Tools.WriteEventLog(String.Format("Hämtat {0} order från Visma Administration", rowsTotal), EventLogEntryType.Information, 0, 0S, "Sync Center")
         End Try
