@@ -29,13 +29,13 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             ' When no value is stored, a default is written, so later reads of this key find a
             ' value.
             Dim TestRegistryValue As Object = Tools.GetRegistryValue("ExpandGroupConnection", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
             If TestRegistryValue Is Nothing Then
                 ' Standard
                 Tools.SetRegistryValue("ExpandGroupConnection", _
-                                       CBool(True), _
+                                       True, _
                                        "Integration\Visma eEkonomi\SettingsDialog", _
                                        "BelvoDex")
             End If
@@ -63,7 +63,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             If TestRegistryValue Is Nothing Then
                 ' Standard
                 Tools.SetRegistryValue("Active", _
-                                       CBool(False), _
+                                       False, _
                                        "Integration\Visma eEkonomi\Schedule", _
                                        "BelvoDex")
             End If
@@ -85,28 +85,28 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             '
             '
             BelvoDexGroup.Expanded = Tools.GetRegistryValue("ExpandGroupBelvoDex", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
             ScheduleGroup.Expanded = Tools.GetRegistryValue("ExpandGroupSchedule", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
 
             ConnectionGroup.Expanded = Tools.GetRegistryValue("ExpandGroupConnection", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
             OptionsUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupOption", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
             BankUltraExpandableGroupBox.Expanded = Tools.GetRegistryValue("ExpandGroupBank", _
-                                                                   CBool(True), _
+                                                                   True, _
                                                                    "Integration\Visma eEkonomi\SettingsDialog", _
                                                                    "BelvoDex")
             LogGroup.Expanded = Tools.GetRegistryValue("ExpandGroupLog", _
-                                                       CBool(True), _
+                                                       True, _
                                                        "Integration\Visma eEkonomi\SettingsDialog", _
                                                        "BelvoDex")
             '
@@ -122,7 +122,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             BelvoDexCompay.Text = Tools.GetRegistryValue("ClientName", "", "Integration\Visma eEkonomi\Client", "BelvoDex").Replace("&", "&&")
             myConnectionString = Tools.GetRegistryValue("ConnectionString", "", "Integration\Visma eEkonomi\Client", "BelvoDex")
 
-            ScheduleActiveUltraCheckEditor.Checked = Tools.GetRegistryValue("Active", CBool(False), "Integration\Visma eEkonomi\Schedule", "BelvoDex")
+            ScheduleActiveUltraCheckEditor.Checked = Tools.GetRegistryValue("Active", False, "Integration\Visma eEkonomi\Schedule", "BelvoDex")
 
             '
             'Schemalägg tidpunkter
@@ -216,12 +216,12 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             End With
             '
             '
-            TransferReceiptsUltraCheckEditor.Checked = Tools.GetRegistryValue("TransferReceipts", CBool(False), "Integration\Visma eEkonomi", "BelvoDex")
+            TransferReceiptsUltraCheckEditor.Checked = Tools.GetRegistryValue("TransferReceipts", False, "Integration\Visma eEkonomi", "BelvoDex")
             ' The stored value must equal one of the option set's item values. The default is
             ' "voucher".
             HowToTransferReceiptUltraOptionSet.Value = Tools.GetRegistryValue("HowToTransferReceipts", "voucher", "Integration\Visma eEkonomi", "BelvoDex")
             CustomerNumberUltraTextEditor.Text = Tools.GetRegistryValue("CustomerNumber", "", "Integration\Visma eEkonomi", "BelvoDex")
-            OrderUltraCheckEditor.Checked = Tools.GetRegistryValue("WeUserOrder", CBool(False), "Integration\Visma eEkonomi", "BelvoDex")
+            OrderUltraCheckEditor.Checked = Tools.GetRegistryValue("WeUserOrder", False, "Integration\Visma eEkonomi", "BelvoDex")
             GiftCardRequiredTextEditor.Text = Tools.GetRegistryValue("ArticleNumberForGiftCard", "", "Integration\Visma eEkonomi", "BelvoDex")
             ' The numeric default 0 is shown as the text "0".
             InvoiceCountRequiredTextEditor.Text = Tools.GetRegistryValue("InvoiceCount", 0, "Integration\Visma eEkonomi", "BelvoDex")
