@@ -37,7 +37,7 @@ Partial Public Class Nav2015Settings
         Try
             ' The link text holds the toggle state. Text containing "klartext" means the password
             ' is hidden now, so rewording either label breaks the toggle.
-            If PasswordLinkLabel.Text.Contains("klartext") = True Then
+            If PasswordLinkLabel.Text.Contains("klartext") Then
                 PasswordLinkLabel.Text = "Dölj lösenord"
                 ' Nothing converts to a zero Char here, which removes the mask.
                 PasswordUltraTextEditor.PasswordChar = Nothing
@@ -118,7 +118,7 @@ Partial Public Class Nav2015Settings
         Try
             ' The all-customers option is usable only while the sales price check is on.
             CheckSalesPriceForAllCustomersUltraCheckEditor.Enabled = CheckSalesPriceUltraCheckEditor.Checked
-            If CheckSalesPriceUltraCheckEditor.Checked = False Then
+            If Not CheckSalesPriceUltraCheckEditor.Checked Then
                 CheckSalesPriceForAllCustomersUltraCheckEditor.Checked = False
             End If
         Catch ex As Exception
@@ -216,7 +216,7 @@ Partial Public Class Nav2015Settings
             ' Posting invoices depends on posting sales documents. Unchecking also clears the
             ' invoice box, so a disabled box is never left checked.
             PostInvoicesUltraCheckEditor.Enabled = PostSalesDocUltraCheckEditor.Checked
-            If PostSalesDocUltraCheckEditor.Checked = False Then
+            If Not PostSalesDocUltraCheckEditor.Checked Then
                 PostInvoicesUltraCheckEditor.Checked = False
             End If
         Catch ex As Exception
@@ -236,9 +236,9 @@ Partial Public Class Nav2015Settings
         Try
             ' Only these two instance names set the version. Any other name leaves the combo as it
             ' was.
-            If InstanceUltraTextEditor.Text.Contains("DynamicsNAV80") = True Then
+            If InstanceUltraTextEditor.Text.Contains("DynamicsNAV80") Then
                 VersionUltraCombo.Text = "2015"
-            ElseIf InstanceUltraTextEditor.Text.Contains("DynamicsNAV70") = True Then
+            ElseIf InstanceUltraTextEditor.Text.Contains("DynamicsNAV70") Then
                 VersionUltraCombo.Text = "2013"
             End If
 
@@ -287,7 +287,7 @@ Partial Public Class Nav2015Settings
     Private Sub Variant_UltraCheckEditor_CheckedChanged(sender As Object, e As EventArgs) Handles Variant_UltraCheckEditor.CheckedChanged
         ' Unchecking here raises CheckedChanged again. That second pass does nothing because
         ' Checked is then False.
-        If Variant_UltraCheckEditor.Checked = True And Not LicenseInfo.IsAppPresent("NAV2015VARIANT") Then
+        If Variant_UltraCheckEditor.Checked And Not LicenseInfo.IsAppPresent("NAV2015VARIANT") Then
             Variant_UltraCheckEditor.Checked = False
             ' Lets the box repaint as unchecked before the modal message box blocks the form.
             Application.DoEvents()

@@ -11,7 +11,7 @@ Partial Public Class VismaSettingsDialog
 
             Dim ftgIniFileName As String = String.Format("{0}\Ftg.ini", CompaniesUltraCombo.Value)
 
-            If System.IO.File.Exists(ftgIniFileName) = True Then
+            If System.IO.File.Exists(ftgIniFileName) Then
 
                 Dim ftgini As New BelvoDex.Core.INIReader(ftgIniFileName)
                 Dim dbinstance As String = ftgini.ReadString("DataSource", "DBInstance", "")
@@ -34,12 +34,12 @@ Partial Public Class VismaSettingsDialog
 
                     ' No separator is inserted, so VismaTools.AdmIni must end with a backslash.
                     ftgIniFileName = String.Format("{0}SpcsAdm.ini", VismaTools.AdmIni)
-                    If System.IO.File.Exists(ftgIniFileName) = True Then
+                    If System.IO.File.Exists(ftgIniFileName) Then
                         ftgini = New BelvoDex.Core.INIReader(ftgIniFileName)
 
                         Dim admPath As String = ftgini.ReadString("Prog", "ADMPath", VismaTools.CommonPath)
 
-                        If admPath.StartsWith("\\") = True Then
+                        If admPath.StartsWith("\\") Then
                             ' UNC path to host name, e.g. "\\srv01\Visma\Gem" gives "srv01" and
                             ' instance "srv01\VISMA". If no backslash follows the host, Substring
                             ' throws and the error goes to ErrorHandler.

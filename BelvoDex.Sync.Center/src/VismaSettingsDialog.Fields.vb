@@ -10,7 +10,7 @@ Partial Public Class VismaSettingsDialog
             Try
                 ' The log folder is created before anything is written, so a bad path ends the
                 ' save here with the dialog still open and no registry or database value changed.
-                If IO.Directory.Exists(LogPathRequiredTextEditor.Text) = False Then
+                If Not IO.Directory.Exists(LogPathRequiredTextEditor.Text) Then
                     IO.Directory.CreateDirectory(LogPathRequiredTextEditor.Text)
                 End If
             Catch ex As Exception
@@ -95,7 +95,7 @@ Partial Public Class VismaSettingsDialog
                     ' The stored integration JSON is replaced only while the schedule is active,
                     ' or when the column is still empty. Saving with the schedule off keeps the
                     ' JSON already in the database.
-                    If ScheduleActiveUltraCheckEditor.Checked = True OrElse cashSetting.Rows(0).Item("Integration") Is DBNull.Value Then
+                    If ScheduleActiveUltraCheckEditor.Checked OrElse cashSetting.Rows(0).Item("Integration") Is DBNull.Value Then
                         cashSetting.Rows(0).Item("Integration") = s
                     End If
 

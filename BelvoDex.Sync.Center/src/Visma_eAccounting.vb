@@ -12,7 +12,7 @@ Public Class Visma_eAccounting
 
   Shared ReadOnly Property Client_Secret As String
     Get
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return "YOUR_SANDBOX_CLIENT_SECRET"
       End If
       Return "YOUR_CLIENT_SECRET"
@@ -22,7 +22,7 @@ Public Class Visma_eAccounting
   Shared ReadOnly Property AuthUrl As String
     Get
       If CStr(GetRegistryValue("AuthUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("AuthUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return "https://identity-sandbox.test.vismaonline.com/connect/authorize"
       End If
       Return "https://identity.vismaonline.com/connect/authorize"
@@ -32,7 +32,7 @@ Public Class Visma_eAccounting
   Shared ReadOnly Property TokenUrl As String
     Get
       If CStr(GetRegistryValue("TokenUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("TokenUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return "https://identity-sandbox.test.vismaonline.com/connect/token"
       End If
       Return "https://identity.vismaonline.com/connect/token"
@@ -42,7 +42,7 @@ Public Class Visma_eAccounting
   Shared ReadOnly Property BaseUrl As String
     Get
       If CStr(GetRegistryValue("BaseUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")).Length > 0 Then Return CStr(GetRegistryValue("BaseUrl", "", "Integration\Visma eEkonomi\Connection", "BelvoDex"))
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return String.Format("https://eaccountingapi-sandbox.test.vismaonline.com/v{0}/", ApiVersion)
       End If
       Return String.Format("https://eaccountingapi.vismaonline.com/v{0}/", ApiVersion)
@@ -57,13 +57,13 @@ Public Class Visma_eAccounting
 
   Shared Property Expires As DateTime
     Get
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return GetRegistryValue("Sandbox_Expires", Date.Now.AddDays(-1).ToString, "Integration\Visma eEkonomi\Connection", "BelvoDex")
       End If
       Return GetRegistryValue("Expires", Date.Now.AddDays(-1).ToString, "Integration\Visma eEkonomi\Connection", "BelvoDex")
     End Get
     Set(value As DateTime)
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         SetRegistryValue("Sandbox_Expires", value.ToString, "Integration\Visma eEkonomi\Connection", "BelvoDex")
       Else
         SetRegistryValue("Expires", value.ToString, "Integration\Visma eEkonomi\Connection", "BelvoDex")
@@ -73,13 +73,13 @@ Public Class Visma_eAccounting
 
   Shared Property RefreshToken As String
     Get
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return GetRegistryValue("Sandbox_RefreshToken", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")
       End If
       Return GetRegistryValue("RefreshToken", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")
     End Get
     Set(value As String)
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         SetRegistryValue("Sandbox_RefreshToken", value, "Integration\Visma eEkonomi\Connection", "BelvoDex")
       Else
         SetRegistryValue("RefreshToken", value, "Integration\Visma eEkonomi\Connection", "BelvoDex")
@@ -89,13 +89,13 @@ Public Class Visma_eAccounting
 
   Shared Property AccessToken As String
     Get
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         Return GetRegistryValue("Sandbox_AccessToken", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")
       End If
       Return GetRegistryValue("AccessToken", "", "Integration\Visma eEkonomi\Connection", "BelvoDex")
     End Get
     Set(value As String)
-      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) = True Then
+      If CBool(GetRegistryValue("Sandbox", False, "Integration\Visma eEkonomi\Connection", "BelvoDex")) Then
         SetRegistryValue("Sandbox_AccessToken", value, "Integration\Visma eEkonomi\Connection", "BelvoDex")
       Else
         SetRegistryValue("AccessToken", value, "Integration\Visma eEkonomi\Connection", "BelvoDex")

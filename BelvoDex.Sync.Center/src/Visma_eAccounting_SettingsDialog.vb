@@ -240,8 +240,8 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             ' Cost centers are enabled only when a non-empty access token is stored, and they are
             ' fetched only in that case, so an unauthorized connection never triggers the request.
             CostCentersUltraCombo.Enabled = IIf(Tools.GetRegistryValue("AccessToken", "", "Integration\Visma eEkonomi\Connection", "BelvoDex").ToString.Length > 0, True, False)
-            If CostCentersUltraCombo.Enabled = True Then GetCostCenters()
-            If BankUltraExpandableGroupBox.Enabled = True Then GetBankAccounts()
+            If CostCentersUltraCombo.Enabled Then GetCostCenters()
+            If BankUltraExpandableGroupBox.Enabled Then GetBankAccounts()
 
             ' Calling the handlers with Nothing applies the layout and enabled states to the
             ' values just restored, so both handlers must accept a Nothing sender and e.
@@ -315,7 +315,7 @@ Partial Public Class Visma_eAccounting_SettingsDialog
             ' Focus is set here rather than in Load because a control cannot take focus until the
             ' form is visible. It is skipped when the group is collapsed, since the hidden editor
             ' cannot take focus either.
-            If BelvoDexGroup.Expanded = True Then BelvoDexCompay.Focus()
+            If BelvoDexGroup.Expanded Then BelvoDexCompay.Focus()
         Catch Ex As Exception
             ErrorHandler(Ex, Nothing)
         End Try

@@ -461,7 +461,7 @@ Partial Public Class VismaAdk
                     [error] = AdkNetWrapper.Api.AdkGetBool(hArtPrice, 4, objPrice)
                     If [error].lRc <> 0 Then ErrorHandler("")
 
-                    If objPrice = True Then
+                    If objPrice Then
 
 
                         Dim articleNumber As String = New String(" "c, 16)

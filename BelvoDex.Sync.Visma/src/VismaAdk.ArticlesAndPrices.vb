@@ -86,7 +86,7 @@ Partial Public Class VismaAdk
 
                         ' This breaks only when a debugger is attached and the group is "106".
                         ' Normal runs are unaffected.
-                        If System.Diagnostics.Debugger.IsAttached = True Then
+                        If System.Diagnostics.Debugger.IsAttached Then
                             If artGrpCode = "106" Then
                                 System.Diagnostics.Debugger.Break()
                             End If
@@ -636,7 +636,7 @@ Partial Public Class VismaAdk
             ' VB's Not binds tighter than Or, so this reads (Not found) Or update. The fields are
             ' written for a new group or when update is requested, and left alone for an existing
             ' group without update.
-            If Not foundAndToUpdate = True Or update = True Then
+            If Not foundAndToUpdate Or update Then
 
                 [error] = AdkSetStr(adk, 0, number)
                 If [error].lRc <> ADKE_OK Then ErrorHandler(msg)
@@ -645,11 +645,11 @@ Partial Public Class VismaAdk
 
             End If
 
-            If foundAndToUpdate = False Then
+            If Not foundAndToUpdate Then
                 [error] = AdkAdd(adk)
                 If [error].lRc <> ADKE_OK Then ErrorHandler(msg)
 
-            ElseIf update = True Then
+            ElseIf update Then
                 [error] = AdkUpdate(adk)
                 If [error].lRc <> ADKE_OK Then
                     Select Case [error].lRc
@@ -721,7 +721,7 @@ Partial Public Class VismaAdk
                     ' Check item type, only stocked items are allowed
                     Dim isStocked As Boolean = False
                     AdkGetBool(adkArt, 6, isStocked)
-                    If isStocked = True Then
+                    If isStocked Then
                         Dim createdLong As Integer = 0
                         ' created is converted with AdkDateToLong, the date-only variant, unlike
                         ' the date-time conversion used in GetArticles.

@@ -336,7 +336,7 @@ Partial Public Class VismaAdk
                     [error] = AdkNetWrapper.Api.AdkGetBool(myAdk, 69, activeSupplier)
                     If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
                 End If
-                If activeSupplier = False Then
+                If Not activeSupplier Then
                     [error] = AdkNetWrapper.Api.AdkSetDouble(myAdk, 39, purchasePrice)
                     If ([error].lRc <> 0) Then Me.ErrorHandler(msg)
                 End If
@@ -348,7 +348,7 @@ Partial Public Class VismaAdk
                     If [error].lRc <> 1005 Then Me.ErrorHandler(msg)
                 End If
                 ' The sell price is set after the update, and only when field 69 is False.
-                If activeSupplier = False Then Me.SetPrice(number, sellPriceInclVat, priceListCode)
+                If Not activeSupplier Then Me.SetPrice(number, sellPriceInclVat, priceListCode)
                 Return True
             End If
             Return False
