@@ -3,7 +3,7 @@ Imports BelvoDex.Core
 Imports BelvoDex.Sync.Dynamics.NAV
 Imports NavData = BelvoDex.Sync.Dynamics.NAV.Data
 
-' The Visma Administration (001's VismaAdk, opened by VismaOpen), Dynamics NAV (019's Data) and Fortnox (Fortnox.vb) jobs
+' The Visma Administration (BelvoDex.Sync.Visma's VismaAdk, opened by VismaOpen), Dynamics NAV (BelvoDex.Sync.Dynamics.NAV's Data) and Fortnox (Fortnox.vb) jobs
 ' that Run calls: each takes the other system's articles, prices, customers and accounts into the company through
 ' Sync.TablesAndStoredProcedures.vb's helpers; Visma Administration and NAV also get the unsynced receipts (State 0, no SyncDateTime) as invoices.
 Partial Public Class Sync

@@ -1,5 +1,5 @@
 ' Client side of the Dynamics NAV web service page Customer_Card: the SOAP client class with the operations
-' Data and 014 call, and the page's record, filter-field and option types that its other files lack.
+' Data and the till call, and the page's record, filter-field and option types that its other files lack.
 Option Strict Off
 Option Explicit On
 
@@ -12,9 +12,9 @@ Namespace navCustomer_Card
 
     ''' <summary>
     ''' The customer card record. Its fields are those of the customer_card page record compiled in
-    ''' from 014's wsInvoice\Customer_Card.vb. The XML type gets its own name so that it does not
+    ''' from the till's wsInvoice\Customer_Card.vb. The XML type gets its own name so that it does not
     ''' clash with the base type's; on the wire the element name comes from the operations below.
-    ''' Contact, which Data and 014 set, is the one field that record lacks.
+    ''' Contact, which Data and the till set, is the one field that record lacks.
     ''' </summary>
     <System.SerializableAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), XmlTypeAttribute("Customer_Card_Record", [Namespace]:="urn:microsoft-dynamics-schemas/page/customer_card")>
     Partial Public Class Customer_Card

@@ -1,5 +1,5 @@
 ' The option values and sub-page records that the customer_card page record compiled in from
-' 014's wsInvoice\Customer_Card.vb uses, in its namespace.
+' the till's wsInvoice\Customer_Card.vb uses, in its namespace.
 Option Strict Off
 Option Explicit On
 

@@ -1,5 +1,5 @@
 ' Client side of the Dynamics NAV web service page Item_Identifiers_List: the SOAP client class with the operations
-' Data and 014 call, and the page's record, filter-field and option types that its other files lack.
+' Data and the till call, and the page's record, filter-field and option types that its other files lack.
 Option Strict Off
 Option Explicit On
 
