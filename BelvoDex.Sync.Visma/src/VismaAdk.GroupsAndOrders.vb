@@ -306,12 +306,12 @@ Partial Public Class VismaAdk
                 [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetDouble(OrderHead, 0, orderNumber)
+                [error] = AdkSetDouble(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ORDERNR, orderNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
                 ' The record has to be loaded before the flags are set, so that AdkUpdate writes
                 ' the changes to that order.
-                [error] = AdkFindEx(OrderHead, 1)
+                [error] = AdkFindEx(OrderHead, ADK_FIND_EX_MODES.ADK_FIND_ONLY)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
                 ' Both flags are staged on the struct and then written together by the single
@@ -349,21 +349,21 @@ Partial Public Class VismaAdk
                 [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortMarket)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetStr(OrderHead, 14, customerNumber)
+                [error] = AdkSetStr(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_KUNDNR, customerNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & customerNumber)
 
-                [error] = AdkFindEx(OrderHead, 1)
+                [error] = AdkFindEx(OrderHead, ADK_FIND_EX_MODES.ADK_FIND_ONLY)
 
                 While [error].lRc = adkOk
                     Dim cNumber As String = New String(" "c, 16)
-                    [error] = AdkGetStr(OrderHead, 14, cNumber, cNumber.Length)
+                    [error] = AdkGetStr(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_KUNDNR, cNumber, cNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
                     ' The scan stops at the first record whose field 14 differs from
                     ' customerNumber, compared with surrounding spaces trimmed.
                     If Not Trim(cNumber) = Trim(customerNumber) Then Exit While
 
                     Dim orderNumber As Double = 0
-                    [error] = AdkGetDouble(OrderHead, 0, orderNumber)
+                    [error] = AdkGetDouble(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ORDERNR, orderNumber)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim amount As Double = 0
@@ -375,7 +375,7 @@ Partial Public Class VismaAdk
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim dateKey As Int64 = 0
-                    [error] = AdkGetDate(OrderHead, 8, dateKey)
+                    [error] = AdkGetDate(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ORDERDAT, dateKey)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
 
@@ -387,19 +387,19 @@ Partial Public Class VismaAdk
 
                     'Momsavgift inbegripen (0 = no, 1 = yes)
                     Dim includeVat As Boolean = Nothing
-                    [error] = AdkGetBool(OrderHead, 41, includeVat)
+                    [error] = AdkGetBool(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_STANS, includeVat)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim rowsCountLocal As Double = 0
-                    [error] = AdkGetDouble(OrderHead, 104, rowsCountLocal)
+                    [error] = AdkGetDouble(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ANTALRADER, rowsCountLocal)
                     If [error].lRc <> adkOk Then ErrorHandler(customerNumber)
 
                     Dim cReference As String = New String(" "c, 50)
-                    [error] = AdkGetStr(OrderHead, 27, cReference, cReference.Length)
+                    [error] = AdkGetStr(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_REFERENS, cReference, cReference.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
 
                     Dim cYourOrderNumber As String = New String(" "c, 25)
-                    [error] = AdkGetStr(OrderHead, 28, cYourOrderNumber, cYourOrderNumber.Length)
+                    [error] = AdkGetStr(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_BESTNR, cYourOrderNumber, cYourOrderNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("")
 
                     If Debugger.IsAttached Then Console.WriteLine(String.Format("JulianDate: {3} OrderDatum: {2} OrderNr: {0} KundNr: {1}", orderNumber, cNumber, dateValue, dateKey))
@@ -461,7 +461,7 @@ Partial Public Class VismaAdk
                 [error] = AdkSetSortOrder(OrderHead, ADK_SORT_ORDER.adkConfSortOrderNumberCompanyID)
                 If [error].lRc <> adkOk Then ErrorHandler("")
 
-                [error] = AdkSetDouble(OrderHead, 0, orderNumber)
+                [error] = AdkSetDouble(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ORDERNR, orderNumber)
                 If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                 [error] = AdkFind2(OrderHead, 1)
@@ -469,12 +469,12 @@ Partial Public Class VismaAdk
 
                 'Momsavgift inbegripen (0 = no, 1 = yes)
                 Dim includeVat As Boolean = Nothing
-                [error] = AdkGetBool(OrderHead, 41, includeVat)
+                [error] = AdkGetBool(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_STANS, includeVat)
                 If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                 'Antal rader på ordern
                 Dim rows As Double = 0
-                [error] = AdkGetDouble(OrderHead, 104, rows)
+                [error] = AdkGetDouble(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ANTALRADER, rows)
                 If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                 orderRowStructKey = AdkCreateData(ADK_TABLES.ADK_TABLE_ORDERRAD)
@@ -484,23 +484,23 @@ Partial Public Class VismaAdk
                     rowsTotal += 1
                     ' Each call loads order row rowIndex into the same row struct, so every field
                     ' must be read before the next row is loaded.
-                    [error] = AdkGetData(OrderHead, 103, rowIndex, orderRowStructKey)
+                    [error] = AdkGetData(OrderHead, ADK_ORDER_FIELDS.ADK_ORDER_ORDERRAD, rowIndex, orderRowStructKey)
                     If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                     Dim cArticleNumber As String = New String(" "c, 16)
-                    [error] = AdkGetStr(orderRowStructKey, 0, cArticleNumber, cArticleNumber.Length)
+                    [error] = AdkGetStr(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_ARTNR, cArticleNumber, cArticleNumber.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                     Dim cArticleName As String = New String(" "c, 60)
-                    [error] = AdkGetStr(orderRowStructKey, 14, cArticleName, cArticleName.Length)
+                    [error] = AdkGetStr(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_ARTIKELBENAMNING, cArticleName, cArticleName.Length)
                     If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                     Dim cQuantity As Double = 0
-                    [error] = AdkGetDouble(orderRowStructKey, 3, cQuantity)
+                    [error] = AdkGetDouble(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_BESTPROD, cQuantity)
                     If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                     Dim cPrice As Double = 0
-                    [error] = AdkGetDouble(orderRowStructKey, 5, cPrice)
+                    [error] = AdkGetDouble(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_APRIS, cPrice)
                     If [error].lRc <> adkOk Then ErrorHandler("OrderNumber: " & orderNumber)
 
                     Dim cUnit As String = New String(" "c, 4)
@@ -513,7 +513,7 @@ Partial Public Class VismaAdk
                     If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                     Dim cDiscount As Double = 0
-                    [error] = AdkGetDouble(orderRowStructKey, 7, cDiscount)
+                    [error] = AdkGetDouble(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_RAB, cDiscount)
                     If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                     ' On a VAT-inclusive row a discount is turned into a fraction of the price,
@@ -531,7 +531,7 @@ Partial Public Class VismaAdk
                         If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
                     ElseIf cPrice > 0 And Not includeVat Then
                         Dim cVatNumber As String = New String(" "c, 1)
-                        [error] = AdkGetStr(orderRowStructKey, 16, cVatNumber, cVatNumber.Length)
+                        [error] = AdkGetStr(orderRowStructKey, ADK_ORDERRAD_FIELDS.ADK_ORDERRAD_MOMS, cVatNumber, cVatNumber.Length)
                         If [error].lRc <> adkOk Then ErrorHandler(orderNumber)
 
                         Dim cAmountVat As Double = 0
