@@ -456,20 +456,20 @@ Partial Public Class VismaAdk
         Dim iData As Integer = Api.AdkCreateData(22)
         Dim out As New List(Of ArticleGroup)
         Try
-            Dim tfninv As Integer = Nothing
+            Dim timestampField As Integer = Nothing
             ' This is a text comparison, so changedSince must be in yyyy-MM-dd form to order
             ' correctly. The default empty string compares lower, so every group is listed.
             If changedSince > "1900-01-01 00:01" Then
                 [error] = Api.AdkSetSortOrder(iData, Api.ADK_SORT_ORDER.INV_SORTORDER_LAST_UPDATED)
                 If [error].lRc <> 0 Then ErrorHandler("")
-                [error] = Api.AdkGetTimestampField(iData, tfninv)
+                [error] = Api.AdkGetTimestampField(iData, timestampField)
                 If [error].lRc <> 0 Then ErrorHandler("")
                 Dim lastUpdate As Integer = 0
                 ' changedSince is a String, so the format specifier has no effect and the value
                 ' reaches AdkDateTimeToLong exactly as written.
                 [error] = Api.AdkDateTimeToLong(String.Format("{0:yyyy-MM-dd HH:mm:ss}", changedSince), lastUpdate)
                 If [error].lRc <> 0 Then ErrorHandler(changedSince)
-                [error] = Api.AdkSetDate(iData, tfninv, lastUpdate)
+                [error] = Api.AdkSetDate(iData, timestampField, lastUpdate)
                 If [error].lRc <> 0 Then ErrorHandler("")
                 [error] = Api.AdkFind2(iData, 0)
                 ' If no group is found for the timestamp, an empty list is returned.
@@ -477,7 +477,7 @@ Partial Public Class VismaAdk
                     Return out
                 End If
             Else
-                [error] = Api.AdkGetTimestampField(iData, tfninv)
+                [error] = Api.AdkGetTimestampField(iData, timestampField)
                 If [error].lRc <> 0 Then ErrorHandler("")
                 [error] = Api.AdkFirst(iData)
                 If [error].lRc <> 0 Then ErrorHandler("")

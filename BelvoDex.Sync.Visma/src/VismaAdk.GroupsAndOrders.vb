@@ -272,9 +272,9 @@ Partial Public Class VismaAdk
             If [error].lRc <> adkOk Then ErrorHandler("")
 
             'Kontrollera kundens priskod
-            Dim n43 As String = New String(" "c, 43)
+            Dim priceCode As String = New String(" "c, 43)
 
-            [error] = AdkGetStr(customerStructKey, 43, n43, n43.Length)
+            [error] = AdkGetStr(customerStructKey, 43, priceCode, priceCode.Length)
             If [error].lRc <> adkOk Then ErrorHandler("")
 
             Dim tblPrices As New DataTable
@@ -282,7 +282,7 @@ Partial Public Class VismaAdk
             For Each row As DataRow In tblPrices.Rows
                 ' The price code is compared with its padding, so it matches only a Code of the
                 ' same padded form.
-                If row("Code") = n43 Then
+                If row("Code") = priceCode Then
                     Return row("InclVat")
                 End If
             Next
