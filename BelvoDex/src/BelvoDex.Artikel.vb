@@ -36,7 +36,6 @@ Partial Public Class MainForm
             ' In price mode the article is only shown, on the status bar and the customer display.
             ' Nothing is added to the receipt.
             If PriceModeStateButtonTool.Checked Then
-                '#90307
                 Me.SetStatusText(String.Format("Nr: {0}                  Beskrivning: {1}                  Antal: {2}                  Pris {3}", ArticleDataRow.Item("Number"), ArticleDataRow.Item("Description"), ArticleDataRow.Item("InStock").ToString, ArticleDataRow.Item("SellPriceInclVat").ToString))
                 ' PadRight(20) before Substring(0, 20) makes the text exactly 20 characters, so
                 ' Substring cannot throw on a short description.

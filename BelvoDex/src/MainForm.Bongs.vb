@@ -7,7 +7,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Makes the PINCHOS table note's kitchen tickets: the note is stored (parked when it has no
     ''' CashID yet, else its new rows through SaveRows), then every row waiting for a ticket
-    ''' (BongStatus 1) is turned into tickets by 003's Bongs, and each ticket that prints is set to
+    ''' (BongStatus 1) is turned into tickets by Valnonia.Bongs.Create, and each ticket that prints is set to
     ''' status 2. Returns False when the note is not stored or nothing changed on it.
     ''' </summary>
     Private Function PinchosCreateBongsFromCashRows(cashID As Long) As Boolean
