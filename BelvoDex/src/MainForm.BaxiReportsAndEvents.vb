@@ -125,7 +125,7 @@ Partial Public Class MainForm
                 Dim s() As String
                 ' OnPrintText joins chunks with CRLF and this splits on LF only, so each line but
                 ' the last keeps its trailing CR.
-                s = myBaxiPrintText.Split(CType(vbLf.ToCharArray(0, 1), Char()))
+                s = myBaxiPrintText.Split(vbLf.ToCharArray(0, 1))
                 For j As Integer = 0 To s.Length - 1
                     .DrawText(s(j), 0, previewWindowXPosition, "", FontStyle.Regular, "", 0, False, False)
                     previewWindowXPosition += RowSpace

@@ -298,12 +298,12 @@ Partial Public Class MainForm
 
 
             ' These items need only a terminal, not a receipt total.
-            UltraToolbarsManager1.Tools("Xenta.NotSentTransactions").SharedProps.Enabled = CBool(TerminalActive)
-            UltraToolbarsManager1.Tools("Xenta.LastTransactions").SharedProps.Enabled = CBool(TerminalActive)
-            UltraToolbarsManager1.Tools("Xenta.OpenBunch").SharedProps.Enabled = CBool(TerminalActive)
-            UltraToolbarsManager1.Tools("Xenta.CloseBunch").SharedProps.Enabled = CBool(TerminalActive)
-            UltraToolbarsManager1.Tools("Xenta.PrintConfiguration").SharedProps.Enabled = CBool(TerminalActive)
-            UltraToolbarsManager1.Tools("Xenta.TestConnection").SharedProps.Enabled = CBool(TerminalActive)
+            UltraToolbarsManager1.Tools("Xenta.NotSentTransactions").SharedProps.Enabled = TerminalActive
+            UltraToolbarsManager1.Tools("Xenta.LastTransactions").SharedProps.Enabled = TerminalActive
+            UltraToolbarsManager1.Tools("Xenta.OpenBunch").SharedProps.Enabled = TerminalActive
+            UltraToolbarsManager1.Tools("Xenta.CloseBunch").SharedProps.Enabled = TerminalActive
+            UltraToolbarsManager1.Tools("Xenta.PrintConfiguration").SharedProps.Enabled = TerminalActive
+            UltraToolbarsManager1.Tools("Xenta.TestConnection").SharedProps.Enabled = TerminalActive
 
 
         Catch ex As Exception

@@ -213,7 +213,7 @@ Partial Public Class MainForm
                                         .UnitOfMeasureCode = dr("Unit")
                                     End With
                                     NavSalesOrder.Lines.Add(NavSalesOrderLine)
-                                ElseIf dr("Number").ToString.Length = 0 And dr("SalesAccountNumber") = DirectCast(Globals.SettingsTable.Rows(0), DataRow)("AbstractionAccountNumber") Then
+                                ElseIf dr("Number").ToString.Length = 0 And dr("SalesAccountNumber") = Globals.SettingsTable.Rows(0)("AbstractionAccountNumber") Then
                                     With NavSalesOrderLine
                                         .Type = Sync.Dynamics.NAV.navSales_Order.Type.G_L_Account
                                         .No = dr("SalesAccountNumber")

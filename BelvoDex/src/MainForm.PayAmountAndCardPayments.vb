@@ -57,9 +57,9 @@ Partial Public Class MainForm
                         ' In euro state the control's currency is recorded. Otherwise the store
                         ' currency is used.
                         If myPayAmountUserControl.IsInEuroState Then
-                            SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myPayAmountUserControl.Currency, "")
+                            SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myPayAmountUserControl.Currency, "")
                         Else
-                            SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
+                            SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
                         End If
                     End If
                 Case Globals.PayType.Card
@@ -69,7 +69,7 @@ Partial Public Class MainForm
                         RemovePaymentRow(PayType.Card)
                         RemovePaymentRow(PayType.CashRefund)
                     Else
-                        SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
+                        SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
                         If myPayAmountUserControl.AmountUltraCurrencyEditor.Value > ReceiptTotal(RoundCardPaymentsCheckBox.Checked) Then
                             ' A card amount above the total is booked as a Tip row of total minus
                             ' card, which is negative. With a total of 100 and 120 on card, the
@@ -91,13 +91,13 @@ Partial Public Class MainForm
 
                 Case Globals.PayType.Invoice
 
-                    SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
+                    SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
 
                 Case Globals.PayType.Autogiro
-                    SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
+                    SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
 
                 Case Globals.PayType.Coupon
-                    SetPayedAmount(CType(payway, PayType), GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
+                    SetPayedAmount(payway, GetSwedishPaywayLabel(payway), myPayAmountUserControl.AmountUltraCurrencyEditor.Value, myCurrency, "")
 
                 Case Globals.PayType.CashRefund
 

@@ -91,7 +91,7 @@ Partial Public Class MainForm
                             ' here.
                             If EuroStateButtonTool.Checked And ReceiptTotal(False) > 0 Then
                                 .Currency = "EUR"
-                                .CurrencyExchange = DirectCast(Me.CashTable, DataTable).Rows(0)("CurrencyExchange")
+                                .CurrencyExchange = Me.CashTable.Rows(0)("CurrencyExchange")
                                 .AmountUltraCurrencyEditor.Value = 0
                                 .SwitchToEuro()
                                 .EuroUltraButton.Visible = True
@@ -210,7 +210,7 @@ Partial Public Class MainForm
                         ' click handler as a left click, so the same path as the on-screen gift
                         ' card button is used.
                         If ReceiptTotal(True) - PaymentTotal() < 0 Then
-                            Dim row As DataRow = CType(Me.myCashButtonsTable, DataTable).NewRow
+                            Dim row As DataRow = Me.myCashButtonsTable.NewRow
                             row.Item("Type") = 1
                             row.Item("Size") = "1,1"
                             row.Item("Enabled") = True

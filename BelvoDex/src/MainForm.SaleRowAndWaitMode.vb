@@ -75,8 +75,8 @@ Partial Public Class MainForm
             ' The refund sign is applied before VAT and totals are computed, so Vat, SellPrice and
             ' both totals come out negative too. For example, 100 becomes -100.
             If refund = True Then
-                sellPriceInclVat = CDec(sellPriceInclVat) * -1
-                purchasePriceExclVat = CDec(purchasePriceExclVat) * -1
+                sellPriceInclVat = sellPriceInclVat * -1
+                purchasePriceExclVat = purchasePriceExclVat * -1
             End If
 
             ' The row always stores the unit as text. An integer unit ID is turned into its
@@ -109,7 +109,7 @@ Partial Public Class MainForm
             tempRow.Item("Number") = number
             tempRow.Item("Description") = description
             tempRow.Item("PriceInclVat") = sellPriceInclVat
-            tempRow.Item("PurchasePrice") = IIf(myIsInRefundState, CDec(purchasePriceExclVat) * -1, purchasePriceExclVat)
+            tempRow.Item("PurchasePrice") = IIf(myIsInRefundState, purchasePriceExclVat * -1, purchasePriceExclVat)
             tempRow.Item("Quantity") = quantity
             tempRow.Item("Discount") = discount
             tempRow.Item("Unit") = unitIdOrString

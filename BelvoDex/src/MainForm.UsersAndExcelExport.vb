@@ -395,7 +395,7 @@ Partial Public Class MainForm
                                 myUserFunctionsTable = New SqlTable(ConnectionString, "UserFunctionsTable", True, "*", "", "", False)
 
                                 If myOkToProceedEditUserGroup Then
-                                    SetUser(CInt(myClickedUserID))
+                                    SetUser(myClickedUserID)
 
                                     AddUsersToRibbon()
                                 Else

@@ -376,7 +376,7 @@ Partial Public Class MainForm
             If deviceRowsTable.Rows.Count > 0 Then
                 NewReceipt(True)
                 myTableCode = ctCashTable.Rows(0)("TableCode")
-                myTableNumber = CDec(tableNumber) + 0.1
+                myTableNumber = tableNumber + 0.1
                 myTableHasChanged = False
                 myTableState = 1
                 myCreatedBy = CStr(deviceRowsTable.Rows(0)("CreatedBy"))
