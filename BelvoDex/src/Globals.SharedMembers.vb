@@ -574,8 +574,7 @@ Public Class Globals
                 Else
                     diff = 0.5
                 End If
-                Dim result As Decimal = Int(Amount + diff)
-                Return result
+                Return Int(Amount + diff)
             End If
             Return Amount
         Catch ex As Exception

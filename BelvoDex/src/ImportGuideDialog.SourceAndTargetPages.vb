@@ -603,8 +603,7 @@ Partial Public Class ImportGuideDialog
     Private Function GetExcelColumnName(ByVal columnIndex As Integer) As String
 
         Try
-            Dim myColumnName As String = mySourceTable.Columns(columnIndex).ColumnName.ToString
-            Return myColumnName
+            Return mySourceTable.Columns(columnIndex).ColumnName.ToString
         Catch ex As Exception
             Return "F1"
         End Try

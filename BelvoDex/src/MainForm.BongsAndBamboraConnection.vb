@@ -82,8 +82,7 @@ Partial Public Class MainForm
 				arrList.Add(key + "=" + System.Web.HttpUtility.UrlEncode(postFieldNameValue(key)))
 			Next
 
-			Dim postString As String = String.Join("&", arrList.ToArray)
-			Return postString
+			Return String.Join("&", arrList.ToArray)
 		Catch ex As Exception
 			Throw ex
 		End Try
