@@ -214,7 +214,7 @@ Partial Public Class ArticleUserControl
         Try
             ' The registry flag defaults to False. The all-locations dialog opens only when the
             ' Item_Ledger_Entries web service is switched on.
-            If CBool(GetRegistryValue("Item_Ledger_Entries", False, "Integration\Dynamics NAV\WebServices", "BelvoDex")) = True Then
+            If CBool(GetRegistryValue("Item_Ledger_Entries", False, "Integration\Dynamics NAV\WebServices", "BelvoDex")) Then
                 ' The text in the number box is passed as the item number, whatever it holds.
                 Dim stockDialog As New StockQuantityAllLocationsDialog(NumberTextBox.Text)
                 stockDialog.ShowDialog(Me)

@@ -23,7 +23,7 @@ Partial Public Class ArticleUserControl
         Try
             Globals.DebugLogg("SaveArticle")
 
-            If FilterGrid.FilterComboBox.SelectedItem.ToString.Contains("kombinationsrabatt") = True Then
+            If FilterGrid.FilterComboBox.SelectedItem.ToString.Contains("kombinationsrabatt") Then
 
                 ' Only checked while the list shows combination discounts.
                 If CombiDiscountAmountUltraNumericEditor.Value > 0 Or
@@ -204,7 +204,7 @@ Partial Public Class ArticleUserControl
                 End If
 
                 ' When stock is read-only the stored InStock is kept as is.
-                If StockQuantityUltraNumericEditor.ReadOnly = False Then
+                If Not StockQuantityUltraNumericEditor.ReadOnly Then
                     myDataRow("InStock") = IIf(StockQuantityUltraNumericEditor.Value Is Nothing, 0, StockQuantityUltraNumericEditor.Value)
                 End If
 
@@ -237,7 +237,7 @@ Partial Public Class ArticleUserControl
                 myDataRow("Advertisement") = AdvertisementUltraTextEditor.Text
 
                 ' With the checkbox hidden the article is always saved as active.
-                myDataRow("Active") = IIf(ActiveUltraCheckEditor.Visible = True, ActiveUltraCheckEditor.Checked, True)
+                myDataRow("Active") = IIf(ActiveUltraCheckEditor.Visible, ActiveUltraCheckEditor.Checked, True)
 
                 ' These optional fields are set one by one in their own Try, so one that fails
                 ' leaves only its own column unchanged.
@@ -249,11 +249,11 @@ Partial Public Class ArticleUserControl
 
                 Try
                     ' If no radio button is checked, HotValue keeps its stored value.
-                    If HotValueOvenRadioButton.Checked = True Then
+                    If HotValueOvenRadioButton.Checked Then
                         myDataRow("HotValue") = 1
-                    ElseIf HotValueStoveRadioButton.Checked = True Then
+                    ElseIf HotValueStoveRadioButton.Checked Then
                         myDataRow("HotValue") = 2
-                    ElseIf HotValueFrierRadioButton.Checked = True Then
+                    ElseIf HotValueFrierRadioButton.Checked Then
                         myDataRow("HotValue") = 3
                     End If
                 Catch ex As Exception
@@ -268,7 +268,7 @@ Partial Public Class ArticleUserControl
 
                 Try
                     ' Stored as the string "16" or "0", not as a Boolean.
-                    myDataRow("ExtraInfo") = IIf(wwNotShowInSalesInfoUltraCheckEditor.Checked = True, "16", "0")
+                    myDataRow("ExtraInfo") = IIf(wwNotShowInSalesInfoUltraCheckEditor.Checked, "16", "0")
                 Catch ex As Exception
 
                 End Try
@@ -390,7 +390,7 @@ Partial Public Class ArticleUserControl
         Finally
             ' r is False only after a full save; every early Return or Exit Sub skips the reset
             ' and keeps the form in edit mode.
-            If r = False Then
+            If Not r Then
                 ResetForm()
                 RaiseEvent ArticlesEnable(True)
 

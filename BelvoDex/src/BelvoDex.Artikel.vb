@@ -263,7 +263,7 @@ Partial Public Class MainForm
 
                         ' The flag is reset inside the loop, so the last layer is always added
                         ' here.
-                        If NewLayerCreated = False Then
+                        If Not NewLayerCreated Then
                             AddVariantButtons(VariantButtons, LayerID, LayerParentID, False)
                         End If
                         With Me.myVariantButtonsPanel

@@ -195,7 +195,7 @@ Partial Public Class CustomersUserControl
       myIsInProgress = False
       Me.Enabled = True
 
-      If Added = False Then RaiseEvent CustomersEnable(False)
+      If Not Added Then RaiseEvent CustomersEnable(False)
 
       NameTextBox.Focus()
     End Try
@@ -360,7 +360,7 @@ Partial Public Class CustomersUserControl
         RaiseEvent CustomersEnable(True)
         ' For a new customer with the registry value at 0, the grid is filtered to the new ID.
         ' Otherwise the grid is refreshed and this row selected.
-        If Added = True And GetRegistryValue("FilterTimer.Article", True, "Settings", "BelvoDex") = 0 Then
+        If Added And GetRegistryValue("FilterTimer.Article", True, "Settings", "BelvoDex") = 0 Then
           FilterGrid.RunFilter(String.Format("ID={0}", ID), True, False)
         Else
           FilterGrid.RefreshGrid("ID", ID, True, False)

@@ -2176,7 +2176,7 @@ Public Class Globals
 
         Try
             ' Ersätter felaktig instock från posplus, artikelbyte av nummer etc.
-            If myHasCheckedArticles = False Then
+            If Not myHasCheckedArticles Then
                 Dim dataSql As New BelvoDex.Core.SQLData(ConnectionString)
                 dataSql.RunQuery("UPDATE ArticlesTable SET InStock=0 WHERE InStock IS NULL", False, True, 0)
                 dataSql.RunQuery("UPDATE ArticlesTable SET PrintLunchBong=0 WHERE PrintLunchBong IS NULL", False, True, 0)

@@ -355,7 +355,7 @@ Partial Public Class ImportGuideDialog
             ' Only new articles get a number, so an existing article's number is never rewritten.
             If NumberIndex >= 0 And NewArticle Then
               DataRow("Number") = mySourceRow(NumberIndex).ToString.PadRight(20).Substring(0, 20).Trim
-            ElseIf NewArticle = True Then
+            ElseIf NewArticle Then
               DataRow("Number") = ""
             End If
 
@@ -373,7 +373,7 @@ Partial Public Class ImportGuideDialog
 
             If CostIndex >= 0 Then
               DataRow("PurchasePrice") = mySourceRow(CostIndex)
-            ElseIf NewArticle = True Then
+            ElseIf NewArticle Then
               DataRow("PurchasePrice") = 0
             End If
 
@@ -407,7 +407,7 @@ Partial Public Class ImportGuideDialog
               End If
               DataRow("SellPriceInclVat") = mySourceRow(SellIndex)
               DataRow("SellPrice") = DataRow("SellPriceInclVat") * IncVatPercent
-            ElseIf NewArticle = True Then
+            ElseIf NewArticle Then
               DataRow("SellPriceInclVat") = 0
               DataRow("SellPrice") = 0
 
@@ -421,7 +421,7 @@ Partial Public Class ImportGuideDialog
                   If Not mySourceRow(ActiveIndex) Is System.DBNull.Value Then DataRow("Active") = mySourceRow(ActiveIndex)
                 Catch
                 End Try
-              ElseIf NewArticle = True Then
+              ElseIf NewArticle Then
                 Try
                   DataRow("Active") = True
                 Catch
@@ -431,26 +431,26 @@ Partial Public Class ImportGuideDialog
 
               If BongHotIndex >= 0 Then
                 If Not mySourceRow(BongHotIndex) Is System.DBNull.Value Then DataRow("BongHot") = mySourceRow(BongHotIndex)
-              ElseIf NewArticle = True Then
+              ElseIf NewArticle Then
                 DataRow("BongHot") = False
               End If
 
               If HotValueIndex >= 0 Then
                 If Not mySourceRow(HotValueIndex) Is System.DBNull.Value Then DataRow("HotValue") = mySourceRow(HotValueIndex)
-              ElseIf NewArticle = True Then
+              ElseIf NewArticle Then
                 DataRow("HotValue") = 1
               End If
 
               If NeverDiscountThisArticleIndex >= 0 Then
                 If Not mySourceRow(NeverDiscountThisArticleIndex) Is System.DBNull.Value Then DataRow("NeverDiscountThisArticle") = mySourceRow(NeverDiscountThisArticleIndex)
-              ElseIf NewArticle = True Then
+              ElseIf NewArticle Then
                 DataRow("NeverDiscountThisArticle") = False
               End If
 
 
               If AdvertisementIndex >= 0 Then
                 If Not mySourceRow(AdvertisementIndex) Is System.DBNull.Value Then DataRow("Advertisement") = mySourceRow(AdvertisementIndex)
-              ElseIf NewArticle = True Then
+              ElseIf NewArticle Then
                 DataRow("Advertisement") = False
               End If
 

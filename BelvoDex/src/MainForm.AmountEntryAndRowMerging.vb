@@ -28,7 +28,7 @@ Partial Public Class MainForm
 							Dim myArticleRows() As DataRow = Globals.ArticlesTable.Select($"ID={myRow("ArticleID")}")
 							If myArticleRows.Length > 0 Then
 								Dim myIncreaseDiscountQuantity As Boolean = IncreaseDiscountQuantity(myArticleRows(0), myRow, myAmountAndQuantityUserControl.CountUltraNumericEditor.Value)
-								If myIncreaseDiscountQuantity = True Then
+								If myIncreaseDiscountQuantity Then
 									DebugLogg($"Has discountquantity and will increase Count.Value:{myAmountAndQuantityUserControl.CountUltraNumericEditor.Value} Amount.Value:{myAmountAndQuantityUserControl.AmountUltraNumericEditor.Value}")
 									' No amount is passed, so the typed amount is ignored and the
 									' row keeps its own price.
@@ -69,7 +69,7 @@ Partial Public Class MainForm
 								' For articles outside group "M", the count becomes extra rows of
 								' quantity 1. A count of 3 leaves the original row and adds two
 								' more.
-								If myCopyRowAfterQuestion = False AndAlso myArticleRows.Length > 0 Then
+								If Not myCopyRowAfterQuestion AndAlso myArticleRows.Length > 0 Then
 									Dim myQuentity As Integer = myAmountAndQuantityUserControl.CountUltraNumericEditor.Value - 1
 									For i As Integer = 1 To myQuentity
 										AddDataRowToGrid(myArticleRows(0), 1, Nothing, True, 0, "")
@@ -286,7 +286,7 @@ Partial Public Class MainForm
 						End If
 					End If
 				End If
-				If myAddNewRow = True Then
+				If myAddNewRow Then
 					myDataTable.ImportRow(myRow)
 				End If
 			Next
@@ -337,7 +337,7 @@ Partial Public Class MainForm
 								End If
 							End If
 						End If
-						If myAddNewRow = True Then
+						If myAddNewRow Then
 							myDataTable.ImportRow(myRow)
 						End If
 						' Every source row is queued for deletion, including rows that were kept.

@@ -27,7 +27,7 @@ Partial Public Class MainForm
         Try
 
             ' Nothing is added while a card terminal payment is running.
-            If myUseCardTerminal = True Then
+            If myUseCardTerminal Then
                 Return
             End If
 
@@ -83,7 +83,7 @@ Partial Public Class MainForm
             End If
 
             ' increase = False asks for a separate row.
-            If increase = False Then
+            If Not increase Then
                 myCheck = False
             End If
 
@@ -94,7 +94,7 @@ Partial Public Class MainForm
                         Dim myNumbers() As String = ArticleDataRow("PackageArticleNumber2").ToString.Split(";")
                         Dim myExistingCashRow As DataRow = GetCashRow(ArticleDataRow("Number"), "Number")
 
-                        If myExistingCashRow Is Nothing = True Then
+                        If myExistingCashRow Is Nothing Then
                             'Hämta första posten
                             AddRow(-1, ArticleDataRow("Number"), ArticleDataRow("Description"), 0, 0, 0, 0, -1, "", False, 0, 0, 8, 0, False, Nothing, False, CBool(ArticleDataRow("PrintLunchBong")), 0, "")
                             Dim myTotalPrice As Decimal = 0
@@ -173,7 +173,7 @@ Partial Public Class MainForm
                     ' row, TABLENOTE, increase = False) no longer decide merging.
                     myCheck = Me.IncreaseDiscountQuantity(ArticleDataRow, myRow, myRow("Quantity") + quantity)
 
-                    If myCheck = True Then
+                    If myCheck Then
 
                         doInsertRow = False
 
@@ -189,7 +189,7 @@ Partial Public Class MainForm
             ' Merging needs an explicit price equal to the row's price and no discount on the row.
             ' A call with price Nothing inserts a new row unless the discount-quantity step has
             ' already set doInsertRow to False.
-            If myCheck = True And myRow IsNot Nothing And price IsNot Nothing Then
+            If myCheck And myRow IsNot Nothing And price IsNot Nothing Then
                 If myRow("PriceInclVat") = price And myRow("Discount") = 0 Then
 
                     myRow("Quantity") = myRow("Quantity") + quantity
@@ -217,7 +217,7 @@ Partial Public Class MainForm
 
             End If
 
-            If doInsertRow = True Then
+            If doInsertRow Then
                 Dim myPrice As Decimal = 0
                 Dim myDescription As String = ArticleDataRow("Description")
                 If price Is Nothing Then
@@ -411,7 +411,7 @@ Partial Public Class MainForm
                             ' other macros always run.
                             If myRow("PriceInclVat") <> 0 And myCashButton.Command.Function.ToString.ToLower.Contains("setdiscountprocent") Then
                                 myCashButtonPanel_CashButtonClick(myCashButton, System.Windows.Forms.MouseButtons.Left)
-                            ElseIf myCashButton.Command.Function.ToString.ToLower.Contains("setdiscountprocent") = False Then
+                            ElseIf Not myCashButton.Command.Function.ToString.ToLower.Contains("setdiscountprocent") Then
                                 myCashButtonPanel_CashButtonClick(myCashButton, System.Windows.Forms.MouseButtons.Left)
                             End If
                             Globals.Logg(String.Format("Rebuy Makro {0}", NewCashButtonRow("Command")), "BelvoDex")

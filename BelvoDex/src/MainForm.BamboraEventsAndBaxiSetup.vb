@@ -391,7 +391,7 @@ Partial Public Class MainForm
         Try
             Dim ipos As Integer
             If inString Is Nothing Then Return ""
-            If inString.Contains(" ") = False Then Return inString
+            If Not inString.Contains(" ") Then Return inString
             ipos = inString.IndexOf(" ") + 1
 
             Dim temp As String = inString.Substring(ipos)

@@ -29,7 +29,7 @@ Partial Public Class MainForm
         Tools.WriteConsole("")
         Try
             ' While a member card is being handled, all scans are ignored.
-            If myUseCardTerminal = True Then
+            If myUseCardTerminal Then
                 Exit Sub
             End If
             DebugLogg(String.Format("BarCodeScanned: {0}", barCode))
@@ -46,7 +46,7 @@ Partial Public Class MainForm
                     ' A meeting is opened before the first member card. If opening fails, the scan
                     ' is dropped.
                     If wwMeetingID = 0 Then
-                        If ZalneRiaOpenMeeting() = False Then
+                        If Not ZalneRiaOpenMeeting() Then
                             Exit Sub
                         End If
                     End If
@@ -97,7 +97,7 @@ Partial Public Class MainForm
                     Rows = ArticlesTable.Select(String.Format("Number='{0}'", ArticleNumber.Replace("'", "''")))
 
                     If Rows.Length > 0 Then
-                        If CheckArticle(Rows(0), "") = True Then
+                        If CheckArticle(Rows(0), "") Then
                             If Quantity > 0 Then
                                 SetQuantity(Quantity)
                             ElseIf Procent > 0 Then
@@ -107,7 +107,7 @@ Partial Public Class MainForm
                     Else
                         Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", ArticleNumber.Replace("'", "''")))
                         If Rows.Length > 0 Then
-                            If CheckArticle(Rows(0), "") = True Then
+                            If CheckArticle(Rows(0), "") Then
                                 If Quantity > 0 Then
                                     SetQuantity(Quantity)
                                 ElseIf Procent > 0 Then
@@ -340,7 +340,7 @@ Partial Public Class MainForm
                                 End If
                                 ' With no variant match, the identifier's ArticleNumber is used
                                 ' and its Unit is passed to CheckArticle.
-                                If FoundArticle = False Then
+                                If Not FoundArticle Then
                                     Rows = ArticlesTable.Select(String.Format("Number='{0}'", FilterRows(0).Item("ArticleNumber").ToString.Replace("'", "''")))
                                     If Rows.Length > 0 Then
                                         DebugLogg("Found in ArticleIdeintifierTable")
@@ -350,7 +350,7 @@ Partial Public Class MainForm
                                 End If
                             End If
 
-                            If FoundArticle = False Then
+                            If Not FoundArticle Then
                                 Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode.Replace("'", "''")))
 
                                 If Rows.Length > 0 Then
@@ -381,14 +381,14 @@ Partial Public Class MainForm
                                 ' again. The reloaded row is used even if its ID is still
                                 ' negative. The breaks only stop under an attached debugger.
                                 If Rows(0).Item("ID") < 0 Then
-                                    If Debugger.IsAttached = True Then
+                                    If Debugger.IsAttached Then
                                         Debugger.Break()
                                     End If
                                     GetArticlesTable()
                                     Rows = ArticlesTable.Select(String.Format("BarCode='{0}'", barCode.Replace("'", "''")))
                                     If Rows.Length > 0 Then
                                         If Rows(0).Item("ID") < 0 Then
-                                            If Debugger.IsAttached = True Then
+                                            If Debugger.IsAttached Then
                                                 Debugger.Break()
                                             End If
                                         End If
@@ -412,14 +412,14 @@ Partial Public Class MainForm
                                 If Rows.Length > 0 Then
                                     DebugLogg("Found as number")
                                     If Rows(0).Item("ID") < 0 Then
-                                        If Debugger.IsAttached = True Then
+                                        If Debugger.IsAttached Then
                                             Debugger.Break()
                                         End If
                                         GetArticlesTable()
                                         Rows = ArticlesTable.Select(String.Format("Number='{0}'", barCode.Replace("'", "''")))
                                         If Rows.Length > 0 Then
                                             If Rows(0).Item("ID") < 0 Then
-                                                If Debugger.IsAttached = True Then
+                                                If Debugger.IsAttached Then
                                                     Debugger.Break()
                                                 End If
                                             End If
@@ -454,7 +454,7 @@ Partial Public Class MainForm
 
                         ' Kiosk mode, where the cash buttons are hidden, updates its own buttons.
                         ' SetButtonState still runs again in Finally.
-                        If myCashButtonsPanel.Visible = True Then
+                        If myCashButtonsPanel.Visible Then
                             SetButtonState()
                         Else
                             KioskSetButtonState(True)
@@ -531,7 +531,7 @@ Partial Public Class MainForm
         Tools.WriteConsole("")
         Try
 
-            If CashTable Is Nothing = True Then Exit Sub
+            If CashTable Is Nothing Then Exit Sub
             If CashTable.Rows.Count = 0 Then Exit Sub
             Dim ugr As UltraGridRow
             ugr = ReceiptControl.UltraGrid1.ActiveRow
@@ -563,7 +563,7 @@ Partial Public Class MainForm
         If Debugger.IsAttached Then Exit Sub
         Tools.WriteConsole("")
         Try
-            If CashTable Is Nothing = True Then Exit Sub
+            If CashTable Is Nothing Then Exit Sub
             If CashTable.Rows.Count = 0 Then Exit Sub
             ' In the receipt's own currency, the line shows "Totalt" with the total right-aligned
             ' to 20 characters.

@@ -280,8 +280,8 @@ Partial Public Class MainForm
                            BaxiReconcilation()
                            ' The drawer opens either every time or only when the current receipt
                            ' has a cash payment row.
-                           If ReceiptPrinterCashBoxIsConnectedCheckBox.Checked = True Then
-                               If OpenCashDrawerAlwaysCheckBox.Checked = True Then
+                           If ReceiptPrinterCashBoxIsConnectedCheckBox.Checked Then
+                               If OpenCashDrawerAlwaysCheckBox.Checked Then
                                    OpenCashDrawer()
                                Else
                                    For Each myRow As DataRow In PayTable.Rows
@@ -465,7 +465,7 @@ Partial Public Class MainForm
                 End If
             End If
 
-            If access = False And displayMessage = True Then
+            If Not access And displayMessage Then
                 With New InformationDialog
                     .Text = "Behörighetskontroll för kassörer"
                     .TextLabel.Text = String.Format("Du har som kassör inte behörighet till den här funktionen.{0}{0}Be ansvarig person för kassan om hjälp.", vbCrLf)

@@ -145,7 +145,7 @@ Partial Public Class MainForm
 
                         Else
                             Dim setDefault As Boolean = True
-                            If manualCardPayment = False Then
+                            If Not manualCardPayment Then
                                 Dim ft As Object = myCashButtonsFunctionID.Item(but.Command.Function)
                                 If ft = CashButtonPanel.Functions.Macro Then
                                     'Kontrollera innehållet i macro funcktionen efter betalning
@@ -241,7 +241,7 @@ Partial Public Class MainForm
             ' With no CashTable, this button keeps whatever state it had before.
             If CashTable IsNot Nothing Then
                 If CashTable.Rows.Count > 0 Then
-                    If IsDBNull(CashTable.Rows(0).Item("TableNumber")) = False Then
+                    If Not IsDBNull(CashTable.Rows(0).Item("TableNumber")) Then
                         GetButton("TableNoteSaveAndPrintBongs").Enabled = IIf(CashTable.Rows(0).Item("TableNumber") > 0, True, False)
                     Else
                         GetButton("TableNoteSaveAndPrintBongs").Enabled = False

@@ -356,7 +356,7 @@ Partial Public Class MainForm
         Try
             ' Only a changed amount is handled, and nothing is handled during a payout. The value
             ' is in hundredths of the currency unit.
-            If (value <> CashGuardAmount) And (CashGuardInPaymentProgress <> True) Then
+            If (value <> CashGuardAmount) And (Not CashGuardInPaymentProgress) Then
                 CashGuardAmount = value
                 ' Integer / Integer gives a Double in VB, so 12350 becomes 123.5.
                 SetPayedAmount(PayType.Cash, "CashGuard", value / 100, "SEK", "")

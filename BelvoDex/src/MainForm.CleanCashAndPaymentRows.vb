@@ -41,7 +41,7 @@ Partial Public Class MainForm
             End If
 
             'Skip if the culture not is swedish
-            If System.Threading.Thread.CurrentThread.CurrentCulture.EnglishName.Contains("Swedish") = False Then
+            If Not System.Threading.Thread.CurrentThread.CurrentCulture.EnglishName.Contains("Swedish") Then
                 ' The code here is a single space, unlike the empty string returned when there is
                 ' no receipt or the unit fails.
                 DebugLogg("CleanCash.NonSwedish")
@@ -343,7 +343,7 @@ Partial Public Class MainForm
                 Next
             End If
 
-            If Updated = False And Amount <> 0 Then
+            If Not Updated And Amount <> 0 Then
                 Dim NewRow As DataRow = PayTable.NewRow
                 NewRow.Item("PayType") = payType
                 NewRow.Item("Currency") = currency

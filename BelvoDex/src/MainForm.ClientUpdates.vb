@@ -284,7 +284,7 @@ Partial Public Class MainForm
 
 
             ' The terminal settings are written to the registry before connecting.
-            If BabsCheckBox.Checked = True Then
+            If BabsCheckBox.Checked Then
                 If BabsLogFileLabel.Text.Length = 0 Then
                     BabsLogFileLabel.Text = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
                     My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Babs Paylink", "Tracefile path", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments))

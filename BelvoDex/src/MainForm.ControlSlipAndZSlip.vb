@@ -284,10 +284,10 @@ Partial Public Class MainForm
 
                         ' The general printer choice wins over the receipt printer. The receipt
                         ' printer is used only when its selected index is above 0.
-                        If PrinterCheckBox.Checked = True Then
+                        If PrinterCheckBox.Checked Then
                             'Set the printername to the printer user just selected
                             .PrinterSettings.PrinterName = PrintersComboBox.Text
-                        ElseIf ReceiptPrinterCheckBox.Checked = True And ReceiptPrinterComboBox.SelectedIndex > 0 Then
+                        ElseIf ReceiptPrinterCheckBox.Checked And ReceiptPrinterComboBox.SelectedIndex > 0 Then
                             'Set the printername to the printer user just selected
                             .PrinterSettings.PrinterName = ReceiptPrinterComboBox.Text
                         End If

@@ -83,7 +83,7 @@ Partial Public Class MainForm
     Private Sub TranslateFromBing()
         Try
             ' Runs only with a debugger attached.
-            If Debugger.IsAttached = False Then Exit Sub
+            If Not Debugger.IsAttached Then Exit Sub
 
             Dim ToTranslateList As New List(Of Control)
             ToTranslateList.Add(Me)
@@ -92,7 +92,7 @@ Partial Public Class MainForm
             For Each myControl In ToTranslateList
                 Try
                     ' Empty, numeric and "..." captions are skipped. And evaluates both sides.
-                    If myControl.Text.Length > 0 And IsNumeric(myControl.Text) = False And myControl.Text <> "..." Then
+                    If myControl.Text.Length > 0 And Not IsNumeric(myControl.Text) And myControl.Text <> "..." Then
                         ' Exact type comparison, so subclasses of these controls do not match.
                         If myControl.GetType = GetType(Label) Or
                         myControl.GetType = GetType(CheckBox) Or

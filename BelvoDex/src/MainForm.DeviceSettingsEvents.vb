@@ -42,7 +42,7 @@ Partial Public Class MainForm
             ' while the registry gets C:\Kortloggar.
             If BabsLogFileLabel.Text = "C:\" Then
                 BabsLogFileLabel.Text = "C:\Kortloggar"
-                If System.IO.Directory.Exists("C:\Kortloggar") = False Then
+                If Not System.IO.Directory.Exists("C:\Kortloggar") Then
                     System.IO.Directory.CreateDirectory("C:\Kortloggar")
                 End If
             End If

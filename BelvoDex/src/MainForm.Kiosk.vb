@@ -141,7 +141,7 @@ Partial Public Class MainForm
 
             ' A substring test on the function name, not an equality test, decides whether the
             ' slot counts as empty.
-            If B.Command.Function.Contains("NotAssigned") = False Then
+            If Not B.Command.Function.Contains("NotAssigned") Then
 
                 KioskChangeToolStripMenuItem.Enabled = True
                 KioskCopyToolStripMenuItem.Enabled = True

@@ -214,7 +214,7 @@ Partial Public Class MainForm
                     UltraToolbarsManager1.Tools("tabArticle.Refresh").SharedProps.Shortcut = Shortcut.F5
                     ' The articles grid is refreshed only when it is empty and the New tool is
                     ' visible. Both conditions are always evaluated.
-                    If myArticlesUserControl.FilterGrid.RowCount = 0 And UltraToolbarsManager1.Tools("tabArticle.New").SharedProps.Visible = True Then
+                    If myArticlesUserControl.FilterGrid.RowCount = 0 And UltraToolbarsManager1.Tools("tabArticle.New").SharedProps.Visible Then
                         myArticlesUserControl.RefreshGrid()
                     End If
 

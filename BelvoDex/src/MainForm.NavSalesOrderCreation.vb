@@ -494,7 +494,7 @@ Partial Public Class MainForm
                                         '
                                         ' If the PriceIncludes VAT is FALSE we need to add the VAT...
                                         '
-                                        If SalesPricesList(0).Price_Includes_VAT = False Then
+                                        If Not SalesPricesList(0).Price_Includes_VAT Then
                                             ' A price stored without VAT gets the row's VAT added.
                                             ' With Unit_Price 100 and VatAddProcent 0.25, 100 +
                                             ' 100 × 0.25 = 125.

@@ -76,7 +76,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     ElseIf SL.Type = Sync.Dynamics.NAV.navSales_Order.Type.G_L_Account Then
 
                         Dim SellPrice As Decimal = SL.Unit_Price
-                        If saleorder.Prices_Including_VAT = False Then
+                        If Not saleorder.Prices_Including_VAT Then
                             Dim navVatSetup = Sync.Dynamics.NAV.Data.GetVatPostingSetupList(Nothing, 0)
                             Try
                                 Dim GlaVattProcent As Decimal
@@ -112,7 +112,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                     ElseIf SL.Type = Sync.Dynamics.NAV.navSales_Order.Type.Resource Then
 
                         Dim SellPrice As Decimal = SL.Unit_Price
-                        If saleorder.Prices_Including_VAT = False Then
+                        If Not saleorder.Prices_Including_VAT Then
                             Dim navVatSetup = Sync.Dynamics.NAV.Data.GetVatPostingSetupList(Nothing, 0)
                             Try
                                 Dim GlaVattProcent As Decimal
@@ -199,7 +199,7 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                             If SelArt.Length > 0 Then
 
                                 Dim SellPrice As Decimal = SL.Unit_Price
-                                If saleorder.Prices_Including_VAT = False Then
+                                If Not saleorder.Prices_Including_VAT Then
                                     Dim VatRow = Globals.GetVatRow(SelArt(0)("VatID"))
                                     Dim AddedVat = SellPrice * (VatRow("AddProcent") / 100)
                                     SellPrice += AddedVat

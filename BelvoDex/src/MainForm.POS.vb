@@ -836,7 +836,7 @@ Partial Public Class MainForm
                                 itemFound = True
                             End If
                         Next
-                        If itemFound = False Then
+                        If Not itemFound Then
                             colAmount = "0,00"
                             .DrawText(colAmount, .PageWidth, .LastStartPos, , FontStyle.Regular, , 7, True)
                         End If

@@ -85,7 +85,7 @@ Partial Public Class MainForm
                 Try
                     ' Deleted rows are skipped because their values cannot be read.
                     If PayRow.RowState <> DataRowState.Deleted Then
-                        If PayRow("Amount") Is DBNull.Value = False Then
+                        If PayRow("Amount") IsNot DBNull.Value Then
                             ' Pay types not listed here add to no total.
                             Select Case PayRow("PayType")
                                 Case PayType.Cash
@@ -202,7 +202,7 @@ Partial Public Class MainForm
                     If articleRows.Length > 0 Then
                         ' An excluded article leaves the row completely untouched, and no message
                         ' is shown.
-                        If articleRows(0)("NeverDiscountThisArticle") IsNot DBNull.Value AndAlso CBool(articleRows(0)("NeverDiscountThisArticle")) = True Then
+                        If articleRows(0)("NeverDiscountThisArticle") IsNot DBNull.Value AndAlso CBool(articleRows(0)("NeverDiscountThisArticle")) Then
                             Exit Sub
                         End If
                     End If
@@ -489,7 +489,7 @@ Partial Public Class MainForm
         Try
             ' Any of these conditions switches to rounding and sets myRoundTotalAmount to True.
             ' Every later call then rounds as well, even without the argument.
-            If roundAmount = True Or myRoundTotalAmount = True Or CashGuard IsNot Nothing Then
+            If roundAmount Or myRoundTotalAmount Or CashGuard IsNot Nothing Then
                 myRoundTotalAmount = True
                 Return RoundOffAmount(ReceiptControl.UltraGrid1.Rows.SummaryValues(ReceiptControl.ReceiptTotal).Value)
             Else

@@ -62,7 +62,7 @@ Partial Public Class MainForm
                 Next
             End If
 
-            If hasVat25 = True Then
+            If hasVat25 Then
                 Dim rowVat25 = GetVatRow(2)
                 For Each row As DataRow In RowsTable.Rows
                     If row("VatID") <> 2 Then
@@ -132,7 +132,7 @@ Partial Public Class MainForm
                         End If
                     End If
 
-                ElseIf isPinchosApp = False And item("State") = 2 _
+                ElseIf Not isPinchosApp And item("State") = 2 _
                     And Not item("SessionID") Is DBNull.Value Then
                     ' Every stored row sharing this SessionID is zeroed. Voided lines on this path
                     ' and the one above are not added to the summary.

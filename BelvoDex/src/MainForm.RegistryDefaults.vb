@@ -130,7 +130,7 @@ Partial Public Class MainForm
                     Dim hasReported As Integer = 0
                     Dim lastRemind As String = Tools.GetRegistryValue("LastRemind", "", "ControlBox", "BelvoDex")
                     ' HasReported is read only when present. Otherwise 0 is carried over.
-                    If Tools.GetRegistryValue("HasReported", 0, "ControlBox", "BelvoDex") Is Nothing = False Then
+                    If Tools.GetRegistryValue("HasReported", 0, "ControlBox", "BelvoDex") IsNot Nothing Then
                         hasReported = Tools.GetRegistryValue("HasReported", 0, "ControlBox", "BelvoDex")
                     End If
                     Tools.SetRegistryValue("HasReported", hasReported, "ControlUnit", "BelvoDex")
@@ -176,7 +176,7 @@ Partial Public Class MainForm
 
             End If
 
-            If Tools.GetRegistryValue("Logg", 0, "", "BelvoDex") Is Nothing = False Then
+            If Tools.GetRegistryValue("Logg", 0, "", "BelvoDex") IsNot Nothing Then
                 Tools.SetRegistryValue("Logg", Nothing, "", "BelvoDex")
             End If
             If Tools.GetRegistryValue("Filter", "", "Bong", "BelvoDex") Is Nothing Then
@@ -190,7 +190,7 @@ Partial Public Class MainForm
             ' other old root values here refer to the same entries whatever their casing. Once
             ' moved into Sql, the old values are set to Nothing, so this only runs while an old
             ' server name remains.
-            If Tools.GetRegistryValue("SqlServername", Nothing, "", "BelvoDex") Is Nothing = False Then
+            If Tools.GetRegistryValue("SqlServername", Nothing, "", "BelvoDex") IsNot Nothing Then
                 ' This migrated path has no trailing backslash, but the fresh default below ends
                 ' in one. Code that reads Path must accept both forms.
                 Tools.SetRegistryValue("Path", Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\BelvoDex", "Sql", "BelvoDex")
@@ -252,12 +252,12 @@ Partial Public Class MainForm
             If Tools.GetRegistryValue("Infotext", Nothing, "Kiosk", "BelvoDex") Is Nothing Then
                 Tools.SetRegistryValue("Infotext", "Välj den den vara eller varor du vill handla och tryck på betala när du är klar.", "Kiosk", "BelvoDex")
             End If
-            If Tools.GetRegistryValue("Pinchos.UseTwoBars", Nothing, "Bong", "BelvoDex") Is Nothing = False Then
+            If Tools.GetRegistryValue("Pinchos.UseTwoBars", Nothing, "Bong", "BelvoDex") IsNot Nothing Then
                 Tools.SetRegistryValue("Pinchos.UseTwoBars", Nothing, "Bong", "BelvoDex")
             End If
 
             'Flyttar till databas/Synknings-tabellen
-            If Tools.GetRegistryValue("CloseHour", Nothing, "Kiosk", "BelvoDex") Is Nothing = False Then
+            If Tools.GetRegistryValue("CloseHour", Nothing, "Kiosk", "BelvoDex") IsNot Nothing Then
                 Tools.SetRegistryValue("CloseHour", Nothing, "Kiosk", "BelvoDex")
             End If
 

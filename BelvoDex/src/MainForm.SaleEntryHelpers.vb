@@ -455,7 +455,7 @@ Partial Public Class MainForm
     Private Sub PriceQuestion()
 
         Try
-            If PriceModeStateButtonTool.Checked = False Then
+            If Not PriceModeStateButtonTool.Checked Then
                 SetStatusText(Nothing)
                 ' Reset to -1 when price mode is left.
                 myRowArticleID = -1

@@ -60,7 +60,7 @@ Partial Public Class MainForm
 
             If Globals.LicenseInfo.IsAppPresent("WWATCH2") And ClientOrgNumberTextBox.Text = "556165-9565" Then
                 If wwMeetingID = 0 Then
-                    If ZalneRiaOpenMeeting() = False Then
+                    If Not ZalneRiaOpenMeeting() Then
                         Return Nothing
                     End If
                 End If
@@ -74,7 +74,7 @@ Partial Public Class MainForm
 
             ' The refund sign is applied before VAT and totals are computed, so Vat, SellPrice and
             ' both totals come out negative too. For example, 100 becomes -100.
-            If refund = True Then
+            If refund Then
                 sellPriceInclVat = sellPriceInclVat * -1
                 purchasePriceExclVat = purchasePriceExclVat * -1
             End If
@@ -325,7 +325,7 @@ Partial Public Class MainForm
     Private Sub WaitModeClose()
         Try
 
-            If Me.ReceiptControl.KioskMode = False Then
+            If Not Me.ReceiptControl.KioskMode Then
                 DebugLogg("Unlock screen after receipt is saved and printed.")
                 'enable controlls
                 ReceiptControl.Visible = True

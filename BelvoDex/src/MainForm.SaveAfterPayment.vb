@@ -117,7 +117,7 @@ Partial Public Class MainForm
 
                     For Each Row As DataRow In RowsTable.Rows
                         'Fixa tablenote-info - om artikeln är splittad
-                        If Row("SplittedFromID") Is DBNull.Value = False Then
+                        If Row("SplittedFromID") IsNot DBNull.Value Then
                             If Row("SplittedFromID") > 0 Then
                                 ' SqlStr is assigned, not appended, so only one CashTable UPDATE
                                 ' is sent, using the CashID of the last split row. The comma is
@@ -245,7 +245,7 @@ Partial Public Class MainForm
             ' local name shadows the field.
             Dim RowsTable As New Core.SqlTable(ConnectionString, "CashRowsTable", True, "*", $"CashID={cashID}", "", False)
             For Each row As DataRow In RowsTable.Rows
-                If row("ArticleID") Is DBNull.Value = False Then
+                If row("ArticleID") IsNot DBNull.Value Then
                     Dim Table As New Core.SqlTable(ConnectionString, "ArticlesTable", True, "*", $"ID={row("ArticleID")}", "", False)
                     If Table.Rows.Count > 0 Then
                         ' Empty stock counts as 0, so stock can go negative: empty minus 2 gives
@@ -405,7 +405,7 @@ Partial Public Class MainForm
                     myCleanCashUnitID = myControlUnitUserControl.ControlUnitIDLinkLabel.Text
                     DebugLogg($"PosPlus {CashBoxCode}")
                     ' A reply containing "#ERROR#" counts as no code.
-                    If CashBoxCode.Length > 0 And CashBoxCode.Contains("#ERROR#") = False Then
+                    If CashBoxCode.Length > 0 And Not CashBoxCode.Contains("#ERROR#") Then
                         myCleanCashLastControlCode = CashBoxCode
                     Else
                         myCleanCashLastControlCode = ""
@@ -443,7 +443,7 @@ Partial Public Class MainForm
                 End If
 
                 Return True
-            ElseIf proforma = True Then
+            ElseIf proforma Then
                 ' A proforma without a code saves only the unit ID and still counts as success.
                 RunSqlQuery($"UPDATE CashTable SET ControlBoxID='{myControlUnitUserControl.ControlUnitIDLinkLabel.Text.Replace("'", "''")}' WHERE ID={CashID}")
                 Return True

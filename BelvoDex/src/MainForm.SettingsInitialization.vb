@@ -222,7 +222,7 @@ Partial Public Class MainForm
             BarCodeAdvanceSettingsLinkLabel.Enabled = Not BarCodeActivateCheckBox.Checked
 
             ' A key wedge reader is never left marked as activated.
-            If BarCodeKeyWedgeRadioButton.Checked = True Then
+            If BarCodeKeyWedgeRadioButton.Checked Then
                 BarCodeActivateCheckBox.Checked = False
             End If
 

@@ -24,7 +24,7 @@ Partial Public Class MainForm
             ' StatusbarDataPanel(False).
             If Globals.ConnectionString.Length = 0 Then Exit Sub
             If FileUltraTabControl.Tabs.Count = 0 Then Exit Sub
-            If FileUltraTabControl.Tabs("Stat").Selected = False Then Exit Sub
+            If Not FileUltraTabControl.Tabs("Stat").Selected Then Exit Sub
             StatusbarDataPanel(True)
             Dim enableTools As Boolean = True
 
@@ -142,7 +142,7 @@ Partial Public Class MainForm
             Dim statTable As SqlTable
             statTable = GetSumTotalTable(tmpFromDate, tmpToDate, meetingId)
             Dim compareTable As SqlTable = Nothing
-            If showSecondColumn = True Then
+            If showSecondColumn Then
                 Dim compareFromDate As Date = StatFromDateUltraCalendarCombo.Value
                 Dim compareToDate As Date = StatToDateUltraCalendarCombo.Value
                 If StatCompareUltraComboEditor.SelectedIndex = 1 Then
@@ -165,7 +165,7 @@ Partial Public Class MainForm
                 ' Each value column is named after its period label, so the two labels must
                 ' differ. Rows are later addressed by these names.
                 .Add(New System.Data.DataColumn(myChartCurrentPeriodLabel, GetType(Decimal)))
-                If showSecondColumn = True Then
+                If showSecondColumn Then
                     .Add(New System.Data.DataColumn(myChartComparePeriodLabel, GetType(Decimal)))
                 End If
             End With

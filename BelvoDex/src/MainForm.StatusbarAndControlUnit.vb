@@ -186,7 +186,7 @@ Partial Public Class MainForm
                             End If
 
                             Globals.PosPlusUnit = New PosPlus(myControlUnitPort)
-                            If Globals.PosPlusUnit.GetVersion = True Then
+                            If Globals.PosPlusUnit.GetVersion Then
                                 ControlUnit.ID = Globals.PosPlusUnit.ID
                                 ControlUnit.Ver = Globals.PosPlusUnit.Version
                                 ControlUnit.Port = myControlUnitPort
@@ -254,7 +254,7 @@ Partial Public Class MainForm
                             .PictureBox1.Image = My.Resources.CleanCash_64x64
                         End With
 
-                        If ControlUnit_CleanCash_GetInfo(myControlUnitPort) = False Then
+                        If Not ControlUnit_CleanCash_GetInfo(myControlUnitPort) Then
                             DebugLogg(String.Format("ControlUnitGetInfo=False Type:{0} Port:{1}", myControlUnitType, myControlUnitPort))
                             ControlUnit_SetError("")
                         Else
@@ -274,7 +274,7 @@ Partial Public Class MainForm
                         ' ControlUnit_CleanCash_GetInfo then connects to.
                         myControlUnitPort = Core.Tools.GetRegistryValue("CleanCashServerAddress", "", "ControlUnit", "BelvoDex")
 
-                        If ControlUnit_CleanCash_GetInfo(myControlUnitPort) = False Then
+                        If Not ControlUnit_CleanCash_GetInfo(myControlUnitPort) Then
                             DebugLogg(String.Format("ControlUnitGetInfo=False Type:{0} Port:{1}", myControlUnitType, myControlUnitPort))
                             ControlUnit_SetError("")
                         Else
@@ -297,7 +297,7 @@ Partial Public Class MainForm
         Try
             ' The access check comes before the guide, so users without changeControlUnit can
             ' never change the unit.
-            If UserHasAccess("changeControlUnit", True) = False Then Exit Sub
+            If Not UserHasAccess("changeControlUnit", True) Then Exit Sub
 
             Dim dialog As New ControlUnitGuideDialog
             Dim result As DialogResult = dialog.ShowDialog(Me)

@@ -53,7 +53,7 @@ Partial Public Class MainForm
 
                 ' The receipt is stored as parked before anything goes out, so the order number
                 ' sent below refers to a saved receipt.
-                If SaveReceipt(Globals.ReceiptStatus.Parked) = True Then
+                If SaveReceipt(Globals.ReceiptStatus.Parked) Then
                     WaitModeClose()
                     Application.DoEvents()
 

@@ -282,7 +282,7 @@ Partial Public Class MainForm
                             Bpti_Function(New Bpti_FunctionParamenters() With {.Command = Bpti_FunctionParamenters.Commands.setInCard})
                             UltraToolbarsManager1.Tools("Xenta.ManualCardPayment").SharedProps.Visible = True
                             UltraToolbarsManager1.Tools("Xenta.ManualCardPayment").SharedProps.Enabled = IIf(ReceiptTotal(False) <> 0, True, False)
-                        ElseIf XentaAllowCustomerToSetIncard.Checked = False Then
+                        ElseIf Not XentaAllowCustomerToSetIncard.Checked Then
 
 
                             UltraToolbarsManager1.Tools("Xenta.ManualCardPayment").SharedProps.Visible = False

@@ -23,7 +23,7 @@ Partial Public Class MainForm
         Try
             If Not isInThread Then Me.Cursor = Cursors.WaitCursor
 
-            If Globals.IsTermailServer = False Or Debugger.IsAttached Then
+            If Not Globals.IsTermailServer Or Debugger.IsAttached Then
                 Try
                     Globals.DebugLogg("Check for updates")
 
@@ -76,7 +76,7 @@ Partial Public Class MainForm
                                                 newVersion = True
                                                 Exit For
                                             End If
-                                        ElseIf row("Major") = My.Application.Info.Version.Major And row("Minor") = My.Application.Info.Version.Minor And row("Build") = My.Application.Info.Version.Build And newestVersion = False Then
+                                        ElseIf row("Major") = My.Application.Info.Version.Major And row("Minor") = My.Application.Info.Version.Minor And row("Build") = My.Application.Info.Version.Build And Not newestVersion Then
                                             newestVersion = True
                                         Else
                                             If row("Minor") > My.Application.Info.Version.Minor Then
@@ -88,7 +88,7 @@ Partial Public Class MainForm
                                 End If
 
                             End If
-                            If newestVersion = False Then
+                            If Not newestVersion Then
                                 SetRegistryValue("PublishedDate", String.Format("{0:yyyy-MM-dd}", dt.Rows(dt.Rows.Count - 1)("publisheddatetime")), "Update", "BelvoDex")
 
                                 Dim tempFolder = String.Format("{0}BelvoDex", Path.GetTempPath)

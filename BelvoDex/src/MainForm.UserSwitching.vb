@@ -26,9 +26,9 @@ Partial Public Class MainForm
                 ' missing.
                 SetUser(CInt(Tools.GetRegistryValue("UserID", 1, "Integration\Clock", "BelvoDex")))
                 Exit Sub
-            ElseIf RowsTable.Rows.Count > 0 And forceLogout = False Then
+            ElseIf RowsTable.Rows.Count > 0 And Not forceLogout Then
                 Exit Sub
-            ElseIf GetButton("CancelReceipt").Enabled And forceLogout = False Then
+            ElseIf GetButton("CancelReceipt").Enabled And Not forceLogout Then
                 Exit Sub
             Else
                 'Gör den genomskinlig
@@ -118,7 +118,7 @@ Partial Public Class MainForm
                         End If
                     End With
                 End If
-                If myUserMayChange = True Then
+                If myUserMayChange Then
                     Dim recentUserList As New List(Of String)
                     'Update user from registry
                     If My.Computer.Registry.GetValue(Globals.RegistryKeyName & "\Cash", "RecentUser1_" & Globals.ClientTable.Rows(0)("Name").ToString, 0) > 0 Then
@@ -289,7 +289,7 @@ Partial Public Class MainForm
                         Exit For
                     End If
                 Next
-                If userIsAdded = False Then recentUsersList.Add(row("ID").ToString)
+                If Not userIsAdded Then recentUsersList.Add(row("ID").ToString)
             Next
 
             For i As Integer = 0 To recentUsersList.Count - 1

@@ -326,7 +326,7 @@ Partial Public Class MainForm
                         End If
                         Dim myRows() As DataRow = mySplitRows.Select(String.Format("ID={0}", row("ID")))
                         If myRows.Length > 0 Then
-                            If myRows(0)("Description").ToString.Contains("- Bordskod") = False Then
+                            If Not myRows(0)("Description").ToString.Contains("- Bordskod") Then
                                 RowsTable.ImportRow(myRows(0))
                                 RowsTable.Rows(RowsTable.Rows.Count - 1)("SplittedFromID") = row("ID")
                                 RowsTable.Rows(RowsTable.Rows.Count - 1)("State") = 3

@@ -119,7 +119,7 @@ Partial Public Class MainForm
                 End With
               Else
                 myReceipt.DrawReceiptRow(dr("Quantity"), dr("Description"), dr("PriceInclVat"), dr("TotalInclVat"), dr("Unit").ToString, dr("Discount"), Translate("ReceiptDiscountWith"))
-                If CBool(Tools.GetRegistryValue("StockPlaceOnDeliveryNote", False, "Integration\Visma Administration\Other", "BelvoDex")) = True Then
+                If CBool(Tools.GetRegistryValue("StockPlaceOnDeliveryNote", False, "Integration\Visma Administration\Other", "BelvoDex")) Then
                   ' Single quotes are doubled to keep the Select filter expression valid. When
                   ' several articles share a number, only the first one's stock place is shown.
                   Dim selectedArticles As DataRow() = ArticlesTable.Select(String.Format("Number='{0}'", dr("Number").ToString.Replace("'", "''")))

@@ -72,7 +72,7 @@ Partial Public Class MainForm
 
             Globals.DebugLogg("VismaCreateOrder")
 
-            If VismaTools.IsPresentForThisCompany = False Then
+            If Not VismaTools.IsPresentForThisCompany Then
                 Return False
             End If
 
@@ -82,7 +82,7 @@ Partial Public Class MainForm
             ' only if it was open before, including when an exception escapes.
             Try
 
-                If myBarCodeScannerIsOpen = True Then
+                If myBarCodeScannerIsOpen Then
                     myBarCodeScannerSerialPort.Close()
                 End If
 
@@ -220,7 +220,7 @@ Partial Public Class MainForm
                 Globals.ErrorHandler(ex, "MainForm.BelvoDex.Visma.CreateOrder")
             Finally
                 ' Restore BarCodeScannerSerialPort
-                If myBarCodeScannerIsOpen = True Then myBarCodeScannerSerialPort.Open()
+                If myBarCodeScannerIsOpen Then myBarCodeScannerSerialPort.Open()
             End Try
 
         Catch ex As Exception
@@ -255,7 +255,7 @@ Partial Public Class MainForm
             Dim myBarCodeScannerIsOpen As Boolean = myBarCodeScannerSerialPort.IsOpen
             Try
 
-                If myBarCodeScannerIsOpen = True Then
+                If myBarCodeScannerIsOpen Then
                     myBarCodeScannerSerialPort.Close()
                 End If
 
@@ -345,7 +345,7 @@ Partial Public Class MainForm
                 Globals.ErrorHandler(ex, "MainForm.BelvoDex.Visma.CreateOrder2")
             Finally
                 ' Restore BarCodeScannerSerialPort
-                If myBarCodeScannerIsOpen = True Then myBarCodeScannerSerialPort.Open()
+                If myBarCodeScannerIsOpen Then myBarCodeScannerSerialPort.Open()
             End Try
 
         Catch ex As Exception
@@ -367,7 +367,7 @@ Partial Public Class MainForm
 
             Globals.DebugLogg("VismaCreateCustomerInvoice")
 
-            If VismaTools.IsPresentForThisCompany = False Then
+            If Not VismaTools.IsPresentForThisCompany Then
                 Exit Function
             End If
 
@@ -375,7 +375,7 @@ Partial Public Class MainForm
             Dim myBarCodeScannerIsOpen As Boolean = myBarCodeScannerSerialPort.IsOpen
             Try
 
-                If myBarCodeScannerIsOpen = True Then
+                If myBarCodeScannerIsOpen Then
                     myBarCodeScannerSerialPort.Close()
                 End If
 
@@ -480,7 +480,7 @@ Partial Public Class MainForm
                 Globals.ErrorHandler(ex, "MainForm.BelvoDex.Visma.VismaCreateCustomerInvoice")
             Finally
                 ' Restore BarCodeScannerSerialPort
-                If myBarCodeScannerIsOpen = True Then myBarCodeScannerSerialPort.Open()
+                If myBarCodeScannerIsOpen Then myBarCodeScannerSerialPort.Open()
             End Try
 
         Catch ex As Exception
@@ -525,7 +525,7 @@ Partial Public Class MainForm
                 Console.WriteLine("VismaGetPrices")
             End If
 
-            If VismaTools.IsPresentForThisCompany = False Then
+            If Not VismaTools.IsPresentForThisCompany Then
                 Exit Sub
             End If
 
@@ -556,7 +556,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub VismaEmpty()
 
-        If VismaTools.IsPresentForThisCompany = False Then
+        If Not VismaTools.IsPresentForThisCompany Then
             Exit Sub
         End If
 

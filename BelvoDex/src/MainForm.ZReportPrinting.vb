@@ -69,7 +69,7 @@ Partial Public Class MainForm
             Dim pageWidth As Boolean
             pageWidth = False
             'Endre bredde på utskriftsmaterialet if printerName = PrintersComboBox.text
-            If printerName = PrintersComboBox.Text And PrinterCheckBox.Checked = True Then
+            If printerName = PrintersComboBox.Text And PrinterCheckBox.Checked Then
                 Try
                     ' A driver offering a 72mm paper size gets the narrow receipt layout. Others
                     ' get a 125 left margin at width 72.
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                             Exit For
                         End If
                     Next
-                    If pageWidth = False Then
+                    If Not pageWidth Then
                         printer.SetMargins(125, 12, 12, 12, True)
                         printer.PageWidth = 72
                     Else

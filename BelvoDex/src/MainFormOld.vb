@@ -158,7 +158,7 @@ Partial Public Class MainForm
                 ' Totals are recalculated even when no cash row matched.
                 SumTotalsAndRecalcPayedAmount(True)
 
-                If myCashButtonsPanel.Visible = True Then
+                If myCashButtonsPanel.Visible Then
                     SetButtonState()
                 Else
                     KioskSetButtonState(True)

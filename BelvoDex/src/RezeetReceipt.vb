@@ -104,7 +104,7 @@ Public Class RezeetReceipt
         Next
         receiptImage.Add(New XElement("ReceiptLine", ""))
 
-        If noCardPay = False Then
+        If Not noCardPay Then
             'Behöver ej skrivas ut, innehåller inga kortinformationer
             Return Nothing
         End If

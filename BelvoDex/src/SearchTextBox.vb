@@ -177,7 +177,7 @@ Public Class SearchTextBox
     ''' </summary>
     Private Sub SearchTextBox_Leave(sender As Object, e As EventArgs) Handles Me.Leave
         SearchValueInDatabase()
-        If HideOnLeve = True Then
+        If HideOnLeve Then
             Me.Visible = False
         End If
     End Sub
@@ -193,7 +193,7 @@ Public Class SearchTextBox
             ClearChildBoxes()
             RaiseEvent MatchNotFound()
         End If
-        If (ConnectionString.Length > 0 And Me.Text.Length > 0) Or (ConnectionString.Length > 0 And AllowEmptyText = True) Then
+        If (ConnectionString.Length > 0 And Me.Text.Length > 0) Or (ConnectionString.Length > 0 And AllowEmptyText) Then
 
             ' Unchanged text that has already been validated does not query again. Both-empty can
             ' only get here when AllowEmptyText is True.
@@ -211,7 +211,7 @@ Public Class SearchTextBox
                     ' The "{}" placeholder in Filter receives the text with single quotes doubled,
                     ' so O'Brien becomes O''Brien inside an SQL literal.
                     table = New SqlTable(ConnectionString, TableName, True, FieldsToSelect, Replace(Filter, "{}", Me.Text.Replace("'", "''")), Sort, False)
-                    If table.Rows.Count = 1 And AllowEmptyText = False Then
+                    If table.Rows.Count = 1 And Not AllowEmptyText Then
                         ResultRow = table.Rows(0)
                         Me.ID = table.Rows(0).Item("ID")
                         Me.Text = table.Rows(0).Item(ReturnColumn).ToString
@@ -224,12 +224,12 @@ Public Class SearchTextBox
 
                         ' With zero or several rows and the text still equal to InitialText,
                         ' nothing happens and no event is raised.
-                        If InitialText <> Me.Text Or AllowEmptyText = True Then
+                        If InitialText <> Me.Text Or AllowEmptyText Then
                             ' Narrows the loaded rows to exact matches by removing % and turning
                             ' LIKE into =. For example, "Name LIKE '{}%'" with Ann becomes "Name =
                             ' 'Ann'". Only uppercase LIKE is replaced.
                             Dim dataview As New DataView(table, Replace(Filter, "{}", Me.Text.Replace("'", "''")).Replace("%", "").Replace("LIKE", "="), ReturnColumn, DataViewRowState.CurrentRows)
-                            If dataview.Count = 1 And AllowEmptyText = False Then
+                            If dataview.Count = 1 And Not AllowEmptyText Then
                                 ResultRow = dataview.Item(0).Row
                                 Me.ID = dataview.Item(0).Row.Item("ID")
                                 Me.Text = dataview.Item(0).Row(ReturnColumn).ToString
