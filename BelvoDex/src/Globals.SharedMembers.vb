@@ -1936,13 +1936,8 @@ Public Class Globals
 
                         End Select
 
-                    Else
                     End If
-                Else
-
                 End If
-
-            Else
 
             End If
         Catch ex As Exception
@@ -2691,8 +2686,6 @@ Public Class Globals
         Dim returnDate As DateTime
         If d.Length = 12 Then
             returnDate = CDate(d.Substring(0, 2) & "-" & d.Substring(2, 2) & "-" & d.Substring(4, 2) & " " & d.Substring(6, 2) & ":" & d.Substring(8, 2) & ":" & d.Substring(10, 2))
-        Else
-
         End If
         Return returnDate
     End Function

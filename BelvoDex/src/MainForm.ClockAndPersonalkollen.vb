@@ -39,8 +39,6 @@ Partial Public Class MainForm
 							t.Save()
 							Continue While
 						End If
-					Else
-
 					End If
 
 				Next

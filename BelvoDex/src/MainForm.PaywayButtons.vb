@@ -266,7 +266,6 @@ Partial Public Class MainForm
                                                 NewReceipt(True)
                                             End If
                                         End If
-                                    Else
                                     End If
                                 Else
                                     ' A cancelled gift card dialog only recalculates; no payment

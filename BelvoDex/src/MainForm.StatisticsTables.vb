@@ -234,10 +234,6 @@ Partial Public Class MainForm
                     .DataSource = chartTable
                     .DataBind()
                     .Visible = True
-                    If .ChartType = 3 Then
-                    Else
-
-                    End If
                     StatChartNoDataLabel.Visible = False
                 Else
                     .DataSource = Nothing
