@@ -335,7 +335,7 @@ Partial Public Class MainForm
 							dataStream.Close()
 							response.Close()
 							Logg("Status: " & CInt(DirectCast(response, System.Net.HttpWebResponse).StatusCode) & " - " & DirectCast(response, System.Net.HttpWebResponse).StatusDescription, "Personalkollen")
-							If DirectCast(response, System.Net.HttpWebResponse).StatusCode = 201 Then
+							If DirectCast(response, System.Net.HttpWebResponse).StatusCode = System.Net.HttpStatusCode.Created Then
 								'Status OK:, Markera sålt på kvittot
 								RunSqlQuery($"UPDATE CashTable SET PersonalkollenSyncDateTime='{Date.Now}' WHERE ID={id}")
 							End If

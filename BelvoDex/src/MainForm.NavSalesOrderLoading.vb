@@ -41,9 +41,9 @@ Partial Public Class MainForm : Inherits System.Windows.Forms.Form
                 NewReceipt(True)
                 Dim saleorder As Sync.Dynamics.NAV.navSales_Order.Sales_Order = saleordercol(0)
 
-                ' Only status 0 is accepted; the message calls this status Open. The receipt was
-                ' already cleared above, so a refused order leaves an empty receipt.
-                If saleorder.Status <> 0 Then
+                ' Only an Open order is accepted. The receipt was already cleared above, so a
+                ' refused order leaves an empty receipt.
+                If saleorder.Status <> Sync.Dynamics.NAV.navSales_Order.Status.Open Then
                     MsgBox($"Ordern måste ha status Öppen för att du skall kunna hämta den till kvittot.{vbCrLf}{vbCrLf}Nuvaranade status är: {saleorder.Status}", MsgBoxStyle.Exclamation, "Öppna order")
                     Return
                 End If
