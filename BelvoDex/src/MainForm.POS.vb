@@ -43,7 +43,6 @@ Partial Public Class MainForm
         ' down.
         Dim filterControlCodeCopy As String = String.Format("{0} AND ControlBoxCodeCopy IS NOT NULL", filter) 'kontrollkassans referenskoder
 
-        '20.1.1.0
         'Vid första omstart efter uppdatering till 20.1.1.0 måste State row vara noll
         'om State i CashRowsTable är null.
         'Kostar 3,2 ms per Z-rapport.
@@ -57,7 +56,6 @@ Partial Public Class MainForm
             sql.RunQuery("UPDATE CashRowsTable SET State=0 WHERE State IS NULL")
         End If
 
-        '20.1.1.0
         'Förhindrar fel vid utskrift av Z-rapport i Valnonia
         Dim t2 As DataTable
         ' Only the VALNONIA app reads BonusAmount. Setting NULLs to zero first lets the comparison
@@ -195,7 +193,7 @@ Partial Public Class MainForm
             Dim ticketAmount As Decimal = 0
             Dim digitalGiftcardAmount As Decimal = 0
 
-            'Hitta och summera kvitton per betalningsätt                    '20.1.0.0
+            'Hitta och summera kvitton per betalningsätt
             If SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Is DBNull.Value _
           Then SettingsTable.Rows(0)("SveaEkonomiAccountNumber") = 1588
             ' Klarna and Swish too: a NULL account would throw in the comparison, and Resume Next would then book the row as theirs.
@@ -213,7 +211,6 @@ Partial Public Class MainForm
                 If SettingsTable.Rows(0)("SilentOrderAccountNumber") Is DBNull.Value _
                        Then SettingsTable.Rows(0)("SilentOrderAccountNumber") = 0
 
-                '20.2.12
                 For Each row As DataRowView In acc
                     If row("AccountNumber") = CashPaymentAccountNumberUltraComboEditor.Value Then
                         credAmount = CDec(row("Amount"))
@@ -225,8 +222,6 @@ Partial Public Class MainForm
                                 pkAmount = CDec(row("Amount"))
                             Else
                                 If row("AccountNumber") = InvoiceAccountUltraComboEditor.Value Then
-                                    '20.4.4.0 
-                                    '20.4.4.0 condition removed
                                     sveaAmount = CDec(row("Amount"))
                                 Else
                                     ' Rows on the Autogiro account go into swishAmount, which is
@@ -242,7 +237,7 @@ Partial Public Class MainForm
                                             If row("AccountNumber") = SettingsTable.Rows(0)("SeqrAccountNumber") Then
                                                 vippsAmount = CDec(row("Amount"))
                                             Else
-                                                If row("AccountNumber") = SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Then '20.1.0.0
+                                                If row("AccountNumber") = SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Then
                                                     sveaEkonomiAmount = CDec(row("Amount"))
                                                 Else
                                                     ' Silent-order, next-day and Paynova invoice rows
@@ -253,42 +248,39 @@ Partial Public Class MainForm
                                                     ' SilentOrderNextDayAccountNumber give a
                                                     ' ticketAmount of 200.
                                                     If (row("AccountNumber") = SettingsTable.Rows(0)("SilentOrderAccountNumber")) _
-                                                             And (row("Amount") > 0) Then '20.1.0.0
+                                                             And (row("Amount") > 0) Then
                                                         ticketAmount += row("Amount")
                                                     Else
                                                         If (row("AccountNumber") =
                                                          SettingsTable.Rows(0)("SilentOrderNextDayAccountNumber")) _
-                                                             And (row("Amount") > 0) Then '20.2.12
+                                                             And (row("Amount") > 0) Then
                                                             ticketAmount += row("Amount")
                                                         Else
                                                             If (row("AccountNumber") =
                                                          SettingsTable.Rows(0)("PaynovaInvoiceAccountNumber")) _
                                                              And (row("Amount") > 0) Then
-                                                                '20.4.4.0
                                                                 appIAmount += row("Amount")
                                                             Else
                                                                 If (row("AccountNumber") =
                                                          SettingsTable.Rows(0)("PaynovaInvoiceNextDayAccountNumber")) _
                                                              And (row("Amount") > 0) Then
-                                                                    '20.4.4.0
                                                                     appIAmount += row("Amount")
                                                                 Else
                                                                     If row("AccountNumber") =
-                                                         SettingsTable.Rows(0)("TipAccountNumber") Then '20.2.10 
+                                                         SettingsTable.Rows(0)("TipAccountNumber") Then
                                                                         tipAmount = CDec(row("Amount"))
                                                                     Else
                                                                         If row("AccountNumber") =
-                                                         SettingsTable.Rows(0)("KlarnaAccountNumber") Then '20.2.27
+                                                         SettingsTable.Rows(0)("KlarnaAccountNumber") Then
                                                                             klarnaAmount = CDec(row("Amount"))
                                                                         Else
                                                                             If row("AccountNumber") =
-                                                         SettingsTable.Rows(0)("SwishAccountNumber") Then '20.2.27
+                                                         SettingsTable.Rows(0)("SwishAccountNumber") Then
                                                                                 swishPaymentAmount = CDec(row("Amount"))
                                                                             Else
-                                                                                '20.4.6.2
                                                                                 If row("AccountNumber") =
                                                          SettingsTable.Rows(0)("DigitalGiftcardSaleAccountNumber") _
-                                                                                    Then '20.4.6.2
+                                                                                    Then
                                                                                     digitalGiftcardAmount = CDec(row("Amount"))
                                                                                 End If 'Digital giftcard sale (digitalGiftcardAmount)
                                                                             End If 'Swish (swishPaymentAmount)
@@ -307,7 +299,6 @@ Partial Public Class MainForm
                         End If
                     End If
                 Next
-                '20.2.12
 
             Else
                 ' Without VALNONIA, the tip, vipps, ticket, app invoice and digital gift card
@@ -332,15 +323,15 @@ Partial Public Class MainForm
                                             appKAmount = CDec(row("Amount"))
                                         Else
                                             If row("AccountNumber") =
-                                       SettingsTable.Rows(0)("KlarnaAccountNumber") Then '20.2.27
+                                       SettingsTable.Rows(0)("KlarnaAccountNumber") Then
                                                 klarnaAmount = CDec(row("Amount"))
                                             Else
                                                 If row("AccountNumber") =
-                                           SettingsTable.Rows(0)("SwishAccountNumber") Then '20.2.27
+                                           SettingsTable.Rows(0)("SwishAccountNumber") Then
                                                     swishPaymentAmount = CDec(row("Amount"))
                                                 Else
                                                     If row("AccountNumber") =
-                                           SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Then '20.1.0.0
+                                           SettingsTable.Rows(0)("SveaEkonomiAccountNumber") Then
                                                         sveaEkonomiAmount = CDec(row("Amount"))
                                                     End If 'Svea
                                                 End If 'Swish
@@ -356,7 +347,7 @@ Partial Public Class MainForm
 
             ' Tip is printed with its sign reversed, so an acc amount of -50 prints as 50.00.
             ' Payment lines with a zero total are left out entirely.
-            If tipAmount <> 0 Then '20.2.10
+            If tipAmount <> 0 Then
                 .DrawText("Dricks:", 0, .LastEndPos, , FontStyle.Bold)
                 .DrawText(String.Format("{0:0.00}", tipAmount * -1), .PageWidth, .LastStartPos, , FontStyle.Bold, , , True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = "Dricks:", .Right = tipAmount * -1})
@@ -403,7 +394,7 @@ Partial Public Class MainForm
                  .Right = String.Format("{0:0.00}", appKAmount)})
             End If
 
-            '20.2.12 IF betald med Svea then                        '20.1.0.0
+            'IF betald med Svea then
             If sveaEkonomiAmount <> 0 Then
                 .DrawText("Betalt Svea:", 0, .LastEndPos, , FontStyle.Regular)
                 .DrawText(String.Format("{0:0.00}", sveaEkonomiAmount), .PageWidth, .LastStartPos, , FontStyle.Regular, , , True)
@@ -412,7 +403,7 @@ Partial Public Class MainForm
                  .Right = String.Format("{0:0.00}", sveaEkonomiAmount)})
             End If
 
-            If ticketAmount <> 0 Then '20.2.12
+            If ticketAmount <> 0 Then
                 .DrawText("Betalt kort i app:", 0, .LastEndPos, , FontStyle.Regular)
                 .DrawText(String.Format("{0:0.00}", ticketAmount), .PageWidth, .LastStartPos, , FontStyle.Regular, , , True)
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = "Betalt kort i app:", .Right = String.Format("{0:0.00}", ticketAmount)})
@@ -425,7 +416,7 @@ Partial Public Class MainForm
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = "Betalt faktura i app:", .Right = String.Format("{0:0.00}", appIAmount)})
             End If
 
-            If (klarnaAmount <> 0) Then '20.2.27
+            If (klarnaAmount <> 0) Then
                 .DrawText("Betalt Klarna:", 0, .LastEndPos, , FontStyle.Regular)
                 .DrawText(String.Format("{0:0.00}", klarnaAmount), .PageWidth, .LastStartPos, , FontStyle.Regular, , ,
                    True)
@@ -447,7 +438,7 @@ Partial Public Class MainForm
                 fd.Lines.Add(New TransferDayReportLine() With {.Left = "Betalt Vipps:", .Right = String.Format("{0:0.00}", vippsAmount)})
             End If
 
-            '20.4.6.2 digital presentkortsförsäljning
+            'digital presentkortsförsäljning
             If digitalGiftcardAmount <> 0 Then
                 .DrawText("Betalt digitalt presentkort:", 0, .LastEndPos, , FontStyle.Regular)
                 .DrawText(String.Format("{0:0.00}", digitalGiftcardAmount), .PageWidth, .LastStartPos, , FontStyle.Regular, , ,
@@ -482,7 +473,7 @@ Partial Public Class MainForm
            Then SettingsTable.Rows(0)("WeDontUseCashMoney") = False
 
             If (reportType <> ZX_ReportType.None) _
-           And Not SettingsTable.Rows(0)("WeDontUseCashMoney") Then '20.1.0.0
+           And Not SettingsTable.Rows(0)("WeDontUseCashMoney") Then
                 Dim exchangeBox As Long
                 ' The opening float is read from the registry value Exchange under
                 ' RegistryKeyName\Cash, or 0 when absent. This method only reads it.
@@ -516,9 +507,8 @@ Partial Public Class MainForm
             ' State, VatAddProcent and BonusAmount for the control figures.
             Dim slipLine As DataTable = SieHandler.RowsTable
 
-            'Försäljning per användare                                      '20.1.0.0
+            'Försäljning per användare
             If SettingsTable.Rows(0)("PrintUserStatisticsOnReport") = True Then
-                '20.4.3.4
                 Dim totalSum As Decimal = 0
                 ' User and item group statistics are only drawn; they are not added to fd, so the
                 ' stored JSON lacks them.
@@ -534,7 +524,7 @@ Partial Public Class MainForm
                 .LastEndPos += 2
             End If
 
-            '20.2.16 Antal ordrar
+            'Antal ordrar
             If Globals.LicenseInfo.IsAppPresent("NAV2015") Or Globals.LicenseInfo.IsAppPresent("VISMAADMIN") Then
                 Dim numberOfAppSalesOrders As Long
                 ' Invoiced receipts (State 5) are counted as orders, and only with the NAV2015 or
@@ -638,8 +628,8 @@ Partial Public Class MainForm
             If (reportType <> ZX_ReportType.None) Then
                 .LastEndPos += 2
 
-                Dim changeCount As Integer = 0 '20.1.0.0
-                Dim changeSum As Decimal = 0 '20.1.0.0
+                Dim changeCount As Integer = 0
+                Dim changeSum As Decimal = 0
                 Dim appHasTips As Boolean = Globals.LicenseInfo.IsAppPresent("VALNONIA")
                 Dim bonusSum As Decimal = 0
                 Dim freeQuantity As Integer = 0
@@ -654,23 +644,21 @@ Partial Public Class MainForm
                     If fRows.Length > 0 Then
                         If fRows(0)("State") = ReceiptStatus.Normal Then
 
-                            '20.4.7 Changes of freeQuantity and freeValue. Restructure of existing code 
                             If Not signableRow("ArticleID") Is DBNull.Value AndAlso signableRow("ArticleID") > 0 Then
                                 'IF article number is not zero
                                 If signableRow("Price") <> signableRow("SellPrice") And signableRow("Discount") = 0 _
                      And signableRow("State") <> 2 Then
                                     'IF price set in POS but discount zero
                                     'AND IF article state is not free
-                                    changeCount += 1 '20.1.0.0'20.1.9.0 condition modified
+                                    changeCount += 1
                                     ' The price change value includes VAT, with VatAddProcent used
                                     ' as a fraction. Example: Price 100, SellPrice 80 and
                                     ' VatAddProcent 0.25 give (80 - 100) * 1.25 = -25, so a
                                     ' lowered price adds a negative amount.
                                     changeSum += ((signableRow("SellPrice") - signableRow("Price")) *
-                                                (1 + signableRow("VatAddProcent"))) '20.1.0.0
+                                                (1 + signableRow("VatAddProcent")))
                                 End If
                             End If
-                            '20.4.7, restructure non-zero article if-block
 
                             If appHasTips Then
                                 If signableRow("BonusAmount") <> 0 Then bonusSum += signableRow("BonusAmount")
@@ -696,7 +684,7 @@ Partial Public Class MainForm
                 For Each cashRow As DataRow In cash.Rows
                     If cashRow("Quantity") < 0 Then
                         refundCount += Math.Abs(cashRow("Quantity"))
-                        refundSum += Abs(cashRow("Total")) '20.4.5
+                        refundSum += Abs(cashRow("Total"))
                     End If
                 Next
 
