@@ -24,7 +24,7 @@ Partial Public Class CustomersUserControl
     Private Sub GetOrders()
         Dim row As UltraGridRow
         Dim custNumber As String
-        Dim testTable As DataTable
+        Dim ordersTable As DataTable
         Dim app As Object = Nothing
         Try
 
@@ -56,14 +56,14 @@ Partial Public Class CustomersUserControl
                                 ' OrderFilterGrid_InitializeLayout; renaming one makes that layout
                                 ' throw. Single quotes are doubled so a number like O'Hara stays
                                 ' inside the literal as O''Hara.
-                                testTable = New Core.SqlTable(conString, "ViewTable", String.Format("Select DokNr AS OrderNumber, DATUM1 AS OrderDate, " +
+                                ordersTable = New Core.SqlTable(conString, "ViewTable", String.Format("Select DokNr AS OrderNumber, DATUM1 AS OrderDate, " +
                                                              "VAERDE_KRX AS TotalExclVat, TOTALT AS TotalInclVat, INKLMOMS AS InclVat, " +
                                                              "ERREF AS Reference, ERORDER AS YourOrderNumber " +
                                                              "FROM Oof " +
                                                              "WHERE DokTyp='O' AND KundNr='{0}' " +
                                                              "AND MAKUL=0 AND KOPPL_DOK2 IS NULL", custNumber.Replace("'", "''")), False)
 
-                                OrderFilterGrid.Grid.DataSource = testTable
+                                OrderFilterGrid.Grid.DataSource = ordersTable
                             Else
                                 app = New VismaAdk(VismaTools.CompanyPath2016, VismaTools.CommonPath, GetRegistryValue("ApiLogg", False, "Integration\Visma Administration\Connection", "BelvoDex"))
 

@@ -420,11 +420,11 @@ Public Class Globals
             ' StackTrace(2) starts two frames up and StackTrace(1) starts one frame up. The text
             ' therefore reads outermost first: the caller of the caller's caller, then the
             ' caller's caller, then the direct caller of ErrorHandler.
-            Dim st3 As New StackTrace(2)
-            Dim possibleProcedure3 As String = st3.GetFrame(1).GetMethod.Name.ToString & ";" & st3.GetFrame(0).GetMethod.Name.ToString
-            st3 = New StackTrace(1)
-            possibleProcedure3 += ";" & st3.GetFrame(0).GetMethod.Name.ToString
-            Dim myMessage As String = "Exception: " & ex.Message & vbNewLine & vbTab & vbTab & "Stacktrace: " & possibleProcedure3
+            Dim trace As New StackTrace(2)
+            Dim callerNames As String = trace.GetFrame(1).GetMethod.Name.ToString & ";" & trace.GetFrame(0).GetMethod.Name.ToString
+            trace = New StackTrace(1)
+            callerNames += ";" & trace.GetFrame(0).GetMethod.Name.ToString
+            Dim myMessage As String = "Exception: " & ex.Message & vbNewLine & vbTab & vbTab & "Stacktrace: " & callerNames
 
             If LicenseInfo IsNot Nothing And Not Debugger.IsAttached Then
                 Dim sendExceptionInfo As New ExceptionLogInfo
@@ -433,7 +433,7 @@ Public Class Globals
                     If Not ex.InnerException Is Nothing Then
                         .InnerExcption = ex.InnerException.ToString
                     End If
-                    .StackTrace = possibleProcedure3
+                    .StackTrace = callerNames
                     .ExtraInfo = Message
                     ' ClientTable must already hold the company row whenever LicenseInfo is set.
                     ' Its org number, name and address go into the report.

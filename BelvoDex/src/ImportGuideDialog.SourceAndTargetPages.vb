@@ -209,19 +209,19 @@ Partial Public Class ImportGuideDialog
                 ' with them after this handler returns.
                 Static normalFont As System.Drawing.Font = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Regular)
                 Static boldFont As System.Drawing.Font = New System.Drawing.Font(ConfirmRichTextBox.Font, FontStyle.Bold)
-                Dim T1 As String
-                Dim T2 As String
-                Dim T3 As String
+                Dim headingText As String
+                Dim sourceAndTargetText As String
+                Dim copyText As String
                 Dim mySummary As String
-                T1 = "Tryck Nästa för att utföra följande:"
-                T2 = "Data källa: " & Chr(9) & DataSourceFileNameTextBox.Text & vbCrLf
-                T2 = T2 & "Data typ: " & Chr(9) & Chr(9) & "Excel (Microsoft.Jet.OLEDB.4.0)" & vbCrLf & vbCrLf
-                T2 = T2 & "Måltabell: " & Chr(9) & "Varor" & vbCrLf
-                T2 = T2 & "Måltyp: " & Chr(9) & Chr(9) & "Microsoft SQL" & vbCrLf & vbCrLf
-                T2 = T2 & IIf(TemplateSaveFileNameTextBox.Text.Length > 0, "Importmall: " & Chr(9) & TemplateSaveFileNameTextBox.Text, "")
-                T3 = "Kopiera " & (mySourceTable.Rows.Count - 1).ToString & " rader från " & System.IO.Path.GetFileName(DataSourceFileNameTextBox.Text) & " till tabell " & Me.TargetTableComboBox.Text
-                T3 = T3 & IIf(TemplateSaveFileNameTextBox.Text.Length > 0, vbCrLf & "Spara importmall till " & TemplateSaveFileNameTextBox.Text, "")
-                mySummary = T1 & vbCrLf & vbCrLf & T2 & vbCrLf & vbCrLf & T3
+                headingText = "Tryck Nästa för att utföra följande:"
+                sourceAndTargetText = "Data källa: " & Chr(9) & DataSourceFileNameTextBox.Text & vbCrLf
+                sourceAndTargetText = sourceAndTargetText & "Data typ: " & Chr(9) & Chr(9) & "Excel (Microsoft.Jet.OLEDB.4.0)" & vbCrLf & vbCrLf
+                sourceAndTargetText = sourceAndTargetText & "Måltabell: " & Chr(9) & "Varor" & vbCrLf
+                sourceAndTargetText = sourceAndTargetText & "Måltyp: " & Chr(9) & Chr(9) & "Microsoft SQL" & vbCrLf & vbCrLf
+                sourceAndTargetText = sourceAndTargetText & IIf(TemplateSaveFileNameTextBox.Text.Length > 0, "Importmall: " & Chr(9) & TemplateSaveFileNameTextBox.Text, "")
+                copyText = "Kopiera " & (mySourceTable.Rows.Count - 1).ToString & " rader från " & System.IO.Path.GetFileName(DataSourceFileNameTextBox.Text) & " till tabell " & Me.TargetTableComboBox.Text
+                copyText = copyText & IIf(TemplateSaveFileNameTextBox.Text.Length > 0, vbCrLf & "Spara importmall till " & TemplateSaveFileNameTextBox.Text, "")
+                mySummary = headingText & vbCrLf & vbCrLf & sourceAndTargetText & vbCrLf & vbCrLf & copyText
                 With Me.ConfirmRichTextBox
                     .SelectAll()
                     'Reset selection to normal text
@@ -230,12 +230,12 @@ Partial Public Class ImportGuideDialog
                     .Text = mySummary
 
                     .SelectionStart = 0
-                    .SelectionLength = T1.Length
+                    .SelectionLength = headingText.Length
                     .SelectionFont = boldFont
-                    ' T3 is the tail of mySummary and is located by its first word. The bold range
-                    ' on T1 and the bullet range on T3 rely on the parts staying in this order.
+                    ' copyText is the tail of mySummary and is located by its first word. The bold range
+                    ' on headingText and the bullet range on copyText rely on the parts staying in this order.
                     .SelectionStart = mySummary.IndexOf("Kopiera")
-                    .SelectionLength = T3.Length
+                    .SelectionLength = copyText.Length
                     .BulletIndent = 30
                     .SelectionBullet = True
                     ' Collapses the selection so no text is left highlighted.

@@ -89,10 +89,10 @@ Partial Public Class MainForm
                                         ' The part before "PSN" (minus the separating character)
                                         ' goes to the left edge. The part from "PSN" on goes to
                                         ' the page width, so both share one row.
-                                        Dim txt1 = txt.Substring(0, txt.IndexOf("PSN") - 1)
-                                        Dim txt2 = txt.Substring(txt.IndexOf("PSN"))
-                                        .DrawText(txt1.Trim(), 0, .PosTop, FontStyle.Regular, False, False, True, "Black")
-                                        .DrawText(txt2.Trim(), .PageWith, .PosTop, FontStyle.Regular, True, False, True, "Black")
+                                        Dim textBeforePsn = txt.Substring(0, txt.IndexOf("PSN") - 1)
+                                        Dim textFromPsn = txt.Substring(txt.IndexOf("PSN"))
+                                        .DrawText(textBeforePsn.Trim(), 0, .PosTop, FontStyle.Regular, False, False, True, "Black")
+                                        .DrawText(textFromPsn.Trim(), .PageWith, .PosTop, FontStyle.Regular, True, False, True, "Black")
                                     Else
                                         .DrawText(txt.TrimStart(), 0, .PosTop, FontStyle.Regular, False, False, True, "Black")
                                     End If

@@ -142,50 +142,50 @@ Partial Public Class MainForm
 
                 Case "Valnonia.Filter.Food"
 
-                    Dim cf1cond1 = New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    Dim categoryCondition = New Infragistics.Win.UltraWinGrid.FilterCondition()
                     ' Match treats the compare value as a regular expression, so any Category
                     ' containing "Mat" passes.
-                    cf1cond1.CompareValue = "Mat"
-                    cf1cond1.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
+                    categoryCondition.CompareValue = "Mat"
+                    categoryCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Category").FilterConditions.Add(cf1cond1)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Category").FilterConditions.Add(categoryCondition)
 
-                    Dim cf1cond2 As New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    Dim statusCondition As New Infragistics.Win.UltraWinGrid.FilterCondition()
                     ' Food, Drinks and Hot show status below 3, and Pushed shows exactly status 3,
                     ' so the two groups never overlap.
-                    cf1cond2.CompareValue = 3
-                    cf1cond2.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
+                    statusCondition.CompareValue = 3
+                    statusCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(cf1cond2)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(statusCondition)
                     ' And requires both the Category condition and the Status condition to hold.
                     myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters.LogicalOperator = Infragistics.Win.UltraWinGrid.FilterLogicalOperator.And
                 Case "Valnonia.Filter.Drinks"
 
-                    Dim cf1cond1 = New Infragistics.Win.UltraWinGrid.FilterCondition()
-                    cf1cond1.CompareValue = "Dryck"
-                    cf1cond1.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
+                    Dim categoryCondition = New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    categoryCondition.CompareValue = "Dryck"
+                    categoryCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Category").FilterConditions.Add(cf1cond1)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Category").FilterConditions.Add(categoryCondition)
 
-                    Dim cf1cond2 As New Infragistics.Win.UltraWinGrid.FilterCondition()
-                    cf1cond2.CompareValue = 3
-                    cf1cond2.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
+                    Dim statusCondition As New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    statusCondition.CompareValue = 3
+                    statusCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(cf1cond2)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(statusCondition)
                     myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters.LogicalOperator = Infragistics.Win.UltraWinGrid.FilterLogicalOperator.And
                 Case "Valnonia.Filter.Hot"
 
-                    Dim cf1cond1 = New Infragistics.Win.UltraWinGrid.FilterCondition()
-                    cf1cond1.CompareValue = True
-                    cf1cond1.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
+                    Dim hotCondition = New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    hotCondition.CompareValue = True
+                    hotCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Hot").FilterConditions.Add(cf1cond1)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Hot").FilterConditions.Add(hotCondition)
 
-                    Dim cf1cond2 As New Infragistics.Win.UltraWinGrid.FilterCondition()
-                    cf1cond2.CompareValue = 3
-                    cf1cond2.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
+                    Dim statusCondition As New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    statusCondition.CompareValue = 3
+                    statusCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.LessThan
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(cf1cond2)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(statusCondition)
                     myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters.LogicalOperator = Infragistics.Win.UltraWinGrid.FilterLogicalOperator.And
 
                 Case "Valnonia.Filter.Pushed"
@@ -196,11 +196,11 @@ Partial Public Class MainForm
                         If row.Hidden Then row.Hidden = False
                     Next
 
-                    Dim cf1cond2 As New Infragistics.Win.UltraWinGrid.FilterCondition()
-                    cf1cond2.CompareValue = 3
-                    cf1cond2.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
+                    Dim statusCondition As New Infragistics.Win.UltraWinGrid.FilterCondition()
+                    statusCondition.CompareValue = 3
+                    statusCondition.ComparisionOperator = Infragistics.Win.UltraWinGrid.FilterComparisionOperator.Match
 
-                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(cf1cond2)
+                    myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0).ColumnFilters("Status").FilterConditions.Add(statusCondition)
 
                     Dim band2 As UltraGridBand = myValnoniaBongTabUserControl.UltraGrid1.DisplayLayout.Bands(0)
                     band2.Columns("ReadyDateTime").Hidden = False
