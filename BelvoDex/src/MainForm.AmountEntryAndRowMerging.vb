@@ -18,7 +18,7 @@ Partial Public Class MainForm
 						myRowID = CInt(myActiveRow.Cells("RowID").Value)
 						Dim myRow As DataRow = GetCashRow(myRowID, "RowID")
 						' State 0 is raised to 1 when the row is edited. Any other state is kept.
-						If myRow("State") = 0 Then myRow("State") = 1
+						If myRow("State") = RowStates.Order Then myRow("State") = RowStates.Reciept
 						myTableHasChanged = True
 
 						' The discount-quantity path only applies when more than one unit is

@@ -142,7 +142,7 @@ Partial Public Class MainForm
         Try
             Dim row As DataRow = GetCashRow(myRowID, "RowID")
             If row IsNot Nothing Then
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
 
                 ' IncreaseDiscountQuantity runs before CalcRow, so the recalculation sees whatever
                 ' it sets on the row.
@@ -170,7 +170,7 @@ Partial Public Class MainForm
         Try
             Dim row As DataRow = GetCashRow(myRowID, "RowID")
             If row IsNot Nothing Then
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
                 ' This checks the price already on the row, before the new price is applied in
                 ' CalcRow.
                 If row("PriceInclVat") = 0 Then row("Discount") = 0
@@ -208,7 +208,7 @@ Partial Public Class MainForm
                     End If
                 End If
 
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
                 CalcRow(row, , , Procent)
                 SumTotalsAndRecalcPayedAmount(True)
                 SetButtonState()
@@ -234,7 +234,7 @@ Partial Public Class MainForm
 
             For Each Row As DataRow In RowsTable.Rows
                 ' State is set on every row, including rows that are then skipped.
-                If Row("State") = 0 Then Row("State") = 1
+                If Row("State") = RowStates.Order Then Row("State") = RowStates.Reciept
 
                 ' Articles flagged NeverDiscountThisArticle are skipped. Articles missing from
                 ' ArticlesTable, or with a null flag, are still discounted.
@@ -285,7 +285,7 @@ Partial Public Class MainForm
             ' Rows skipped below keep the discount of 0 set above. The amount actually deducted
             ' can then be less than the amount given.
             For Each Row As DataRow In RowsTable.Rows
-                If Row("State") = 0 Then Row("State") = 1
+                If Row("State") = RowStates.Order Then Row("State") = RowStates.Reciept
 
                 If (LicenseInfo.IsAppPresent("TABLENOTE") = True Or LicenseInfo.IsAppPresent("PINCHOS")) Then
                     Dim articleRows() As DataRow = ArticlesTable.Select(String.Format("ID={0}", Row("ArticleID")))
@@ -350,7 +350,7 @@ Partial Public Class MainForm
                 End If
 
                 row.BeginEdit()
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
 
                 Dim descText As String = row("Description").ToString
                 ' The text is appended on a new line below the existing description.
@@ -428,19 +428,19 @@ Partial Public Class MainForm
             ' Each optional argument left as Nothing keeps the value already on the row.
             If quantity IsNot Nothing Then
                 row("Quantity") = quantity
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
             End If
 
             If price IsNot Nothing Then
                 row("PriceInclVat") = price
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
                 ' Setting the price to zero also clears the discount.
                 If price = 0 Then row("Discount") = 0
             End If
 
             If discount IsNot Nothing Then
                 row("Discount") = discount
-                If row("State") = 0 Then row("State") = 1
+                If row("State") = RowStates.Order Then row("State") = RowStates.Reciept
             End If
 
             infoStr = String.Format("Summerat rad Nummer:{0} Antal: {1} Pris: {2} Rabatt: {3}", row("Number").ToString(), row("Quantity").ToString(), row("PriceInclVat").ToString(), row("Discount").ToString())
