@@ -1,5 +1,5 @@
-' The designer part that Visma_eAccounting_SettingsDialog.designer.vb's InitializeComponent needs: the controls it creates
-' that no other part declares, the components container, Dispose and the constructor that runs InitializeComponent.
+' The designer part of Visma_eAccounting_SettingsDialog: the controls that InitializeComponent (Visma_eAccounting_SettingsDialog.designer.vb)
+' creates, the components container, Dispose and the constructor that runs InitializeComponent.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Visma_eAccounting_SettingsDialog
 

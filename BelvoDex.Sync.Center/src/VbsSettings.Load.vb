@@ -1,4 +1,4 @@
-' The load of VbsSettings' stored settings, which OkUltraButton_Click writes and no part reads back into the dialog.
+' The load of VbsSettings' stored settings, which OkUltraButton_Click writes, back into the dialog.
 Partial Public Class VbsSettings
 
     Private Sub VbsSettings_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -2,7 +2,7 @@ Imports BelvoDex.Core
 Imports BelvoDex.Sync.Dynamics.NAV
 Imports Infragistics.Win.UltraWinGrid
 
-' The members of Nav2015Settings that the other parts use and no part holds: its registry location, the load of the
+' Members of Nav2015Settings: its registry location, the load of the
 ' stored settings that OkUltraButton_Click and the FormClosing handler write, the company list from the NAV system
 ' service, the stacking of the group boxes and the handlers of the controls' events.
 Partial Public Class Nav2015Settings

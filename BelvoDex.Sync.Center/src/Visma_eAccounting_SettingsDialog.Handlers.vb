@@ -1,4 +1,4 @@
-' Handlers of Visma_eAccounting_SettingsDialog that the dialog calls or whose events no part handles.
+' Handlers of Visma_eAccounting_SettingsDialog's controls.
 Partial Public Class Visma_eAccounting_SettingsDialog
 
     ''' <summary>
