@@ -340,7 +340,6 @@ namespace BelvoDex.Common
             {
                 DataRow newRow;
                 newRow = myTable.NewRow();
-                newRow = myTable.NewRow();
                 newRow["Date"] = thisDate;
                 newRow["CashID"] = cashId;
                 newRow["AccountNumber"] = accountNumber;

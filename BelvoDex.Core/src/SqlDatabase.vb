@@ -61,7 +61,6 @@ Public Class SqlDatabase
             Else
                 'Tom Setup-rad
                 oRow = resTable.NewRow
-                oRow = resTable.NewRow
                 oRow("DatabaseVersion") = 1
                 oRow("CashSalesInclVAT") = True
                 oRow("CashWelcomeMessage") = "Välkommen"
