@@ -325,8 +325,7 @@ namespace BelvoDex.Common
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                throw ex2;
+                throw ex;
             }
         }
 
@@ -352,8 +351,7 @@ namespace BelvoDex.Common
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                throw ex2;
+                throw ex;
             }
         }
 
@@ -370,8 +368,7 @@ namespace BelvoDex.Common
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                throw ex2;
+                throw ex;
             }
         }
 
@@ -394,8 +391,7 @@ namespace BelvoDex.Common
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                throw ex2;
+                throw ex;
             }
         }
 
@@ -416,8 +412,7 @@ namespace BelvoDex.Common
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                throw ex2;
+                throw ex;
             }
         }
 
@@ -440,8 +435,7 @@ namespace BelvoDex.Common
                     if (rows.Length > 0)
                     {
                         DataRow row = rows[0];
-                        DataRow dataRow = row;
-                        row["Amount"] = Operators.AddObject(dataRow["Amount"], dr["Amount"]);
+                        row["Amount"] = Operators.AddObject(row["Amount"], dr["Amount"]);
                     }
                     else
                     {
@@ -456,7 +450,6 @@ namespace BelvoDex.Common
                 // On any error, the exception is cleared and the rows merged so far are returned
                 // instead of throwing.
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 ProjectData.ClearProjectError();
                 return outTable;
             }

@@ -37,11 +37,9 @@ Public Class NetLib
     ''' <param name="html">The html string to strip tags from.</param>
     ''' <returns>html without tags</returns>
     Public Shared Function StripHtmlTags(html As String) As String
-        Dim newHtml As String
         ' The lazy match stops at the first '>', and (.|\n) lets a tag span lines. For example,
         ' "a<b>c</b>" becomes "ac". A '>' inside an attribute value ends the match early.
-        newHtml = Regex.Replace(html, "<(.|\n)*?>", String.Empty)
-        Return (newHtml)
+        Return Regex.Replace(html, "<(.|\n)*?>", String.Empty)
     End Function
 
     Public Class NetLibException

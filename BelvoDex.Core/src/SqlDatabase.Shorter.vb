@@ -705,8 +705,7 @@ Public Class SqlDatabase
     Public Function GetConnectionStringFromClientFile(ByVal clientFile) As String
         Try
             Dim reader As New INIReader(clientFile)
-            Dim fileConnectionString As String = reader.ReadString("Database", "ConnectionString")
-            Return fileConnectionString
+            Return reader.ReadString("Database", "ConnectionString")
         Catch ex As Exception
             Return String.Empty.ToString
         End Try

@@ -1182,8 +1182,7 @@ Public Class SqlDatabase
             Dim dbname As String = GetDataFromConnectionString(connectionString, "Initial Catalog")
             Dim sqlString As String = String.Format("select max(backup_finish_date) as last_backup_date{0}from msdb..backupset{0}where database_name='{1}'", vbNewLine, Replace(dbname, "'", "''"))
             Dim SQL As SQLData = New SQLData(connectionString)
-            Dim dato As Object = SQL.RunQuery(sqlString, True, False, 0)
-            Return CDate(dato)
+            Return CDate(SQL.RunQuery(sqlString, True, False, 0))
 
         Catch ex As Exception
             Throw ex
@@ -1371,12 +1370,8 @@ Public Class SqlDatabase
     ''' </summary>
     Public Function GetConnectionStringFromClientFile(ByVal clientFile As Object) As String
         Try
-            Dim res As String
-
             Dim ini As INIReader = New INIReader(CStr(clientFile))
-            res = ini.ReadString("Database", "ConnectionString")
-
-            Return res
+            Return ini.ReadString("Database", "ConnectionString")
 
         Catch ex As Exception
             Return String.Empty.ToString()
