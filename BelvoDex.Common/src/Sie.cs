@@ -81,7 +81,7 @@ namespace BelvoDex.Common
                     {
                         i = checked(i + 1L);
 
-                        SliceCashRowsWhere = Conversions.ToString(SliceCashRowsWhere + Operators.ConcatenateObject(Interaction.IIf(SliceCashRowsWhere.Length > 0, ",", ""), dr["ID"].ToString()));
+                        SliceCashRowsWhere = SliceCashRowsWhere + Operators.ConcatenateObject(Interaction.IIf(SliceCashRowsWhere.Length > 0, ",", ""), dr["ID"].ToString());
 
                         // A slice of receipt IDs is flushed when the CreatedDate changes or the
                         // last receipt is reached, so rows and payments are fetched with one IN
@@ -192,18 +192,18 @@ namespace BelvoDex.Common
                         {
                             // Sales and VAT are booked as negative amounts (credit), and payments
                             // as positive amounts (debit), so a balanced period sums to zero.
-                            this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(dr["SalesAccountNumber"]), "", (decimal)((amount + moms1Amount + moms2Amount + moms3Amount) * (-1)), thisJournalNumber, false);
+                            this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(dr["SalesAccountNumber"]), "", (amount + moms1Amount + moms2Amount + moms3Amount) * (-1), thisJournalNumber, false);
                         }
                         else
                         {
-                            this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(dr["SalesAccountNumber"]), "", (decimal)(amount * (-1)), thisJournalNumber, false);
+                            this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(dr["SalesAccountNumber"]), "", amount * (-1), thisJournalNumber, false);
 
                             if (moms1Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(1)["AccountNumber"]), "", (decimal)(moms1Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(1)["AccountNumber"]), "", moms1Amount * (-1), thisJournalNumber, false);
                             if (moms2Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(2)["AccountNumber"]), "", (decimal)(moms2Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(2)["AccountNumber"]), "", moms2Amount * (-1), thisJournalNumber, false);
                             if (moms3Amount != 0)
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(3)["AccountNumber"]), "", (decimal)(moms3Amount * (-1)), thisJournalNumber, false);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDate"]), Conversions.ToLong(this.GetVatRow(3)["AccountNumber"]), "", moms3Amount * (-1), thisJournalNumber, false);
 
                         }
 
@@ -217,7 +217,7 @@ namespace BelvoDex.Common
                             if (costAmount != 0)
                             {
                                 this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(dr["CostAccountNumber"]), "", costAmount, thisJournalNumber, true);
-                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(SettingsTable.Rows[0]["StockAccountNumber"]), "", (decimal)(costAmount * (-1)), thisJournalNumber, true);
+                                this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(dr["CreatedDateTime"]), Conversions.ToLong(SettingsTable.Rows[0]["StockAccountNumber"]), "", costAmount * (-1), thisJournalNumber, true);
                             }
 
                         }

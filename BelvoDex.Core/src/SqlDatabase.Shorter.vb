@@ -707,7 +707,7 @@ Public Class SqlDatabase
             Dim reader As New INIReader(clientFile)
             Return reader.ReadString("Database", "ConnectionString")
         Catch ex As Exception
-            Return String.Empty.ToString
+            Return String.Empty
         End Try
     End Function
 End Class

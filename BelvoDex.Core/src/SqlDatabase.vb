@@ -1374,7 +1374,7 @@ Public Class SqlDatabase
             Return ini.ReadString("Database", "ConnectionString")
 
         Catch ex As Exception
-            Return String.Empty.ToString()
+            Return String.Empty
 
         End Try
     End Function
