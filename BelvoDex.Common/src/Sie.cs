@@ -1,6 +1,5 @@
 using System;
 using System.Data;
-using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using BelvoDex.Core;
@@ -122,7 +121,7 @@ namespace BelvoDex.Common
                         thisJournalNumber = 0;
                         // Every row here was loaded by a CashID taken from cashTable, so the
                         // lookup finds the receipt. A null JournalNumber counts as 0.
-                        DataRow[] rows = cashTable.Select(string.Format("ID={0}", RuntimeHelpers.GetObjectValue(dr["CashID"])));
+                        DataRow[] rows = cashTable.Select(string.Format("ID={0}", dr["CashID"]));
                         if (rows[0]["JournalNumber"] != Convert.DBNull)
                         {
                             thisJournalNumber = Conversions.ToInteger(rows[0]["JournalNumber"]);
@@ -169,7 +168,7 @@ namespace BelvoDex.Common
                             // below is 160.
                             moms = Conversions.ToDecimal(Operators.MultiplyObject(totalPrice, dr["VatSubtractProcent"]));
 
-                            object vatId = RuntimeHelpers.GetObjectValue(dr["VatID"]);
+                            object vatId = dr["VatID"];
                             if (Operators.ConditionalCompareObjectEqual(vatId, 1, false))
                                 moms1Amount += moms;
                             else if (Operators.ConditionalCompareObjectEqual(vatId, 2, false))
@@ -230,7 +229,7 @@ namespace BelvoDex.Common
                             dr["AccountNumber"] = "1910";//default cash account
 
                         thisJournalNumber = 0;
-                        DataRow[] rows = cashTable.Select(string.Format("ID={0}", RuntimeHelpers.GetObjectValue(dr["CashID"])));
+                        DataRow[] rows = cashTable.Select(string.Format("ID={0}", dr["CashID"]));
                         if (rows[0]["JournalNumber"] != Convert.DBNull)
                         {
                             thisJournalNumber = Conversions.ToInteger(rows[0]["JournalNumber"]);
@@ -239,7 +238,7 @@ namespace BelvoDex.Common
                         // The payment date is cut to the day by formatting as yyyy-MM-dd and
                         // parsing it back. The amount is converted with CurrencyExchange ×
                         // CurrencyAmount, for example 10 × 2.5 = 25.
-                        this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(string.Format("{0:yyyy-MM-dd}", RuntimeHelpers.GetObjectValue(dr["CreatedDateTime"]))), Conversions.ToLong(dr["AccountNumber"]), "", Conversions.ToDecimal(Operators.MultiplyObject(dr["CurrencyExchange"], dr["CurrencyAmount"])), thisJournalNumber, false);
+                        this.SieInsertResultRow(ref returnTable, Conversions.ToLong(dr["CashID"]), Conversions.ToDate(string.Format("{0:yyyy-MM-dd}", dr["CreatedDateTime"])), Conversions.ToLong(dr["AccountNumber"]), "", Conversions.ToDecimal(Operators.MultiplyObject(dr["CurrencyExchange"], dr["CurrencyAmount"])), thisJournalNumber, false);
 
                     }
                     // From here on there is one row per account number. Any Date, CashID and
@@ -254,10 +253,10 @@ namespace BelvoDex.Common
                     {
                         // Account numbers not found in AccountTable get an empty name rather than
                         // being dropped.
-                        DataRow[] rows = accountTable.Select(string.Format("Number={0}", RuntimeHelpers.GetObjectValue(dr["AccountNumber"])));
+                        DataRow[] rows = accountTable.Select(string.Format("Number={0}", dr["AccountNumber"]));
                         if (rows.Length > 0)
                         {
-                            dr["AccountName"] = RuntimeHelpers.GetObjectValue(rows[0]["Name"]);
+                            dr["AccountName"] = rows[0]["Name"];
                         }
                         else
                         {
@@ -268,7 +267,7 @@ namespace BelvoDex.Common
                         // works on the figures as they will be shown. The double sum is then
                         // rounded to three decimals to drop binary noise, for example 0.1 + 0.2
                         // giving 0.30000000000000004.
-                        tmpStr = string.Format("{0:0.00}", RuntimeHelpers.GetObjectValue(dr["Amount"]));
+                        tmpStr = string.Format("{0:0.00}", dr["Amount"]);
                         amountSum += Conversions.ToDouble(tmpStr);
                     }
                     tmpStr = string.Format("{0:0.000}", amountSum);
@@ -279,7 +278,7 @@ namespace BelvoDex.Common
                     // summary totals zero.
                     if (amountSum != 0.0)
                     {
-                        DataRow[] rows = returnTable.Select(string.Format("AccountNumber='{0}'", RuntimeHelpers.GetObjectValue(SettingsTable.Rows[0]["RoundOffAccountNumber"])));
+                        DataRow[] rows = returnTable.Select(string.Format("AccountNumber='{0}'", SettingsTable.Rows[0]["RoundOffAccountNumber"]));
                         if (rows.Length > 0)
                         {
                             rows[0]["Amount"] = Operators.SubtractObject(rows[0]["Amount"], amountSum);
@@ -289,7 +288,7 @@ namespace BelvoDex.Common
 
                             string accountName = "";
 
-                            DataRow[] rows2 = accountTable.Select(string.Format("Number={0}", RuntimeHelpers.GetObjectValue(SettingsTable.Rows[0]["RoundOffAccountNumber"])));
+                            DataRow[] rows2 = accountTable.Select(string.Format("Number={0}", SettingsTable.Rows[0]["RoundOffAccountNumber"]));
                             if (rows2.Length > 0)
                             {
                                 accountName = Conversions.ToString(rows2[0]["Name"]);
@@ -431,7 +430,7 @@ namespace BelvoDex.Common
             {
                 foreach (DataRow dr in inTable.Rows)
                 {
-                    DataRow[] rows = outTable.Select(string.Format("AccountNumber={0}", RuntimeHelpers.GetObjectValue(dr["AccountNumber"])));
+                    DataRow[] rows = outTable.Select(string.Format("AccountNumber={0}", dr["AccountNumber"]));
                     if (rows.Length > 0)
                     {
                         DataRow row = rows[0];
