@@ -151,7 +151,7 @@ Public Class SqlDatabase
 
             RaiseEvent StatusChanged(Status.CreateDatabase)
 
-            If DB.CreateDatabase(databaseName, path) = True Then
+            If DB.CreateDatabase(databaseName, path) Then
                 RaiseEvent StatusChanged(Status.CreateTables)
                 DB.CreateTables()
             End If

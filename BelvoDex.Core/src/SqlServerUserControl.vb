@@ -44,7 +44,7 @@ Public Class SqlServerUserControl
                         Dim ver As String = DirectCast(sKey.GetValue("Version"), String)
                         If ver IsNot Nothing Then
                             ' Any version string containing 11.0 counts, for example 11.0.2100.60.
-                            If ver.Contains("11.0") = True Then
+                            If ver.Contains("11.0") Then
                                 myLocalDbSql2012 = myLocalDbVersion
                             End If
                         End If
@@ -59,7 +59,7 @@ Public Class SqlServerUserControl
                         Using sKey As RegistryKey = hkLocalMachine.OpenSubKey("SOFTWARE\Microsoft\Microsoft SQL Server\MSSQL11E.LOCALDB\MSSQLServer\CurrentVersion", False)
                             Dim ver As String = DirectCast(sKey.GetValue("Version"), String)
                             If ver IsNot Nothing Then
-                                If ver.Contains("11.0") = True Then
+                                If ver.Contains("11.0") Then
                                     myLocalDbSql2012 = myLocalDbVersion
                                 End If
                             End If
@@ -229,7 +229,7 @@ Public Class SqlServerUserControl
 
             If DatabasePathTextBox.Text.Length > 0 Then
                 ' The folder is created on this machine, and any failure propagates to the caller.
-                If System.IO.Directory.Exists(DatabasePathTextBox.Text) = False Then
+                If Not System.IO.Directory.Exists(DatabasePathTextBox.Text) Then
                     System.IO.Directory.CreateDirectory(DatabasePathTextBox.Text)
                 End If
             End If
@@ -307,13 +307,13 @@ Public Class SqlServerUserControl
 
     Private Sub PasswordCharCheckBox_CheckedChanged(sender As Object, e As EventArgs) Handles PasswordCharCheckBox.CheckedChanged
         ' An empty string converts to the character 0, which turns masking off.
-        PasswordTextBox.PasswordChar = IIf(PasswordCharCheckBox.Checked = True, "", "*")
+        PasswordTextBox.PasswordChar = IIf(PasswordCharCheckBox.Checked, "", "*")
     End Sub
 
     Private Function ConnectionGetConnectionString() As String
         Dim builder As New SqlClient.SqlConnectionStringBuilder
         builder.DataSource = ServerNameComboBox.Text
-        If IntegratedRadioButton.Checked = True Then
+        If IntegratedRadioButton.Checked Then
             builder.IntegratedSecurity = True
         Else
             ' This keeps the password readable in ConnectionString after the connection opens.

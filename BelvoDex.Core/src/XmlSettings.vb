@@ -11,10 +11,10 @@ Public Class XmlSettings
 		mySettingsXmlFile = SettingsXmlFile
 		' Only the extension becomes "xsd", so "settings.xml" pairs with "settings.xsd".
 		mySettingsXsdFile = Path.ChangeExtension(SettingsXmlFile, ".xsd")
-		If Directory.Exists(Path.GetDirectoryName(mySettingsXmlFile)) = False Then
+		If Not Directory.Exists(Path.GetDirectoryName(mySettingsXmlFile)) Then
 			Directory.CreateDirectory(Path.GetDirectoryName(mySettingsXmlFile))
 		End If
-		If File.Exists(mySettingsXmlFile) = False Then
+		If Not File.Exists(mySettingsXmlFile) Then
 			mySettingsTable = New DataTable("Settings")
 			mySettingsTable.Columns.Add(New DataColumn("Created", GetType(Date)))
 			Dim r As DataRow = mySettingsTable.NewRow

@@ -121,7 +121,7 @@ Public Class PrintDocument
 
     Public Function ShowPreview() As Boolean
 
-        If ShowMargin = True Then
+        If ShowMargin Then
             AddMargins()
         End If
 
@@ -319,13 +319,13 @@ Public Class PrintDocument
             Item.fontAttributes = Me.FontAttributes
         End If
 
-        If rightAlign = True Then
+        If rightAlign Then
             Item.rightAlign = rightAlign
         Else
             Item.rightAlign = Me.RightAlign
         End If
 
-        If centerAlign = True Then
+        If centerAlign Then
             Item.centerAlign = centerAlign
         Else
             Item.centerAlign = Me.CenterAlign
@@ -375,7 +375,7 @@ Public Class PrintDocument
         If FontSize = Nothing Then FontSize = Me.FontSize
         If fontAttributes = Nothing Then fontAttributes = Me.FontAttributes
 
-        If ReturnRowArray = False Then
+        If Not ReturnRowArray Then
             ' Defaults to the content height left below posTop. Example: 297 - 40 - (10 + 10) =
             ' 237 mm.
             If maxHeight = Nothing Then maxHeight = Me.PageHeight - posTop - (Me.TopMargin + Me.BottomMargin)
@@ -451,7 +451,7 @@ Public Class PrintDocument
         End If
 
         'add text to page'
-        If ReturnRowArray = False Then
+        If Not ReturnRowArray Then
             ' InsideDoc raises OutOfPageException when the block would pass the bottom margin.
             If InsideDoc(posTop + Leng) Then
 
@@ -524,13 +524,13 @@ Public Class PrintDocument
             Item.fontAttributes = Me.FontAttributes
         End If
 
-        If rightAlign = True Then
+        If rightAlign Then
             Item.rightAlign = rightAlign
         Else
             Item.rightAlign = Me.RightAlign
         End If
 
-        If centerAlign = True Then
+        If centerAlign Then
             Item.centerAlign = centerAlign
         Else
             Item.centerAlign = Me.CenterAlign
@@ -625,10 +625,10 @@ Public Class PrintDocument
                 pagecontent.Text = pagecontent.Text.Replace("%PAGENUM%", CurrentPage + 1).Replace("%PAGECOUNT%", Pages.Count)
                 Dim brush As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(pagecontent.Color))
                 ' For right alignment, posLeft is the right edge of the text.
-                If pagecontent.rightAlign = True Then pagecontent.posLeft = pagecontent.posLeft - e.Graphics.MeasureString(pagecontent.Text, font).Width
+                If pagecontent.rightAlign Then pagecontent.posLeft = pagecontent.posLeft - e.Graphics.MeasureString(pagecontent.Text, font).Width
                 ' Centering uses the full PageWidth and ignores margins, then adds posLeft as an
                 ' offset. Example: 50 mm of text on a 210 mm page with posLeft 0 starts at x = 80.
-                If pagecontent.centerAlign = True Then pagecontent.posLeft = pagecontent.posLeft + ((PageWidth - e.Graphics.MeasureString(pagecontent.Text, font).Width) / 2)
+                If pagecontent.centerAlign Then pagecontent.posLeft = pagecontent.posLeft + ((PageWidth - e.Graphics.MeasureString(pagecontent.Text, font).Width) / 2)
 
                 Using sf As New StringFormat
                     e.Graphics.DrawString(pagecontent.Text, font, brush, pagecontent.posLeft, pagecontent.posTop, sf)
@@ -644,9 +644,9 @@ Public Class PrintDocument
                 End If
                 pagecontent.Text = pagecontent.Text.Replace("%PAGENUM%", CurrentPage + 1).Replace("%PAGECOUNT%", Pages.Count)
                 Dim brush As System.Drawing.SolidBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromName(pagecontent.Color))
-                If pagecontent.rightAlign = True Then pagecontent.posLeft = pagecontent.posLeft - e.Graphics.MeasureString(pagecontent.Text, font).Width
+                If pagecontent.rightAlign Then pagecontent.posLeft = pagecontent.posLeft - e.Graphics.MeasureString(pagecontent.Text, font).Width
                 ' Vertical text is centered on posLeft itself, not across the page.
-                If pagecontent.centerAlign = True Then pagecontent.posLeft = pagecontent.posLeft - (e.Graphics.MeasureString(pagecontent.Text, font).Width / 2)
+                If pagecontent.centerAlign Then pagecontent.posLeft = pagecontent.posLeft - (e.Graphics.MeasureString(pagecontent.Text, font).Width / 2)
 
                 Dim format As New StringFormat
                 format.FormatFlags = StringFormatFlags.DirectionVertical
@@ -655,7 +655,7 @@ Public Class PrintDocument
                 format.Dispose()
                 font.Dispose()
                 brush.Dispose()
-            ElseIf pagecontent.Type = "Margins" And showMarginDone = False Then
+            ElseIf pagecontent.Type = "Margins" And Not showMarginDone Then
                 Dim pen As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.LightGray, pagecontent.PenWidth)
 
                 e.Graphics.DrawLine(pen, Me.LeftMargin, 0, Me.LeftMargin, e.PageBounds.Height)
