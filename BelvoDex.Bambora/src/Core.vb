@@ -725,9 +725,6 @@ Public Class Core
 
                 Dim terminalInfo As Connect2T.GetInformationRequest = New Connect2T.GetInformationRequest
                 _terminalConnection.SendRequest(terminalInfo)
-
-                If (ConnectionSuccessEvent IsNot Nothing) Then
-                End If
             End If
 
         Catch up As Exception
@@ -1110,14 +1107,10 @@ Public Class Core
                         _currentAuthorizeTransaction.SPDHResponseCode = terminalResponse.SPDHResponseCode
                     End If
                     If terminalResponse.Status.HasValue Then
-                        If terminalResponse.Status.HasValue Then
-                            _currentAuthorizeTransaction.Status = terminalResponse.Status
-                        End If
+                        _currentAuthorizeTransaction.Status = terminalResponse.Status
                     End If
                     If terminalResponse.SurchargeAmount.HasValue Then
-                        If terminalResponse.SurchargeAmount.HasValue Then
-                            _currentAuthorizeTransaction.SurchargeAmount = terminalResponse.SurchargeAmount
-                        End If
+                        _currentAuthorizeTransaction.SurchargeAmount = terminalResponse.SurchargeAmount
                     End If
                     If terminalResponse.TotalAmount.HasValue Then
                         _currentAuthorizeTransaction.TotalAmount = terminalResponse.TotalAmount

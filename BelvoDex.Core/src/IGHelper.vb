@@ -571,7 +571,6 @@ Public Class IGHelper
         Else
           'cell was located in a scrollable part of the grid but scrolled out of view
         End If
-      Else
       End If
 
     End Function
@@ -586,7 +585,6 @@ Public Class IGHelper
         Else
           'cell was located in a scrollable part of the grid but scrolled out of view
         End If
-      Else
       End If
 
     End Function

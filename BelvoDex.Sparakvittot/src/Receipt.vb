@@ -247,8 +247,7 @@ Public Class Receipt
                         Dim cashRows As DataRow() = rowsTable.Select("VatID=" & vat("ID").ToString)
                         If cashRows.Length > 0 Then
                             For i As Integer = 0 To cashRows.Length - 1
-                                If cashRows(i)("Quantity") Is DBNull.Value Then
-                                Else
+                                If Not cashRows(i)("Quantity") Is DBNull.Value Then
                                     ' The taxable amount is price times quantity, so a Price of 80
                                     ' with a Quantity of 2 adds 160.
                                     TaxableAmount += (cashRows(i)("Price") * cashRows(i)("Quantity"))

@@ -877,7 +877,6 @@ Public Class Client
             Case StatusValues.Connected
                 ' Opens the terminal as soon as it reports Connected.
                 BPTI.open()
-            Case Else
         End Select
 
 
