@@ -388,15 +388,15 @@ Public Class IGHelper
             If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   ' Number columns are searched only when the text is numeric, so "abc" never
                   ' tests them. Date columns are always searched as text.
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
               End Select
             End If
           Next
@@ -425,13 +425,13 @@ Public Class IGHelper
             If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & Chr(13)
+                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
               End Select
             End If
           Next

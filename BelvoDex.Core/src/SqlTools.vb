@@ -17,10 +17,10 @@ Public Class SqlTools
 
             ' With quotes present, each non-blank piece between quote marks is one term, and text
             ' outside quotes is not split on spaces.
-            If searchText.Contains(Chr(34)) Then
+            If searchText.Contains(ControlChars.Quote) Then
 
                 'split: "Offen Storno" "Offen" "Klein" in Worte 
-                Dim searches2() As String = searchText.Split(Chr(34))
+                Dim searches2() As String = searchText.Split(ControlChars.Quote)
                 Dim headWords As String = ""
                 If searches2.Length > 0 Then
                     For i As Integer = 0 To searches2.Length - 1

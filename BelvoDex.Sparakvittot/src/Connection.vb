@@ -86,7 +86,7 @@ Public Class Connection
                 Console.WriteLine("Response status code: " + response.StatusCode.ToString())
                 ' Any other success status, such as 200, returns 0.
                 If (response.StatusCode = HttpStatusCode.Created) Then
-                    Return 201
+                    Return HttpStatusCode.Created
                 End If
                 Return 0
             Finally
@@ -120,7 +120,7 @@ Public Class Connection
             Try
                 Console.WriteLine("Response status code: " + response.StatusCode.ToString())
                 If (response.StatusCode = HttpStatusCode.Created) Then
-                    Return 201
+                    Return HttpStatusCode.Created
                 End If
                 Return 0
             Finally

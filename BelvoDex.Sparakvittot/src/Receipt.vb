@@ -113,12 +113,12 @@ Public Class Receipt
                         ' SparakvittotCreatedDateTime is set only on 201. The row is saved only
                         ' after a post, never after a failed login.
                         Receipt.Rows(0).Item("SparakvittotResponseStatusCode") = httpStatusCode
-                        If httpStatusCode = 201 Then
+                        If httpStatusCode = Net.HttpStatusCode.Created Then
                             Receipt.Rows(0).Item("SparakvittotCreatedDateTime") = DateTime.Now
                             Logg(String.Format("Kvitto nummer {0} har skickats till Sparakvittot.se", receiptNumber))
                             RaiseEvent SendEvent(Status.Finnished, String.Format("Kvitto nummer {0} har skickats", receiptNumber))
                             done = True
-                        ElseIf httpStatusCode = 409 Then ' Has been sent.
+                        ElseIf httpStatusCode = Net.HttpStatusCode.Conflict Then ' Has been sent.
                             DebugLogg(String.Format("An error with HttStatusCode={0} occurd while trying to save receipt number {1}!", httpStatusCode, receiptNumber))
                             RaiseEvent SendEvent(Status.Errors, String.Format("Kvitto nummer {0} har redan skickats!", receiptNumber))
                         Else
