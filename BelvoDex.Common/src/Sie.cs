@@ -248,7 +248,7 @@ namespace BelvoDex.Common
                     SqlTable accountTable = new SqlTable(connectionString, "AccountTable", true, "*", "", "", false);
 
                     double amountSum = 0.0;
-                    string tmpStr = "";
+                    string roundedText = "";
                     foreach (DataRow dr in returnTable.Rows)
                     {
                         // Account numbers not found in AccountTable get an empty name rather than
@@ -267,11 +267,11 @@ namespace BelvoDex.Common
                         // works on the figures as they will be shown. The double sum is then
                         // rounded to three decimals to drop binary noise, for example 0.1 + 0.2
                         // giving 0.30000000000000004.
-                        tmpStr = string.Format("{0:0.00}", dr["Amount"]);
-                        amountSum += Conversions.ToDouble(tmpStr);
+                        roundedText = string.Format("{0:0.00}", dr["Amount"]);
+                        amountSum += Conversions.ToDouble(roundedText);
                     }
-                    tmpStr = string.Format("{0:0.000}", amountSum);
-                    amountSum = Conversions.ToDouble(tmpStr);
+                    roundedText = string.Format("{0:0.000}", amountSum);
+                    amountSum = Conversions.ToDouble(roundedText);
 
                     // A nonzero sum is the rounding difference. It is subtracted from the existing
                     // rounding-account row, or booked as a new row with the sign flipped, so the

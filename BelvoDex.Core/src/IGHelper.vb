@@ -380,7 +380,7 @@ Public Class IGHelper
         If TypeOf grid.DataSource Is DataSet Then
 
           Dim source As DataTable = grid.DataSource.Tables(0)
-          Dim FUL As String = ""
+          Dim filterExpression As String = ""
 
           For Each col As DataColumn In source.Columns
             ' Only visible columns are searched. The column's ColumnName is used as the band
@@ -388,15 +388,15 @@ Public Class IGHelper
             If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
+                  filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   ' Number columns are searched only when the text is numeric, so "abc" never
                   ' tests them. Date columns are always searched as text.
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
+                    filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
+                  filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
               End Select
             End If
           Next
@@ -411,7 +411,7 @@ Public Class IGHelper
 
           ' When no column qualifies, the expression is empty and the filter is cleared, so all
           ' rows show.
-          dv.RowFilter = FUL
+          dv.RowFilter = filterExpression
 
           ' Activating the first row leaves the grid with an active row after filtering.
           If grid.Rows.Count > 0 Then grid.Rows(0).Activated = True
@@ -419,26 +419,26 @@ Public Class IGHelper
         ElseIf TypeOf grid.DataSource Is DataTable Then
 
           Dim source As DataTable = grid.DataSource
-          Dim FUL As String = ""
+          Dim filterExpression As String = ""
 
           For Each col As DataColumn In source.Columns
             If Not grid.DisplayLayout.Bands(0).Columns(col.ColumnName).Hidden Then
               Select Case col.DataType.ToString
                 Case "System.String"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
+                  filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "[" & col.ColumnName & "]" & " LIKE '%" & likeFilter & "%'" & vbCr
                 Case "System.Int32", "System.Int64", "System.Decimal"
                   If IsNumeric(filter) Then
-                    FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
+                    filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
                   End If
                 Case "System.DateTime"
-                  FUL += IIf(Len(FUL) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
+                  filterExpression += IIf(Len(filterExpression) = 0, "", " OR ") & "CONVERT([" & col.ColumnName & "], 'System.String')" & " LIKE '%" & likeFilter & "%'" & vbCr
               End Select
             End If
           Next
 
           ClearSelected(grid)
 
-          grid.DataSource.DefaultView.RowFilter = FUL
+          grid.DataSource.DefaultView.RowFilter = filterExpression
 
           If grid.Rows.Count > 0 Then grid.Rows(0).Activated = True
 

@@ -836,34 +836,34 @@ Public Class SqlDatabase
             SQL.RunQuery(String.Format("BACKUP DATABASE ""{0}"" TO DISK='{1}' WITH FORMAT", Replace(dbname, """", """"""), Replace(temp, "'", "''")), False, False, GetRegistryValue("Timeout", 36 * 60, "Sql", "BelvoDex"))
 
             'Move file to zipFile
-            Dim tempzip As String = zipFile.Replace(".zip", ".bak")
-            DebugLogg(String.Format("bak={0}", tempzip))
-            If System.IO.File.Exists(tempzip) Then
-                System.IO.File.Delete(tempzip)
+            Dim bakFile As String = zipFile.Replace(".zip", ".bak")
+            DebugLogg(String.Format("bak={0}", bakFile))
+            If System.IO.File.Exists(bakFile) Then
+                System.IO.File.Delete(bakFile)
                 DebugLogg("delete old bak file")
             End If
 
-            Dim FFileCopy As Boolean = False
+            Dim copiedFromShare As Boolean = False
             Try
-                DebugLogg(String.Format("copy {0} to {1}", temp, tempzip))
-                System.IO.File.Copy(temp, tempzip)
-                DebugLogg(String.Format("copy done from {0} to {1}", temp, tempzip))
+                DebugLogg(String.Format("copy {0} to {1}", temp, bakFile))
+                System.IO.File.Copy(temp, bakFile)
+                DebugLogg(String.Format("copy done from {0} to {1}", temp, bakFile))
             Catch ex As Exception
                 ' When the client cannot read the server-written backup, both the temporary file
                 ' and the zip are redirected to the \\server\BelvoDex.Data share. After this
                 ' point zipFile and the Settings.ini location refer to that share.
-                FFileCopy = True
+                copiedFromShare = True
                 DebugLogg(String.Format("temp={0}", temp))
                 temp = String.Format("\\{0}\BelvoDex.Data\{1}", serverName, Path.GetFileName(temp))
                 DebugLogg(String.Format("temp={0}", temp))
                 DebugLogg(String.Format("zip={0}", zipFile))
                 zipFile = String.Format("\\{0}\BelvoDex.Data\{1}", serverName, Path.GetFileName(zipFile))
                 DebugLogg(String.Format("zip={0}", zipFile))
-                DebugLogg(String.Format("bak={0}", tempzip))
-                tempzip = zipFile.Replace(".zip", ".bak")
-                DebugLogg(String.Format("bak={0}", tempzip))
-                DebugLogg(String.Format("copy from unc {0} to {1}", temp, tempzip))
-                System.IO.File.Copy(temp, tempzip)
+                DebugLogg(String.Format("bak={0}", bakFile))
+                bakFile = zipFile.Replace(".zip", ".bak")
+                DebugLogg(String.Format("bak={0}", bakFile))
+                DebugLogg(String.Format("copy from unc {0} to {1}", temp, bakFile))
+                System.IO.File.Copy(temp, bakFile)
             End Try
 
             Try
@@ -886,12 +886,12 @@ Public Class SqlDatabase
             ' AddFile stores each file with its directory path. For that reason the restore
             ' extracts with FlattenFoldersOnExtract.
             Using zip = New Ionic.Zip.ZipFile()
-                zip.AddFile(tempzip)
+                zip.AddFile(bakFile)
                 zip.AddFile(settingsfile)
                 zip.Save(zipFile)
             End Using
 
-            System.IO.File.Delete(tempzip)
+            System.IO.File.Delete(bakFile)
             System.IO.File.Delete(settingsfile)
 
             ' File.Copy throws if copyToLocalFileName already exists. In that case the zip stays

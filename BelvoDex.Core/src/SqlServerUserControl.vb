@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 
 Public Class SqlServerUserControl
     Private myDefaultDatabasePath As String = ""
-    Private myIsInitizing As Boolean = True
+    Private myIsInitializing As Boolean = True
     Private myLocalDbSql2012 As String = ""
     Private Const myLocalDbVersion As String = "(localdb)\v11.0"
 
@@ -247,7 +247,7 @@ Public Class SqlServerUserControl
                 .BringToFront()
             End With
 
-            myIsInitizing = False
+            myIsInitializing = False
 
         Catch ex As Exception
             Throw ex

@@ -20,12 +20,12 @@ Public Class SqlTools
             If searchText.Contains(ControlChars.Quote) Then
 
                 'split: "Offen Storno" "Offen" "Klein" in Worte 
-                Dim searches2() As String = searchText.Split(ControlChars.Quote)
+                Dim quotedPieces() As String = searchText.Split(ControlChars.Quote)
                 Dim headWords As String = ""
-                If searches2.Length > 0 Then
-                    For i As Integer = 0 To searches2.Length - 1
-                        If searches2(i).Trim.Length > 0 Then
-                            headWords = headWords & searches2(i) & "#"
+                If quotedPieces.Length > 0 Then
+                    For i As Integer = 0 To quotedPieces.Length - 1
+                        If quotedPieces(i).Trim.Length > 0 Then
+                            headWords = headWords & quotedPieces(i) & "#"
                         End If
                     Next
                     ' Example: "Offen Storno" "Offen" gives headWords "Offen Storno#Offen#", which
@@ -170,20 +170,20 @@ Public Class SqlTools
                     ' Catch then skips this column.
                     Try
 
-                        Dim results = From myRow In filterData
+                        Dim decimalMatches = From myRow In filterData
                                       Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of Decimal)(c.ColumnName) = Decimal.Parse(searchText)
                                       Select myRow
 
-                        If results.ToList().Count <> 0 Then
+                        If decimalMatches.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                For Each r As DataRow In results
+                                For Each r As DataRow In decimalMatches
                                     If matched.Add(r) Then ergData.ImportRow(r)
                                 Next
                             Else
-                                ergData = results.CopyToDataTable
+                                ergData = decimalMatches.CopyToDataTable
 
                                 cnt = ergData.Rows.Count
-                                matched.UnionWith(results)
+                                matched.UnionWith(decimalMatches)
                             End If
                             End If
                     Catch ex As Exception
@@ -195,19 +195,19 @@ Public Class SqlTools
                 If colType.FullName = "System.Double" Then
                     Try
 
-                        Dim results5 = From myRow In filterData
+                        Dim doubleMatches = From myRow In filterData
                                        Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of Double)(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
-                        If results5.ToList().Count <> 0 Then
+                        If doubleMatches.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                For Each r As DataRow In results5
+                                For Each r As DataRow In doubleMatches
                                     If matched.Add(r) Then ergData.ImportRow(r)
                                 Next
                             Else
-                                ergData = results5.CopyToDataTable
+                                ergData = doubleMatches.CopyToDataTable
                                 cnt = ergData.Rows.Count
-                                matched.UnionWith(results5)
+                                matched.UnionWith(doubleMatches)
                             End If
                         End If
                     Catch ex As Exception
@@ -220,19 +220,19 @@ Public Class SqlTools
                 If colType.FullName = "System.Int16" Or colType.FullName = "System.Int32" Or colType.FullName = "System.Int64" Then
                     Try
 
-                        Dim results5 = From myRow In filterData
+                        Dim integerMatches = From myRow In filterData
                                        Where Not myRow.IsNull(c.ColumnName) AndAlso myRow(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
-                        If results5.ToList().Count <> 0 Then
+                        If integerMatches.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                For Each r As DataRow In results5
+                                For Each r As DataRow In integerMatches
                                     If matched.Add(r) Then ergData.ImportRow(r)
                                 Next
                             Else
-                                ergData = results5.CopyToDataTable
+                                ergData = integerMatches.CopyToDataTable
                                 cnt = ergData.Rows.Count
-                                matched.UnionWith(results5)
+                                matched.UnionWith(integerMatches)
                             End If
                         End If
                     Catch ex As Exception
@@ -245,19 +245,19 @@ Public Class SqlTools
                 If colType.FullName = "System.DateTime" Then
                     Try
 
-                        Dim results3 = From myRow In filterData
+                        Dim dateMatches = From myRow In filterData
                                        Where Not myRow.IsNull(c.ColumnName) AndAlso myRow.Field(Of DateTime)(c.ColumnName).ToString.Contains(searchText)
                                        Select myRow
 
-                        If results3.ToList().Count <> 0 Then
+                        If dateMatches.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                For Each r As DataRow In results3
+                                For Each r As DataRow In dateMatches
                                     If matched.Add(r) Then ergData.ImportRow(r)
                                 Next
                             Else
-                                ergData = results3.CopyToDataTable
+                                ergData = dateMatches.CopyToDataTable
                                 cnt = ergData.Rows.Count
-                                matched.UnionWith(results3)
+                                matched.UnionWith(dateMatches)
                             End If
                         End If
 
@@ -271,19 +271,19 @@ Public Class SqlTools
                 If colType.FullName = "System.String" Then
 
                     Try
-                        Dim results4 = From myRow In filterData
+                        Dim textMatches = From myRow In filterData
                                        Where Not myRow.Field(Of String)(c.ColumnName) Is Nothing AndAlso myRow.Field(Of String)(c.ColumnName).ToLower.Contains(searchText.ToLower)
                                        Select myRow
 
-                        If results4.ToList().Count <> 0 Then
+                        If textMatches.ToList().Count <> 0 Then
                             If cnt <> 0 Then
-                                For Each r As DataRow In results4
+                                For Each r As DataRow In textMatches
                                     If matched.Add(r) Then ergData.ImportRow(r)
                                 Next
                             Else
-                                ergData = results4.CopyToDataTable
+                                ergData = textMatches.CopyToDataTable
                                 cnt = ergData.Rows.Count
-                                matched.UnionWith(results4)
+                                matched.UnionWith(textMatches)
                             End If
                         End If
                     Catch ex As Exception
