@@ -421,9 +421,9 @@ Public Class Core
         Try
             Me.Status = TerminalStatusEnum.SoftwareUpdate
 
-            Dim initRequest As Connect2T.SoftwareUpdateRequest = New Connect2T.SoftwareUpdateRequest With {.EnableExternalNetworking = True}
+            Dim updateRequest As Connect2T.SoftwareUpdateRequest = New Connect2T.SoftwareUpdateRequest With {.EnableExternalNetworking = True}
 
-            _terminalConnection.SendRequest(initRequest)
+            _terminalConnection.SendRequest(updateRequest)
 
         Catch e As Exception
             Me.Status = TerminalStatusEnum.Connected
@@ -668,13 +668,13 @@ Public Class Core
     ''' Nothing and nothing is done. A field of another type makes CType throw, and that is ignored.
     ''' Thread.Abort is supported on .NET Framework only.
     ''' </summary>
-    Private Shared Sub ShutdownPrivateThread(conn As Connect2T.Connection, linkLayerType As Type, fieldName As String)
+    Private Shared Sub ShutdownPrivateThread(conn As Connect2T.Connection, declaringType As Type, fieldName As String)
         Try
-            Dim linkLayerStateFieldInfo As Reflection.FieldInfo = linkLayerType.GetField(fieldName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            If (linkLayerStateFieldInfo IsNot Nothing) Then
-                Dim linkLayerStateThread As Threading.Thread = CType(linkLayerStateFieldInfo.GetValue(conn), Threading.Thread)
-                If (linkLayerStateThread IsNot Nothing) Then
-                    linkLayerStateThread.Abort()
+            Dim threadField As Reflection.FieldInfo = declaringType.GetField(fieldName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            If (threadField IsNot Nothing) Then
+                Dim privateThread As Threading.Thread = CType(threadField.GetValue(conn), Threading.Thread)
+                If (privateThread IsNot Nothing) Then
+                    privateThread.Abort()
                 End If
             End If
         Catch
@@ -727,17 +727,17 @@ Public Class Core
                 _terminalConnection.SendRequest(terminalInfo)
             End If
 
-        Catch up As Exception
+        Catch ex As Exception
             ' Error gets the full exception text and ConnectionFailure only its message.
             Me.Status = TerminalStatusEnum.ConnectionFailure
             If (ErrorEvent IsNot Nothing) Then
                 _uiContext.Post(Sub(state)
-                                    RaiseEvent [Error](state, New ErrorEventArgs() With {.ErrorType = ErrorTypeEnum.Communication, .ErrorMessage = up.ToString})
+                                    RaiseEvent [Error](state, New ErrorEventArgs() With {.ErrorType = ErrorTypeEnum.Communication, .ErrorMessage = ex.ToString})
                                 End Sub, Me)
             End If
             If (ConnectionFailureEvent IsNot Nothing) Then
                 _uiContext.Post(Sub(state)
-                                    RaiseEvent ConnectionFailure(Me, New ConnectionFailureEventArgs() With {.ErrorType = ErrorTypeEnum.Communication, .ErrorMessage = up.Message})
+                                    RaiseEvent ConnectionFailure(Me, New ConnectionFailureEventArgs() With {.ErrorType = ErrorTypeEnum.Communication, .ErrorMessage = ex.Message})
                                 End Sub, Me)
             End If
         End Try

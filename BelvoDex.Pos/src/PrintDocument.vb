@@ -388,7 +388,7 @@ Public Class PrintDocument
 
         'Declare variables down here'
         Dim Leng As Single = 0 'lenght of all text that has been checked for "is too long to fit in one row"
-        Dim Rader As Integer = 0 'current left-right char position in each checked word
+        Dim index As Integer = 0 'index of the word, then of the row, being handled
         Dim arrText As Array = text.Split(" ") 'array variable that contains all words
         Dim newText As String = "" 'each new text that has passed checking'
         Dim textClasses As New ArrayList
@@ -398,14 +398,14 @@ Public Class PrintDocument
         LastEndPos = posTop
 
         'check and divide'
-        For Rader = 0 To arrText.Length - 1 'Go through all words 
+        For index = 0 To arrText.Length - 1 'Go through all words 
 
 
             'Check lenght of unfinished text with the next word and see if it is lesser than maxWidth'                
-            If MeasureText(newText & " " & arrText(Rader), FontName, FontSize, fontAttributes).Width <= maxWidth Then
+            If MeasureText(newText & " " & arrText(index), FontName, FontSize, fontAttributes).Width <= maxWidth Then
 
                 'add to previous words'
-                newText &= arrText(Rader) & " "
+                newText &= arrText(index) & " "
 
 
             Else 'lenght is longer than maxWidth, then word is making the string longer than allowed. Therefore requested text cannot fit into one row
@@ -421,7 +421,7 @@ Public Class PrintDocument
                     textClasses.Add(newText)
 
                     'reset newText to only contain word that make the string too long'
-                    newText = arrText(Rader) & " "
+                    newText = arrText(index) & " "
 
                 Else 'if not lesser than maxHight then leave it as it is since maxHeight has been reached (or exceeded)'
 
@@ -456,11 +456,11 @@ Public Class PrintDocument
             If InsideDoc(posTop + Leng) Then
 
                 'adding fully divided text lines'
-                For Rader = 0 To textClasses.Count - 1
+                For index = 0 To textClasses.Count - 1
                     ' Words are split on single spaces, and each row keeps its trailing space. If
                     ' the first word alone is wider than maxWidth, an empty row is saved before
                     ' it.
-                    Me.DrawText(textClasses(Rader), posLeft, Me.LastEndPos, color, fontAttributes, FontName, FontSize, rightAlign, centerAlign)
+                    Me.DrawText(textClasses(index), posLeft, Me.LastEndPos, color, fontAttributes, FontName, FontSize, rightAlign, centerAlign)
                 Next
 
             Else

@@ -42,10 +42,10 @@ Public Class StarReceiptDocument
 
         ' A PictureBox size of exactly 200 x 100 is treated as unset and replaced by PictureWidth
         ' and PictureHeight (300 x 500).
-        Dim PictureWidth1 As Integer = IIf(Me.PreviewPictureBox.Width = 200, PictureWidth, Me.PreviewPictureBox.Width)
-        Dim PictureHeight1 As Integer = IIf(Me.PreviewPictureBox.Height = 100, PictureHeight, Me.PreviewPictureBox.Height)
+        Dim bitmapWidth As Integer = IIf(Me.PreviewPictureBox.Width = 200, PictureWidth, Me.PreviewPictureBox.Width)
+        Dim bitmapHeight As Integer = IIf(Me.PreviewPictureBox.Height = 100, PictureHeight, Me.PreviewPictureBox.Height)
 
-        Dim picture As New Bitmap(PictureWidth1, PictureHeight1, Imaging.PixelFormat.Format24bppRgb)
+        Dim picture As New Bitmap(bitmapWidth, bitmapHeight, Imaging.PixelFormat.Format24bppRgb)
         Dim pictureGraphics As Graphics = Graphics.FromImage(picture)
         pictureGraphics.Clear(Color.White)
         Me.PreviewPictureBox.Image = picture
@@ -239,27 +239,27 @@ Public Class StarReceiptDocument
 
         If quantity <> 1 Then
 
-            Dim FQ = quantity.ToString
+            Dim decimals = quantity.ToString
 
             ' Only a comma is looked for as the decimal separator. Without one, there are no decimals.
-            If FQ.IndexOf(",") > 0 Then
+            If decimals.IndexOf(",") > 0 Then
 
-                FQ = FQ.Substring(FQ.IndexOf(",") + 1)
+                decimals = decimals.Substring(decimals.IndexOf(",") + 1)
 
             Else
 
-                FQ = ""
+                decimals = ""
 
             End If
 
             Dim StringForCount As String = ""
 
             ' Trims trailing zeros from the decimals. For example, 2,500 gives "25".
-            For b = FQ.Length - 1 To 0 Step -1
+            For b = decimals.Length - 1 To 0 Step -1
 
-                If FQ.Substring(b, 1) <> "0" Then
+                If decimals.Substring(b, 1) <> "0" Then
 
-                    StringForCount = FQ.Substring(0, b + 1)
+                    StringForCount = decimals.Substring(0, b + 1)
 
                     Exit For
 

@@ -191,20 +191,20 @@ Public Class Bongs
                 r.EndEdit()
             Next
 
-            Dim bidv As DataView = newBongRows.DefaultView
-            bidv.Sort = "DeviceToken,Typ,BongPrinterName"
+            Dim sortedBongRows As DataView = newBongRows.DefaultView
+            sortedBongRows.Sort = "DeviceToken,Typ,BongPrinterName"
 
             Dim myBongs2 As New SqlTable(connectionstring, "BongTable", True, "*", "", "", True)
             Dim myBongRows2 As New SqlTable(connectionstring, "BongRowsTable", True, "*", "", "", True)
             Dim lastDeviceToken As String = ""
             Dim lastTyp As Integer = 0
-            Dim lastPrinter As String = CStr(bidv(0)("BongPrinterName"))
+            Dim lastPrinter As String = CStr(sortedBongRows(0)("BongPrinterName"))
             Dim quantity As Double = 0
             Dim mySql As New SQLData(connectionstring)
             ' The comma is swapped for a dot so a comma-decimal culture still gives a valid SQL
             ' number, for example "3,5" becomes 3.5.
             Dim saveQuantity = Sub() mySql.RunQuery($"UPDATE BongTable SET Quantity={quantity.ToString.Replace(",", ".")} WHERE ID={myBongs2.ID}", False, True, 0)
-            For Each br As DataRowView In bidv
+            For Each br As DataRowView In sortedBongRows
                 ' Typ is always 1 to 3 and lastTyp starts at 0, so the first row always opens a
                 ' bong. Because the view is sorted on these same keys, each
                 ' DeviceToken/Typ/printer combination gets one bong.
@@ -300,19 +300,19 @@ Public Class Bongs
     Private Shared Sub PrintOneBong(myBongTable As DataTable, myBongRowsTable As DataTable, myClientTable As DataTable, mySettingsTable As DataTable, Optional hot As Boolean = False)
         Try
             With New PrintDocument("Arial", 10, FontStyle.Regular, "Black", 0)
-                Dim bin As String = ""
+                Dim printerName As String = ""
                 If hot Then
-                    bin = mySettingsTable.Rows(0)("BongHotPrinterName").ToString
+                    printerName = mySettingsTable.Rows(0)("BongHotPrinterName").ToString
                 Else
                     If Not myBongTable.Rows(0)("PrinterWord") Is DBNull.Value Then
                         If myBongTable.Rows(0)("PrinterWord").Length > 0 Then
-                            bin = myBongTable.Rows(0)("PrinterWord")
+                            printerName = myBongTable.Rows(0)("PrinterWord")
                         End If
                     End If
                 End If
-                If bin.Length > 0 Then
+                If printerName.Length > 0 Then
                     For Each sPrinter As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
-                        If sPrinter.ToString.ToLower = bin.ToLower Then
+                        If sPrinter.ToString.ToLower = printerName.ToLower Then
                             .Document.PrinterSettings.PrinterName = sPrinter
                             Exit For
                         End If
