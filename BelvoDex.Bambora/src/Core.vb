@@ -380,8 +380,8 @@ Public Class Core
                     Case CommandTypeEnum.Cancel : SendCancelRequest(currentCommand.Item2)
                     Case CommandTypeEnum.Void : SendReversalRequest(currentCommand.Item2)
                     Case CommandTypeEnum.Refund : SendRefundRequest(currentCommand.Item2)
-                    Case CommandTypeEnum.Initialize : SendInitilizeParameters()
-                    Case CommandTypeEnum.SoftwareUpdate : SendSoftwareUpate()
+                    Case CommandTypeEnum.Initialize : SendInitializeParameters()
+                    Case CommandTypeEnum.SoftwareUpdate : SendSoftwareUpdate()
                 End Select
 
                 currentCommand = Nothing
@@ -399,7 +399,7 @@ Public Class Core
     ''' including a call made before a connection exists, Status returns to Connected and Error
     ''' carries the full exception text.
     ''' </summary>
-    Private Sub SendInitilizeParameters()
+    Private Sub SendInitializeParameters()
         Try
             Me.Status = TerminalStatusEnum.Initialize
 
@@ -417,7 +417,7 @@ Public Class Core
 
     End Sub
 
-    Private Sub SendSoftwareUpate()
+    Private Sub SendSoftwareUpdate()
         Try
             Me.Status = TerminalStatusEnum.SoftwareUpdate
 

@@ -39,7 +39,7 @@ Public Class IGHelper
     Dim MenuImage(0) As Object
     Dim MenuFirstInGroup(0) As Boolean
     Dim MenuEnabled(0) As Boolean
-    Dim MenuVisisble(0) As Boolean
+    Dim MenuVisible(0) As Boolean
     Dim MenuCheckBox(0) As Boolean
     Dim MenuChecked(0) As Boolean
     Dim MenuOptionSet(0) As String
@@ -112,7 +112,7 @@ Public Class IGHelper
       ReDim Preserve MenuImage(i)
       ReDim Preserve MenuFirstInGroup(i)
       ReDim Preserve MenuEnabled(i)
-      ReDim Preserve MenuVisisble(i)
+      ReDim Preserve MenuVisible(i)
       ReDim Preserve MenuCheckBox(i)
       ReDim Preserve MenuChecked(i)
       ReDim Preserve MenuOptionSet(i)
@@ -124,7 +124,7 @@ Public Class IGHelper
       MenuImage(i) = image
       MenuEnabled(i) = enabled
       MenuFirstInGroup(i) = firstInGroup
-      MenuVisisble(i) = visible
+      MenuVisible(i) = visible
       MenuCheckBox(i) = checkBox
       MenuChecked(i) = checked
       MenuOptionSet(i) = optionSet
@@ -206,7 +206,7 @@ Public Class IGHelper
             Dim pop = New PopupMenuTool(key)
 
             pop.SharedProps.Enabled = MenuEnabled(i)
-            pop.SharedProps.Visible = MenuVisisble(i)
+            pop.SharedProps.Visible = MenuVisible(i)
             pop.SharedProps.AppearancesSmall.Appearance.Image = MenuImage(i)
 
             TBM.Tools.Add(pop)
@@ -250,7 +250,7 @@ Public Class IGHelper
             Button.SharedProps.Caption = caption
             Button.SharedProps.Shortcut = MenuShortCut(i)
             Button.SharedProps.Enabled = MenuEnabled(i)
-            Button.SharedProps.Visible = MenuVisisble(i)
+            Button.SharedProps.Visible = MenuVisible(i)
             Button.SharedProps.AppearancesSmall.Appearance.Image = MenuImage(i)
 
 
