@@ -94,7 +94,7 @@ Public Class Tools
     Public Shared Function Is64() As Boolean
         Try
             Dim PointerSize = Marshal.SizeOf(GetType(IntPtr)) * 8
-            Return IIf(PointerSize = 64, True, False)
+            Return PointerSize = 64
         Catch ex As Exception
             Return False
         End Try
