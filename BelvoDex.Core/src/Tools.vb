@@ -346,8 +346,6 @@ Public Class Tools
             Next
             arr.Sort()
             Dim processInfo As String = ""
-            Dim memory As String = ""
-            Dim memTotal As String = ""
             For Each info As Tools.RunningProcess In arr
                 processInfo &= String.Format("{0:0,0} kB {1} {2} ({3}) {4}", info.Memory, info.Name, info.StartDate, info.Threads, vbNewLine)
             Next
@@ -555,7 +553,6 @@ Public Class Tools
             Dim objWMI As ManagementClass = New ManagementClass("Win32_NetworkAdapterConfiguration")
             Dim objMOC As ManagementObjectCollection = objWMI.GetInstances
             Dim objMO As ManagementObject
-            Dim udt As String = ""
             For Each objMO In objMOC
                 If PreviousAddress.Length > 0 And objMO("MacAddress") = PreviousAddress Then 'First try same mac address
                     MacAdress = objMO("MacAddress").ToString

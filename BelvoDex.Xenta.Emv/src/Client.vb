@@ -614,7 +614,6 @@ Public Class Client
             Select Case resultType
 
                 Case ResultTypes.rtCustomerReceipt, ResultTypes.rtMerchantReceipt
-                    Dim err As Boolean = False
                     Dim text As String
                     If description = "" Then
                         text = value
@@ -824,7 +823,6 @@ Public Class Client
                     RaiseEvent BatchDataEvent(item, description, value)
 
                 Case ResultTypes.rtTrmConfig, ResultTypes.rtTranslogDetailed, ResultTypes.rtTranslogTotals, ResultTypes.rtUnsentTrans
-                    Dim err As Boolean = False
                     Dim text As String
                     If description = "" Then
                         text = value
