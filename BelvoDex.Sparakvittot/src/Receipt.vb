@@ -297,8 +297,8 @@ Public Class Receipt
 
                     ' Splitting on CR and trimming removes the LF of a CRLF line break. An empty
                     ' bottom text still yields one empty PromotionText.
-                    Dim adds As String() = AdvertisementBottom.ToString.Split(vbCr)
-                    For Each s As String In adds
+                    Dim promotionLines As String() = AdvertisementBottom.ToString.Split(vbCr)
+                    For Each s As String In promotionLines
                         .WriteStartElement("PromotionText")
                         .WriteElementString("Text", s.Trim)
                         .WriteEndElement()

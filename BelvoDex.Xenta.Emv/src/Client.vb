@@ -525,7 +525,7 @@ Public Class Client
         RaiseEvent infoEvent(String.Format("BPTIEvents.lppCmdFailedEvent cmd:{0} code:{1} text:{2}", cmd, code, text))
 
 
-        Dim evt As Integer
+        Dim codeGroup As Integer
 
         If code = 3003 Then
             RaiseEvent ToHighWidrawl()
@@ -534,15 +534,15 @@ Public Class Client
         ' Bounds are exclusive: 2001–2999 map to 2000, 3001–3999 map to 3000, and all other
         ' codes pass through. So 3003 raises ToHighWidrawl above and ClearCard below.
         If code > 2000 And code < 3000 Then
-            evt = 2000
+            codeGroup = 2000
         ElseIf code > 3000 And code < 4000 Then
-            evt = 3000
+            codeGroup = 3000
         Else
-            evt = code
+            codeGroup = code
         End If
 
 
-        Select Case evt
+        Select Case codeGroup
             Case 1011
                 RaiseEvent Display("Du måste göra dagsavslut i kortterminalen innan ny försäljning påbörjas!")
             Case 2000
