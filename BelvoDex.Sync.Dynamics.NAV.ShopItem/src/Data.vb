@@ -141,8 +141,7 @@ Public Class Data
                 ' which a large page can reach.
                 serializer.MaxJsonLength = Integer.MaxValue
                 serializer.RecursionLimit = 100
-                Dim json As String = serializer.Serialize(Result)
-                JsonLogg(json, "GetItemList")
+                JsonLogg(serializer.Serialize(Result), "GetItemList")
             End If
 
             Result = Service.ReadMultiple(List.ToArray, LastKey, Data.FetchSize)

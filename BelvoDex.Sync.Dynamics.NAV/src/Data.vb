@@ -730,8 +730,7 @@ Public Class Data
                         .MaxJsonLength = Int32.MaxValue,
                         .RecursionLimit = 100
                         }
-                Dim jsonString As String = javaScriptSerializer.Serialize(result)
-                JsonLogg(jsonString, "GetItemList")
+                JsonLogg(javaScriptSerializer.Serialize(result), "GetItemList")
             End If
 
             result = callService.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -798,8 +797,7 @@ Public Class Data
                         .MaxJsonLength = Int32.MaxValue,
                         .RecursionLimit = 100
                         }
-                Dim jsonString As String = javaScriptSerializer.Serialize(result)
-                JsonLogg(jsonString, "GetItemList")
+                JsonLogg(javaScriptSerializer.Serialize(result), "GetItemList")
             End If
 
             result = callService.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -866,8 +864,7 @@ Public Class Data
                         .MaxJsonLength = Int32.MaxValue,
                         .RecursionLimit = 100
                         }
-                Dim jsonString As String = javaScriptSerializer.Serialize(result)
-                JsonLogg(jsonString, "GetItemList")
+                JsonLogg(javaScriptSerializer.Serialize(result), "GetItemList")
             End If
 
             result = callService.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1681,8 +1678,7 @@ Public Class Data
                             .MaxJsonLength = Int32.MaxValue,
                             .RecursionLimit = 100
                             }
-                    Dim jsonString As String = javaScriptSerializer.Serialize(result)
-                    JsonLogg(jsonString, "GetVatPostingSetupList")
+                    JsonLogg(javaScriptSerializer.Serialize(result), "GetVatPostingSetupList")
                 End If
 
                 VatSetupList.AddRange(result)
@@ -1734,8 +1730,7 @@ Public Class Data
                             .MaxJsonLength = Int32.MaxValue,
                             .RecursionLimit = 100
                             }
-                    Dim jsonString As String = javaScriptSerializer.Serialize(result)
-                    JsonLogg(jsonString, "GetProductPostingGroupsList")
+                    JsonLogg(javaScriptSerializer.Serialize(result), "GetProductPostingGroupsList")
                 End If
 
                 VatSetupList.AddRange(result)

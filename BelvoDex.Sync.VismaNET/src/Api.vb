@@ -97,8 +97,7 @@ Public Class Api
 
             ' 0 To 10 is inclusive, so the loop runs 11 times and gives 11 characters.
             For i As Integer = 0 To (10)
-                Dim s As Integer = random.Next(0, chars.Length)
-                output = output & chars.Substring(s, 1)
+                output = output & chars.Substring(random.Next(0, chars.Length), 1)
             Next
             Return output
         Catch ex As Exception
