@@ -455,7 +455,6 @@ Public Class Data
             'Filters → from version 2009
             Dim filters As New List(Of navCustomer_Card.Customer_Card_Filter)
             Dim filter As New navCustomer_Card.Customer_Card_Filter
-            filter = New navCustomer_Card.Customer_Card_Filter
             ' Every customer read adds a filter on Blocked with criteria 0. A customer that
             ' fails it is never returned, and so cannot be updated or used as a template.
             filter.Field = navCustomer_Card.Customer_Card_Fields.Blocked
@@ -625,7 +624,6 @@ Public Class Data
             'Filters → from version 2009
             Dim filters As New List(Of navCustomer_Card_BC365.Customer_Card_Filter)
             Dim filter As New navCustomer_Card_BC365.Customer_Card_Filter
-            filter = New navCustomer_Card_BC365.Customer_Card_Filter
             filter.Field = navCustomer_Card_BC365.Customer_Card_Fields.Blocked
             filter.Criteria = 0
             filters.Add(filter)
@@ -1431,7 +1429,6 @@ Public Class Data
             'Filters → from version 2009
             Dim filters As New List(Of navSales_Prices.Sales_Prices_Filter)
             Dim filter As New navSales_Prices.Sales_Prices_Filter
-            filter = New navSales_Prices.Sales_Prices_Filter
             filter.Field = navSales_Prices.Sales_Prices_Fields.Sales_Type
             filter.Criteria = 3
             filters.Add(filter)
