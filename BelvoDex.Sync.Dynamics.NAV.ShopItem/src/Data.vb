@@ -121,7 +121,7 @@ Public Class Data
             List.Add(filter)
         End If
 
-        Dim Contacts As New List(Of navItem_Card.Shop_Item_Card)
+        Dim ShopItems As New List(Of navItem_Card.Shop_Item_Card)
         Dim LastKey As String = Nothing
         Dim Result As navItem_Card.Shop_Item_Card() = Service.ReadMultiple(List.ToArray, LastKey, Data.FetchSize)
         ' Pages through results: LastKey Nothing starts at the first record, and each call returns
@@ -131,7 +131,7 @@ Public Class Data
             ' The last card's Key is the bookmark for the next page. Without it the same first
             ' page would be read forever.
             LastKey = Result.Last.Key
-            Contacts.AddRange(Result)
+            ShopItems.AddRange(Result)
             Logg(String.Format("Last bookmark: {0} - {1}", Result.Last.No, Result.Last.Description))
 
             ' The Json switch is read again for every page, so changing it takes effect mid-run.
@@ -147,7 +147,7 @@ Public Class Data
             Result = Service.ReadMultiple(List.ToArray, LastKey, Data.FetchSize)
         Loop
 
-        Return Contacts
+        Return ShopItems
     End Function
 
     Private Shared Sub JsonLogg(ByVal json As String, ByVal [function] As String)

@@ -1302,33 +1302,33 @@ Public Class Data
                 ' A line is kept when its Ending_Date counts as empty or its date part is
                 ' later than today, so a discount that ends today is dropped. It must also be
                 ' either an item discount for this item or match the item's Item_Disc_Group.
-                For Each discText As navSales_Line_Discounts.Sales_Line_Discounts In result
+                For Each discount As navSales_Line_Discounts.Sales_Line_Discounts In result
                     ' Is date empty?
-                    If discText.Ending_Date <> "#12:00:00 AM#" Then
+                    If discount.Ending_Date <> "#12:00:00 AM#" Then
                         ' Is date after today
-                        If discText.Ending_Date.Date > Date.Now.Date Then
+                        If discount.Ending_Date.Date > Date.Now.Date Then
                             ' Is it item discount?
-                            If discText.Type = navSales_Line_Discounts.Type.Item And discText.Code = itemNo Then
-                                items.Add(discText)
+                            If discount.Type = navSales_Line_Discounts.Type.Item And discount.Code = itemNo Then
+                                items.Add(discount)
                             Else
                                 ' Otherwise it may be a discount on the item's discount group
                                 Dim item As List(Of navItem_Card.Item_Card) = GetItemList(itemNo)
                                 If item IsNot Nothing AndAlso item.Count > 0 Then
-                                    If item(0).Item_Disc_Group = discText.Code Then
-                                        items.Add(discText)
+                                    If item(0).Item_Disc_Group = discount.Code Then
+                                        items.Add(discount)
                                     End If
                                 End If
                             End If
                         End If
                     Else
-                        If discText.Type = navSales_Line_Discounts.Type.Item And discText.Code = itemNo Then
-                            items.Add(discText)
+                        If discount.Type = navSales_Line_Discounts.Type.Item And discount.Code = itemNo Then
+                            items.Add(discount)
                         Else
                             ' Otherwise it may be a discount on the item's discount group
                             Dim item As List(Of navItem_Card.Item_Card) = GetItemList(itemNo)
                             If item IsNot Nothing AndAlso item.Count > 0 Then
-                                If item(0).Item_Disc_Group = discText.Code Then
-                                    items.Add(discText)
+                                If item(0).Item_Disc_Group = discount.Code Then
+                                    items.Add(discount)
                                 End If
                             End If
                         End If
@@ -1379,15 +1379,15 @@ Public Class Data
                     'Process batch result
                     Logg(String.Format("Last bookmark: {0} - {1}", result.Last.Code, result.Last.Line_Discount_Percent), EventLogEntryType.Information)
 
-                    For Each discText As navSales_Line_Discounts.Sales_Line_Discounts In result
+                    For Each discount As navSales_Line_Discounts.Sales_Line_Discounts In result
                         ' Is date empty?
-                        If discText.Ending_Date <> "#12:00:00 AM#" Then
+                        If discount.Ending_Date <> "#12:00:00 AM#" Then
                             ' Is date after today
-                            If discText.Ending_Date.Date > Date.Now.Date Then
-                                items.Add(discText)
+                            If discount.Ending_Date.Date > Date.Now.Date Then
+                                items.Add(discount)
                             End If
                         Else
-                            items.Add(discText)
+                            items.Add(discount)
                         End If
                     Next
                     result = callservice.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1450,15 +1450,15 @@ Public Class Data
 
                 ' A price is kept when its Ending_Date counts as empty or is later than the
                 ' current date and time. The same rule applies in every pass.
-                For Each discText As navSales_Prices.Sales_Prices In result
+                For Each price As navSales_Prices.Sales_Prices In result
                     ' Is date empty?
-                    If discText.Ending_Date <> "#12:00:00 AM#" Then
+                    If price.Ending_Date <> "#12:00:00 AM#" Then
                         ' Is date after today
-                        If discText.Ending_Date > Date.Now Then
-                            items.Add(discText)
+                        If price.Ending_Date > Date.Now Then
+                            items.Add(price)
                         End If
                     Else
-                        items.Add(discText)
+                        items.Add(price)
                     End If
                 Next
                 result = callservice.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1495,15 +1495,15 @@ Public Class Data
                     Logg(String.Format("Last bookmark (Customer price group): {0} - {1}", result.Last.Item_No, result.Last.Unit_Price), EventLogEntryType.Information)
 
 
-                    For Each discText As navSales_Prices.Sales_Prices In result
+                    For Each price As navSales_Prices.Sales_Prices In result
                         ' Is date empty?
-                        If discText.Ending_Date <> "#12:00:00 AM#" Then
+                        If price.Ending_Date <> "#12:00:00 AM#" Then
                             ' Is date after today
-                            If discText.Ending_Date > Date.Now Then
-                                items.Add(discText)
+                            If price.Ending_Date > Date.Now Then
+                                items.Add(price)
                             End If
                         Else
-                            items.Add(discText)
+                            items.Add(price)
                         End If
                     Next
                     result = callservice.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1532,15 +1532,15 @@ Public Class Data
                     'Process batch result
                     Logg(String.Format("Last bookmark (All customers): {0} - {1}", result.Last.Item_No, result.Last.Unit_Price), EventLogEntryType.Information)
 
-                    For Each discText As navSales_Prices.Sales_Prices In result
+                    For Each price As navSales_Prices.Sales_Prices In result
                         ' Is date empty?
-                        If discText.Ending_Date <> "#12:00:00 AM#" Then
+                        If price.Ending_Date <> "#12:00:00 AM#" Then
                             ' Is date after today
-                            If discText.Ending_Date > Date.Now Then
-                                items.Add(discText)
+                            If price.Ending_Date > Date.Now Then
+                                items.Add(price)
                             End If
                         Else
-                            items.Add(discText)
+                            items.Add(price)
                         End If
                     Next
                     result = callservice.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1600,15 +1600,15 @@ Public Class Data
                 Logg(String.Format("Last bookmark: {0} - {1}", result.Last.Item_No, result.Last.Unit_Price), EventLogEntryType.Information)
 
 
-                For Each discText As navSales_Prices.Sales_Prices In result
+                For Each price As navSales_Prices.Sales_Prices In result
                     ' Is date empty?
-                    If discText.Ending_Date <> "#12:00:00 AM#" Then
+                    If price.Ending_Date <> "#12:00:00 AM#" Then
                         ' Is date after today
-                        If discText.Ending_Date > Date.Now Then
-                            items.Add(discText)
+                        If price.Ending_Date > Date.Now Then
+                            items.Add(price)
                         End If
                     Else
-                        items.Add(discText)
+                        items.Add(price)
                     End If
                 Next
                 result = callservice.ReadMultiple(filters.ToArray(), bookmark_key, FetchSize)
@@ -1712,7 +1712,7 @@ Public Class Data
             Dim Filters As New List(Of navGen_Product_Posting_Groups.Gen_Product_Posting_Groups_Filter)
 
             'Read multiple
-            Dim VatSetupList As New List(Of navGen_Product_Posting_Groups.Gen_Product_Posting_Groups)
+            Dim postingGroups As New List(Of navGen_Product_Posting_Groups.Gen_Product_Posting_Groups)
             Dim bookmark_key As String = Nothing
             Dim result As navGen_Product_Posting_Groups.Gen_Product_Posting_Groups() = callservice.ReadMultiple(Filters.ToArray(), bookmark_key, FetchSize)
             Do While result.Length > 0
@@ -1730,10 +1730,10 @@ Public Class Data
                     JsonLogg(javaScriptSerializer.Serialize(result), "GetProductPostingGroupsList")
                 End If
 
-                VatSetupList.AddRange(result)
+                postingGroups.AddRange(result)
                 result = callservice.ReadMultiple(Filters.ToArray(), bookmark_key, FetchSize)
             Loop
-            Return VatSetupList
+            Return postingGroups
         Catch ex As Exception
             Throw ex
         End Try
