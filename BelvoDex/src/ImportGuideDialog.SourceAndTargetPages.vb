@@ -264,6 +264,9 @@ Partial Public Class ImportGuideDialog
                     Me.WizardTemplate1.Refresh()
                     Me.Refresh()
 
+                    ' Going back is disabled before the import starts, so Back and Next cannot
+                    ' start a second import while this one runs.
+                    Me.EventListWizardPage.HasPreviousButton = False
                     System.Windows.Forms.Application.DoEvents()
 
                     Dim MyThread As System.Threading.Thread
