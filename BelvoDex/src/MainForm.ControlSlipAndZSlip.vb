@@ -420,12 +420,12 @@ Partial Public Class MainForm
                             Application.DoEvents()
                             If reportType = ZX_ReportType.Z Then
                                 ' Each business day that has open receipts gets one new journal
-                                ' number. From here on the filter selects by that number, so the
-                                ' cash drawer update and the printout cover exactly these
-                                ' receipts. For an X report the filter stays on the open window
-                                ' and currentSlipRow stays 0, so nothing is numbered.
+                                ' number. The receipts and the open cash drawer rows of the window
+                                ' are numbered, and then the filter selects by that number, so the
+                                ' printout covers exactly these. For an X report the filter stays
+                                ' on the open window and currentSlipRow stays 0, so nothing is
+                                ' numbered.
                                 currentSlipRow = GetNextNumberFromTable("CashTable", "JournalNumber")
-                                dateFilter = String.Format("JournalNumber={0}", currentSlipRow)
 
                                 DebugLogg("Set journal number")
                                 For Each row As DataRow In journalTable.Rows
@@ -433,9 +433,8 @@ Partial Public Class MainForm
                                     row("JournalNumber") = currentSlipRow
                                     row.EndEdit()
                                 Next
-                                ' The receipts are saved with their journal number before the cash
-                                ' drawer rows and the printout read them back through the
-                                ' JournalNumber filter.
+                                ' The receipts are saved with their journal number before the
+                                ' printout reads them back through the JournalNumber filter.
                                 journalTable.Save(True)
 
 
@@ -447,6 +446,7 @@ Partial Public Class MainForm
                                     row.EndEdit()
                                 Next
                                 journalTable.Save(True)
+                                dateFilter = String.Format("JournalNumber={0}", currentSlipRow)
 
                                 ' The history grid is refreshed at most once, and only when the
                                 ' history tab is the selected one.
