@@ -152,6 +152,17 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
+    Public Sub ZReport_JournalsTheDaysCashDrawerOpenings()
+        Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = If(f.Text = "Z dagrapport", DialogResult.Yes, DialogResult.OK))
+            Sell(form, "Cash", "1001")
+            Run(form, "OpenCashDrawer")
+            Tool(form, "tabFile.PrintZSlip")
+            Assert.NotEmpty(Query("SELECT * FROM CashDrawerTable WHERE JournalNumber=1").Rows)
+            Assert.Empty(Query("SELECT * FROM CashDrawerTable WHERE JournalNumber IS NULL").Rows)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ControlSlip_ReadsEachReceiptOfItsQueryWithItsControlCode()
         Using form = OpenSignedTill(), answerer As New DialogAnswerer(Sub(f) f.DialogResult = DialogResult.OK)
             Dim cash As DataRow = Sell(form, "Cash", "1001")
