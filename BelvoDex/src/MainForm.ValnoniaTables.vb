@@ -470,8 +470,8 @@ Partial Public Class MainForm
         Try
             StatusbarDataPanel(True)
 
-            ' Grid painting stays suspended until EndUpdate, which both the found and the
-            ' not-found paths call.
+            ' Grid painting stays suspended until EndUpdate, which the found, the not-found
+            ' and the error paths call.
             Me.ReceiptControl.UltraGrid1.BeginUpdate()
             CashTable = New SqlTable(Globals.ConnectionString, "CashTable", True, "*",
                                                        $"TableNumber={tableNumber.ToString.Replace(",", ".")} AND TableState>0", "", False)
@@ -510,6 +510,7 @@ Partial Public Class MainForm
             SumTotalsAndRecalcPayedAmount(True)
 
         Catch ex As Exception
+            Me.ReceiptControl.UltraGrid1.EndUpdate()
             ErrorHandler(ex, "Mainform.ValnoniaDevicesButtonUserControl.OpenTableByDeviceToken")
         Finally
             StatusbarDataPanel(False)
