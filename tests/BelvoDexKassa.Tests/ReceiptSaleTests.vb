@@ -64,6 +64,19 @@ Public Class ReceiptSaleTests
     End Sub
 
     <Fact>
+    Public Sub TableNoteThatFailsToOpen_LeavesTheReceiptGridUpdating()
+        ' The note has no TableCode, so reading it fails while the grid's painting is suspended.
+        Using form As MainForm = OpenTill("Kassabolaget", Till.Articles & "; INSERT INTO CashTable (State, Number, Total, TableNumber, TableState) VALUES (3, 0, 0, 5, 1)")
+            Run(form, "ValnoniaTableButtonUserControl_OpenTableByDeviceToken", 5D, "", "")
+            Dim grid = CType(Member(Member(form, "ReceiptControl"), "UltraGrid1"), Control)
+            Dim laidOut As Boolean
+            AddHandler grid.Layout, Sub() laidOut = True
+            grid.PerformLayout()
+            Assert.True(laidOut)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelOfAnEmptyReceipt_StoresNothing()
         Using form As MainForm = OpenTill("Kassabolaget")
             Assert.False(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Cancelled)))
