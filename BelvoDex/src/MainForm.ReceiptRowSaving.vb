@@ -238,6 +238,7 @@ Partial Public Class MainForm
                 str = ex.InnerException.ToString
             End If
             ErrorHandler(ex, "SaveRows")
+            Throw
         End Try
     End Function
 
