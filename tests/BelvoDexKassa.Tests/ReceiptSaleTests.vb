@@ -64,6 +64,15 @@ Public Class ReceiptSaleTests
     End Sub
 
     <Fact>
+    Public Sub SaveReceipt_WhoseRowsCannotBeStored_ReportsTheFailure()
+        ' With the gift certificate account empty, comparing each row's sales account with it fails.
+        Using form As MainForm = OpenTill("Kassabolaget", Till.Articles & "; UPDATE SettingsTable SET GiftCertificateAccountNumber=NULL")
+            Press(form, "GetArticleByNumber(1001)")
+            Assert.False(CBool(Run(form, "SaveReceipt", Globals.ReceiptStatus.Parked)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TableNoteThatFailsToOpen_LeavesTheReceiptGridUpdating()
         ' The note has no TableCode, so reading it fails while the grid's painting is suspended.
         Using form As MainForm = OpenTill("Kassabolaget", Till.Articles & "; INSERT INTO CashTable (State, Number, Total, TableNumber, TableState) VALUES (3, 0, 0, 5, 1)")
