@@ -121,9 +121,8 @@ Partial Public Class Sync
                         Else
                             aktVatRate = cr("VatAddProcent")
                             Logg(String.Format("- Artikelnr {0} finns inte i Visma eEkonomi men har använts på kassakvitto {1}", cr("Number"), myCashRow("Number")), EventLogEntryType.Error)
-                            ' Leaves the row loop. Rows already added and all payment rows still
-                            ' go into the voucher.
-                            Exit For
+                            ' The row is still booked, on the default sales account and at the
+                            ' receipt's VAT rate.
                         End If
                     End If
                     Dim vatAccount As Integer = 2611 '25%
