@@ -203,6 +203,23 @@ Public Class VismaEekonomiSyncTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ReceiptRowOfAnArticleMissingInEekonomiIsBookedOnTheSalesAccount()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString)
+        Try
+            Receipt(db.ConnectionString, 1, 0, False, {"Te", "X1", 1, 125D, 25D, 0.25D})
+
+            Assert.True(New Sync().Run("Visma eEkonomi"))
+
+            Assert.Equal({"3051 0 100", "2611 0 25", "1910 125 0"}, Vouchers().Single().Rows.Select(Function(r) String.Format("{0} {1} {2}", r.AccountNumber, r.DebitAmount, r.CreditAmount)))
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     ''' <summary>At the /v1/ address the dialog lists the company's bank accounts, and stores the one chosen for cash payments.</summary>
     <Fact>
     Public Sub DialogListsTheBankAccountsAtV1AndStoresTheOneChosen()
