@@ -16,7 +16,7 @@ Partial Public Class Sync
     Private myArticlesTable As SqlTable
 
 #Region "Visma_eAccounting"
-    Private Function Visma_eAccounting_InvoicePayment(amount As Decimal, payDate As Date, invoiceId As String, payType As Integer, paymentType As Integer, ref As String)
+    Private Function Visma_eAccounting_InvoicePayment(amount As Decimal, payDate As Date, invoiceId As String, payType As Integer, paymentType As Integer, ref As String) As Boolean
         Try
             Dim bankAccount As String = ""
 
@@ -59,7 +59,7 @@ Partial Public Class Sync
             Dim json = javaScriptSerializer.Serialize(payment)
             Dim myVisma_eAccounting As New Visma_eAccounting
             Dim aktResult = myVisma_eAccounting.PostJsonData(json, String.Format("customerinvoices/{0}/payments", invoiceId))
-
+            Return True
         Catch ex As Exception
             Logg(ex.Message, EventLogEntryType.Error)
         End Try

@@ -99,10 +99,11 @@ Partial Public Class Sync
         Next
         Dim json As New System.Web.Script.Serialization.JavaScriptSerializer
         Dim posted = json.Deserialize(Of Visma_eAccounting.CustomerInvoiceWithId)(visma.PostJsonData(json.Serialize(invoice), "customerinvoices"))
+        Dim paid As Boolean = True
         For Each pay As DataRow In New SqlTable(ConnectionString, "CashPayTable", True, "*", String.Format("CashID={0}", cashRow("ID")), "ID", False).Rows
-            Visma_eAccounting_InvoicePayment(CDec(pay("CurrencyAmount")), CDate(cashRow("CreatedDate")), posted.Id, If(IsDBNull(pay("PayType")), 1, CInt(pay("PayType"))), 1, reference)
+            paid = Visma_eAccounting_InvoicePayment(CDec(pay("CurrencyAmount")), CDate(cashRow("CreatedDate")), posted.Id, If(IsDBNull(pay("PayType")), 1, CInt(pay("PayType"))), 1, reference) And paid
         Next
         MarkSynced({CLng(cashRow("ID"))}, posted.Id)
-        Globals.Logg(String.Format("- Skapat kundfaktura för kassakvitto {0} och betalningen", cashRow("Number")), EventLogEntryType.Information)
+        Globals.Logg(String.Format("- Skapat kundfaktura för kassakvitto {0} {1}", cashRow("Number"), If(paid, "och betalningen", "men inte betalningen")), If(paid, EventLogEntryType.Information, EventLogEntryType.Error))
     End Sub
 End Class
