@@ -282,6 +282,28 @@ Public Class VismaEekonomiSyncTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub InvoicePaymentWithoutABankAccountIsNotLoggedAsMade()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString, files:=New Dictionary(Of String, Byte()) From {{"customers.json", Utf8(String.Format("[{{""Id"":""{0}"",""CustomerNumber"":""99""}}]", Guid.NewGuid))}})
+        Try
+            Tools.SetRegistryValue("Path", folder, "Log", "BelvoDex")
+            Tools.SetRegistryValue("HowToTransferReceipts", "invoice", "Integration\Visma eEkonomi", "BelvoDex")
+            Tools.SetRegistryValue("CustomerNumber", "99", "Integration\Visma eEkonomi", "BelvoDex")
+            Tools.SetRegistryValue("BankAccountForCash", "", "Integration\Visma eEkonomi\BankAccounts", "BelvoDex")
+            Receipt(db.ConnectionString, 7, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+
+            Assert.True(New Sync().Run("Visma eEkonomi"))
+
+            Assert.Contains("kassakvitto 7 men inte betalningen", String.Join("", Directory.GetFiles(folder, "*.log").Select(Function(f) System.IO.File.ReadAllText(f))))
+        Finally
+            SetLogFolder()
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     ''' <summary>Told not to send a picked company's unsynced receipts, the dialog marks the finished ones it counted and leaves a table's open order.</summary>
     <Fact>
     Public Sub DialogMarksOnlyTheFinishedReceiptsOfAPickedCompanySynced()
