@@ -236,6 +236,7 @@ Partial Public Class Sync
                         Dim jsonString As String = json_serializer.Serialize(article)
                         Dim result = myVisma_eAccounting.PutJsonData(jsonString, String.Format("articles/{0}", article.Id))
                     Next
+                    Return True
                 Else
                     Return False
                 End If
