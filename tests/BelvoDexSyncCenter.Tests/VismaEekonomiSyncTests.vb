@@ -220,6 +220,27 @@ Public Class VismaEekonomiSyncTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PostedVoucherIsReportedAsPosted()
+        Dim db As SqlDatabase = Nothing
+        Dim name As String = NewCompany(db)
+        Dim eEkonomi = StartEekonomi(db.ConnectionString)
+        Try
+            Receipt(db.ConnectionString, 1, 0, False, {"Utlägg", "", 1, 100D, 0D, 0})
+            Globals.ConnectionString = db.ConnectionString
+            Dim visma As New Visma_eAccounting
+            Dim arguments As Object() = {New SqlTable(db.ConnectionString, "CashTable", True, "*", "", "", False).Rows(0), New SqlTable(db.ConnectionString, "SettingsTable", True, "*", "", "", False),
+                visma, New List(Of Visma_eAccounting.Articles), visma.GetAccounts(visma.GetFiscalYears().Single)}
+
+            Assert.True(CBool(GetType(Sync).GetMethod("Visma_eAccounting_AddAsVoucher", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(New Sync, arguments)))
+
+            Assert.Single(Vouchers())
+        Finally
+            eEkonomi.Stop()
+            RemoveCompany(db, name)
+        End Try
+    End Sub
+
     ''' <summary>At the /v1/ address the dialog lists the company's bank accounts, and stores the one chosen for cash payments.</summary>
     <Fact>
     Public Sub DialogListsTheBankAccountsAtV1AndStoresTheOneChosen()
