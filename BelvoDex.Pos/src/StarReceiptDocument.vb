@@ -81,7 +81,7 @@ Public Class StarReceiptDocument
 
         If useFactor Then Me.UseFactor = Me.Factor Else Me.UseFactor = 1
 
-        Me.Graphics.DrawImage(image, posTop * Me.UseFactor, posLeft * Me.UseFactor)
+        Me.Graphics.DrawImage(image, posLeft * Me.UseFactor, posTop * Me.UseFactor)
 
         Me.PrintDocument.DrawImage(posLeft, posTop, image)
 
