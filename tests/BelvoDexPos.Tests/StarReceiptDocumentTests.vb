@@ -57,6 +57,18 @@ Public Class StarReceiptDocumentTests
     End Sub
 
     <Fact>
+    Public Sub APictureIsPreviewedAtItsLeftAndTop()
+        Dim box As New PictureBox With {.Width = 300, .Height = 600}
+        Dim receipt As New BelvoDex.Pos.StarReceiptDocument(box)
+        Dim dot As New Bitmap(8, 8)
+        dot.SetResolution(96, 96)
+        Graphics.FromImage(dot).Clear(Color.Black)
+        receipt.DrawPicture(dot, 10, 50)
+        ' Left 50 * 4.2 = 210 px across, top 10 * 4.2 = 42 px down.
+        Assert.True(CType(box.Image, Bitmap).GetPixel(212, 44).R < 128)
+    End Sub
+
+    <Fact>
     Public Sub DrawingPastThePageHeightThrowsOutOfPage()
         Dim receipt As New BelvoDex.Pos.StarReceiptDocument(New PictureBox With {.Width = 300, .Height = 600})
         receipt.PageHeight = 100
