@@ -158,7 +158,7 @@ Public Class StarReceiptDocument
         ' Only positions are scaled.
         Me.Graphics.DrawString(text, New Font(FontName, FontSize + FontSizeFactor, fontAttributes, GraphicsUnit.Pixel), Brushes.Black, posLeft, posTop)
 
-        If Not InsideDoc(posTop) Then
+        If Not InsideDoc(posTop / Me.UseFactor) Then
         End If
 
     End Sub
