@@ -69,6 +69,14 @@ Public Class StarReceiptDocumentTests
     End Sub
 
     <Fact>
+    Public Sub TextInsideThePageHeightDoesNotThrowOutOfPage()
+        Dim receipt As New BelvoDex.Pos.StarReceiptDocument(New PictureBox With {.Width = 300, .Height = 600})
+        receipt.PageHeight = 100
+        receipt.DrawText("x", 0, 50)
+        Assert.Equal("x", Texts(receipt)(0))
+    End Sub
+
+    <Fact>
     Public Sub DrawingPastThePageHeightThrowsOutOfPage()
         Dim receipt As New BelvoDex.Pos.StarReceiptDocument(New PictureBox With {.Width = 300, .Height = 600})
         receipt.PageHeight = 100
