@@ -146,7 +146,7 @@ Public Class StarReceiptDocument
         ' Here posLeft is the right edge, and the measured width is subtracted so the text ends
         ' there.
         If rightAlign Then
-            posLeft -= Me.Graphics.MeasureString(text, New Font(FontName, FontSize, fontAttributes, GraphicsUnit.Pixel)).Width
+            posLeft -= Me.Graphics.MeasureString(text, New Font(FontName, FontSize + FontSizeFactor, fontAttributes, GraphicsUnit.Pixel)).Width
         End If
 
         ' Here posLeft is the centre of the text.
