@@ -77,6 +77,20 @@ Public Class StarReceiptDocumentTests
     End Sub
 
     <Fact>
+    Public Sub RightAlignedPreviewTextEndsAtItsRightEdge()
+        Dim box As New PictureBox With {.Width = 300, .Height = 600}
+        Dim receipt As New BelvoDex.Pos.StarReceiptDocument(box)
+        receipt.DrawText("1234,00", receipt.PageWith, 10, FontStyle.Regular, True)
+        ' The right edge is 68 * 4.2 = 285.6 px.
+        Dim preview As Bitmap = CType(box.Image, Bitmap)
+        For x = 287 To 299
+            For y = 42 To 56
+                Assert.True(preview.GetPixel(x, y).R >= 128, "ink past the right edge at " & x)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub DrawingPastThePageHeightThrowsOutOfPage()
         Dim receipt As New BelvoDex.Pos.StarReceiptDocument(New PictureBox With {.Width = 300, .Height = 600})
         receipt.PageHeight = 100
