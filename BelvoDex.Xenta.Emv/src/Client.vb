@@ -330,13 +330,12 @@ Public Class Client
 
 
     ''' <summary>
-    ''' Separators are dropped and the digits are read as one integer. "125,50" and "125.50"
-    ''' both give 12550, but "125" gives 125, so callers must pass exactly two decimals.
-    ''' Non-numeric text, or digits above 2147483647, throws.
+    ''' The amount is read as a Decimal in the current culture, as sendAmounts reads Amount, and
+    ''' sent in hundredths: "125,50" gives 12550 and "125" gives 12500 under a Swedish culture.
+    ''' Non-numeric text, or hundredths above 2147483647, throws.
     ''' </summary>
     Private Function FormatTerminalAmount(amount As String) As Integer
-        amount = amount.Replace(",", "").Replace(".", "")
-        Return CType(amount, Integer)
+        Return CType(CType(amount, Decimal) * 100, Integer)
     End Function
 
 
