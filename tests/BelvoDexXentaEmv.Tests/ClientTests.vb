@@ -62,6 +62,15 @@ Public Class ClientTests
     End Sub
 
     <Fact>
+    Public Sub AWholeAmountIsSentInKronor()
+        Dim saved As Boolean = False
+        AddHandler myClient.SaveReceipt, Sub() saved = True
+        myClient.sendAmounts(Client.TransactionTypes.Purchase, "125")
+        WaitFor(Function() saved)
+        Assert.Contains("BELOPP: 125,00", myReceipt)
+    End Sub
+
+    <Fact>
     Public Sub DeclinedPurchaseClearsTheCardWithTheTerminalsText()
         Dim cleared As Boolean = False, saved As Boolean = False
         AddHandler myClient.ClearCard, Sub() cleared = True
