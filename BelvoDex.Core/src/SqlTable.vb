@@ -30,6 +30,7 @@ Public Class SqlTable
     End Sub
     Public Sub New(database As String, TableName As String, sql As String, Optional schemaOnly As Boolean = False)
         PrepareTable(database, TableName)
+        InitiatingSQL = sql
         If sql.Length > 0 Then GetRows(sql, schemaOnly)
         If Debugger.IsAttached Then Console.WriteLine("Core.SqlTable.New() TableName: " & TableName & IIf(schemaOnly, " SchemaOnly", "") & " " & sql)
     End Sub
@@ -102,7 +103,6 @@ Public Class SqlTable
                     Adapter.DeleteCommand = builder.GetDeleteCommand()
                 End If
                 _SQL = sql
-                If InitiatingSQL = String.Empty Then InitiatingSQL = sql
                 LastSQL = sql
             Catch ex As Exception
                 Throw New DataExceptionSQL("An error occured while getting rows!", sql, ex)
