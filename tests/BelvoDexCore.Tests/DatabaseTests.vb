@@ -97,6 +97,19 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub SqlTableGetRowsAgainTakesTheNewFilterAndFields()
+        Dim cs As String = company.ConnectionString
+        Dim accounts As New SqlTable(cs, "AccountTable", True, "*", "ID=0", "", False)
+        AddRow(accounts, "Number", 8201, "Name", "Kassa")
+        AddRow(accounts, "Number", 8202, "Name", "Bank")
+        accounts.Save()
+
+        Dim table As New SqlTable(cs, "AccountTable", True, "Name", "Number=8201", "", False)
+        table.GetRows("ID, Number", "Number=8202", "", False)
+        Assert.Equal(8202, CInt(Assert.Single(table.Rows)("Number")))
+    End Sub
+
+    <Fact>
     Public Sub SqlDataSavesADisconnectedTableAndRunsQueries()
         Dim data As New SQLData(company.ConnectionString)
         Dim table As SqlTable = data.GetTable("SELECT * FROM AccountTable WHERE ID=0", "AccountTable", True)
