@@ -1988,7 +1988,7 @@ Public Class Data
                         ' of the message rather than sent as 0.
                         If invoice.Lines(i).Quantity <> Decimal.Zero Then
                             .Quantity = invoice.Lines(i).Quantity
-                            .Qty_AssignedSpecified = True
+                            .QuantitySpecified = True
                         End If
                         If invoice.Lines(i).UnitPrice <> Decimal.Zero Then
                             .Unit_Price = invoice.Lines(i).UnitPrice
