@@ -103,7 +103,7 @@ Public Class Data
                                                               "Integration\Dynamics NAV",
                                                               "BelvoDex") + 1
             ' The wait between deadlock retries is in milliseconds, with a default of 500
-            ' here. Six failed attempts therefore wait 3 seconds in total.
+            ' here. Six failed attempts therefore wait 2.5 seconds in total.
             MillisecondsToWaitBeforeRetryToUpdateInvoice = Core.Tools.GetRegistryValue("InvoiceMillisecondsToWaitBeforeRetryToUpdate",
                                                                                        500,
                                                                                        "Integration\Dynamics NAV",
@@ -1950,8 +1950,8 @@ Public Class Data
             Logg("Created salesinvoice lines", EventLogEntryType.Information)
             Dim NoOfCounters As Integer = 0
             ' The limit is the registry retry count plus one, so the default of 5 allows 6
-            ' attempts with a wait after each deadlock. If every attempt deadlocks, the loop
-            ' ends without an exception and the method goes on to the next step.
+            ' attempts with a wait after each deadlock but the last. If every attempt
+            ' deadlocks, the last deadlock is rethrown.
             Do While NoOfCounters < NoOfRetriesToUpdateInvoice
                 Try
                     callservice.Update(theInvoice)
@@ -1960,9 +1960,9 @@ Public Class Data
                     NoOfCounters = NoOfRetriesToUpdateInvoice
                 Catch ex As Exception
                     ' A deadlock is recognised only by the word "deadlocked" in the exception
-                    ' message. Any other failure is rethrown on the first attempt, without
-                    ' waiting.
-                    If ex.Message.Contains("deadlocked") Then
+                    ' message. Any other failure, and a deadlock on the last attempt, is
+                    ' rethrown without waiting.
+                    If ex.Message.Contains("deadlocked") AndAlso NoOfCounters < NoOfRetriesToUpdateInvoice - 1 Then
                         Threading.Thread.Sleep(MillisecondsToWaitBeforeRetryToUpdateInvoice)
                         Logg("deadlocked wait...", EventLogEntryType.Information)
                         NoOfCounters += 1
@@ -2044,7 +2044,7 @@ Public Class Data
                     callservice.Update(theInvoice)
                     NoOfCounters = NoOfRetriesToUpdateInvoice
                 Catch ex As Exception
-                    If ex.Message.Contains("deadlocked") Then
+                    If ex.Message.Contains("deadlocked") AndAlso NoOfCounters < NoOfRetriesToUpdateInvoice - 1 Then
                         Threading.Thread.Sleep(MillisecondsToWaitBeforeRetryToUpdateInvoice)
                         Logg("deadlocked wait...", EventLogEntryType.Information)
                         NoOfCounters += 1
@@ -2105,7 +2105,7 @@ Public Class Data
                     callservice.Update(theInvoice)
                     NoOfCounters = NoOfRetriesToUpdateInvoice
                 Catch ex As Exception
-                    If ex.Message.Contains("deadlocked") Then
+                    If ex.Message.Contains("deadlocked") AndAlso NoOfCounters < NoOfRetriesToUpdateInvoice - 1 Then
                         Threading.Thread.Sleep(MillisecondsToWaitBeforeRetryToUpdateInvoice)
                         Logg("deadlocked wait...", EventLogEntryType.Information)
                         NoOfCounters += 1
