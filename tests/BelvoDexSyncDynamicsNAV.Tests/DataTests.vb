@@ -137,6 +137,13 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub Invoice2015_SendsTheLinesQuantity_NotAnAssignedQuantity()
+        Dim line = Data.CreateSalesInvoice2015(Document("F-6")).SalesLines(0)
+        Assert.Equal(2D, line.Quantity)
+        Assert.False(line.Qty_AssignedSpecified)
+    End Sub
+
+    <Fact>
     Public Sub Invoice2015_RetriesADeadlock_ButNotOtherFaults()
         Nav.Fault("Sales_Invoice", "Update", 2, "Your activity was deadlocked with another user modifying the Sales Line table.")
         Assert.Equal(-250D, Data.CreateSalesInvoice2015(Document("F-3")).SalesLines(2).Unit_Price)
