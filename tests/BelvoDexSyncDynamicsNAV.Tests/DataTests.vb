@@ -153,6 +153,12 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub Invoice2015_FailsWhenEveryTryDeadlocks()
+        Nav.Fault("Sales_Invoice", "Update", Data.NoOfRetriesToUpdateInvoice, "Your activity was deadlocked with another user modifying the Sales Line table.")
+        Assert.Throws(Of SoapException)(Function() Data.CreateSalesInvoice2015(Document("F-7")))
+    End Sub
+
+    <Fact>
     Public Sub ItemCategories_AreEmpty_WhenNavHasNoTransaction()
         Nav.Fault("Item_Categories", "ReadMultiple", 1, "A transaction must be started before changes can be made to the database.")
         Assert.Empty(Data.GetItemCategoriesList())
